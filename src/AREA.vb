@@ -1,0 +1,4 @@
+Imports GalmelioDal.Net.Data
+Partial Public Class AREA
+
+End Class

@@ -1,0 +1,12 @@
+Imports InovarServices
+Imports System.Web
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.ServiceModel
+Imports SqlRepository
+Imports SisoDb
+Imports InovarMais.Core.Common.IoC
+Imports InovarMais.Core.Common
+Partial Public Class AREA_UFCD_213_V2
+
+End Class

@@ -1,0 +1,7 @@
+Imports SubSonic.Schema
+Imports SubSonic.DataProviders
+
+Partial Public Class AREA_UFCD_521
+    Inherits Object
+
+End Class

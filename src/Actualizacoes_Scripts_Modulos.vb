@@ -1,0 +1,26 @@
+Imports InovarMais.Core.Extensions.Data
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core
+Imports SubSonic
+
+Partial Public Class Actualizacoes_Scripts_Modulos
+    Public Shared Sub VerificaScriptCriarTabelaTMP_ModuloCurricularCorreuBem(ByVal NomeProvider As String)
+        Dim strSql As String = "SELECT PK_ModuloCurricular, CodigoInterno "
+        strSql += "FROM C_ModuloCurricular "
+        strSql += "WHERE (PK_ModuloCurricular = 1)"
+        Dim db As DataTable = SQL.Q(1, strSql, SQL.EmptyParam)
+
+        ' A null or missing CodigoInterno counts as 0. Any other value means the migration already
+        ' ran, so nothing is rebuilt.
+        If db.Rows(0).Try("CodigoInterno", 0) <> 0 Then Return
+
+        ' Any leftover table is dropped before it is regenerated.
+        If Actualizacoes_Funcoes.VerificaExisteTabela("TMP_ModuloCurricular", NomeProvider) = True Then
+            strSql = "DROP TABLE TMP_ModuloCurricular"
+            SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        End If
+        GeraTabela_TMP_ModuloCurricular(NomeProvider)
+
+    End Sub
+
+End Class

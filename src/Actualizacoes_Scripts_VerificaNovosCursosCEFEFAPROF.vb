@@ -1,0 +1,2 @@
+Partial Public Class Actualizacoes_Scripts_VerificaNovosCursosCEFEFAPROF
+End Class

@@ -1,0 +1,5 @@
+Imports SubSonic
+
+Namespace DAL
+
+End Namespace

@@ -1,0 +1,7 @@
+Namespace DAL
+
+#Region "Custom Methods"
+
+#End Region
+
+End Namespace

@@ -1,0 +1,53 @@
+Imports SubSonic
+
+Namespace DAL
+    <Serializable()> _
+    Public Class LinhaMatriculaRegistoAvaliacaoCollection
+        Inherits ActiveList(Of LinhaMatriculaRegistoAvaliacao, LinhaMatriculaRegistoAvaliacaoCollection)
+
+
+        ''' <summary>
+        ''' Removes, in memory, the loaded items that fail the collection's where clauses. Only
+        ''' Equals comparisons remove an item; any other comparison keeps it.
+        ''' </summary>
+        Public Function Filter() As LinhaMatriculaRegistoAvaliacaoCollection
+            ' Walks backwards so that removing an item does not shift the indexes still to be
+            ' visited.
+            For i As Integer = Me.Count - 1 To 0 Step -1
+                Dim item As LinhaMatriculaRegistoAvaliacao = Me(i)
+
+                Dim removeItem As Boolean = False
+
+                For Each whereItem As Where In Me.wheres
+
+                    Dim compareTo As Object = Nothing
+                    Dim PropertyValue As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                    If PropertyValue.CanRead Then
+                        compareTo = PropertyValue.GetValue(item, Nothing)
+
+
+                        Select Case whereItem.Comparison
+                            Case Comparison.Equals
+                                If Not compareTo.Equals(whereItem.ParameterValue) Then
+                                    removeItem = True
+                                End If
+                            Case Else
+                        End Select
+
+                    End If
+
+                    If removeItem Then
+                        Me.Remove(item)
+                        ' Once an item is removed, the remaining clauses are skipped, so it is not
+                        ' removed twice.
+                        Exit For
+                    End If
+                Next
+            Next
+
+            Return Me
+        End Function
+
+
+    End Class
+End Namespace

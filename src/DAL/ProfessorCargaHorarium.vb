@@ -1,0 +1,730 @@
+Imports System
+Imports System.Data
+Imports System.Xml.Serialization
+Imports SubSonic
+Imports SubSonic.Utilities
+Imports System.ComponentModel
+
+Namespace DAL
+	''' <summary>
+	''' Strongly-typed collection for the ProfessorSintese class.
+	''' </summary>
+	<Serializable()> _
+	Public Class ProfessorSinteseCollection
+		Inherits ActiveList(Of ProfessorSintese, ProfessorSinteseCollection)
+		
+		Public Sub New()
+		End Sub
+		
+		''' <summary>
+		''' Removes, in place, every item that fails any equality condition in Me.wheres, and
+		''' returns this same collection rather than a copy. With no conditions, nothing is removed.
+		''' </summary>
+		Public Function Filter() As ProfessorSinteseCollection
+			' Walks from the last index down so that removing the current item does not shift the
+			' items still waiting to be checked.
+			For i As Integer = Me.Count - 1 To 0 Step -1
+				Dim item As ProfessorSintese = Me(i)
+				' The conditions are ANDed: one failed condition is enough to drop the item.
+				For Each [where] As Where In Me.wheres
+					Dim shouldRemove As Boolean = False
+					' The condition's ColumnName is used as a property name on ProfessorSintese,
+					' so it must match a property name, not just a database column.
+					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty([where].ColumnName)
+					If prop.CanRead Then
+						Dim columnValue As Object = prop.GetValue(item, Nothing)
+						' Only Comparison.Equals is evaluated. Any other comparison never removes
+						' an item.
+						Select Case [where].Comparison
+							Case SubSonic.Comparison.Equals
+								' Object.Equals compares the boxed values, so the parameter must
+								' have the same runtime type as the property. For example, a Long
+								' 5 does not equal an Integer 5.
+								If Not columnValue.Equals([where].ParameterValue) Then
+									shouldRemove = True
+								End If
+						End Select
+					End If
+					If shouldRemove Then
+						Me.Remove(item)
+						' Stops checking further conditions once the item is gone, so it is never
+						' removed twice.
+						Exit For
+					End If
+				Next
+			Next
+			Return Me
+		End Function
+		
+	End Class
+	
+	
+	''' <summary>
+	''' This is an ActiveRecord class which wraps the P_ProfessorCargaHoraria table.
+	''' </summary>
+	<Serializable()> _
+	Public Class ProfessorCargaHorarium
+		Inherits ActiveRecord(Of ProfessorCargaHorarium)
+		
+		#Region ".ctors and Default Settings"
+		
+		''' <summary>
+		''' SetSQLProps must run first in every constructor, because defaults and loading both need
+		''' the schema to exist.
+		''' </summary>
+		Public Sub New()
+			SetSQLProps()
+			InitSetDefaults()
+			' MarkNew makes the next Save an insert.
+			MarkNew()
+		End Sub
+		
+		''' <summary>
+		''' When useDatabaseDefaults is False, no defaults are applied at all, and the columns stay
+		''' unset until assigned.
+		''' </summary>
+		Public Sub New(ByVal useDatabaseDefaults As Boolean)
+			SetSQLProps()
+			If useDatabaseDefaults Then
+				ForceDefaults()
+			End If
+			MarkNew()
+		End Sub
+		
+		Private Sub InitSetDefaults()
+			SetDefaults()
+		End Sub
+		
+		''' <summary>
+		''' This constructor does not call MarkNew, so a loaded row is saved as an update.
+		''' </summary>
+		Public Sub New(ByVal keyID As Object)
+			SetSQLProps()
+			InitSetDefaults()
+			LoadByKey(keyID)
+		End Sub
+		
+		Public Sub New(ByVal columnName As String, ByVal columnValue As Object)
+			SetSQLProps()
+			InitSetDefaults()
+			LoadByParam(columnName,columnValue)
+		End Sub
+		
+		Protected Shared Sub SetSQLProps()
+			GetTableSchema()
+		End Sub
+		
+		#End Region
+		
+		#Region "Schema and Query Accessor"
+		''' <summary>
+		''' Builds the schema on first access, so static callers can use it before any instance
+		''' exists.
+		''' </summary>
+		Public Shared ReadOnly Property Schema() As TableSchema.Table
+			Get
+				If BaseSchema Is Nothing Then
+					SetSQLProps()
+				End If
+				Return BaseSchema
+			End Get
+		End Property
+		
+		''' <summary>
+		''' Runs once per type: IsSchemaInitialized short-circuits every later call.
+		''' </summary>
+		Private Shared Sub GetTableSchema()			
+			If Not IsSchemaInitialized Then		
+				'Schema declaration
+				Dim schemaTable As New TableSchema.Table("P_ProfessorCargaHoraria", TableType.Table, DataService.GetInstance("SubSonicProvider"))
+				' Columns are added in a fixed order. The typed column accessors below read them
+				' by index 0 to 9, so reordering or inserting a column here shifts every accessor.
+				schemaTable.Columns = New TableSchema.TableColumnCollection()
+				schemaTable.SchemaName = "dbo"
+				'columns
+				
+				Dim colvarPkProfessorCargaHoraria As New TableSchema.TableColumn(schemaTable)
+				colvarPkProfessorCargaHoraria.ColumnName = "PK_ProfessorCargaHoraria"
+				colvarPkProfessorCargaHoraria.DataType = DbType.Int32
+				colvarPkProfessorCargaHoraria.MaxLength = 0
+				' The key is generated by the database, so new records leave it unset.
+				colvarPkProfessorCargaHoraria.AutoIncrement = True
+				colvarPkProfessorCargaHoraria.IsNullable = False
+				colvarPkProfessorCargaHoraria.IsPrimaryKey = True
+				colvarPkProfessorCargaHoraria.IsForeignKey = False
+				colvarPkProfessorCargaHoraria.IsReadOnly = False
+				schemaTable.Columns.Add(colvarPkProfessorCargaHoraria)
+				
+				Dim colvarFkProfessor As New TableSchema.TableColumn(schemaTable)
+				colvarFkProfessor.ColumnName = "FK_Professor"
+				colvarFkProfessor.DataType = DbType.Int32
+				colvarFkProfessor.MaxLength = 0
+				colvarFkProfessor.AutoIncrement = False
+				colvarFkProfessor.IsNullable = True
+				colvarFkProfessor.IsPrimaryKey = False
+				colvarFkProfessor.IsForeignKey = False
+				colvarFkProfessor.IsReadOnly = False
+				schemaTable.Columns.Add(colvarFkProfessor)
+				
+				Dim colvarFkTurma As New TableSchema.TableColumn(schemaTable)
+				colvarFkTurma.ColumnName = "FK_Turma"
+				colvarFkTurma.DataType = DbType.Int32
+				colvarFkTurma.MaxLength = 0
+				colvarFkTurma.AutoIncrement = False
+				colvarFkTurma.IsNullable = True
+				colvarFkTurma.IsPrimaryKey = False
+				colvarFkTurma.IsForeignKey = False
+				colvarFkTurma.IsReadOnly = False
+				schemaTable.Columns.Add(colvarFkTurma)
+				
+				Dim colvarFkDisciplina As New TableSchema.TableColumn(schemaTable)
+				colvarFkDisciplina.ColumnName = "FK_Disciplina"
+				colvarFkDisciplina.DataType = DbType.Int32
+				colvarFkDisciplina.MaxLength = 0
+				colvarFkDisciplina.AutoIncrement = False
+				colvarFkDisciplina.IsNullable = True
+				colvarFkDisciplina.IsPrimaryKey = False
+				colvarFkDisciplina.IsForeignKey = False
+				colvarFkDisciplina.IsReadOnly = False
+				schemaTable.Columns.Add(colvarFkDisciplina)
+				
+				Dim colvarFkOfertaTurno As New TableSchema.TableColumn(schemaTable)
+				colvarFkOfertaTurno.ColumnName = "FK_OfertaTurno"
+				colvarFkOfertaTurno.DataType = DbType.Int32
+				colvarFkOfertaTurno.MaxLength = 0
+				colvarFkOfertaTurno.AutoIncrement = False
+				colvarFkOfertaTurno.IsNullable = True
+				colvarFkOfertaTurno.IsPrimaryKey = False
+				colvarFkOfertaTurno.IsForeignKey = False
+				colvarFkOfertaTurno.IsReadOnly = False
+				schemaTable.Columns.Add(colvarFkOfertaTurno)
+				
+				Dim colvarCargaHoraria As New TableSchema.TableColumn(schemaTable)
+				colvarCargaHoraria.ColumnName = "CargaHoraria"
+				colvarCargaHoraria.DataType = DbType.Double
+				colvarCargaHoraria.MaxLength = 0
+				colvarCargaHoraria.AutoIncrement = False
+				colvarCargaHoraria.IsNullable = True
+				colvarCargaHoraria.IsPrimaryKey = False
+				colvarCargaHoraria.IsForeignKey = False
+				colvarCargaHoraria.IsReadOnly = False
+				schemaTable.Columns.Add(colvarCargaHoraria)
+				
+				Dim colvarCreatedOn As New TableSchema.TableColumn(schemaTable)
+				colvarCreatedOn.ColumnName = "CreatedOn"
+				colvarCreatedOn.DataType = DbType.DateTime
+				colvarCreatedOn.MaxLength = 0
+				colvarCreatedOn.AutoIncrement = False
+				colvarCreatedOn.IsNullable = True
+				colvarCreatedOn.IsPrimaryKey = False
+				colvarCreatedOn.IsForeignKey = False
+				colvarCreatedOn.IsReadOnly = False
+				schemaTable.Columns.Add(colvarCreatedOn)
+				
+				Dim colvarCreatedBy As New TableSchema.TableColumn(schemaTable)
+				colvarCreatedBy.ColumnName = "CreatedBy"
+				colvarCreatedBy.DataType = DbType.AnsiString
+				colvarCreatedBy.MaxLength = 50
+				colvarCreatedBy.AutoIncrement = False
+				colvarCreatedBy.IsNullable = True
+				colvarCreatedBy.IsPrimaryKey = False
+				colvarCreatedBy.IsForeignKey = False
+				colvarCreatedBy.IsReadOnly = False
+				schemaTable.Columns.Add(colvarCreatedBy)
+				
+				Dim colvarModifiedOn As New TableSchema.TableColumn(schemaTable)
+				colvarModifiedOn.ColumnName = "ModifiedOn"
+				colvarModifiedOn.DataType = DbType.DateTime
+				colvarModifiedOn.MaxLength = 0
+				colvarModifiedOn.AutoIncrement = False
+				colvarModifiedOn.IsNullable = True
+				colvarModifiedOn.IsPrimaryKey = False
+				colvarModifiedOn.IsForeignKey = False
+				colvarModifiedOn.IsReadOnly = False
+				schemaTable.Columns.Add(colvarModifiedOn)
+				
+				Dim colvarModifiedBy As New TableSchema.TableColumn(schemaTable)
+				colvarModifiedBy.ColumnName = "ModifiedBy"
+				colvarModifiedBy.DataType = DbType.AnsiString
+				colvarModifiedBy.MaxLength = 50
+				colvarModifiedBy.AutoIncrement = False
+				colvarModifiedBy.IsNullable = True
+				colvarModifiedBy.IsPrimaryKey = False
+				colvarModifiedBy.IsForeignKey = False
+				colvarModifiedBy.IsReadOnly = False
+				schemaTable.Columns.Add(colvarModifiedBy)
+				
+				' The schema is also registered with the provider under the table name, so that
+				' queries built against "P_ProfessorCargaHoraria" can resolve it.
+				BaseSchema = schemaTable
+				' add this schema to the provider
+				' so we can query it later
+				DataService.Providers("SubSonicProvider").AddSchema("P_ProfessorCargaHoraria",schemaTable)
+			End If
+		End Sub
+		
+		Public Shared Function CreateQuery() As Query
+			Return New Query(Schema)
+		End Function
+		
+		#End Region
+		
+		#Region "Props"
+		
+		<XmlAttribute("Pk_ProfessorCargaHoraria")> _
+		Public Property Pk_ProfessorCargaHoraria() As Integer
+			Get
+				Return GetColumnValue(Of Integer)(Columns.Pk_ProfessorCargaHoraria)
+			End Get
+			Set
+				SetColumnValue(Columns.Pk_ProfessorCargaHoraria, value)
+			End Set
+		End Property
+		
+		<XmlAttribute("Fk_Professor")> _
+		Public Property Fk_Professor() As Integer
+			Get
+				' A NULL column reads as 0, so 0 and NULL look the same here. Use
+				' Fk_ProfessorHasValue to tell them apart.
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Professor)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return 0
+				End If
+			End Get
+			Set
+				' Assigning through this property always stores a value. Only Fk_ProfessorHasValue
+				' = False writes NULL.
+				SetColumnValue(Columns.Fk_Professor, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property Fk_ProfessorHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Professor).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				' False clears the column to NULL. True only fills in 0 when the column is
+				' currently NULL, so an existing value is kept.
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Professor)
+				If Not value Then
+					SetColumnValue(Columns.Fk_Professor, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.Fk_Professor, 0)
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("Fk_Turma")> _
+		Public Property Fk_Turma() As Integer
+			Get
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return 0
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.Fk_Turma, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property Fk_TurmaHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma)
+				If Not value Then
+					SetColumnValue(Columns.Fk_Turma, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.Fk_Turma, 0)
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("Fk_Disciplina")> _
+		Public Property Fk_Disciplina() As Integer
+			Get
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Disciplina)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return 0
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.Fk_Disciplina, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property Fk_DisciplinaHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Disciplina).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Disciplina)
+				If Not value Then
+					SetColumnValue(Columns.Fk_Disciplina, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.Fk_Disciplina, 0)
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("Fk_OfertaTurno")> _
+		Public Property Fk_OfertaTurno() As Integer
+			Get
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_OfertaTurno)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return 0
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.Fk_OfertaTurno, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property Fk_OfertaTurnoHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_OfertaTurno).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_OfertaTurno)
+				If Not value Then
+					SetColumnValue(Columns.Fk_OfertaTurno, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.Fk_OfertaTurno, 0)
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("CargaHoraria")> _
+		Public Property CargaHoraria() As Double
+			Get
+				' A NULL workload reads as 0.0. Check CargaHorariaHasValue when 0 hours must be
+				' told apart from unset.
+				Dim temp As Nullable(Of Double) = GetColumnValue(Of Nullable(Of Double))(Columns.CargaHoraria)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return 0R
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.CargaHoraria, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property CargaHorariaHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of Double))(Columns.CargaHoraria).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of Double) = GetColumnValue(Of Nullable(Of Double))(Columns.CargaHoraria)
+				If Not value Then
+					SetColumnValue(Columns.CargaHoraria, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.CargaHoraria, 0)
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("CreatedOn")> _
+		Public Property CreatedOn() As DateTime
+			Get
+				' A NULL date reads as 1 January 1900, the same placeholder the HasValue setter
+				' writes. That date therefore cannot be told apart from NULL through this getter.
+				Dim temp As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return New DateTime(1900, 1, 1)
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.CreatedOn, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property CreatedOnHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+				If Not value Then
+					SetColumnValue(Columns.CreatedOn, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("CreatedBy")> _
+		Public Property CreatedBy() As String
+			Get
+				Return GetColumnValue(Of String)(Columns.CreatedBy)
+			End Get
+			Set
+				SetColumnValue(Columns.CreatedBy, value)
+			End Set
+		End Property
+		
+		<XmlAttribute("ModifiedOn")> _
+		Public Property ModifiedOn() As DateTime
+			Get
+				Dim temp As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+				If temp.HasValue Then
+					Return temp.Value
+				Else
+					Return New DateTime(1900, 1, 1)
+				End If
+			End Get
+			Set
+				SetColumnValue(Columns.ModifiedOn, value)
+			End Set
+		End Property
+		
+		<XmlIgnore()> _
+		Public Property ModifiedOnHasValue() As Boolean
+			Get
+				If GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn).HasValue Then
+					Return True
+				Else
+					Return False
+				End If
+			End Get
+			Set
+				Dim temp As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+				If Not value Then
+					SetColumnValue(Columns.ModifiedOn, Nothing)
+				ElseIf value And Not temp.HasValue Then
+					SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
+				End If
+			End Set
+		End Property
+		
+		<XmlAttribute("ModifiedBy")> _
+		Public Property ModifiedBy() As String
+			Get
+				Return GetColumnValue(Of String)(Columns.ModifiedBy)
+			End Get
+			Set
+				SetColumnValue(Columns.ModifiedBy, value)
+			End Set
+		End Property
+		
+		#End Region
+		
+		#Region "Inserts, Updates, and Deletes"
+		
+		''' <summary>
+		''' Inserts a record, can be used with the Object Data Source
+		''' </summary>
+		Public Shared Sub Insert(varFk_Professor As Integer, varFk_Turma As Integer, varFk_Disciplina As Integer, varFk_OfertaTurno As Integer, varCargaHoraria As Double, varCreatedOn As DateTime, varCreatedBy As String, varModifiedOn As DateTime, varModifiedBy As String)
+			' Every nullable column is assigned a concrete value here, so an inserted row never
+			' has NULL in them. For example, passing 0 for varFk_Turma stores 0, not NULL.
+			Dim item As New ProfessorCargaHorarium()
+			
+			item.Fk_Professor = varFk_Professor
+			
+			item.Fk_Turma = varFk_Turma
+			
+			item.Fk_Disciplina = varFk_Disciplina
+			
+			item.Fk_OfertaTurno = varFk_OfertaTurno
+			
+			item.CargaHoraria = varCargaHoraria
+			
+			item.CreatedOn = varCreatedOn
+			
+			item.CreatedBy = varCreatedBy
+			
+			item.ModifiedOn = varModifiedOn
+			
+			item.ModifiedBy = varModifiedBy
+			
+			' Save is given the name of the current user. This is the web request's user when
+			' running under ASP.NET, and otherwise the thread's principal.
+			If System.Web.HttpContext.Current IsNot Nothing Then
+				item.Save(System.Web.HttpContext.Current.User.Identity.Name)
+			Else
+				item.Save(System.Threading.Thread.CurrentPrincipal.Identity.Name)
+			End If
+		End Sub
+		
+		''' <summary>
+		''' Updates a record, can be used with the Object Data Source
+		''' </summary>
+		Public Shared Sub Update(varPk_ProfessorCargaHoraria As Integer, varFk_Professor As Integer, varFk_Turma As Integer, varFk_Disciplina As Integer, varFk_OfertaTurno As Integer, varCargaHoraria As Double, varCreatedOn As DateTime, varCreatedBy As String, varModifiedOn As DateTime, varModifiedBy As String)
+			' The row is not loaded first. Every column, including CreatedOn and CreatedBy, is
+			' overwritten with the arguments, so callers must pass the existing values for any
+			' field they mean to keep.
+			Dim item As New ProfessorCargaHorarium()
+			
+			item.Pk_ProfessorCargaHoraria = varPk_ProfessorCargaHoraria
+			
+			item.Fk_Professor = varFk_Professor
+			
+			item.Fk_Turma = varFk_Turma
+			
+			item.Fk_Disciplina = varFk_Disciplina
+			
+			item.Fk_OfertaTurno = varFk_OfertaTurno
+			
+			item.CargaHoraria = varCargaHoraria
+			
+			item.CreatedOn = varCreatedOn
+			
+			item.CreatedBy = varCreatedBy
+			
+			item.ModifiedOn = varModifiedOn
+			
+			item.ModifiedBy = varModifiedBy
+			
+			' Clearing IsNew makes Save update the row identified by varPk_ProfessorCargaHoraria
+			' instead of inserting a new one.
+			item.IsNew = False
+			
+			If System.Web.HttpContext.Current IsNot Nothing Then
+				item.Save(System.Web.HttpContext.Current.User.Identity.Name)
+			Else
+				item.Save(System.Threading.Thread.CurrentPrincipal.Identity.Name)
+			End If
+		End Sub
+		
+		#End Region
+		
+		#Region "Typed Columns"
+		
+		
+		Public Shared ReadOnly Property Pk_ProfessorCargaHorariaColumn() As TableSchema.TableColumn
+			Get
+				' The index must match the order in which GetTableSchema adds the columns.
+				Return Schema.Columns(0)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property Fk_ProfessorColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(1)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property Fk_TurmaColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(2)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property Fk_DisciplinaColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(3)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property Fk_OfertaTurnoColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(4)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property CargaHorariaColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(5)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property CreatedOnColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(6)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property CreatedByColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(7)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property ModifiedOnColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(8)
+			End Get
+		End Property
+		
+				
+		Public Shared ReadOnly Property ModifiedByColumn() As TableSchema.TableColumn
+			Get
+				Return Schema.Columns(9)
+			End Get
+		End Property
+		
+		#End Region	
+			
+		#Region "Columns Struct"
+		''' <summary>
+		''' These names must match the ColumnName values in GetTableSchema, because the properties
+		''' read and write columns through them.
+		''' </summary>
+		Public Structure Columns		
+			Dim x As Integer
+			
+			Public Shared Pk_ProfessorCargaHoraria As String = "PK_ProfessorCargaHoraria"
+			Public Shared Fk_Professor As String = "FK_Professor"
+			Public Shared Fk_Turma As String = "FK_Turma"
+			Public Shared Fk_Disciplina As String = "FK_Disciplina"
+			Public Shared Fk_OfertaTurno As String = "FK_OfertaTurno"
+			Public Shared CargaHoraria As String = "CargaHoraria"
+			Public Shared CreatedOn As String = "CreatedOn"
+			Public Shared CreatedBy As String = "CreatedBy"
+			Public Shared ModifiedOn As String = "ModifiedOn"
+			Public Shared ModifiedBy As String = "ModifiedBy"
+		End Structure
+		
+		#End Region	
+	End Class
+End Namespace

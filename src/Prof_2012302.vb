@@ -1,0 +1,446 @@
+Imports GalmelioMais.Core
+Imports GalmelioDAL
+
+''' <summary>
+''' Upgrade step for version 2012.302. It fixes an occupation code, adds a teacher column to
+''' schedule dates and creates one official vocational course with its curriculum grid.
+''' </summary>
+Class Prof_2012302
+    Inherits AtualizacaoHelper
+    Implements IUpdateBD
+
+    Public Overrides Sub ChildRun(ByVal pkEscola As Integer)
+        ' The code fix runs only when the table exists, so databases without it skip this part
+        ' without error.
+        If VerificaExisteTabela("SubSonicProvider", "D_ProfissaoMISI") Then
+            'Eliminar problemas com codigo de profissão anterior.
+            Dim StrSql = "UPDATE D_ProfissaoMISI SET " & _
+                "Classe_id = '75' " & _
+                "WHERE (Classe_id = '74') "
+
+            ' Codes are compared and written as quoted text. After one run no rows with '74' are
+            ' left, so running it again changes nothing.
+            SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, StrSql, SQL.EmptyParam)
+        End If
+
+        ' Adds a nullable integer column, so existing schedule date rows keep no teacher.
+        CriaCampo("SubSonicProvider", "FK_DoProfessor", "H_HorarioDatas", "INT NULL", 0)
+
+        ' The internal code, UFCD area and UFCD reference given here are written into C_Curso only
+        ' after the course is created.
+        CriaNovoCursoTecnicoProducaoAgropecuaria("SubSonicProvider", 90045, 621, 621312)
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Builds the grid entries and the subject-to-modules map, then creates the course. It does
+    ''' nothing when a course with the same identifying values already exists.
+    ''' </summary>
+    Private Sub CriaNovoCursoTecnicoProducaoAgropecuaria(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
+
+        'Este curso é o curso 53 dos cursos preconezados no decr-lei 4/2015
+        'criar novo curso
+        'criar as respetivas disciplinas
+        'com base nos ficheiros do Porto criar grelha curricular e disciplinas_anos
+        'com base nos ficheiros do Porto associar módulos ao curso
+        'criar os planos disciplina estáveis e correspondencia com grelha curricular
+
+        Dim GrelhaCurricularArray As New List(Of String)
+        ' Each key must equal the first '#' field of one grid entry. Dictionary.Add throws
+        ' ArgumentException on a repeated key, so two subjects must never share a key.
+        Dim GrupoHorarioDictionary As New Dictionary(Of Integer, List(Of Integer))
+        ' This variable is given a fresh list before each subject. The dictionary keeps the list
+        ' reference, so adding to an old list would change a subject already stored.
+        Dim GrupoHorarioArray As New List(Of Integer)
+        Dim FK_Area As Integer = 0
+
+        ' Name, initial year, duration, system and level together identify the course in the
+        ' existence check below. Changing any of them makes a later run miss the existing course
+        ' and create a second one.
+        Dim NomeCurso As String = "Técnico de Produção Agropecuária (A Partir De 2015/2016)"
+        Dim AnoInicial As Integer = 10
+        Dim Duracao As Integer = 3
+        Dim FK_SistemaEnsino As Integer = 2 ' 1 - Básico ; 2 - Secundário ; 3 - Profissional
+        Dim FK_NivelEnsino As Integer = 5 ' Veja SiNuT_Tabela Nível de Escolaridade
+        Dim PK_Curso As Integer
+
+
+        ' These lookups run even when the course already exists. A result of 0 stops the creation
+        ' further down.
+        Dim PK_GrupoHorario1 As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999991)
+        Dim PK_GrupoHorario2 As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999992)
+        Dim PK_GrupoHorario3 As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999993)
+        Dim PK_GrupoHorario4 As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999994)
+
+        ' Module ids are resolved from internal codes, so the stored ids depend on each database.
+        Dim PK_ModuloTICHorario1 As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
+        Dim PK_ModuloTICHorario2 As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
+        Dim PK_ModuloTICHorario3 As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
+
+        Dim StrSql As String = ""
+
+        StrSql = "SELECT PK_Curso "
+        StrSql &= "FROM C_Curso "
+        ' The name is put directly inside a quoted SQL literal, so it must not contain a single
+        ' quote.
+        StrSql &= "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & FK_SistemaEnsino & ") AND " & _
+            "(FK_NivelEnsino = " & FK_NivelEnsino & ") "
+        ' Only the row count is used; grouping returns one row per matching course.
+        StrSql &= "GROUP BY PK_Curso"
+        Dim DTJaExiste As DataTable = SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, StrSql, SQL.EmptyParam)
+
+        ' Nothing below runs when the course exists, which lets this step run more than once.
+        If DTJaExiste.Rows.Count = 0 Then
+
+            'PEÇAM PK DA DISCIPLINA NO FICHEIRO DISCIPLINAS DO DECR-LEI 2012 2015 se estiver definido
+            'FormacaoCientifica = 2000073
+            'OLD = 662
+
+
+            GrelhaCurricularArray.Add("578#1#320##13")
+            ' Group ids 1 to 12 are fixed ids written as they are, unlike the lists that are
+            ' resolved through internal codes.
+            GrupoHorarioArray.Add(1)
+            GrupoHorarioArray.Add(2)
+            GrupoHorarioArray.Add(3)
+            GrupoHorarioArray.Add(4)
+            GrupoHorarioArray.Add(5)
+            GrupoHorarioArray.Add(6)
+            GrupoHorarioArray.Add(7)
+            GrupoHorarioArray.Add(8)
+            GrupoHorarioArray.Add(9)
+            GrupoHorarioArray.Add(10)
+            GrupoHorarioArray.Add(11)
+            GrupoHorarioArray.Add(12)
+            GrupoHorarioDictionary.Add(578, GrupoHorarioArray)
+
+            'Sociedade, Tecnologia e Ciência
+            'OLD = 162
+            GrelhaCurricularArray.Add("399#2#220#21#13")
+            ' Grid entries use '#' fields. The first field is the dictionary key and the second is
+            ' the running position, 2 here and up to 20.
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(89)
+            GrupoHorarioArray.Add(90)
+            GrupoHorarioArray.Add(91)
+            GrupoHorarioArray.Add(92)
+            GrupoHorarioArray.Add(93)
+            GrupoHorarioArray.Add(94)
+            GrupoHorarioArray.Add(95)
+            GrupoHorarioArray.Add(96)
+            GrupoHorarioArray.Add(97)
+            GrupoHorarioDictionary.Add(399, GrupoHorarioArray)
+
+            'PT
+            'OLD = 156
+            GrelhaCurricularArray.Add("331#3#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(98)
+            GrupoHorarioArray.Add(99)
+            GrupoHorarioArray.Add(100)
+            GrupoHorarioArray.Add(101)
+            GrupoHorarioArray.Add(102)
+            GrupoHorarioArray.Add(103)
+            GrupoHorarioArray.Add(104)
+            GrupoHorarioArray.Add(105)
+            GrupoHorarioArray.Add(106)
+            GrupoHorarioDictionary.Add(331, GrupoHorarioArray)
+
+
+            'PA
+            'OLD = 154
+            GrelhaCurricularArray.Add("17#4#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            ' Each internal code is resolved to a module id at run time. The list keeps the order
+            ' of these calls.
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
+            GrupoHorarioDictionary.Add(17, GrupoHorarioArray)
+
+            'Produção Animal
+            'OLD = 192
+            GrelhaCurricularArray.Add("274#5#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
+            GrupoHorarioDictionary.Add(274, GrupoHorarioArray)
+
+            'Administração e Contabilidade
+            'OLD = 302 (Fica criada aqui mas leva outro valor)
+            GrelhaCurricularArray.Add("401#6#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
+            GrupoHorarioDictionary.Add(401, GrupoHorarioArray)
+
+            'Apoio ao Comércio
+            'OLD = 301
+            GrelhaCurricularArray.Add("333#7#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
+            GrupoHorarioDictionary.Add(333, GrupoHorarioArray)
+
+            'Tecnologias da Informação e Comunicação Aplicadas ao Escritório
+            'OLD = 20
+            GrelhaCurricularArray.Add("20#8#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
+            GrupoHorarioDictionary.Add(20, GrupoHorarioArray)
+
+            'Outros Conteúdos
+            'OLD = 258
+            GrelhaCurricularArray.Add("275#9#220#21#13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
+            GrupoHorarioDictionary.Add(275, GrupoHorarioArray)
+
+            'FOrmação em Contexto de Trabalho
+            'OLD = 169
+            GrelhaCurricularArray.Add("63#10#220##13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(107)
+            GrupoHorarioArray.Add(108)
+            GrupoHorarioArray.Add(109)
+            GrupoHorarioArray.Add(110)
+            GrupoHorarioArray.Add(111)
+            GrupoHorarioArray.Add(112)
+            GrupoHorarioDictionary.Add(63, GrupoHorarioArray)
+
+            'Atividades Técnicas
+            'OLD = 162
+            GrelhaCurricularArray.Add("810#11#100##13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
+            GrupoHorarioDictionary.Add(810, GrupoHorarioArray)
+
+            'Português
+            'OLD = 4616
+            GrelhaCurricularArray.Add("241#12#140##13")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(113)
+            GrupoHorarioArray.Add(114)
+            GrupoHorarioArray.Add(115)
+            GrupoHorarioArray.Add(116)
+            GrupoHorarioArray.Add(117)
+            GrupoHorarioArray.Add(118)
+            GrupoHorarioArray.Add(119)
+            GrupoHorarioArray.Add(120)
+            GrupoHorarioArray.Add(121)
+            GrupoHorarioArray.Add(122)
+            GrupoHorarioArray.Add(123)
+            GrupoHorarioArray.Add(124)
+            GrupoHorarioArray.Add(126)
+            GrupoHorarioArray.Add(127)
+            GrupoHorarioArray.Add(128)
+            ' 125 is placed after 128, and the list keeps that order.
+            GrupoHorarioArray.Add(125) 'Religiao
+            GrupoHorarioDictionary.Add(241, GrupoHorarioArray)
+
+
+
+            'Inglês
+            'OLD = 63
+            GrelhaCurricularArray.Add("81#13#150##6")
+            GrupoHorarioArray = New List(Of Integer)
+            ' Raw ids are stored as they are, with no lookup.
+            GrupoHorarioArray.Add(1954) 'Professor Inglês 1 ano, Inglês de Continuação 10ano
+            GrupoHorarioArray.Add(1955) 'Professor Inglês 2 ano, Inglês de Continuação 11ano
+            GrupoHorarioArray.Add(1956) 'Professor Inglês 3 ano, Inglês de Continuação 12ano
+            GrupoHorarioArray.Add(1957) 'Professor Inglês 1 ano
+            GrupoHorarioArray.Add(1958) 'Professor Inglês 2 ano
+            GrupoHorarioArray.Add(1959) 'Professor Inglês 3 ano
+            GrupoHorarioArray.Add(1960) 'Professor Inglês de Continuação 10ano, Professor Inglês 1 ano
+            GrupoHorarioArray.Add(1961) 'Professor Inglês de Continuação 11ano, Professor Inglês 2 ano
+            GrupoHorarioDictionary.Add(81, GrupoHorarioArray)
+
+            'Matemática
+            GrelhaCurricularArray.Add("316#14#150##6")
+            GrupoHorarioArray = New List(Of Integer)
+            ' The ids for 2904 to 2906 and 4875 to 4898 are added in the written order, 24 in all.
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) 'Matemática
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905)) 'Matemática I - Matemática Aplicada
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906)) 'Matemática II (Condução de Máquinas e Veículos) - Matemática Aplicada
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4875)) 'Matemática - Obras e Infra-estruturas
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4876)) 'Matemática I - Obras e Infra-estruturas
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4877)) 'Matemática II - Obras e Infra-estruturas
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4878)) 'Matemática - Sistemas Energéticos
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4879)) 'Matemática I - Sistemas Energéticos
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4880)) 'Matemática II - Sistemas Energéticos
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4881)) 'Matemática - Informática de Gestão
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4882)) 'Matemática I - Informática de Gestão
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883)) 'Matemática II - Informática de Gestão
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884)) 'Matemática - Tecnologias da Informação e Comunicação
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4885)) 'Matemática I - Tecnologias da Informação e Comunicação
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4886)) 'Matemática II - Tecnologias da Informação e Comunicação
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4887)) 'Matemática - Técnicas de Gestão Contabilística
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4888)) 'Matemática I - Técnicas de Gestão Contabilística
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4889)) 'Matemática II - Técnicas de Gestão Contabilística
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4890)) 'Matemática - Desenhador Projetista de Construção Civil
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4891)) 'Matemática I - Desenhador Projetista de Construção Civil
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4892)) 'Matemática II - Desenhador Projetista de Construção Civil
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4893)) 'Matemática - Produção de Ruminantes
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4894)) 'Matemática I - Produção de Ruminantes
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4895)) 'Matemática II - Produção de Ruminantes
+
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896)) 'Matemática - Produção Vegetal
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897)) 'Matemática I - Produção Vegetal
+            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898)) 'Matemática II - Produção Vegetal
+            GrupoHorarioDictionary.Add(316, GrupoHorarioArray)
+
+            'História (EsApoio)
+            GrelhaCurricularArray.Add("461#15#200##6")
+            GrupoHorarioArray = New List(Of Integer)
+            GrupoHorarioArray.Add(20) 'Historia A
+            GrupoHorarioArray.Add(21) 'Historia B
+            GrupoHorarioArray.Add(22) 'Latim A
+            GrupoHorarioArray.Add(23) 'Grego A
+            GrupoHorarioArray.Add(24) 'Historia de Portugal, Frances 2
+            GrupoHorarioArray.Add(25) 'Frances 1
+            GrupoHorarioArray.Add(26) 'Ingles 1
+            GrupoHorarioArray.Add(27) 'Ingles 2
+            GrupoHorarioArray.Add(28) 'Ingles 3
+            GrupoHorarioArray.Add(29) 'Ingles 4
+            GrupoHorarioArray.Add(30) 'Ingles 7
+            GrupoHorarioArray.Add(31) 'Ingles 8
+            GrupoHorarioArray.Add(32) 'Ingles 9
+            GrupoHorarioArray.Add(33) 'Ingles 11
+            GrupoHorarioArray.Add(34) 'Ingles 12
+            GrupoHorarioArray.Add(35) 'psicologia B
+            GrupoHorarioDictionary.Add(461, GrupoHorarioArray)
+
+            ' Leaving here happens before CriaNovoCurso, so no course is written. The existence
+            ' check still finds nothing, so a later run tries again in full.
+            If PK_GrupoHorario1 = 0 Then Exit Sub 'só para ter a certeza
+
+            'Formação Cientifica Lacuna (Matemática Aplicada, EsApoio)
+            GrelhaCurricularArray.Add("" & PK_GrupoHorario1 & "#16#0##14")
+            ' These grid entries get an empty module list rather than no dictionary entry.
+            GrupoHorarioDictionary.Add(PK_GrupoHorario1, New List(Of Integer))
+
+
+            ' The same rule applies to each group lookup. Any zero stops the whole creation, even
+            ' if the earlier groups were found.
+            If PK_GrupoHorario2 = 0 Then Exit Sub
+
+            'Área de Integração LacunaQF
+            GrelhaCurricularArray.Add("" & PK_GrupoHorario2 & "#17#0##14")
+            GrupoHorarioDictionary.Add(PK_GrupoHorario2, New List(Of Integer))
+
+
+            If PK_GrupoHorario3 = 0 Then Exit Sub
+
+            'Área de Integração
+            GrelhaCurricularArray.Add("" & PK_GrupoHorario3 & "#18#0##14")
+            GrupoHorarioDictionary.Add(PK_GrupoHorario3, New List(Of Integer))
+
+
+            If PK_GrupoHorario4 = 0 Then Exit Sub
+
+            'Informática LacunaQF
+            GrelhaCurricularArray.Add("" & PK_GrupoHorario4 & "#19#0##14")
+            GrupoHorarioDictionary.Add(PK_GrupoHorario4, New List(Of Integer))
+
+
+            'Tecnologias da Informação e Comunicação (Módulo Horário ICA 2015)
+            'FA da disciplina 00323 no ficheiro MISI, com o módulo de 6,0,220 pois é de 240horas
+            GrelhaCurricularArray.Add("323#20#600##14")
+            ' The three TIC module ids are resolved at the start of the method.
+            GrupoHorarioArray = New List(Of Integer)
+
+            GrupoHorarioArray.Add(PK_ModuloTICHorario1)
+            GrupoHorarioArray.Add(PK_ModuloTICHorario2)
+            GrupoHorarioArray.Add(PK_ModuloTICHorario3)
+            GrupoHorarioDictionary.Add(323, GrupoHorarioArray)
+
+            ' The returned key is the only link to the new course used by the update below. The
+            ' grid list and dictionary must stay matched, one key per entry.
+            PK_Curso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, GrelhaCurricularArray, GrupoHorarioDictionary, CInt("621202"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012302")
+
+            ' The UFCD values are stored as quoted text, and the internal code as a number. This
+            ' update runs only in the creation branch, so an existing course is not changed on a
+            ' rerun.
+            StrSql = "UPDATE C_Curso SET " & _
+                "AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', " & _
+                "CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', " & _
+                "CursoOficial = 1, " & _
+                "CodigoInternoCurso = " & CodigoInternoNovoCurso & " " & _
+                "WHERE (PK_Curso = " & PK_Curso & ")"
+
+            SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, StrSql, SQL.EmptyParam)
+
+        End If
+
+    End Sub
+
+
+
+    ''' <summary>
+    ''' The version string matches the "V_2012302" tag passed when the course is created.
+    ''' </summary>
+    Public Overrides Function Version() As String
+        Return "2012.302"
+    End Function
+
+    ''' <summary>
+    ''' A fixed timestamp; it does not depend on when the step runs.
+    ''' </summary>
+    Public ReadOnly Property CreatedOn() As DateTime Implements IUpdateBD.CreatedOn
+        Get
+            Return New DateTime(2015, 10, 6, 18, 15, 0)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Run passes the school key to MotherRun; ChildRun is not called here.
+    ''' </summary>
+    Public Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
+        MotherRun(pkEscola)
+    End Sub
+
+End Class

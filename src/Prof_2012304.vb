@@ -1,0 +1,401 @@
+Imports GalmelioMais.Core
+Imports SubSonic
+
+''' <summary>
+''' Update step 2012.304: creates the Técnico de Mecatrónica Automóvel course with its disciplinas,
+''' their periods or modules, and its UFCD codes.
+''' </summary>
+Friend Class Prof_2012304
+    Inherits AtualizacaoHelper
+    Implements IUpdateBD
+
+#Region " Implementação do IUpdateBD "
+    ''' <summary>
+    ''' pkEscola is not used here. The course is created through "SubSonicProvider" with internal
+    ''' code 90046, UFCD area 525 and UFCD reference 525089.
+    ''' </summary>
+    Public Overrides Sub ChildRun(ByVal pkEscola As Integer)
+        ' *************************************************************************************************************************************************************** 
+        ' * 2012.304: Criação de curso
+        ' ***************************************************************************************************************************************************************
+        ' Nome do Curso: Técnico de Mecatrónica Automóvel (A partir de 2015/2016)
+
+        CriaNovoCursoTecnicoMecatronicaAutomovel("SubSonicProvider", 90046, 525, 525089)
+    End Sub
+    ''' <summary>
+    ''' The version string repeats the digits of the class name: 2012304 becomes "2012.304".
+    ''' </summary>
+    Public Overrides Function Version() As String
+        Return "2012.304"
+    End Function
+
+    ''' <summary>
+    ''' This is a fixed value built on each read, not the moment the step runs.
+    ''' </summary>
+    Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
+        Get
+            Dim dataCriacao As Date = New Date(2015, 11, 3, 18, 30, 0)
+            Return dataCriacao
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Run itself only passes the same pkEscola on to the inherited MotherRun.
+    ''' </summary>
+    Public Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
+        MotherRun(pkEscola)
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Cria um novo curso Tecnico de Mecatrónica  Automóvel (A partir de 2015/2016)
+    ''' </summary>
+    ''' <remarks>Data de criação: 03/11/2015 - Particularidade com os CIF's </remarks>
+    Private Sub CriaNovoCursoTecnicoMecatronicaAutomovel(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
+        'Variaveis Genéricas
+        Dim DisciplinasAtribuir As New List(Of String)
+        ' Each list added to DiciplinasPeriodos is keyed by the X field of an entry in
+        ' DisciplinasAtribuir. Dictionary.Add throws on a repeated key, so each disciplina code
+        ' may appear only once in this method.
+        Dim PeriodosDisponivel As New List(Of Integer)
+        Dim DiciplinasPeriodos As New Dictionary(Of Integer, List(Of Integer))
+        ' Despite its name, this receives the PK returned by CriaNovoCurso, which the final UPDATE
+        ' uses as PK_Curso.
+        Dim PKNovaDisciplina As Integer = 0
+
+        'Variaveis do curso
+        Dim NomeCurso As String = "Técnico de Mecatrónica Automóvel (A Partir De 2015/2016)"
+        ' The name, AnoInicial, Duracao, FK_SistemaEnsino and FK_NivelEnsino together form the
+        ' existence check below. If any of these values changes, a course created with the old
+        ' ones is no longer found, and a rerun creates another course.
+        Dim AnoInicial As Integer = 10
+        Dim Duracao As Integer = 3
+        Dim SistemaEnsino As Integer = 2
+        Dim NivelEnsino As Integer = 5
+
+        'PK das Novas disciplinas ME
+        Dim PKNovaDisciplinaMEConhecimentosCiencias As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999991)
+        ' If any of these four lookups returns 0, the method ends at its Exit Sub further down,
+        ' before CriaNovoCurso, so no course is created.
+        Dim PKNovaDisciplinaMEAplicacaoNormasqualidade As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999992)
+        Dim PKNovaDisciplinaMETecnicasDesenho As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999993)
+        Dim PKNovaDisciplinaMETecnologiasAplicadas As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999994)
+
+        'Variaveis dos módulos de FCT
+        Dim FCTI_PK As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
+        ' The three FCT module PKs are resolved up front and are only used for disciplina 323 at
+        ' the end.
+        Dim FCTII_PK As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
+        Dim FCTIII_PK As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
+
+        'SQL para verificar se o curso já existe ou não
+        Dim sql_Q_Verifica As String = ""
+
+        sql_Q_Verifica = "SELECT PK_Curso "
+        sql_Q_Verifica &= "FROM C_Curso "
+        ' All five values must match for the course to count as existing.
+        sql_Q_Verifica &= "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
+        sql_Q_Verifica &= "GROUP BY PK_Curso"
+
+        Dim dt_Q_Verifica As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Q_Verifica, SQL.EmptyParam)
+
+        ' Any matching row ends the step, so running it again does not create a second copy of the
+        ' course.
+        If dt_Q_Verifica.Rows.Count <> 0 Then
+            Exit Sub
+        End If
+
+        'Classificação do módulo, Disciplina, Períodos, Sigla
+        ' X#Y#Z#WX#U ====> X =  Código Interno, Y = Código Ministério, Z = Carga Horária, W = Abreviatura, U = Matriz
+
+        ' ********************************************************* Disciplinas ********************************************************* 
+        ' Ano 10
+        DisciplinasAtribuir.Add("578#1#320##13")
+        ' Entries follow X#Y#Z#W#U. For "399#2#220#21#13" this means internal code 399, ministry
+        ' code 2, 220 hours, abbreviation 21 and matriz 13. An empty field, as in "578#1#320##13",
+        ' leaves the abbreviation blank. Disciplina 578 gets periods 1 to 12.
+        PeriodosDisponivel.Add(1)
+        PeriodosDisponivel.Add(2)
+        PeriodosDisponivel.Add(3)
+        PeriodosDisponivel.Add(4)
+        PeriodosDisponivel.Add(5)
+        PeriodosDisponivel.Add(6)
+        PeriodosDisponivel.Add(7)
+        PeriodosDisponivel.Add(8)
+        PeriodosDisponivel.Add(9)
+        PeriodosDisponivel.Add(10)
+        PeriodosDisponivel.Add(11)
+        PeriodosDisponivel.Add(12)
+        ' The key repeats the X field of the entry added above, so change both together.
+        DiciplinasPeriodos.Add(578, PeriodosDisponivel)
+
+        ' Ano 11
+        DisciplinasAtribuir.Add("399#2#220#21#13")
+        ' Each disciplina needs a new list. The dictionary keeps a reference, so clearing and
+        ' reusing one list would also change every entry already added.
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(89)
+        PeriodosDisponivel.Add(90)
+        PeriodosDisponivel.Add(91)
+        PeriodosDisponivel.Add(92)
+        PeriodosDisponivel.Add(93)
+        PeriodosDisponivel.Add(94)
+        PeriodosDisponivel.Add(95)
+        PeriodosDisponivel.Add(96)
+        PeriodosDisponivel.Add(97)
+        DiciplinasPeriodos.Add(399, PeriodosDisponivel)
+
+        ' Ano 12
+        DisciplinasAtribuir.Add("331#3#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(98)
+        PeriodosDisponivel.Add(99)
+        PeriodosDisponivel.Add(100)
+        PeriodosDisponivel.Add(101)
+        PeriodosDisponivel.Add(102)
+        PeriodosDisponivel.Add(103)
+        PeriodosDisponivel.Add(104)
+        PeriodosDisponivel.Add(105)
+        PeriodosDisponivel.Add(106)
+        DiciplinasPeriodos.Add(331, PeriodosDisponivel)
+
+
+        ' Ano 10 - FCTI
+
+        DisciplinasAtribuir.Add("17#4#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        ' From here many lists hold module IDs resolved by internal code through
+        ' DaIDModuloPeloCodigoInterno, instead of literal numbers.
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
+        DiciplinasPeriodos.Add(17, PeriodosDisponivel)
+
+        ' Ano 11 - FCTII
+        DisciplinasAtribuir.Add("274#5#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
+        DiciplinasPeriodos.Add(274, PeriodosDisponivel)
+
+        ' Ano 12 - FCTIII
+        DisciplinasAtribuir.Add("401#6#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
+        DiciplinasPeriodos.Add(401, PeriodosDisponivel)
+
+        DisciplinasAtribuir.Add("333#7#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
+        DiciplinasPeriodos.Add(333, PeriodosDisponivel)
+
+        DisciplinasAtribuir.Add("20#8#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
+        DiciplinasPeriodos.Add(20, PeriodosDisponivel)
+
+        DisciplinasAtribuir.Add("275#9#220#21#13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
+        DiciplinasPeriodos.Add(275, PeriodosDisponivel)
+
+        ' Ano 12
+        DisciplinasAtribuir.Add("63#10#220##13")
+        ' Disciplina 63 gets the literal values 107 to 112.
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(107)
+        PeriodosDisponivel.Add(108)
+        PeriodosDisponivel.Add(109)
+        PeriodosDisponivel.Add(110)
+        PeriodosDisponivel.Add(111)
+        PeriodosDisponivel.Add(112)
+        DiciplinasPeriodos.Add(63, PeriodosDisponivel)
+
+
+        ' ********************************************* Disciplinas Específicas ME ********************************************* 
+        DisciplinasAtribuir.Add("810#11#100##13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
+        DiciplinasPeriodos.Add(810, PeriodosDisponivel)
+
+        DisciplinasAtribuir.Add("241#12#140##13")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(113)
+        PeriodosDisponivel.Add(114)
+        PeriodosDisponivel.Add(115)
+        PeriodosDisponivel.Add(116)
+        PeriodosDisponivel.Add(117)
+        PeriodosDisponivel.Add(118)
+        PeriodosDisponivel.Add(119)
+        PeriodosDisponivel.Add(120)
+        PeriodosDisponivel.Add(121)
+        PeriodosDisponivel.Add(122)
+        PeriodosDisponivel.Add(123)
+        PeriodosDisponivel.Add(124)
+        ' 125 is added after 128, and the list keeps insertion order.
+        PeriodosDisponivel.Add(126)
+        PeriodosDisponivel.Add(127)
+        PeriodosDisponivel.Add(128)
+        PeriodosDisponivel.Add(125)
+        DiciplinasPeriodos.Add(241, PeriodosDisponivel)
+
+        ' *** 
+        DisciplinasAtribuir.Add("316#13#200##6")
+        ' This entry uses matriz 6 instead of 13 ("316#13#200##6").
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
+
+        ' After codes 2904 to 2906, the list continues with 4875 to 4898, giving 27 entries in
+        ' all.
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4875))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4876))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4877))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4878))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4879))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4880))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4881))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4882))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4885))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4886))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4887))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4888))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4889))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4890))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4891))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4892))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4893))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4894))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4895))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
+        PeriodosDisponivel.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
+        DiciplinasPeriodos.Add(316, PeriodosDisponivel)
+
+        'DICAS
+        DisciplinasAtribuir.Add("461#14#300##6")
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(20)
+        PeriodosDisponivel.Add(21)
+        PeriodosDisponivel.Add(22)
+        PeriodosDisponivel.Add(23)
+        PeriodosDisponivel.Add(24)
+        PeriodosDisponivel.Add(25)
+        PeriodosDisponivel.Add(26)
+        PeriodosDisponivel.Add(27)
+        PeriodosDisponivel.Add(28)
+        PeriodosDisponivel.Add(29)
+        PeriodosDisponivel.Add(30)
+        PeriodosDisponivel.Add(31)
+        PeriodosDisponivel.Add(32)
+        PeriodosDisponivel.Add(33)
+        PeriodosDisponivel.Add(34)
+        PeriodosDisponivel.Add(35)
+        DiciplinasPeriodos.Add(461, PeriodosDisponivel)
+
+        ' *** DISCIPLINAS ME ANTES DESCONTINUADAS
+        ' ME Conhecimentos em Ciências
+
+        If PKNovaDisciplinaMEConhecimentosCiencias = 0 Then Exit Sub
+
+        ' Lista a disciplina com o número de aulas
+        DisciplinasAtribuir.Add(PKNovaDisciplinaMEConhecimentosCiencias & "#15#0##14")
+
+        ' These four ME disciplinas carry 0 hours, matriz 14 and an empty list. Each one is added
+        ' only if its lookup above returned a PK other than 0.
+        DiciplinasPeriodos.Add(PKNovaDisciplinaMEConhecimentosCiencias, New List(Of Integer))
+
+        ' ME Aplicação de Normas e Critérios de Qualidade
+        If PKNovaDisciplinaMEAplicacaoNormasqualidade = 0 Then Exit Sub
+
+        ' Lista a disciplina com o número de aulas
+        DisciplinasAtribuir.Add(PKNovaDisciplinaMEAplicacaoNormasqualidade & "#16#0##14")
+
+        DiciplinasPeriodos.Add(PKNovaDisciplinaMEAplicacaoNormasqualidade, New List(Of Integer))
+
+        ' ME Técnicas de Desenho 
+        If PKNovaDisciplinaMETecnicasDesenho = 0 Then Exit Sub
+
+        ' Lista a disciplina com o número de aulas
+        DisciplinasAtribuir.Add(PKNovaDisciplinaMETecnicasDesenho & "#17#0##14")
+
+        DiciplinasPeriodos.Add(PKNovaDisciplinaMETecnicasDesenho, New List(Of Integer))
+
+        ' ME Tecnologias aplicadas
+        If PKNovaDisciplinaMETecnologiasAplicadas = 0 Then Exit Sub
+
+        ' Lista a disciplina com o número de aulas
+        DisciplinasAtribuir.Add(PKNovaDisciplinaMETecnologiasAplicadas & "#18#0##14")
+
+        DiciplinasPeriodos.Add(PKNovaDisciplinaMETecnologiasAplicadas, New List(Of Integer))
+
+        ' *** Módulos de FCT
+        DisciplinasAtribuir.Add("323#19#600##14")
+        ' Disciplina 323 has 600 hours spread over the three FCT modules resolved at the top.
+        PeriodosDisponivel = New List(Of Integer)
+        PeriodosDisponivel.Add(FCTI_PK)
+        PeriodosDisponivel.Add(FCTII_PK)
+        PeriodosDisponivel.Add(FCTIII_PK)
+        DiciplinasPeriodos.Add(323, PeriodosDisponivel)
+
+
+        ' Cria o Curso e devolve o ID do curso criado 
+        PKNovaDisciplina = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, _
+                                   NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, DisciplinasAtribuir, DiciplinasPeriodos, CInt("523206"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012304")
+
+        'Atualiza o Curso Com o PKAreaFormacaoUFCD, PKreferenciaUFCD, CodInterno
+
+        sql_Q_Verifica = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKNovaDisciplina & ")"
+        ' The UPDATE writes AreaFormacaoUFCD and CodigoReferenciaUFCD as quoted text and
+        ' CodigoInternoCurso as a number, for example '525', '525089' and 90046. The existence
+        ' check does not look at these columns. If CriaNovoCurso succeeds but this statement
+        ' fails, a rerun exits early and the UPDATE is never applied.
+        SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Q_Verifica, SQL.EmptyParam)
+
+        ' *** Fim das inserções de Cursos
+
+
+    End Sub
+
+End Class

@@ -1,0 +1,48 @@
+Class Prof_2012580
+    Inherits BriteRix.AtualizacaoHelper
+    Implements IUpdateBD
+    Private _LogVersao As String = "Atualizacao 2012.580"
+
+    Public Overrides Function Version() As String
+        Return "2012.580"
+    End Function
+
+    Public Overloads ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
+        Get
+            Return New Date(2021, 4, 19, 17, 30, 0)
+        End Get
+    End Property
+
+    Public Overloads Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
+        MotherRun(pkEscola)
+    End Sub
+
+    Public Overrides Sub ChildRun(ByVal pkEscola As Integer)
+        ' The column must exist before the UPDATE below writes to it.
+        CriaCampo("SubsonicProvider", "LocalidadeImpressao", "D_Escola", "VARCHAR(255) NULL", Nothing)
+
+        Dim escola As New DAL.Escola(pkEscola)
+
+        Dim localidade As String = ""
+
+        ' The parish is used only when the flag has a value and is true. Otherwise the
+        ' municipality is used. If the lookup record is new, the value stays empty.
+        If escola.ImprimeFreguesiaNosMapasHasValue AndAlso escola.ImprimeFreguesiaNosMapas Then
+            Dim freguesia As New InovarDal.DALMISI.Freguesias_Misi(escola.Fk_Freguesia)
+            If Not freguesia.IsNew Then
+                localidade = freguesia.Freguesia
+            End If
+        Else
+            Dim concelho As New InovarDal.DALMISI.Concelhos_Misi(escola.Fk_Concelho)
+            If Not concelho.IsNew Then
+                localidade = concelho.Concelho
+            End If
+        End If
+
+        ' Single quotes are doubled to keep names with apostrophes inside the literal. There
+        ' is no WHERE, so every D_Escola row gets this school's value.
+        Dim sql As String = String.Format("UPDATE D_Escola SET LocalidadeImpressao = '{0}';", Replace(localidade, "'", "''"))
+        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+    End Sub
+
+End Class

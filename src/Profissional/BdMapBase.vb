@@ -1,0 +1,141 @@
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data.DataTables
+Imports System.Data.SqlClient
+
+
+Namespace Profissional
+''' <summary>
+''' Each subclass keeps one string dictionary, serialized into a single row whose Item is MasterKey.
+''' Snapshots use rows keyed MasterKey#label.
+''' </summary>
+Public MustInherit Class BdMapBase
+    Private D As Dictionary(Of String, String)
+
+
+    Const table_name = "H_CorrespondenciasHorariosProfissional"
+
+    ''' <summary>
+    ''' Newest row first, so if several rows match, the latest insert wins.
+    ''' </summary>
+    Const qSelect As String = "select Valor from {0} where Item like @Item order by PK_ProgressoImportacao desc"
+    Const qResize = "alter table {0} ALTER COLUMN Item varchar(1000)"
+    Const qRename = "if exists (select * from INFORMATION_SCHEMA.tables where table_name = 'H_CorrespondenciasGpUntisProfissional') exec sp_rename 'H_CorrespondenciasGpUntisProfissional', '{0}'"
+    Const qCreate = "if not exists (select * from INFORMATION_SCHEMA.tables where table_name = '{0}') create table dbo.{0} (PK_ProgressoImportacao int identity primary key,Item varchar(1000) not null,Valor text not null)"
+
+    Const qUpsert = "if not exists (select Item from {0} where Item = @Item) insert into {0} values (@Item, @Valor) else update {0} set Valor = @Valor where Item = @Item"
+
+    Protected MustOverride ReadOnly Property MasterKey As String
+
+    ''' <summary>
+    ''' Shared by all maps. It is set only after all three setup statements succeed, so a failure
+    ''' retries on the next call.
+    ''' </summary>
+    Private Shared table_created As Boolean = False
+
+    ''' <summary>
+    ''' Returns the live dictionary; changes made through it are saved only by the next SetFor.
+    ''' </summary>
+    Public Function GetDic() As Dictionary(Of String, String)
+        Return D
+    End Function
+
+    Protected Sub LoadData()
+        ' Loads once per instance; later calls reuse the cached map.
+        If D IsNot Nothing Then Exit Sub
+        Dim dataStr = GetValorProgressoImportacao()
+        Try
+            D = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
+        Catch ex As Exception
+            D = New Dictionary(Of String, String)
+            For Each k In dataStr.Split(";")
+                If k = "" Then Continue For
+                Dim par = Split(k, "=")
+                Dim key = If(par.Count < 1, "", par(0))
+                Dim data = If(par.Count < 2, "", par(1))
+                D(key) = data
+            Next
+        End Try
+    End Sub
+
+    Protected Sub TryGetFor(key As String, ByRef value As String)
+        LoadData()
+        If D.ContainsKey(key) Then
+            value = D(key)
+        End If
+    End Sub
+
+    Protected Sub SetFor(key As String, value As String)
+        LoadData()
+        ' Every set rewrites the whole serialized map: one database round trip per call.
+        D(key) = value
+        SaveToBd()
+    End Sub
+
+    Private Function GetValorProgressoImportacao() As String
+        EnsureTableCreated()
+        Dim strResult As String = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString,
+            String.Format(qSelect, table_name),
+            SQL.Parameter("Item", MasterKey)).FirstCell(Of String)("")
+
+        Return strResult
+    End Function
+
+    Private Sub SaveToBd()
+        EnsureTableCreated()
+        Upsert(MasterKey, D.Serialize)
+    End Sub
+
+    Private Shared Sub Upsert(item As String, valor As String)
+        Using conn As New SqlConnection(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString)
+            Using cmd As New SqlCommand(String.Format(qUpsert, table_name), conn)
+                cmd.Parameters.AddWithValue("@Item", item)
+                cmd.Parameters.AddWithValue("@Valor", valor)
+                conn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Protected Sub TakeSnapshot(data As String)
+        SnapShotToBd(MasterKey & "#" & data)
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the current map wholesale with the snapshot, then saves it as current. Unlike
+    ''' LoadData, entries without '=' are dropped here.
+    ''' </summary>
+    Protected Sub UpdateToSnapshot(data As String)
+        Dim dataStr As String = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qSelect, table_name), SQL.Parameter("Item", MasterKey & "#" & data)).FirstCell(Of String)("")
+        Try
+            D = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
+        Catch ex As Exception
+            D = New Dictionary(Of String, String)
+            For Each k In dataStr.Split(";")
+                If k = "" Then Continue For
+                If Not k.Contains("=") Then Continue For
+                Dim key = Split(k, "=")(0)
+                Dim data2 = Split(k, "=")(1)
+                D(key) = data2
+            Next
+        End Try
+        SaveToBd()
+    End Sub
+
+    Private Sub SnapShotToBd(key As String)
+        EnsureTableCreated()
+        Upsert(key, D.Serialize)
+    End Sub
+
+    Private Shared Sub EnsureTableCreated()
+        If table_created Then Exit Sub
+        ' Rename runs before create. This keeps the rows of the older table name, and the rename
+        ' would fail if create had already made the target.
+        SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qRename, table_name), SQL.EmptyParam)
+        SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qCreate, table_name), SQL.EmptyParam)
+        SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qResize, table_name), SQL.EmptyParam)
+        table_created = True
+    End Sub
+
+End Class
+End Namespace
