@@ -11,7 +11,7 @@ Imports System.Text
 Imports SubSonic
 Imports SisoDb
 Imports InovarMais
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports InovarMais.Entities
 ''' <summary>
 ''' Seeds the course-unit catalogue for training area 212, "Artes do Espetáculo". Only the shared
@@ -33,7 +33,7 @@ Public Class AREA_UFCD_212
         Dim SQL As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '212') GROUP BY PK_Curso_UFCD_Profissional"
 
         ' The result is read only for its row count. The selected key values are never looked at.
-        Dim Dt_Check As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
+        Dim Dt_Check As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
 
         ' The guard is all or nothing for the area. Units appended to the list below never reach a
         ' database that already has any area-212 row, even one holding only the two placeholder

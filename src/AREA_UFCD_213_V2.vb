@@ -5,8 +5,8 @@ Imports System.Web.Services.Protocols
 Imports System.ServiceModel
 Imports SqlRepository
 Imports SisoDb
-Imports InovarMais.Core.Common.IoC
-Imports InovarMais.Core.Common
+Imports GalmelioMais.Core.Common.IoC
+Imports GalmelioMais.Core.Common
 Partial Public Class AREA_UFCD_213_V2
 
 End Class

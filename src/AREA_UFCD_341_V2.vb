@@ -10,12 +10,12 @@ Public Class AREA_UFCD_341_V2
         SQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '341') GROUP BY PK_Curso_UFCD_Profissional"
         ' Exit when area 341 has no rows at all. The qualification is only added where its area
         ' already exists.
-        If InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL).Rows.Count = 0 Then Exit Sub
+        If GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL).Rows.Count = 0 Then Exit Sub
 
         SQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '341') AND (CodigoReferencia = '3411000') GROUP BY PK_Curso_UFCD_Profissional"
         ' Exit if any row of reference 3411000 exists. A rerun inserts nothing, and a reference
         ' that is only partly present is not completed either.
-        If InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL).Rows.Count <> 0 Then Exit Sub
+        If GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL).Rows.Count <> 0 Then Exit Sub
 
         ' Doubling single quotes lets the version sit inside the quoted SQL literals below. For
         ' example, 1.2'b becomes 1.2''b.

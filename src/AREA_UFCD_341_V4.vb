@@ -1,5 +1,5 @@
 Imports System.Text
-Imports MilaLia.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Update step that adds the training units of reference 3411002 under area 341. Running it again

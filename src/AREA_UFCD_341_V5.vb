@@ -1,5 +1,5 @@
 Imports System.Text
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>

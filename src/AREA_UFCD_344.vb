@@ -20,7 +20,7 @@ Public Class AREA_UFCD_344
         ' NomeProvider supplies the connection string here and again when the inserts run. Both
         ' lookups must keep using the same provider, or the guard could inspect one database while
         ' the rows go to another.
-        Dim dtbUFCDs As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLStringUFCDs)
+        Dim dtbUFCDs As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLStringUFCDs)
         ' Any row already filed under CodigoArea '344' stops the whole routine. The seed is
         ' therefore all-or-nothing for the area. A second run after a successful one inserts
         ' nothing. If even one 344 row exists beforehand, whether from this list or from

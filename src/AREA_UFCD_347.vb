@@ -26,7 +26,7 @@ Public Class AREA_UFCD_347
         ' separate calls with no lock held between them. The guard therefore holds only while one
         ' update at a time runs against the database; two concurrent runs could both see zero rows
         ' and both insert.
-        If InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL_Find).Rows.Count = 0 Then
+        If GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL_Find).Rows.Count = 0 Then
             ' Apostrophes are doubled because the version is pasted between single quotes in every
             ' INSERT. For example, a version 1'2 becomes 1''2 in the SQL text and is stored as
             ' 1'2. This is the only escaping in the method, and it covers only the version. Every

@@ -1,5 +1,5 @@
 Imports System.Data
-Imports MilaLia.Core
+Imports GalmelioMais.Core
 Imports System.Text.RegularExpressions
 Imports System.Text
 

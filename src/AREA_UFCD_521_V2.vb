@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 ''' <summary>
 ''' One database update step. Its single shared method takes everything it needs as parameters and
 ''' keeps no state between calls.

@@ -20,7 +20,7 @@ Public Class AREA_UFCD_521_V4
         Dim Sql As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '521') GROUP BY PK_Curso_UFCD_Profissional"
         ' The result is used only through its row count. The table is reassigned by the next
         ' query, so this first result is not kept.
-        Dim DT As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, Sql)
+        Dim DT As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, Sql)
 
         ' If there are no rows in area 521, the database is not set up for this area and the step
         ' leaves it untouched. Adding the course is meant to happen only on top of an existing
@@ -36,7 +36,7 @@ Public Class AREA_UFCD_521_V4
         Sql = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '521') AND (CodigoReferencia = '521261') GROUP BY PK_Curso_UFCD_Profissional"
         ' This query uses the same connection string as the first one. Both checks and the insert
         ' must see the same database for the guard to be meaningful.
-        DT = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, Sql)
+        DT = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, Sql)
 
         ' One existing row is enough to skip. A repeat run therefore cannot duplicate the units,
         ' since every row below uses this same reference and area.

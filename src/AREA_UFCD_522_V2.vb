@@ -18,7 +18,7 @@ Public Class AREA_UFCD_522_V2
         ' GROUP BY returns one row per key, so only the row count matters here and the key values
         ' are never read.
         strQuery = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '522') GROUP BY PK_Curso_UFCD_Profissional"
-        Trr = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
+        Trr = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
         ' No row with CodigoArea 522 means this database has no such area, so the step adds
         ' nothing rather than creating units under an area that is not there.
         If Trr.Rows.Count = 0 Then
@@ -30,7 +30,7 @@ Public Class AREA_UFCD_522_V2
         ' checked. If some of the other 44 codes are already present for area 522 but 6416 is not,
         ' those rows are inserted again alongside the existing ones.
         strQuery = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '522') AND (CodigoUFCD = '6416') GROUP BY PK_Curso_UFCD_Profissional"
-        Trr = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
+        Trr = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
         If Trr.Rows.Count <> 0 Then
             Exit Sub
         End If

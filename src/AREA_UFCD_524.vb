@@ -1,5 +1,5 @@
 Imports System.Text
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 #Disable Warning BC42105
 #Disable Warning BC42105
 ''' <summary>

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 Imports System.Text
 
@@ -26,7 +26,7 @@ Public Class AREA_UFCD_541
 
         ' The read, the first batch and the second batch each obtain the connection string from
         ' the same provider name, so all three run against the same database.
-        Dim DsAreaUFCDs As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, TextoSQL)
+        Dim DsAreaUFCDs As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, TextoSQL)
 
 
         ' The seed is all-or-nothing on this count. Any existing row with CodigoArea '541' skips

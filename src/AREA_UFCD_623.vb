@@ -23,7 +23,7 @@ Public Class AREA_UFCD_623
         Dim CodigoArea_Existe As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '623') GROUP BY PK_Curso_UFCD_Profissional"
 
         ' Only the number of rows in the returned table is read; its column values are never used.
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, CodigoArea_Existe)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, CodigoArea_Existe)
 
         ' Presence is all-or-nothing. A single existing row with area '623' skips every insert
         ' below, whichever unit or course that row belongs to. So a unit added to this list later

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports System.Text
 Imports System.Data.SqlClient
 Imports System.Web
@@ -25,7 +25,7 @@ Public Class AREA_UFCD_727
         ' Reads through the connection string resolved from NomeProvider. The inserts below
         ' resolve it again from the same name, so the check and the writes target the same
         ' database.
-        Dim dt0 As DataTable = InovarMais.Core.SQL.Q(GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim dt0 As DataTable = GalmelioMais.Core.SQL.Q(GetInstance(NomeProvider).DefaultConnectionString, _
                                                                    STRSQLVerifica)
         ' Any existing row with CodigoArea 727 stops the whole method, so this is all or nothing:
         ' if even one unit of the area is present, none of the 67 rows below is added, including

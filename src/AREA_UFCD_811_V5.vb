@@ -17,7 +17,7 @@ Public Class AREA_UFCD_811_V5
         Dim SQL As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '811') GROUP BY PK_Curso_UFCD_Profissional"
         ' Q runs the query on the provider's default connection string and returns a DataTable.
         ' Here and after the second query, only its row count is read.
-        Dim DT As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
+        Dim DT As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
         'Verificar se já Tem Áreas de Formção Nesta Área
         If DT.Rows.Count = 0 Then
             ' With no rows in area 811 at all, the step does nothing. It only adds this
@@ -29,7 +29,7 @@ Public Class AREA_UFCD_811_V5
         SQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '811') AND (CodigoReferencia = '811184') GROUP BY PK_Curso_UFCD_Profissional"
         ' The first result is no longer needed, so DT is reused. From here on it holds only the
         ' rows already filed under referencial 811184.
-        DT = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
+        DT = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
         ' A non-zero count means the referencial is already there. Exiting here is what lets the
         ' update run more than once without adding the 75 rows a second time.
         If DT.Rows.Count <> 0 Then

@@ -1,5 +1,5 @@
 Imports SubSonic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' This class holds a single shared method and keeps no state of its own. It inserts the area 813

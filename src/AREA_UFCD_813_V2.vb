@@ -22,7 +22,7 @@ Public Class AREA_UFCD_813_V2
         Dim dtuserdetail As DataTable
         ' The query goes through the same connection string that ExecuteSQL uses at the end of the
         ' method.
-        dtuserdetail = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Area)
+        dtuserdetail = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Area)
 
         ' An empty result is the only path to the inserts. Any row makes the method return, so
         ' calling it again after a successful run inserts nothing. A unit appended to the list

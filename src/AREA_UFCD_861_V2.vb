@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Holds a single shared update step and keeps no state between calls. Each call works only through

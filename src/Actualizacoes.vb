@@ -1,6 +1,6 @@
 Imports InovarDal.Actualizacoes
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 ''' <summary>
 ''' Adds three geography modules to every curriculum matrix that holds the Geografia discipline
@@ -31,7 +31,7 @@ Class Prof_2012671
     Public Overrides Sub ChildRun(pkEscola As Integer)
         ' GROUP BY merges duplicate rows, and only the first key returned is used.
         Dim sql = "SELECT PK_Disciplina FROM C_Disciplina WHERE (NomeExtenso = 'Geografia') AND (Cod_MISI = 44303) GROUP BY PK_Disciplina"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q([Shared].BdItem.CydaNia, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q([Shared].BdItem.CydaNia, sql, GalmelioMais.Core.SQL.EmptyParam)
         ' If no matching discipline exists, the step finishes without changes.
         If dt.Rows.Count = 0 Then Exit Sub
         Dim prKDisciplinaGeografia As Integer = dt.Rows(0).Try("PK_Disciplina", 0)
@@ -48,8 +48,8 @@ Class Prof_2012671
             sql &= "C_Curso ON C_MatrizCurricular.FK_Curso = C_Curso.PK_Curso "
             ' Both values are integers, so they are concatenated straight into the query text.
             sql &= "WHERE (C_Curso.CodigoInternoCurso = " & prCodInternoCurso & ") AND (C_MatrizCurricular.FK_Disciplina = " & prKDisciplinaGeografia & ")"
-            dt = InovarMais.Core.SQL.Q([Shared].BdItem.CydaNia, sql, InovarMais.Core.SQL.EmptyParam)
-            Dim prKMatrizCurricularIEsimo = InovarMais.Core.Extensions.Data.DataTables.ColumnAsList(dt, "PK_MatrizCurricular")
+            dt = GalmelioMais.Core.SQL.Q([Shared].BdItem.CydaNia, sql, GalmelioMais.Core.SQL.EmptyParam)
+            Dim prKMatrizCurricularIEsimo = GalmelioMais.Core.Extensions.Data.DataTables.ColumnAsList(dt, "PK_MatrizCurricular")
             For Each prKMatriz As Integer In prKMatrizCurricularIEsimo
                 ' The three inserts differ only in the second argument (1, 4, 12) and the
                 ' module id.

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports SubSonic
 Imports UpdatesProfissional
 Imports InovarDotNet
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Upgrade step 2012.492 adds the planning column and creates the multimedia technician course when
@@ -92,7 +92,7 @@ Friend Class Prof_2012492
         SQL &= "WHERE (Nome = '" & NovoNomeCurso & "') AND (AnoInicial = " & NovoAnoLectivoInicial & ")"
         SQL &= " AND (Duracao = " & NovaDuracao & ") AND (FK_SistemaEnsino = " & NovoFK_SistemaEnsino & ") AND (FK_NivelEnsino = " & NovoFK_NivelEnsino & ") "
         SQL &= "GROUP BY PK_Curso"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         'Se o Curso Já Existe Não Cria
         If dt.Rows.Count <> 0 Then : Exit Sub : End If
@@ -483,7 +483,7 @@ Friend Class Prof_2012492
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso
         SQL &= " WHERE (PK_Curso = " & r & ")"
 
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 End Class
@@ -534,7 +534,7 @@ Friend Class Prof_2012493
 
         ' Runs on BdItem 1 rather than the SubSonicProvider connection string used by the other
         ' steps in this file.
-        InovarMais.Core.SQL.X(CType(1, InovarMais.Core.[Shared].BdItem), SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         SQL = "UPDATE HD SET HD." & DAL.HabilitacaoDisciplina.Columns.Componente & " = 'F. Técnica' "
         SQL &= "FROM " & DAL.Tables.Habilitacao & " AS H INNER JOIN " & DAL.Tables.HabilitacaoDisciplina & " AS HD "
@@ -550,7 +550,7 @@ Friend Class Prof_2012493
         ' run changes nothing.
         SQL &= "AND MC." & DAL.MatrizCurricular.Columns.Fk_ComponenteFormacao & " = 14 AND MC." & DAL.MatrizCurricular.Columns.Fk_GrupoOpcaoDisciplinar & " IS NULL "
 
-        InovarMais.Core.SQL.X(CType(1, InovarMais.Core.[Shared].BdItem), SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
@@ -600,7 +600,7 @@ Friend Class Prof_2012494
             ' two differ in the third key and in the included columns.
             sSQL &= "ON [dbo].[P_ProfessorSumario] ([FK_Disciplina],[DataSumario],[FK_OfertaTurno]) "
             sSQL &= "INCLUDE ([FK_Turma],[FK_DistribuicaoModulo],[HoraInicio],[HoraFim])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""
@@ -614,7 +614,7 @@ Friend Class Prof_2012494
             sSQL &= "CREATE NONCLUSTERED INDEX [Indx_fkOft_fkMod_chT] "
             sSQL &= "ON [dbo].[M_DistribuicaoModulo] ([CargaHoraria]) "
             sSQL &= "INCLUDE ([FK_OfertaCurricular],[FK_ModuloCurricular],[CargaHorariaTempos])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""
@@ -627,7 +627,7 @@ Friend Class Prof_2012494
             sSQL &= "WHERE name = 'Indx_fkot_ch') "
             sSQL &= "CREATE NONCLUSTERED INDEX [Indx_fkot_ch] "
             sSQL &= "ON [dbo].[M_DistribuicaoModulo] ([FK_OfertaCurricular],[CargaHoraria])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""
@@ -641,7 +641,7 @@ Friend Class Prof_2012494
             sSQL &= "CREATE NONCLUSTERED INDEX [Indx_fktf_temp_fkmjf_fkps] "
             sSQL &= "ON [dbo].[M_TempoTipoFalta] ([FK_LinhaMatriculaFalta]) "
             sSQL &= "INCLUDE ([Fk_TipoFalta],[Tempo],[FK_MotivoJustificacaoFalta],[FK_ProfessorSumario],[HoraInicio],[HoraTermo])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""
@@ -655,7 +655,7 @@ Friend Class Prof_2012494
             sSQL &= "CREATE NONCLUSTERED INDEX [Indx_fktl_fkotu_fkdm] "
             sSQL &= "ON [dbo].[P_ProfessorSumario] ([FK_Disciplina],[DataSumario],[FK_Turma]) "
             sSQL &= "INCLUDE ([FK_TempoLectivo],[FK_OfertaTurno],[FK_DistribuicaoModulo])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""
@@ -669,7 +669,7 @@ Friend Class Prof_2012494
             sSQL &= "CREATE NONCLUSTERED INDEX [Indx_fkdmod_hinic_hfim] "
             sSQL &= "ON [dbo].[P_ProfessorSumario] ([FK_Turma],[FK_Disciplina],[DataSumario],[FK_OfertaTurno]) "
             sSQL &= "INCLUDE ([FK_DistribuicaoModulo],[HoraInicio],[HoraFim])"
-            InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
             Dim sError As String = ""

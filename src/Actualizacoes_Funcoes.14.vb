@@ -1,5 +1,5 @@
 Imports System.Web
-Imports MilaLia.Core
+Imports GalmelioMais.Core
 
 Partial Public Class Actualizacoes_Funcoes
 

@@ -1,6 +1,6 @@
-Imports MilaLia.Core
-Imports MilaLia.Core.Email
-Imports MilaLia.Core.SQL
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Email
+Imports GalmelioMais.Core.SQL
 Imports System.Web
 Imports InovarDal.vw_UtilizadoresEst
 Imports InovarDal.vw_Disciplinas

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports System.Web
 Imports System.Text.RegularExpressions
 Imports UpdatesProfissional
@@ -185,7 +185,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
         ' Returns the first matching module id, or 0 when no module has this internal code.
         tQueryString = "SELECT PK_ModuloCurricular AS ID FROM C_ModuloCurricular WHERE (CodigoInterno = " & CodigoInterno & ") GROUP BY PK_ModuloCurricular"
-        dt = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryString, SQL.EmptyParam)
+        dt = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryString, SQL.EmptyParam)
         If dt.Rows.Count <> 0 Then
             Return dt.Rows(0).Item(0)
         Else
@@ -211,7 +211,7 @@ Partial Public Class Actualizacoes_Funcoes2
         tQueryString = "INSERT INTO C_ModuloDisciplina (FK_ModuloCurricular, FK_MatrizCurricular, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) "
         tQueryString += "SELECT " & IDModulo & ", " & IDMatriz & ", GETDATE(), @LogVersao, GETDATE(), @LogVersao "
         tQueryString += "WHERE NOT EXISTS (SELECT 1 FROM C_ModuloDisciplina WHERE (FK_MatrizCurricular = " & IDMatriz & ") AND (FK_ModuloCurricular = " & IDModulo & ")) "
-        InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryString, SQL.Parameter(Of String)("LogVersao", LogVersao))
+        GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryString, SQL.Parameter(Of String)("LogVersao", LogVersao))
 
         tQueryModulo = "SELECT M_OfertaCurricular.PK_OfertaCurricular "
         tQueryModulo += "FROM M_OfertaCurricular INNER JOIN C_DistribuicaoCurricular ON M_OfertaCurricular.FK_DistribuicaoCurricular = C_DistribuicaoCurricular.PK_DistribuicaoCurricular "
@@ -219,7 +219,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
         Dim sQueryString As New System.Text.StringBuilder
 
-        For Each vRowMod As DataRow In InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.EmptyParam).Rows
+        For Each vRowMod As DataRow In GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.EmptyParam).Rows
 
             tQueryString = "INSERT INTO M_DistribuicaoModulo (FK_OfertaCurricular, FK_ModuloCurricular, Ordem, Precedencia, Numero, CargaHoraria, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) "
             ' Only when this flag is set do Ordem and CargaHoraria take Numero and the given
@@ -247,7 +247,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
         ' @CargaHoraria is always passed, because the batch may reference it when the flag is
         ' set.
-        If sQueryString.Length > 0 Then InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sQueryString.ToString, 6000, {SQL.Parameter(Of String)("LogVersao", LogVersao), SQL.Parameter(Of Double)("CargaHoraria", CargaHoraria)})
+        If sQueryString.Length > 0 Then GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sQueryString.ToString, 6000, {SQL.Parameter(Of String)("LogVersao", LogVersao), SQL.Parameter(Of Double)("CargaHoraria", CargaHoraria)})
 
         ' Inner joins keep only offerings that have enrolment lines. An offering with no
         ' enrolled student gets no enrolment-line module rows.
@@ -255,10 +255,10 @@ Partial Public Class Actualizacoes_Funcoes2
         tQueryModulo += "FROM M_OfertaCurricular INNER JOIN C_DistribuicaoCurricular ON M_OfertaCurricular.FK_DistribuicaoCurricular = C_DistribuicaoCurricular.PK_DistribuicaoCurricular INNER JOIN M_OfertaTurno ON M_OfertaCurricular.PK_OfertaCurricular = M_OfertaTurno.FK_OfertaCurricular INNER JOIN M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno "
         tQueryModulo += "WHERE (C_DistribuicaoCurricular.FK_MatrizCurricular = " & IDMatriz & ")"
 
-        Dim vDt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.EmptyParam)
+        Dim vDt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.EmptyParam)
         ' The join repeats an offering once per enrolment line, so the ids are made distinct
         ' before the IN list. With none there is nothing to attach.
-        Dim vOfertas As List(Of Integer) = InovarMais.Core.Extensions.Data.DataTables.Distinct(vDt, "PK_OfertaCurricular").ToList
+        Dim vOfertas As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.Distinct(vDt, "PK_OfertaCurricular").ToList
         If vOfertas.Count = 0 Then Exit Sub
 
         ' This is read after the batch above, so it picks up both new and existing
@@ -287,7 +287,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
             Next
 
-            If sInsersSQL.Length > 0 Then InovarMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sInsersSQL.ToString, 6000, {SQL.Parameter(Of String)("LogVersao", LogVersao)})
+            If sInsersSQL.Length > 0 Then GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sInsersSQL.ToString, 6000, {SQL.Parameter(Of String)("LogVersao", LogVersao)})
 
         Next
 

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports SubSonic
-Imports InovarMais.Core
-Imports InovarMais.Core.CoreEnumExtensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.CoreEnumExtensions
+Imports GalmelioMais.Core.Extensions.Data
 
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
@@ -29,20 +29,20 @@ Partial Public Class Actualizacoes_Funcoes3
         sSQL &= "UPDATE i_identaluno SET SWIFT_BIC = 'BCOMPTPL' WHERE  LEFT(NIB, 4) = '0023'; "
         sSQL &= "UPDATE i_identaluno SET SWIFT_BIC = 'MPIOPTPL' WHERE  LEFT(NIB, 4) = '0036' "
 
-        InovarMais.Core.SQL.X(cnnIdent, sSQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(cnnIdent, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
     Public Shared Sub CriaRegistoTipoSumario(Tipo As Integer, Descricao As String, VersaoAtualizacao As String, NomeProvider As String)
         Dim SQL As String = ""
         SQL = "SELECT PK_TipoSumario FROM D_TipoSumario WHERE (Tipo = " & Tipo & ") GROUP BY PK_TipoSumario"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' The row is inserted only when no row with this Tipo exists, so repeated runs add
         ' nothing.
         If dt.Rows.Count = 0 Then
             ' The update version string is stored as both creator and modifier.
             SQL = "INSERT INTO D_TipoSumario (Tipo, Descricao, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) VALUES (" & Tipo & ", @Descricao, GETDATE(), @VersaoAtualizacao, GETDATE(), @VersaoAtualizacao)"
-            InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL,
-            InovarMais.Core.SQL.Parameter("Descricao", Descricao), New SqlParameter() {InovarMais.Core.SQL.Parameter("VersaoAtualizacao", VersaoAtualizacao)})
+            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL,
+            GalmelioMais.Core.SQL.Parameter("Descricao", Descricao), New SqlParameter() {GalmelioMais.Core.SQL.Parameter("VersaoAtualizacao", VersaoAtualizacao)})
         End If
     End Sub
     Public Shared Sub CalculaMediasHabilitacoesSemEducacaoFisica(NomeProvider As String)
@@ -61,10 +61,10 @@ Partial Public Class Actualizacoes_Funcoes3
         SQL &= "WHERE (M_Habilitacao.AnoLectivoConclusao = '2014') AND (M_Habilitacao.MCD_DecLei139 = 0) "
         SQL &= "GROUP BY M_Habilitacao.PK_Habilitacao, M_Habilitacao.FK_Matricula, M_Habilitacao.PAP, M_Habilitacao.FCT, M_Habilitacao.MCD, M_Habilitacao.MediaCurso, M_Habilitacao.MediaAcessoES, M_Matricula.FK_Aluno, M_Turma.NumeroOfertaCurso "
         SQL &= "HAVING (M_Habilitacao.PAP <> 0) AND (M_Habilitacao.FCT <> 0) AND (M_Habilitacao.MCD <> 0) AND (M_Habilitacao.MediaCurso <> 0) "
-        Dim dtProgramados As DataTable = InovarMais.Core.SQL.Q(cnn, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dtProgramados As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
-        Dim listaAlunos As List(Of Integer) = InovarMais.Core.Extensions.Data.DataTables.Distinct(dtProgramados, "FK_Aluno").ToList
-        Dim listaTurmas As List(Of Integer) = InovarMais.Core.Extensions.Data.DataTables.Distinct(dtProgramados, "NumeroOfertaCurso").ToList
+        Dim listaAlunos As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.Distinct(dtProgramados, "FK_Aluno").ToList
+        Dim listaTurmas As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.Distinct(dtProgramados, "NumeroOfertaCurso").ToList
 
         ' With no candidate students there is nothing to recompute, and the IN lists below would
         ' be empty.
@@ -89,7 +89,7 @@ Partial Public Class Actualizacoes_Funcoes3
         SQL &= "GROUP BY C_Disciplina.PK_Disciplina, C_Disciplina.NomeExtenso, M_OfertaCurricular.Ordem, C_Disciplina.Sigla, M_Turma.NumeroOfertaCurso, M_Matricula.FK_Aluno "
         SQL &= "HAVING (MAX(M_OfertaCurricular.CargaHoraria) > 0) AND (MAX(M_Turma.NumeroOfertaCurso) IN " & DAL.UtilService.BuildIN(listaTurmas, "") & ") "
         SQL &= "ORDER BY M_OfertaCurricular.Ordem"
-        Dim dtDisciplinas As DataTable = InovarMais.Core.SQL.Q(cnn, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dtDisciplinas As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         ' MAX keeps the highest grade per student, offering, subject and class number. The 'NF'
         ' filter is not repeated here, so only subjects in dtDisciplinas decide which grades
@@ -105,7 +105,7 @@ Partial Public Class Actualizacoes_Funcoes3
 
         SQL &= "GROUP BY M_OfertaTurno.FK_OfertaCurricular, M_Matricula.FK_Aluno, C_MatrizCurricular.FK_Disciplina, M_Turma.NumeroOfertaCurso "
         SQL &= "HAVING (M_Matricula.FK_Aluno IN " & DAL.UtilService.BuildIN(listaAlunos, "") & ") AND (FK_Disciplina not in (241, 323)) AND (M_Turma.NumeroOfertaCurso IN " & DAL.UtilService.BuildIN(listaTurmas, "") & ") "
-        Dim dtMatriculas As DataTable = InovarMais.Core.SQL.Q(cnn, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dtMatriculas As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Dim habServ As New DAL.HabilitacaoService
         For Each dr As DataRow In dtProgramados.Rows
@@ -163,7 +163,7 @@ Partial Public Class Actualizacoes_Funcoes3
                 ' comma decimal separator becomes a valid SQL literal.
                 Dim SQlInserirRegistosBDNova As String = "UPDATE M_Habilitacao SET MCD_DecLei139 = " & Replace(Mcd, ",", ".") & ", MediaCurso_DecLei139 = " & Replace(MedicaoCursoNova, ",", ".") & ", MediaAcessoES_DecLei139 = " & Replace(MedicaoESNova, ",", ".") & " WHERE (PK_Habilitacao = " & idHabilitacao & ")"
 
-                InovarMais.Core.SQL.X(cnn, SQlInserirRegistosBDNova, InovarMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(cnn, SQlInserirRegistosBDNova, GalmelioMais.Core.SQL.EmptyParam)
             End If
         Next
 
@@ -178,15 +178,15 @@ Partial Public Class Actualizacoes_Funcoes3
         Dim cnnImagens As String = SubSonic.DataService.GetInstance(NomeProviderImagens).DefaultConnectionString
 
         SQL = "SELECT PK_DossierFCTAlunoProfissional, FK_MatriculaAlunoFCT FROM DossierFCT_AlunoProfissional "
-        Dim DT As DataTable = InovarMais.Core.SQL.Q(cnnImagens, SQL, InovarMais.Core.SQL.EmptyParam)
-        Dim ListaAlunosFCT As List(Of Integer) = InovarMais.Core.Extensions.Data.DataTables.Distinct(DT, "FK_MatriculaAlunoFCT").ToList
+        Dim DT As DataTable = GalmelioMais.Core.SQL.Q(cnnImagens, SQL, GalmelioMais.Core.SQL.EmptyParam)
+        Dim ListaAlunosFCT As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.Distinct(DT, "FK_MatriculaAlunoFCT").ToList
 
         If ListaAlunosFCT.Count = 0 Then
             Exit Sub
         End If
 
         SQL = "SELECT PK_MatriculaAlunoFCTEstagio, FK_MatriculaAlunoFCT FROM M_MatriculaAlunoFCTEstagio WHERE (FK_MatriculaAlunoFCT IN " & DAL.UtilService.BuildIN(ListaAlunosFCT, "") & ")"
-        Dim DT_Estagio As DataTable = InovarMais.Core.SQL.Q(cnn, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim DT_Estagio As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
         Dim d As New Dictionary(Of Integer, Integer)
         For Each row As DataRow In DT_Estagio.Rows
             Dim PK_FCT As Integer = row.Try("PK_MatriculaAlunoFCTEstagio", 0)
@@ -206,7 +206,7 @@ Partial Public Class Actualizacoes_Funcoes3
             ' are rewritten on every run, even when the value is already set.
             If d.ContainsKey(FK_MatriculaFCT) Then
                 SQL = "UPDATE DossierFCT_AlunoProfissional SET FK_MatriculaAlunoFCTEstagio = " & d(FK_MatriculaFCT) & " WHERE PK_DossierFCTAlunoProfissional = " & PK_DossierFCT & ""
-                InovarMais.Core.SQL.X(cnnImagens, SQL, InovarMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(cnnImagens, SQL, GalmelioMais.Core.SQL.EmptyParam)
             End If
 
         Next

@@ -9,7 +9,7 @@ Imports System.ServiceModel
 Imports System.ServiceModel.Description
 Imports System.Linq
 Imports System.Collections.Generic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Partial Public Class Actualizacoes_Funcoes3
 

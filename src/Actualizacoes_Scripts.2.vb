@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports BriteRix.DAL
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 Imports InovarDal
 

@@ -2,7 +2,7 @@ Option Infer On
 
 Imports System.Text
 Imports SubSonic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Seeds the D_EscolasPrivadoMISI lookup with a fixed list of 94 private schools. Each row carries

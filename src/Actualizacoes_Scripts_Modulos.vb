@@ -1,6 +1,6 @@
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Shared
-Imports InovarMais.Core
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Shared
+Imports GalmelioMais.Core
 Imports SubSonic
 
 Partial Public Class Actualizacoes_Scripts_Modulos

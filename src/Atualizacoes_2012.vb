@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.[Shared]
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.[Shared]
+Imports GalmelioMais.Core.Extensions.Data
 
 ''' <summary>
 ''' Update step 2012.611 creates modules 10 to 18. It links them to the FPT and PAP matrices of

@@ -1,7 +1,7 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Ext
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Ext
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
 Imports SubSonic
 
 

@@ -1,5 +1,5 @@
 Imports InovarDal
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>

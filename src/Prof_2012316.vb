@@ -1,6 +1,6 @@
 Imports InovarUpdater.API
 Imports System.Data
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>

@@ -74,7 +74,7 @@ Friend Class Prof_2012324
         ' The course counts as existing only if name, starting year, duration, teaching system and
         ' level all match. Changing any of these values would create a second course next to one
         ' made by an earlier run.
-        Dim DT As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim DT As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Any match ends the step, so running it again changes nothing. The module lookups above
         ' still run every time.
@@ -301,7 +301,7 @@ Friend Class Prof_2012324
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCurso & ")"
         ' This runs only if the course was created in this run. Both the existence check and a
         ' missing equivalence subject exit before reaching it.
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 

@@ -24,7 +24,7 @@ Friend Class Prof_2012385
         ' this again has no effect. Rows are matched with the internal code either positive or
         ' negative. The ModifiedBy text carries the same tag as Version().
         Dim sql As String = "UPDATE C_Curso SET Nome = 'Técnico de Receção Hoteleira (A Partir De 2015/2016)', ModifiedOn = GETDATE(), ModifiedBy = 'Atualizacao 2012.385' WHERE (Nome = 'Técnico de Receção Hotelaria (A Partir De 2015/2016)') AND (CodigoInternoCurso IN (-90082, 90082)) "
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Runs after the rename and whether or not either course was created in this run.
         Call UpdatesProfissional.AREA_UFCD_811_V4.CriaAreaUFCD_811_V4("SubSonicProvider", "2012.385")
@@ -76,8 +76,8 @@ Friend Class Prof_2012385
         sqlCurso += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
         sqlCurso += "GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
-                                                        sqlCurso, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
+                                                        sqlCurso, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Any matching row skips the whole block, including the UPDATE that sets
         ' CodigoInternoCurso, so a second run changes nothing for this course. The match uses the
@@ -415,8 +415,8 @@ Friend Class Prof_2012385
             ' CodigoReferenciaUFCD are written as quoted strings and CodigoInternoCurso as a
             ' number. For this course ChildRun passes 811, 811347 and 90085.
             sqlCurso = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
-            InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
-                                                            sqlCurso, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
+                                                            sqlCurso, GalmelioMais.Core.SQL.EmptyParam)
         End If
     End Sub
 
@@ -457,8 +457,8 @@ Friend Class Prof_2012385
         sqlCurso += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
         sqlCurso += "GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
-                                                        sqlCurso, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
+                                                        sqlCurso, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Any matching row skips creation and the UPDATE at the end, so a second run leaves this
         ' course untouched.
@@ -763,8 +763,8 @@ Friend Class Prof_2012385
             ' For this course ChildRun passes 341, 3411002 and 90086. The statement is reached
             ' only when the course did not exist and all four generic disciplines were found.
             sqlCurso = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
-            InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
-                                                            sqlCurso, InovarMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString,
+                                                            sqlCurso, GalmelioMais.Core.SQL.EmptyParam)
         End If
     End Sub
 

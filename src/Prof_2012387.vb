@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Imports SubSonic
-Imports InovarMais.Core.SQL
-Imports InovarMais.Core
+Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core
 Imports InovarServices.GestorSingleton
 
 ''' <summary>

@@ -57,9 +57,9 @@ Friend Class Prof_2012388
         ' name is inserted between single quotes, so it must not contain a quote character.
         sql = sql & "WHERE (Nome = '" & NomeNovoCurso & "') AND (AnoInicial = " & AnoInicialNovoCurso & ") AND (Duracao = " & DuracaoNovoCurso & ") AND (FK_SistemaEnsino = " & SistemaEnsinoNovoCurso & ") AND (FK_NivelEnsino = " & NivelEnsinoNovoCurso & ") "
         sql = sql & "GROUP BY PK_Curso"
-        Dim tabela As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim tabela As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, _
                                                         sql, _
-                                                        InovarMais.Core.SQL.EmptyParam)
+                                                        GalmelioMais.Core.SQL.EmptyParam)
         ' Any matching row stops the method. Areas and modules of an existing course are never
         ' changed here.
         If tabela.Rows.Count <> 0 Then
@@ -345,9 +345,9 @@ Friend Class Prof_2012388
                             & "SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', " _
                             & "CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " " _
                             & "WHERE (PK_Curso = " & novaFK_Curso & ")"
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, _
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, _
                                 sql, _
-                                InovarMais.Core.SQL.EmptyParam)
+                                GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
     ''' <summary>

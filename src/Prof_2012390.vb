@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>

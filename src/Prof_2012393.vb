@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>

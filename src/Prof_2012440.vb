@@ -1,4 +1,4 @@
-Imports InovarMais.Core.SQL
+Imports GalmelioMais.Core.SQL
 Imports SubSonic
 
 Class Prof_2012440

@@ -1,5 +1,5 @@
 Imports InovarDal
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Class Prof_2012442
     Inherits AtualizacaoHelper

@@ -1,5 +1,5 @@
 Imports InovarDal
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 Class Prof_2012483

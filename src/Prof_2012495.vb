@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.[Shared]
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.[Shared]
 
 ''' <summary>
 ''' Update step that repoints curricular module references in qualification histories to the UFCD

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Update step that adds the automotive production technician course with its disciplines and

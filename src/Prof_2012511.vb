@@ -82,7 +82,7 @@ Friend Class Prof_2012511
                 "WHERE (Nome = '" & NomeCursoNovo & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND " & _
                 "(FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") " & _
                 "GROUP BY PK_Curso"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' Makes the update safe to rerun: an existing course with the same name, start year,
         ' duration, system and level is left untouched. A course that differs in any of these
         ' fields does not count as existing.
@@ -353,7 +353,7 @@ Friend Class Prof_2012511
         ' CodigoInternoCurso as a bare number. The condition matches on pkCursoNovo, so only
         ' the course just created is changed.
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCursoNovo & ")"
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports InovarDal.Shared
 Imports InovarMais.Models
 Imports System
@@ -6,7 +6,7 @@ Imports System.Collections.Generic
 Imports InovarMais.Models.Importacao
 Imports SubSonic
 Imports InovarDal
-Imports SIP_SQL = InovarMais.Core.SQL
+Imports SIP_SQL = GalmelioMais.Core.SQL
 
 ''' <summary>
 ''' Database update step "2012.528" that creates the contemporary dance performer course once, with

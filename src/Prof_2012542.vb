@@ -84,7 +84,7 @@ Friend Class Prof_2012542
         ' instead of skipping.
         SQLString += "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & pkSistemaEnsino & ") AND (FK_NivelEnsino = " & pkNivelEnsino & ") "
         SQLString += "GROUP BY PK_Curso"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Any matching row ends the method. An existing course is never updated or completed here.
         If dt.Rows.Count <> 0 Then
@@ -384,7 +384,7 @@ Friend Class Prof_2012542
         ' CodigoInternoCurso 90120. Area and reference are written as quoted text, while
         ' CodigoInternoCurso is written as a number.
         SQLString = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoIDCurso & ")"
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
@@ -424,7 +424,7 @@ Friend Class Prof_2012542
         ' of the other.
         SQLString += "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & pkSistemaEnsino & ") AND (FK_NivelEnsino = " & pkNivelEnsino & ") "
         SQLString += "GROUP BY PK_Curso"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
         If dt.Rows.Count <> 0 Then
             Exit Sub
@@ -702,7 +702,7 @@ Friend Class Prof_2012542
         ' For this course the values are area '380', reference '380372' and CodigoInternoCurso
         ' 90121.
         SQLString = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoIDCurso & ")"
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
@@ -712,7 +712,7 @@ Friend Class Prof_2012542
     ''' </summary>
     Private Sub CriaAreaUFCD(ByVal NomeProvider As String, VersaoAtualizacao As String, CodigoArea As String, CodigoReferencia As String, Ficheiro As String)
         Dim SQLString As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '" & CodigoArea & "') GROUP BY PK_Curso_UFCD_Profissional"
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
         ' An area that does not exist yet is not created from the file. The step only extends
         ' areas already in C_Cursos_UFCD_Profissional.
@@ -721,7 +721,7 @@ Friend Class Prof_2012542
         End If
 
         SQLString = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '" & CodigoArea & "') AND (CodigoReferencia = '" & CodigoReferencia & "') GROUP BY PK_Curso_UFCD_Profissional"
-        Dim dtReferencia As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, InovarMais.Core.SQL.EmptyParam)
+        Dim dtReferencia As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLString, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Skipping when the reference exists is what keeps a re-run from importing the same file
         ' twice.

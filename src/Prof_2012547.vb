@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Shared
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
+Imports GalmelioMais.Core.Extensions.Data
 
 ''' <summary>
 ''' Update step that renames biology and geology modules and then runs an embedded script tagged

@@ -1,5 +1,5 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
 
 ''' <summary>
 ''' Update step whose only work is the SQL supplied by Upd_Prof_2012548.GetQuerys.

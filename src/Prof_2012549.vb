@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' Update step that hands its work to Upd_Prof_2012549.

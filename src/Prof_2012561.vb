@@ -1,4 +1,4 @@
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Data
 
 ''' <summary>
 ''' Copies the shared timetable rows of each school year (up to 2020) into per-class rows. The
@@ -39,7 +39,7 @@ Class Prof_2012561
         sql += "GROUP BY D_AnoLectivo.Ano, D_AnoLectivoTempoLectivoTurma.FK_TurmaSeAplicavel, D_AnoLectivoTempoLectivoTurma.FK_AnoLectivo "
         ' Only school years from 1 to 2020 are processed.
         sql += "HAVING (D_AnoLectivo.Ano > 0) AND (D_AnoLectivo.Ano <= 2020) "
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(1, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(1, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         Dim anos = dt.Distinct("Ano").ToList
         ' Classes that already own timetable rows. This list stops duplicate copies, including
@@ -47,7 +47,7 @@ Class Prof_2012561
         Dim turmaExistente = dt.Distinct("FK_TurmaSeAplicavel").ToList
 
         sql = "SELECT PK_Turma, AnoLectivo FROM M_Turma WHERE (AnoLectivo IN " & BuildIN(anos, "") & ")"
-        Dim dtTurmas As DataTable = InovarMais.Core.SQL.Q(1, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dtTurmas As DataTable = GalmelioMais.Core.SQL.Q(1, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Rows with class 0 are the shared timetable. Example: year 2019 with classes 10 and
         ' 11, neither listed, gets every class-0 row of that FK_AnoLectivo copied twice, once
@@ -63,7 +63,7 @@ Class Prof_2012561
                 sql += "SELECT Fk_AnoLectivo, Tempo, HoraInicio, HoraTermo, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, " & tur & " AS Fk_TurmaSeAplicavel "
                 sql += "FROM " & DAL.Tables.AnoLectivoTempoLectivoTurma & " "
                 sql += "WHERE (Fk_TurmaSeAplicavel = 0) AND (Fk_AnoLectivo = " & fkAnoLect & ") "
-                InovarMais.Core.SQL.X(1, sql, InovarMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(1, sql, GalmelioMais.Core.SQL.EmptyParam)
                 ' Marking the class here keeps a second FK_AnoLectivo of the same year from
                 ' copying into it again.
                 turmaExistente.Add(tur)

@@ -21,7 +21,7 @@ Class Prof_2012578
         ' Only rows with the exact misspelled designation change. A rerun finds no such rows
         ' and changes nothing.
         Dim sql = "UPDATE C_ModuloCurricular SET Designacao = 'Técnicas de acolhimento e assistência a clientes' WHERE (Designacao = 'Técnicas de acolhimento e assitência a clientes') "
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
 End Class

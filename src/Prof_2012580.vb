@@ -42,7 +42,7 @@ Class Prof_2012580
         ' Single quotes are doubled to keep names with apostrophes inside the literal. There
         ' is no WHERE, so every D_Escola row gets this school's value.
         Dim sql As String = String.Format("UPDATE D_Escola SET LocalidadeImpressao = '{0}';", Replace(localidade, "'", "''"))
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
 End Class

@@ -58,7 +58,7 @@ Friend Class Prof_2012582
         " AND (FK_NivelEnsino = " & Tipo & ")"
         sql += " GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
         If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
@@ -647,7 +647,7 @@ Friend Class Prof_2012582
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
@@ -679,7 +679,7 @@ Friend Class Prof_2012582
         " AND (FK_NivelEnsino = " & Tipo & ")"
         sql += " GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
         If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
@@ -1262,7 +1262,7 @@ Friend Class Prof_2012582
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
@@ -1293,7 +1293,7 @@ Friend Class Prof_2012582
         " AND (FK_NivelEnsino = " & Tipo & ")"
         sql += " GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
         If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
@@ -1860,15 +1860,15 @@ Friend Class Prof_2012582
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
-        InovarMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 
     Private Function GetFKDisciplina(ByVal NomeDisciplina As String) As Integer
         Dim sql As String = "SELECT PK_Disciplina FROM C_Disciplina WHERE (NomeExtenso = '" & NomeDisciplina & "') GROUP BY PK_Disciplina"
-        Dim DtDisciplina As DataTable = InovarMais.Core.SQL.Q(CType(1, InovarMais.Core.[Shared].BdItem), sql, InovarMais.Core.SQL.EmptyParam)
+        Dim DtDisciplina As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), sql, GalmelioMais.Core.SQL.EmptyParam)
         If DtDisciplina.Rows.Count > 0 Then
-            Return InovarMais.Core.Extensions.Data.DataRows.Try(DtDisciplina.Rows(0), "PK_Disciplina", 0)
+            Return GalmelioMais.Core.Extensions.Data.DataRows.Try(DtDisciplina.Rows(0), "PK_Disciplina", 0)
         Else
             Return 0
         End If

@@ -81,7 +81,7 @@ Class Prof_2012586
         sql += "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
         sql += "GROUP BY PK_Curso"
 
-        Dim dtCursoExistente = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        Dim dtCursoExistente = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
         ' Any returned row means the course is already there, so the step stops before building
         ' anything. This is what makes re-running harmless.
         If dtCursoExistente.Rows.Count <> 0 Then
@@ -424,7 +424,7 @@ Class Prof_2012586
         ' ChildRun this writes AreaFormacaoUFCD '862', CodigoReferenciaUFCD '862208', CursoOficial
         ' 1 and CodigoInternoCurso 90129. It runs only after creation, so this step never updates
         ' these fields on an existing course.
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 

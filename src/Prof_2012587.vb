@@ -1,5 +1,5 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
 
 ''' <summary>
 ''' Update step 2012.587. Corrects the ME code, training area and reference code of the maintenance
@@ -33,7 +33,7 @@ Class Prof_2012587
                   "AND (Nome LIKE '%manutenção%') "
         ' Changes only rows with one of the four internal codes whose name contains "manutenção".
         ' A second run writes the same values again. Runs against BdItem.MainDB.
-        InovarMais.Core.SQL.X(BdItem.MainDB, sql, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(BdItem.MainDB, sql, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 

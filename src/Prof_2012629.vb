@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 Imports SubSonic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 
 ''' <summary>

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 ''' <summary>
@@ -105,7 +105,7 @@ Friend Class Prof_2012670
             "AND (FK_NivelEnsino = " & Nivel & ") "
         SQL += "GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' Any row means the course already exists. Leaving here also skips the UPDATE at the
         ' end, so an existing course keeps whatever codes it already has.
         If (dt.Rows.Count <> 0) Then
@@ -476,7 +476,7 @@ Friend Class Prof_2012670
         ' written as quoted text, and CodigoInternoCurso as a bare number. CursoOficial is set
         ' to 1 in the same statement. The UPDATE is reached only after a new course was
         ' created here, never for one found by the existence check.
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
     ''' <summary>
@@ -524,7 +524,7 @@ Friend Class Prof_2012670
             "AND (FK_NivelEnsino = " & Nivel & ") "
         SQL += "GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' A match leaves before any write, and the UPDATE at the end is skipped as well.
         If (dt.Rows.Count <> 0) Then
             Exit Sub
@@ -879,7 +879,7 @@ Friend Class Prof_2012670
               "CodigoInternoCurso = " & CodigoInternoNovoCurso & " " &
               "WHERE (PK_Curso = " & MyNovo_PK_Curso & ")"
         ' Tags only the row just created, with the codes for this course passed from ChildRun.
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
     ''' <summary>
@@ -928,7 +928,7 @@ Friend Class Prof_2012670
             "AND (FK_NivelEnsino = " & Nivel & ") "
         SQL += "GROUP BY PK_Curso"
 
-        Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' A match leaves before any write, and the tag UPDATE at the end is skipped as well.
         If (dt.Rows.Count <> 0) Then
             Exit Sub
@@ -1278,7 +1278,7 @@ Friend Class Prof_2012670
               "CodigoInternoCurso = " & CodigoInternoNovoCurso & " " &
               "WHERE (PK_Curso = " & MyNovo_PK_Curso & ")"
         ' Tags only the row just created, with this course's codes passed from ChildRun.
-        InovarMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
 End Class

@@ -1,4 +1,4 @@
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Class Prof_2012677
     Inherits AtualizacaoHelper

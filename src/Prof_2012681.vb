@@ -1,14 +1,14 @@
 Imports System.Linq
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Strings
-Imports InovarMais.Core.Shared
-Imports InovarMais.Core.Modelo.Ficheiros
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Strings
+Imports GalmelioMais.Core.Shared
+Imports GalmelioMais.Core.Modelo.Ficheiros
 
 Imports InovarMais.ENTITIES
 Imports System.Data.SqlClient
 Imports UpdatesProfissional
-Imports InovarMais.Core.Modelo.TipoDadosEnum
+Imports GalmelioMais.Core.Modelo.TipoDadosEnum
 
 Friend Class Prof_2012681
     Inherits AtualizacaoHelper

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports InovarDAL.Actualizacao
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 ''' <summary>
 ''' One-off update that repairs the science component of a single course, found by its internal

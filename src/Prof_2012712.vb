@@ -1,8 +1,8 @@
 Imports InovarDAL
 Imports InovarDAL.Actualizacao
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core
-Imports InovarMais.Core.[Shared]
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.[Shared]
 
 ''' <summary>
 ''' One-off update that creates a new technical course and, for a single school, adds one module to

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports System.Threading
 Imports System.Web.Configuration
-Imports InovarMais.Core
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
 Imports UpdatesProfissional
 
 Class Prof_2012716

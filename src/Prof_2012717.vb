@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
-Imports InovarMais.Core
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
 Imports UpdatesProfissional
 
 Class Prof_2012717

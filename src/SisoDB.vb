@@ -2,8 +2,8 @@ Imports SisoDb.Dynamic
 Imports SisoDb.Sql2005
 Imports SisoDb
 Imports BriteRix.DALDTOs
-Imports MilaLia.Core.Shared
-Imports MilaLia.Core
+Imports GalmelioMais.Core.Shared
+Imports GalmelioMais.Core
 
 
 ''' <summary>

@@ -1,5 +1,5 @@
 Imports SubSonic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports System
 Imports System.Linq
 Imports System.Web
@@ -25,7 +25,7 @@ Public Class AREA_UFCD_811_V2
         StringSQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '811') GROUP BY PK_Curso_UFCD_Profissional"
         ' With no row in area 811, the routine returns without writing anything. It can be run
         ' again later, once the area exists, and will then insert the units.
-        If InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StringSQL).Rows.Count = 0 Then
+        If GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StringSQL).Rows.Count = 0 Then
             Exit Sub
         End If
 
@@ -36,7 +36,7 @@ Public Class AREA_UFCD_811_V2
         StringSQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '811') AND (CodigoUFCD = '1122') AND (CodigoReferencia = '811183')  GROUP BY PK_Curso_UFCD_Profissional"
         ' Any count above zero ends the routine before the batch is built, including more than one
         ' copy of the row checked for.
-        If InovarMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StringSQL).Rows.Count <> 0 Then
+        If GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StringSQL).Rows.Count <> 0 Then
             Exit Sub
         End If
 

@@ -1,6 +1,6 @@
 Imports InovarDal
 Imports InovarDal.SubSonicHelper
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports SubSonic
 
 Namespace DAL

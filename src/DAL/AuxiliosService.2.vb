@@ -1,12 +1,12 @@
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALENUMs
 Imports BriteRix.DALIDENT
-Imports MilaLia.Core
-Imports MilaLia.Core.[Shared]
-Imports MilaLia.Core.SQL
-Imports MilaLia.Core.Extensions.StringExt
-Imports MilaLia.Core.Extensions.Data.DataTables
-Imports MilaLia.Core.Extensions.Data.DataRows
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.[Shared]
+Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core.Extensions.StringExt
+Imports GalmelioMais.Core.Extensions.Data.DataTables
+Imports GalmelioMais.Core.Extensions.Data.DataRows
 Imports BriteRix.DAL
 
 Namespace DAL

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports BriteRix.DALDTOs
 Imports SubSonic
 Namespace DAL
@@ -177,19 +177,19 @@ Partial Public Class AuxiliosService
             For Each l As DataRow In dtProf.Rows
                 ' Apostrophes become spaces. The cleaned name is used for both the duplicate check
                 ' and the insert.
-                Dim LNOME As String = replace(InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Nome", ""), "'"," ")
-                Dim LNIF As String = InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "NumeroContribuinte", "")
+                Dim LNOME As String = replace(GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Nome", ""), "'"," ")
+                Dim LNIF As String = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "NumeroContribuinte", "")
                 Dim VerificaProf As Boolean = VerificaDocenteJaExiste(NIFEscola, LNIF, LNOME, connectionStringFinal)
                 If VerificaProf = True Then Continue For
-                Dim LNOMER As String = replace(InovarMais.Core.Extensions.Data.DataRows.[Try](l, "NomeReduzido"), "'", " ")
-                Dim LEmail As String = replace(InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Email", ""), "'", "")
-                Dim LTel As String = InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Telefone", "")
-                Dim LBI As String = InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "NumID", "")
+                Dim LNOMER As String = replace(GalmelioMais.Core.Extensions.Data.DataRows.[Try](l, "NomeReduzido"), "'", " ")
+                Dim LEmail As String = replace(GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Email", ""), "'", "")
+                Dim LTel As String = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "Telefone", "")
+                Dim LBI As String = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(l, "NumID", "")
                 ' The left join gives 0 when the teacher has no linked user. The login lookup then
                 ' finds nothing and the fallbacks apply.
-                Dim FKUtilIdentific As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](l, "FK_Utilizador", 0)
+                Dim FKUtilIdentific As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](l, "FK_Utilizador", 0)
 
-                InsereProfessor(connectionStringFinal, connectionStringUtilFinal, connectionStringIdentFinal, InovarMais.Core.Extensions.Data.DataRows.[Try](l, "PK_Professor", 0), LNOME, LNOMER, LNIF, LEmail, LTel, LBI, FKUtilIdentific)
+                InsereProfessor(connectionStringFinal, connectionStringUtilFinal, connectionStringIdentFinal, GalmelioMais.Core.Extensions.Data.DataRows.[Try](l, "PK_Professor", 0), LNOME, LNOMER, LNIF, LEmail, LTel, LBI, FKUtilIdentific)
                 RegistosCopiados += 1
             Next
         Catch ex As Exception
@@ -211,11 +211,11 @@ Partial Public Class AuxiliosService
         If NIF = NIFEscola Then
             'Evita duplicar os dados: quando o número de contribuinte é o da escola, a pesquisa é feita também pelo nome
             ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) AND (Nome = @Nome) GROUP BY PK_Professor"
-            ListaDeParametros.Add(InovarMais.Core.SQL.Parameter("Nome", Nome))
+            ListaDeParametros.Add(GalmelioMais.Core.SQL.Parameter("Nome", Nome))
         Else
             ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
         End If
-        Dim dtProf As DataTable = InovarMais.Core.SQL.Q(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("NIF", NIF), ListaDeParametros.ToArray())
+        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("NIF", NIF), ListaDeParametros.ToArray())
 
         ' The row count becomes the Boolean result, so any matching professor counts as already
         ' existing.
@@ -235,19 +235,19 @@ Partial Public Class AuxiliosService
         ' CONVERT style 105 reads dd-mm-yyyy. The current culture must therefore render Date.Now
         ' day first for these timestamps to parse.
         ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & Date.Now & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & Date.Now & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
-        InovarMais.Core.SQL.X(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("Nome", Nome),
-                              InovarMais.Core.SQL.Parameter("NomeR", NomeR),
-                              InovarMais.Core.SQL.Parameter("NIF", NIF),
-                              InovarMais.Core.SQL.Parameter("Email", Email),
-                              InovarMais.Core.SQL.Parameter("Telefone", Telefone),
-                              InovarMais.Core.SQL.Parameter("BI", BI))
+        GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Nome", Nome),
+                              GalmelioMais.Core.SQL.Parameter("NomeR", NomeR),
+                              GalmelioMais.Core.SQL.Parameter("NIF", NIF),
+                              GalmelioMais.Core.SQL.Parameter("Email", Email),
+                              GalmelioMais.Core.SQL.Parameter("Telefone", Telefone),
+                              GalmelioMais.Core.SQL.Parameter("BI", BI))
 
         'recuperar o ID da nova linha para usar nos dados do utilizador... 
         'assim garanto que são feitas correctamente e que este PROF não tem acesso à aplicação do CydaNia
         ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
         ' The insert does not return its PK, so the professor is looked up again by NIF. GROUP BY
         ' gives one row per matching PK, and the first one is used.
-        Dim dtProf As DataTable = InovarMais.Core.SQL.Q(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("NIF", NIF))
+        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("NIF", NIF))
         If dtProf.Rows.Count <> 0 Then
             If Not dtProf.Rows(0)(0) Is DBNull.Value Then
                 Call InsereProfessorUtilizador(connectionStringFinal, connectionStringUtilFinal, connectionStringIdentFinal, dtProf.Rows(0)(0), IDProfIdent, Nome, BI, NIF, Email, FKUtilizadorAlunos)
@@ -274,7 +274,7 @@ Partial Public Class AuxiliosService
         If Trim(E_Mail) <> "" Then EmailProf = E_Mail
 
         ERRO = "SELECT  Login, Password, Email FROM Utilizador WHERE (PK_Utilizador = @FKUtilizadorAlunos) GROUP BY  Login, Password, Email"
-        Dim dtUtil As DataTable = InovarMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, InovarMais.Core.SQL.Parameter("FKUtilizadorAlunos", FKUtilizadorAlunos))
+        Dim dtUtil As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, GalmelioMais.Core.SQL.Parameter("FKUtilizadorAlunos", FKUtilizadorAlunos))
         If dtUtil.Rows.Count <> 0 Then
             If Not dtUtil.Rows(0)(0) Is DBNull.Value Then LoginProf = dtUtil.Rows(0)(0)
             If Not dtUtil.Rows(0)(1) Is DBNull.Value Then PassProf = dtUtil.Rows(0)(1)
@@ -297,18 +297,18 @@ Partial Public Class AuxiliosService
             ERRO = "SELECT PK_Utilizador FROM Utilizador WHERE (Login = @Login) GROUP BY PK_Utilizador"
             ' This checks the login against the Utilizador table of the permissions database. If
             ' the login is found there, no user and no profile are created.
-            Dim dtContentores As DataTable = InovarMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, InovarMais.Core.SQL.Parameter("Login", LoginProf))
+            Dim dtContentores As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Login", LoginProf))
             If dtContentores.Rows.Count <> 0 Then
                 Exit Sub
             End If
 
             ERRO = "INSERT INTO RM_Utilizador (FK_Professor, NomeUtilizador, Login, Password, Email, Escola) "
             ERRO &= "VALUES (@IDProfessorProf, @NomeProfessor, @Login, @Pass, @Email, 1)"
-            InovarMais.Core.SQL.X(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf),
-                                  InovarMais.Core.SQL.Parameter("NomeProfessor", NomeProfessor),
-                                  InovarMais.Core.SQL.Parameter("Login", LoginProf),
-                                  InovarMais.Core.SQL.Parameter("Pass", PassProf),
-                                  InovarMais.Core.SQL.Parameter("Email", EmailProf))
+            GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf),
+                                  GalmelioMais.Core.SQL.Parameter("NomeProfessor", NomeProfessor),
+                                  GalmelioMais.Core.SQL.Parameter("Login", LoginProf),
+                                  GalmelioMais.Core.SQL.Parameter("Pass", PassProf),
+                                  GalmelioMais.Core.SQL.Parameter("Email", EmailProf))
 
             'FAZ LIGAÇÃO COM O UTILIZADOR CRIADO
             Dim IDU As Integer = DaIDUtilizadorProfissional(IDProfessorProf, connectionStringFinal)
@@ -319,7 +319,7 @@ Partial Public Class AuxiliosService
 
             ERRO = "INSERT INTO  RM_UtilizadorEmPerfil (FK_Utilizador, FK_Perfil) "
             ERRO &= "VALUES (@IDU, 2)"
-            InovarMais.Core.SQL.X(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("IDU", IDU))
+            GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDU", IDU))
 
         End If 'fim vai criar utilizador
 
@@ -333,7 +333,7 @@ Partial Public Class AuxiliosService
         Dim util As New UtilService
 
         ERRO = "SELECT PK_Utilizador FROM RM_Utilizador WHERE (FK_Professor = @IDProfessorProf) GROUP BY PK_Utilizador"
-        Dim dtvalProfUtilizador As DataTable = InovarMais.Core.SQL.Q(connectionStringFinal, ERRO, InovarMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf))
+        Dim dtvalProfUtilizador As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf))
         ' This returns the first linked user's PK, or 0 when the professor has none.
         If dtvalProfUtilizador.Rows.Count <> 0 Then
             If Not dtvalProfUtilizador.Rows(0)(0) Is DBNull.Value Then Return dtvalProfUtilizador.Rows(0)(0)
@@ -380,11 +380,11 @@ Partial Public Class AuxiliosService
         DTMatriculaAtual = SQL.Q(cnn, SQLErro, SQL.Parameter("AnoLetivoAtual", AnoLetivoAtual))
 
         For Each Linha As DataRow In DTMatriculaAtual.Rows
-            Dim FKMatriucla As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Linha, "PK_Matricula", 0)
-            Dim FKAluno As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Linha, "FK_Aluno", 0)
+            Dim FKMatriucla As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "PK_Matricula", 0)
+            Dim FKAluno As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "FK_Aluno", 0)
             ' This is the enrolment's guardian before the update. It is kept only for the log
             ' line.
-            Dim FKEncarregoEducacaoAntigo As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Linha, "EncarregadoEducacao", 0)
+            Dim FKEncarregoEducacaoAntigo As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "EncarregadoEducacao", 0)
 
             ' This finds last year's enrolment rows for the same student. Only the first match
             ' supplies the guardian. A student with no match keeps the current value.
@@ -458,14 +458,14 @@ Partial Public Class AuxiliosService
         Dim DT As DataTable = SQL.Q(cnn, SQLErro, SQL.Parameter("AnoLetivo", AnoLetivo))
 
         For Each Registo As DataRow In DT.Rows
-            Dim LPK As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "PK_ProvaRecuperacao", 0)
-            Dim FK_LMM As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_LinhaMatriculaModulo", 0)
-            Dim FK_Aluno As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Aluno", 0)
-            Dim FK_Turma As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Turma", 0)
-            Dim FK_Disci As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Disciplina", 0)
-            Dim FK_Modulo As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Modulo", 0)
-            Dim DataNota As String = InovarMais.Core.Extensions.Data.DataRows.[Try](Of String)(Registo, "DataNota", "")
-            Dim FK_EpocaRecuperacao As Integer = InovarMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_EpocaRecuperacao", 0)
+            Dim LPK As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "PK_ProvaRecuperacao", 0)
+            Dim FK_LMM As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_LinhaMatriculaModulo", 0)
+            Dim FK_Aluno As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Aluno", 0)
+            Dim FK_Turma As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Turma", 0)
+            Dim FK_Disci As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Disciplina", 0)
+            Dim FK_Modulo As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_Modulo", 0)
+            Dim DataNota As String = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of String)(Registo, "DataNota", "")
+            Dim FK_EpocaRecuperacao As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "FK_EpocaRecuperacao", 0)
 
             Dim Log As String = "Apagou Registo PK: " & LPK & ", FKLinhaMatriculaModulo: " & FK_LMM & ", FKALuno: " & FK_Aluno & ", FKTurma: " & FK_Turma & ", FKDisciplina: " & FK_Disci & " "
             Log &= ", FKModulo: " & FK_Modulo & ", DataNota: " & DataNota & ", FKEpoca: " & FK_EpocaRecuperacao

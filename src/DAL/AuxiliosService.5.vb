@@ -4,9 +4,9 @@ Imports BriteRix.DALIDENT
 Imports BriteRix.DALENUM
 
 Imports SubSonic
-Imports MilaLia.Core
-Imports MilaLia.Core.Exceptions
-Imports MilaLia.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Exceptions
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL
 Partial Public Class AuxiliosService
@@ -47,8 +47,8 @@ Partial Public Class AuxiliosService
         SQL = SQL + "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula "
         ' A NULL EscalaoAse fails "<> ''" as well, so NULL rows are neither logged nor changed.
         SQL = SQL + "WHERE (M_Turma.AnoLectivo = @AnoLetivo) AND (M_Matricula.EscalaoAse <> '') "
-        Dim dt As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                   MilaLia.Core.SQL.Parameter("AnoLetivo", AnoLetivo))
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                   GalmelioMais.Core.SQL.Parameter("AnoLetivo", AnoLetivo))
 
         For Each dr As DataRow In dt.Rows
 
@@ -67,7 +67,7 @@ Partial Public Class AuxiliosService
             ' earlier enrolments stay cleared, and the failing one already has a log entry.
             SQL = "update M_Matricula set M_Matricula.EscalaoAse = '' " + _
                    "WHERE (PK_Matricula = " + PKMatricula.ToString + ") "
-            MilaLia.Core.SQL.X(cnn, SQL, MilaLia.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
         Next
 
     End Sub
@@ -103,8 +103,8 @@ Partial Public Class AuxiliosService
         ' ISNULL treats NULL as 0, so both NULL and 0 are skipped. Cleared enrolments get 0, not
         ' NULL.
         SQL = SQL + "WHERE (M_Turma.AnoLectivo = @AnoLetivo) AND (ISNULL(M_Matricula.EscalaoAbonoFamilia,0) <> 0) "
-        Dim dt As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                    MilaLia.Core.SQL.Parameter("AnoLetivo", AnoLetivo))
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                    GalmelioMais.Core.SQL.Parameter("AnoLetivo", AnoLetivo))
 
         For Each dr As DataRow In dt.Rows
 
@@ -121,7 +121,7 @@ Partial Public Class AuxiliosService
 
             SQL = "update M_Matricula set M_Matricula.EscalaoAbonoFamilia = 0 " + _
                    "WHERE (PK_Matricula = " + PKMatricula.ToString + ") "
-            MilaLia.Core.SQL.X(cnn, SQL, MilaLia.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
         Next
 
     End Sub
@@ -143,8 +143,8 @@ Partial Public Class AuxiliosService
         ' The inner join already drops accounts whose FK_Professor has no P_Professor row. The
         ' HAVING clause keeps only teachers linked to two or more accounts.
         SQL = SQL + "HAVING (RM_Utilizador.FK_Professor <> 0) AND (COUNT(RM_Utilizador.FK_Professor) > 1) "
-        Dim dt As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                    MilaLia.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                    GalmelioMais.Core.SQL.EmptyParam)
 
         For Each dr As DataRow In dt.Rows
 
@@ -152,8 +152,8 @@ Partial Public Class AuxiliosService
             SQL = SQL + "FROM RM_Utilizador INNER JOIN P_Professor ON RM_Utilizador.FK_Professor = P_Professor.PK_Professor "
             ' A second query runs per teacher to list all of that teacher's accounts.
             SQL = SQL + "WHERE (RM_Utilizador.FK_Professor = " + dr.Try("FK_Professor", 0).ToString + ") "
-            Dim dtUtilizadoresComMesmoFKProfessor As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                                              MilaLia.Core.SQL.EmptyParam)
+            Dim dtUtilizadoresComMesmoFKProfessor As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                                              GalmelioMais.Core.SQL.EmptyParam)
             For Each drUtilizadoresComMesmoFKProfessor As DataRow In dtUtilizadoresComMesmoFKProfessor.Rows
                 Dim NomeUtilizador As String = drUtilizadoresComMesmoFKProfessor.Try("NomeUtilizador", "")
                 Dim LoginUtiilizador As String = drUtilizadoresComMesmoFKProfessor.Try("Login", "")
@@ -231,8 +231,8 @@ Partial Public Class AuxiliosService
         SQL = SQL + "HAVING  (COUNT(DISTINCT M_Turma_1.NumeroOfertaCurso) > 1))) "
         SQL = SQL + "GROUP BY M_Turma.NumeroOfertaCurso "
         SQL = SQL + "ORDER BY M_Turma.NumeroOfertaCurso "
-        Dim dtCursosRepetidos As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                MilaLia.Core.SQL.EmptyParam)
+        Dim dtCursosRepetidos As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                GalmelioMais.Core.SQL.EmptyParam)
 
 
         Dim ListaCursos As List(Of Integer) = dtCursosRepetidos.Distinct("NumeroOfertaCurso").ToList
@@ -264,8 +264,8 @@ Partial Public Class AuxiliosService
             ' The grouping collapses the one row per curricular offer into one row per class.
             SQL = SQL + "GROUP BY PK_Turma, M_Turma.FK_Ano, M_Turma.AnoLectivo, M_Turma.Designacao, C_Curso.Nome, PK_Curso "
             SQL = SQL + "ORDER BY M_Turma.FK_Ano"
-            Dim dtNumeroCurso As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                    MilaLia.Core.SQL.EmptyParam)
+            Dim dtNumeroCurso As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                    GalmelioMais.Core.SQL.EmptyParam)
 
             For Each drNumeroCurso As DataRow In dtNumeroCurso.Rows
                 Fk_CursoT1 = drNumeroCurso.Try("PK_Curso", 0)
@@ -346,8 +346,8 @@ Partial Public Class AuxiliosService
         SQL = SQL + "and  (PK_Turma not in " + listaTurmas + ") "
         SQL = SQL + "GROUP BY M_Turma.NumeroOfertaCurso "
         SQL = SQL + "ORDER BY M_Turma.NumeroOfertaCurso "
-        Dim dtCursosRepetidos As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                MilaLia.Core.SQL.EmptyParam)
+        Dim dtCursosRepetidos As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                GalmelioMais.Core.SQL.EmptyParam)
 
 
         Dim ListaCursos As List(Of Integer) = dtCursosRepetidos.Distinct("NumeroOfertaCurso").ToList
@@ -376,8 +376,8 @@ Partial Public Class AuxiliosService
             SQL = SQL + "WHERE(M_Turma.NumeroOfertaCurso = " + ListaCursos(i).ToString + ") "
             SQL = SQL + "GROUP BY PK_Turma, M_Turma.FK_Ano, M_Turma.AnoLectivo, M_Turma.Designacao, C_Curso.Nome, PK_Curso "
             SQL = SQL + "ORDER BY M_Turma.FK_Ano"
-            Dim dtNumeroCurso As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                    MilaLia.Core.SQL.EmptyParam)
+            Dim dtNumeroCurso As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                    GalmelioMais.Core.SQL.EmptyParam)
 
             For Each drNumeroCurso As DataRow In dtNumeroCurso.Rows
                 Fk_CursoT1 = drNumeroCurso.Try("PK_Curso", 0)
@@ -463,8 +463,8 @@ Partial Public Class AuxiliosService
         ' order.
         SQL = SQL + "GROUP BY  M_Matricula.FK_Aluno "
 
-        Dim dtAlunosOrdenadosPorNome As DataTable = MilaLia.Core.SQL.Q(cnn, SQL, _
-                                    MilaLia.Core.SQL.EmptyParam)
+        Dim dtAlunosOrdenadosPorNome As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+                                    GalmelioMais.Core.SQL.EmptyParam)
 
         For Each dr As DataRow In dtAlunosOrdenadosPorNome.Rows
 

@@ -1,8 +1,8 @@
 Imports BriteRix.DALIDENT
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALIDENTDTOs
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
 Namespace DAL
 Partial Public Class AuxiliosService
     ''' <summary>

@@ -5,8 +5,8 @@ Imports System.Linq
 Imports SubSonic
 Imports System.Configuration
 Imports System.Web.ApplicationServices
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 
 Namespace DAL

@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.StringExt
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.StringExt
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALDTOs
 
 Namespace DAL

@@ -1,8 +1,8 @@
 Imports BriteRix.DALDTOs
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.[Shared]
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.[Shared]
 Imports ServiceStack.Text
 Imports SubSonic
 Imports System.Collections.Concurrent

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports SubSonic
 Imports System.ComponentModel
 Imports InovarServices
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports System.ServiceModel
 
 

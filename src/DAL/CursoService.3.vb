@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports InovarServices.GLOBAL_.Profissional
 Imports SubSonic
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALDTOs
 
 Namespace DAL

@@ -3,7 +3,7 @@ Imports InovarServices.Integra
 Imports SubSonic
 Imports BriteRix.Services
 Imports BriteRix.DTOs
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports BriteRix.DALDTOs
 Imports BriteRix.Updates
 

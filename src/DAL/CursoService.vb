@@ -1,5 +1,5 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL
 Partial Public Class CursoService
@@ -109,7 +109,7 @@ Partial Public Class CursoService
 
         End If
 
-        Dim Dt As DataTable = SQL.Q(InovarMais.Core.[Shared].BdItem.Profissional, StrSql, SQL.EmptyParam)
+        Dim Dt As DataTable = SQL.Q(GalmelioMais.Core.[Shared].BdItem.Profissional, StrSql, SQL.EmptyParam)
 
         'Nesta estrutura de Lista os dados não estão ordenados por ano letivo
         'O campo NumMinutosTempoLetivo por vezes está em branco - haverão de estar num array a parte e validar se já existe valor de tempo letivo para cada ano

@@ -1,8 +1,8 @@
 Imports System.Data
 Imports System.Linq
 Imports InovarServices
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL
     Partial Public Class EstatutoAlunoService
@@ -168,7 +168,7 @@ Namespace DAL
                 SQL &= "WHERE (" & LinhaMatricula.Columns.Fk_Matricula & " = " & FKMatricula & ") AND (" & OfertaCurricular.Columns.Fk_Turma & " = " & FKTurma & ") AND " _
                     & "(" & TempoTipoFaltum.Columns.Fk_TipoFalta & " IN " & CL_TipoFalta & ")  "
             End If
-            Dim DT As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL)
+            Dim DT As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL)
 
             'adicionar a dicionario
             For Each DR As DataRow In DT.Rows
@@ -210,11 +210,11 @@ Namespace DAL
                 SQL &= "WHERE (" & Turma.Columns.NumeroOfertaCurso & " = " & T.NumeroOfertaCurso & ") AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(L, "") & ") AND " _
                     & "(" & UtilService.SQLDateLess(ProfessorSumario.DataSumarioColumn.QualifiedName, M.DataMatricula.Date) & ") "
                 ' This query runs on a different connection from the absence query above.
-                DT2 = InovarMais.Core.SQL.Q(InovarMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL)
+                DT2 = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL)
             Else
                 SQL &= "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " = @FKTurma) AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(L, "") & ") AND " _
                 & "(" & UtilService.SQLDateLess(ProfessorSumario.DataSumarioColumn.QualifiedName, M.DataMatricula.Date) & ") "
-                DT2 = InovarMais.Core.SQL.Q(InovarMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL, InovarMais.Core.SQL.Parameter(Of Integer)("FKTurma", FKTurma))
+                DT2 = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL, GalmelioMais.Core.SQL.Parameter(Of Integer)("FKTurma", FKTurma))
             End If
 
             'adicionar a dicionario

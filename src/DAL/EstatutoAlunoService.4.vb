@@ -1,7 +1,7 @@
 Imports BriteRix.DALDTOs
 Imports BriteRix.DAL
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL
 Partial Public Class EstatutoAlunoService

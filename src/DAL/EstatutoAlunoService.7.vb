@@ -1,12 +1,12 @@
 Imports System.Data.OleDb
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Data.DataTables
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Data.DataTables
 
 Imports SubSonic
 Imports SubSonic.Sugar
 
-Imports InovarMais.Core.SQL
+Imports GalmelioMais.Core.SQL
 Imports InovarServices.GLOBAL_
 Imports BriteRix.DALDTOs
 Namespace DAL

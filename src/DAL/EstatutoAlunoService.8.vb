@@ -1,7 +1,7 @@
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Data
 Imports SubSonic
 Imports InovarDal
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 Imports InovarServices
@@ -26,7 +26,7 @@ Namespace DAL
             SQL &= "FROM " & Tables.ProfessorSumario & " INNER JOIN "
             SQL &= Tables.OfertaTurno & " ON " & ProfessorSumario.Fk_OfertaTurnoColumn.QualifiedName & " = " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " "
             SQL &= "WHERE (" & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & " IN " & UtilService.BuildIN(LFKSumario, "") & ")"
-            Dim DT As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dim DT As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
             ' Offerings are collected once, even when several summaries share one.
             Dim LIDsOfertas As List(Of Integer) = DT.Distinct("Fk_OfertaCurricular").ToList()
             If LIDsOfertas.Count = 0 Then
@@ -38,7 +38,7 @@ Namespace DAL
             ' Keeps only offerings with more than one shift row. The IN restricts the groups to
             ' the offerings of the given summaries.
             SQL &= "HAVING (" & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " IN " & UtilService.BuildIN(LIDsOfertas, "") & ") AND (COUNT(" & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & ") > 1) "
-            Dim DT2 As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dim DT2 As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
             Dim LIDsOfertasMultiTurnos As List(Of Integer) = DT2.Distinct("Fk_OfertaCurricular").ToList()
             ' With no multi-shift offering, no item changes.
             If LIDsOfertasMultiTurnos.Count = 0 Then
@@ -122,7 +122,7 @@ Namespace DAL
             SQL &= EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName & " = " & EstatutoAlunoProvasRecuperacao.Pk_EstatutoAlunoProvasRecuperacaoColumn.QualifiedName & " "
             SQL &= "WHERE (" & EstatutoAlunoSumarioRecupera.Fk_LinhaMatriculaFaltaColumn.QualifiedName & " > 0) AND (" & EstatutoAlunoProvasRecuperacao.Fk_MatriculaColumn.QualifiedName & " IN " & UtilService.BuildIN(LIdsMatric, "") & "))) "
 
-            Dim DT As DataTable = InovarMais.Core.SQL.Q(InovarMais.Core.[Shared].BdItem.SMO, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dim DT As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.SMO, SQL, GalmelioMais.Core.SQL.EmptyParam)
             ' Each UNION row carries one measure id and one test id. Only the non-zero side is
             ' added.
             For Each R As DataRow In DT.Rows

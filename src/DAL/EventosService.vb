@@ -1,8 +1,8 @@
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALIDENT
 Imports BriteRix.DAL.UtilService
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 Imports SubSonic
 Imports InovarServices.DALDTOs
 Imports InovarServices.GLOBAL_
@@ -198,17 +198,17 @@ Namespace DAL
 
             If pkAluno <> 0 Then
                 strSQL &= "AND (" & Matricula.Columns.Fk_Aluno & " = @pkAluno) "
-                l_p.Add(InovarMais.Core.SQL.Parameter("pkAluno", pkAluno))
+                l_p.Add(GalmelioMais.Core.SQL.Parameter("pkAluno", pkAluno))
             End If
 
             If PkOfertaCurricular <> 0 Then
                 strSQL &= "AND (" & OfertaCurricular.Columns.Pk_OfertaCurricular & " = @PkOfertaCurricular) "
-                l_p.Add(InovarMais.Core.SQL.Parameter("PkOfertaCurricular", PkOfertaCurricular))
+                l_p.Add(GalmelioMais.Core.SQL.Parameter("PkOfertaCurricular", PkOfertaCurricular))
             End If
 
             If pkTipoFalta <> 0 Then
                 strSQL &= " AND (" & TipoFaltum.Columns.Pk_TipoFalta & " = @pkTipoFalta) "
-                l_p.Add(InovarMais.Core.SQL.Parameter("pkTipoFalta", pkTipoFalta))
+                l_p.Add(GalmelioMais.Core.SQL.Parameter("pkTipoFalta", pkTipoFalta))
             End If
 
             ' Every selected column is grouped, so the GROUP BY works as a DISTINCT over the
@@ -225,8 +225,8 @@ Namespace DAL
 
             ' Unlike ds, this query filters on pkTurma alone, plus the date range, student and
             ' offer; its rows are the absences actually listed, one event per row.
-            Dim dtClone As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strSQL,
-                                                    InovarMais.Core.SQL.Parameter("pkTurma", pkTurma),
+            Dim dtClone As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strSQL,
+                                                    GalmelioMais.Core.SQL.Parameter("pkTurma", pkTurma),
                                                     l_p.ToArray)
 
             ' Student identities are fetched once for all distinct students in the result, not
@@ -276,7 +276,7 @@ Namespace DAL
                 ' throws KeyNotFoundException otherwise.
                 NomeAluno = alunoIDENT(CType(Row.Item("Fk_Aluno"), Integer)).Nome
 
-                info = horaInicio & " / " & horaTermo & " - " & InovarMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Falta) _
+                info = horaInicio & " / " & horaTermo & " - " & GalmelioMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Falta) _
                         & " - " & NomeAluno & " - " & DisciplinaSTR & " (" & CStr(Row.Item("Letra")) & ")"
 
                 ' Counts are per student and per curricular matrix row, so every absence of one
@@ -350,7 +350,7 @@ Namespace DAL
             Dim t_ As New ComportamentoAlunoService
 
             Dim ComportamentoLista As List(Of DTOComportamentoAluno) _
-                        = t_.GetComportamentosAluno(InovarMais.Core.[Shared].AppItem.Ocorrencias, pkTurma, pkAluno _
+                        = t_.GetComportamentosAluno(GalmelioMais.Core.[Shared].AppItem.Ocorrencias, pkTurma, pkAluno _
                                                              , pkDisciplina, t_1, t_2)
 
             ' One event per behaviour record, carrying the record's Comportamento text as detail.
@@ -366,7 +366,7 @@ Namespace DAL
                     horaMin = Mid(liststring(1), 1, 5) & " - "
                 End If
 
-                Dim informacao As String = horaMin & InovarMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Comportamento) & " - " & t.AlunoNome & " - Grau " & CStr(t.Grau) & " - " & t.Nome_Disciplina
+                Dim informacao As String = horaMin & GalmelioMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Comportamento) & " - " & t.AlunoNome & " - Grau " & CStr(t.Grau) & " - " & t.Nome_Disciplina
                 l.Add(New DTOEvento(CDateMinha(CStr(t.Data)), 0, informacao, ClassesEventos.Comportamento, t.Comportamento))
             Next
 
@@ -419,7 +419,7 @@ Namespace DAL
                     DisciplinaDescricao = DataRows.Try(Of String)(Row, "NomeExtenso", "")
                 End If
 
-                Dim informacao As String = CStr(Row.Item("HoraInicio")) & " / " & CStr(Row.Item("HoraTermo")) & " - " & InovarMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Agenda) & " - " & DisciplinaDescricao
+                Dim informacao As String = CStr(Row.Item("HoraInicio")) & " / " & CStr(Row.Item("HoraTermo")) & " - " & GalmelioMais.Core.Extensions.Enums.GetDescription(ClassesEventos.Agenda) & " - " & DisciplinaDescricao
                 l.Add(New DTOEvento(CType(Row.Item("Data"), Date), 0, informacao, ClassesEventos.Agenda, ""))
             Next
 

@@ -1,15 +1,15 @@
 Imports InovarDal.DALIDENT
 Imports InovarDal.DALIDENT.SubSonicExtensionsF
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Collections
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Collections
+Imports GalmelioMais.Core.Shared
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALIDENT
 Imports BriteRix.DAL.ExpProfessoresSIGEService
 Imports BriteRix.DAL.TurmaService
 Imports BriteRix.Sige3ws36
-Imports InovarMais.Core.Extensions.Dates
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Dates
+Imports GalmelioMais.Core.Extensions.Data
 Imports SubSonic
 Imports System.Threading
 

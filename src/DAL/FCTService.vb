@@ -1,12 +1,12 @@
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALIDENT
 Imports InovarMais
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Collections
-Imports InovarMais.Core.[Shared]
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Collections
+Imports GalmelioMais.Core.[Shared]
 Imports SubSonic
-Imports CoreSQL = InovarMais.Core.SQL
+Imports CoreSQL = GalmelioMais.Core.SQL
 
 Namespace DAL
 ''' <summary>

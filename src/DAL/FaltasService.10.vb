@@ -1,10 +1,10 @@
 Imports System.Web.Script.Serialization
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Dates
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Collections
-Imports InovarMais.Core.Extensions.DataTypeConversions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Dates
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Collections
+Imports GalmelioMais.Core.Extensions.DataTypeConversions
 Imports BriteRix.DALDTOs
 Imports BriteRix.DAL.FaltasService
 Imports InovarServices.Model

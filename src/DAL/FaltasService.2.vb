@@ -2,8 +2,8 @@ Imports System.Collections.Generic
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Linq
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
 Imports BriteRix.BLL
 Imports BriteRix.DAL
 
@@ -86,7 +86,7 @@ Partial Public Class FaltasService
         ' The loops keep only the first row per subject, so this order makes the lowest situation
         ' code win when a subject appears under several situations.
         SQL += "ORDER BY " & LinhaMatricula.Columns.Fk_SituacaoMatricula & " "
-        DT = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter("IDMatricula", IDMatricula))
+        DT = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("IDMatricula", IDMatricula))
 
         'Em caso de Anulado verifica se é de uma Oferta Corrente anterior para obter as Disciplinas desse Ano Anterior
         SQL = DB.Select(
@@ -105,7 +105,7 @@ Partial Public Class FaltasService
         SQL += " AND (" & OfertaCurricular.CargaHorariaColumn.QualifiedName & " > 0) "
         SQL += "GROUP BY " & MatrizCurricular.Columns.Fk_Disciplina & ", " & MatrizCurricular.Fk_GrupoOpcaoDisciplinarColumn.QualifiedName & " "
 
-        dtSituacoesBDFaltasDistintas = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter("IDTurma", IDTurma))
+        dtSituacoesBDFaltasDistintas = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("IDTurma", IDTurma))
         Extensions.Data.DataTables.UnNullify(dtSituacoesBDFaltasDistintas)
         Dim LSituacoesDistintas As List(Of Integer) = New List(Of Integer)
         Dim LIDsDisciplinasDistintas As List(Of Integer) = New List(Of Integer)
@@ -170,7 +170,7 @@ Partial Public Class FaltasService
         ' Grouping collapses identical rows produced by the joins, so each row counted later
         ' stands for one missed period.
         SQL += "GROUP BY " & LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta & ", " & TempoTipoFaltum.Columns.Tempo & ", " & TempoTipoFaltum.Columns.HoraInicio & ", " & TempoTipoFaltum.Columns.HoraTermo & ", " & MatrizCurricular.Fk_DisciplinaColumn.QualifiedName & " "
-        dtOCAlunoDisc = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter("IDMatricula", IDMatricula))
+        dtOCAlunoDisc = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("IDMatricula", IDMatricula))
 
         'Calcula Pauta
         SQL = DB.Select().From(ProfessorSumario.Schema).BuildSqlStatement() _
@@ -187,7 +187,7 @@ Partial Public Class FaltasService
         ' class (Fk_OfertaTurno 0) or for a turno where the student has a line in one of the
         ' listed situations or FKSituacaoAB. They are dated from DataInicio to DataFimSumarios.
         SQL += "AND " & UtilService.SQLIsBetween(ProfessorSumario.Columns.DataSumario, DataInicio.Date, DataFimSumarios.Date) & " "
-        Dim dtPautas As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter("IDTurma", IDTurma))
+        Dim dtPautas As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("IDTurma", IDTurma))
 
         For i = 0 To LIDsDisciplinasDistintas.Count - 1
             'CALCULE AQUI OS TEMPOS RELATIVAMENTE À DISCIPLINA'

@@ -1,9 +1,9 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.SQL
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.GeneratedCode
 Imports SubSonic
-Imports InovarMais.Core.DataSources
+Imports GalmelioMais.Core.DataSources
 
 Namespace DAL
     Partial Public Class FaltasService

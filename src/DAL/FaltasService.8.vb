@@ -5,10 +5,10 @@ Imports BriteRix.DALCaching
 Imports BriteRix.DALDTOs
 Imports InovarDal.Models
 Imports InovarDal
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Strings
-Imports InovarMais.Core.Extensions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Strings
+Imports GalmelioMais.Core.Extensions
 Imports InovarUpdater.API
 
 Namespace DAL
@@ -90,7 +90,7 @@ Namespace DAL
             SQL &= "WHERE (" & Turma.Columns.NumeroOfertaCurso & " = " & Turma.NumeroOfertaCurso & ") "
             SQL &= "HAVING (NOT (MIN(" & AnoLectivo.Columns.P1DataInicio & ") IS NULL)) "
 
-            Dt = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dt = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
             For Each DR As DataRow In Dt.Rows
                 If DR.Item("ValorInicio") IsNot DBNull.Value Then DataInicio = UtilService.CDateMinha(DR.Item("ValorInicio"))
                 If DR.Item("ValorFim") IsNot DBNull.Value Then DataFim = UtilService.CDateMinha(DR.Item("ValorFim"))
@@ -118,7 +118,7 @@ Namespace DAL
             SQL &= "GROUP BY " & ProfessorSumario.Columns.Pk_ProfessorSumario & ", " & ProfessorSumario.Columns.Fk_DistribuicaoModulo & ", " & ProfessorSumario.Columns.Fk_OfertaTurno & ", " & DistribuicaoModulo.Fk_ModuloCurricularColumn.QualifiedName & ", " & ProfessorSumario.Columns.DataSumario & ", " & ProfessorSumario.Columns.HoraInicio & ", " & ProfessorSumario.Columns.HoraFim & " "
 
 
-            Dim dtSumarios As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter(Of Integer)("FKDisciplina", FKDisciplina))
+            Dim dtSumarios As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter(Of Integer)("FKDisciplina", FKDisciplina))
             ' DataNumerico comes back as a constant and must be unlocked before each row is
             ' filled. It holds the summary date in the form ToSqlDate gives, so Select filters can
             ' compare it with DataOfertaTurnoEntrada.ToSqlDate. A missing date becomes 1 January
@@ -126,7 +126,7 @@ Namespace DAL
             dtSumarios.Columns("DataNumerico").ReadOnly = False
 
             For Each DR As DataRow In dtSumarios.Rows
-                DR.Item("DataNumerico") = CInt(InovarMais.Core.Extensions.Data.DataRows.Try(Of DateTime)(DR, ProfessorSumario.Columns.DataSumario, New DateTime(1900, 1, 1)).ToSqlDate())
+                DR.Item("DataNumerico") = CInt(GalmelioMais.Core.Extensions.Data.DataRows.Try(Of DateTime)(DR, ProfessorSumario.Columns.DataSumario, New DateTime(1900, 1, 1)).ToSqlDate())
             Next
             dtSumarios.AcceptChanges()
 
@@ -139,7 +139,7 @@ Namespace DAL
             SQL &= "Inner Join " & Tables.DistribuicaoModulo & " ON " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & " = " & LinhaMatriculaModulo.Fk_DistribuicaoModuloColumn.QualifiedName & " "
             SQL &= "Inner Join " & Tables.ModuloCurricular & " ON " & ModuloCurricular.Pk_ModuloCurricularColumn.QualifiedName & " = " & DistribuicaoModulo.Fk_ModuloCurricularColumn.QualifiedName & " "
             SQL &= "WHERE (" & LinhaMatriculaModulo.Pk_LinhaMatriculaModuloColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaPKLMatricModulo, "") & ") And (" & LinhaMatricula.Fk_SituacaoMatriculaColumn.QualifiedName & " <> 5) "
-            Dim dtLinhaMatricula As DataTable = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dim dtLinhaMatricula As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
 
             Dim lsPKMatriculas As List(Of Integer) = DataTables.Distinct(dtLinhaMatricula, "FK_Matricula").ToList()

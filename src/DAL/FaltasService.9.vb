@@ -1,7 +1,7 @@
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALDTOs
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Namespace DAL
     Partial Public Class FaltasService
@@ -196,7 +196,7 @@ Namespace DAL
                 SQL = Replace(SQL, "MiretecIdent", NomeBDIdentificacao, 1, -1, CompareMethod.Binary)
             End If
 
-            Dim DT_FaltasApagadas = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+            Dim DT_FaltasApagadas = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
             ' Enrolment lines for the optional check below, one entry per line.
             Dim LinhasMatricula As List(Of Integer) = DT_FaltasApagadas.Distinct("Fk_LinhaMatricula").ToList
@@ -212,7 +212,7 @@ Namespace DAL
                 SQL &= Tables.TempoTipoFaltum & " ON " & LinhaMatriculaFaltum.Pk_LinhaMatriculaFaltaColumn.QualifiedName & " = " & TempoTipoFaltum.Fk_LinhaMatriculaFaltaColumn.QualifiedName & " "
                 SQL &= "WHERE " & UtilService.SQLIsBetween(LinhaMatriculaFaltum.DataFaltaColumn.QualifiedName, DataInicio.Date, DataFim.Date) & " AND (" & LinhaMatriculaFaltum.Fk_LinhaMatriculaColumn.QualifiedName & " IN " & UtilService.BuildIN(LinhasMatricula, "") & ") "
 
-                DTFaltas = InovarMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.EmptyParam)
+                DTFaltas = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
             End If
 
             For Each Row As DataRow In DT_FaltasApagadas.Rows

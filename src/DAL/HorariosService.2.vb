@@ -1,11 +1,11 @@
 Imports System.Data.SqlClient
 Imports InovarDal
 Imports InovarDal.DALIDENT
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports System.Linq
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Domain
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Domain
+Imports GalmelioMais.Core.Shared
 Imports BriteRix.DALDTOs
 Imports System.Web.Script.Services
 Imports System.Web.Services
@@ -18,7 +18,7 @@ Imports ServiceStack.Text
 Imports UpdatesProfissional
 Imports InovarServices.GLOBAL_.Profissional
 Imports BriteRix.DAL.HorariosService.HorarioInovarAlunos
-Imports InovarMais.Core.Extensions.Sql
+Imports GalmelioMais.Core.Extensions.Sql
 Imports System.Web
 
 Namespace DAL

@@ -1,8 +1,8 @@
-Imports InovarMais.Core.Data
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Data
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
 Imports DisciplinaDAL.DAL
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 Imports Updates
 Imports BriteRix.DALDTOs
 Imports BriteRix.DAL.Logs

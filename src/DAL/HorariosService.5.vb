@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions
 Imports InovarDal
 Imports BriteRix.DALDTOs
 

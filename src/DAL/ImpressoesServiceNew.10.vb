@@ -1,7 +1,7 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Shared
 Imports BriteRix.DALDTOs
 Imports InovarServices.Profissional
 Imports SisoDb

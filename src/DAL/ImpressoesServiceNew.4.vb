@@ -1,7 +1,7 @@
 Imports SubSonic
-Imports MilaLia.Core
-Imports MilaLia.Core.SQL
-Imports MilaLia.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core.Extensions.Data
 Namespace DAL
 Partial Public Class ImpressoesServiceNew
 

@@ -1,8 +1,8 @@
 Imports Inovar.MISI.Bll.Exports
 Imports Inovar.MISI.Bll.Templates
 Imports InovarDal
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
 Imports KPIService
 Imports SubSonic
 Imports InovarDal.Queries
@@ -14,8 +14,8 @@ Imports BriteRix.DALIDENT
 Imports BriteRix.DAL
 Imports BriteRix.DAL.DALCONTS
 Imports BriteRix.DAL.DALOtherViews
-Imports InovarMais.Core
-Imports InovarMais.Core.[Shared]
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.[Shared]
 
 
 Namespace DAL

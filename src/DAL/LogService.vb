@@ -1,5 +1,5 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALIDENT
 Imports InovarDal.DALMISI
 Imports ServiceStack.Text
@@ -215,7 +215,7 @@ Public Class LogService
         SQL &= "C_Disciplina ON C_MatrizCurricular.FK_Disciplina = C_Disciplina.PK_Disciplina "
         SQL &= "WHERE (M_Matricula.FK_Aluno = @FKAluno) "
 
-        Dim DTMatricula As DataTable = InovarMais.Core.SQL.Q(CType(1, InovarMais.Core.[Shared].BdItem), SQL, InovarMais.Core.SQL.Parameter("FKAluno", FKAluno))
+        Dim DTMatricula As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.Parameter("FKAluno", FKAluno))
 
         ' With no module lines, the empty table is returned with all its columns, so callers can
         ' still bind to it.
@@ -233,7 +233,7 @@ Public Class LogService
         SQL &= "FROM D_Log "
         SQL &= "WHERE (Tipo LIKE 'ALTEROU REGISTO NOTA PROPOSTA MODULO -%') AND (Fk_RegistoTabelaOrigem IN " & UtilService.BuildIN(IDsLinhaMatricula, "") & ") "
 
-        Dim DTLOGnotas As DataTable = InovarMais.Core.SQL.Q(CType(1, InovarMais.Core.[Shared].BdItem), SQL, InovarMais.Core.SQL.EmptyParam)
+        Dim DTLOGnotas As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         For Each R As DataRow In DTLOGnotas.Rows
 

@@ -5,13 +5,13 @@ Imports SubSonic
 Imports System.Web
 Imports System.Transactions
 Imports BriteRix.DALDTOs
-Imports InovarMais.Core
-Imports InovarMais.Core.Configuration
-Imports InovarMais.Core.Logging
-Imports InovarMais.Core.Shared
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Collections
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Configuration
+Imports GalmelioMais.Core.Logging
+Imports GalmelioMais.Core.Shared
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions.Collections
 
 
 Namespace DAL
@@ -157,7 +157,7 @@ Namespace DAL
                     .OrderAsc(Turma.Columns.Pk_Turma) _
                     .ExecuteDataSet()
 
-            lista.AddRange(Enumerable.ToList(InovarMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Fk_Matricula")))
+            lista.AddRange(Enumerable.ToList(GalmelioMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Fk_Matricula")))
             Return lista
         End Function
 
@@ -183,7 +183,7 @@ Namespace DAL
                       .And(Matricula.Columns.Fk_Aluno).IsEqualTo(IDAluno) _
                       .ExecuteDataSet()
 
-            lista.AddRange(Enumerable.ToList(InovarMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Pk_OfertaTurno")))
+            lista.AddRange(Enumerable.ToList(GalmelioMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Pk_OfertaTurno")))
             Return lista
         End Function
 
@@ -205,7 +205,7 @@ Namespace DAL
                       .And(MatrizCurricular.Columns.Fk_ComponenteFormacao).IsEqualTo(IDComponenteFormacao) _
                       .ExecuteDataSet()
 
-            lista.AddRange(Enumerable.ToList(InovarMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Pk_OfertaTurno")))
+            lista.AddRange(Enumerable.ToList(GalmelioMais.Core.Extensions.Data.DataTables.Distinct(DS.Tables(0), "Pk_OfertaTurno")))
             Return lista
         End Function
 

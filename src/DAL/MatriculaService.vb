@@ -1,7 +1,7 @@
 Imports SubSonic
 Imports SubSonic.SqlQuery
 Imports BriteRix.DALDTOs
-Imports InovarMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions
 
 Namespace DAL
 Partial Public Class MatriculaService

@@ -1,5 +1,5 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 Imports SisoDb.Linq

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
-Imports InovarMais.Core
-Imports InovarMais.Core.[Shared]
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.[Shared]
+Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALDTOs
 
 Namespace DAL

@@ -2,7 +2,7 @@ Imports BriteRix.DALIDENT
 Imports BriteRix.DALDTOs
 Imports BriteRix.DAL
 
-Imports InovarMais.Core.SQL
+Imports GalmelioMais.Core.SQL
 Imports InovarMais.BLL.ModDSD
 
 Namespace DAL
@@ -102,16 +102,16 @@ Namespace DAL
             End If
 
             Dim Qry As String = "SELECT " & ProfessorTurno.Pk_ProfessorTurnoColumn.QualifiedName & ", " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " "
-            Qry = Qry & "FROM " & InovarMais.Core.Tables.ProfessorTurno & " INNER JOIN "
-            Qry = Qry & InovarMais.Core.Tables.OfertaTurno & " ON " & ProfessorTurno.Fk_OfertaTurnoColumn.QualifiedName & " = " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
-            Qry = Qry & InovarMais.Core.Tables.Turma & " INNER JOIN "
-            Qry = Qry & InovarMais.Core.Tables.OfertaCurricular & " ON " & Turma.Pk_TurmaColumn.QualifiedName & " = " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " ON " & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & " = " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " AND "
+            Qry = Qry & "FROM " & GalmelioMais.Core.Tables.ProfessorTurno & " INNER JOIN "
+            Qry = Qry & GalmelioMais.Core.Tables.OfertaTurno & " ON " & ProfessorTurno.Fk_OfertaTurnoColumn.QualifiedName & " = " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
+            Qry = Qry & GalmelioMais.Core.Tables.Turma & " INNER JOIN "
+            Qry = Qry & GalmelioMais.Core.Tables.OfertaCurricular & " ON " & Turma.Pk_TurmaColumn.QualifiedName & " = " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " ON " & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & " = " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " AND "
             Qry = Qry & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " "
             ' The shift assignment being removed is excluded, so at least one row means the
             ' director keeps another assignment in the class.
             Qry = Qry & "WHERE (" & Turma.Pk_TurmaColumn.QualifiedName & " = @IDTurma) AND (" & ProfessorTurno.Pk_ProfessorTurnoColumn.QualifiedName & " <> @IDProfessorTurno) "
 
-            Dim dt = SQL.Q(InovarMais.Core.[Shared].BdItem.PED, Qry, Parameter(Of Integer)("IDTurma", IDTurma),
+            Dim dt = SQL.Q(GalmelioMais.Core.[Shared].BdItem.PED, Qry, Parameter(Of Integer)("IDTurma", IDTurma),
                                       Parameter(Of Integer)("IDProfessorTurno", IDProfessorTurno))
 
             Return dt.Rows.Count >= 1
@@ -204,7 +204,7 @@ Namespace DAL
             Qry = Qry & " Where (" & Turma.Columns.Fk_ProfessorDirectorTurma & " = " & IDProfessor & " or " & Turma.Columns.SubDT & " = " & IDProfessor & ") " &
                     " And " & Turma.Columns.AnoLectivo & " = @AnoLectivo And " & OfertaCurricular.Columns.Fk_Escola & " = @IDEscola "
 
-            Dim dt = SQL.Q(InovarMais.Core.[Shared].BdItem.PED, Qry, Parameter(Of Integer)("AnoLectivo", AnoLectivo), Parameter(Of Integer)("IDEscola", IDEscola))
+            Dim dt = SQL.Q(GalmelioMais.Core.[Shared].BdItem.PED, Qry, Parameter(Of Integer)("AnoLectivo", AnoLectivo), Parameter(Of Integer)("IDEscola", IDEscola))
 
             Return dt.Rows.Count > 0
         End Function

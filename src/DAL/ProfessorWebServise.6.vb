@@ -166,7 +166,7 @@ Namespace DAL
             query &= "WHERE (" & Professor.Columns.Pk_Professor & " IN " & UtilService.BuildIN(LPksDocentes, "") & ") "
             query &= "ORDER BY " & Professor.Columns.Nome
 
-            Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString, query, InovarMais.Core.SQL.EmptyParam)
+            Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString, query, GalmelioMais.Core.SQL.EmptyParam)
 
             For Each drow As DataRow In dt.Rows
                 Dim NomeR As String = drow.Try("NomeReduzido", "")
@@ -228,7 +228,7 @@ Namespace DAL
             query &= "WHERE (" & ProfessorSumario.Columns.Fk_Disciplina & " = @IDDisciplina) AND (" & ProfessorSumario.Columns.Fk_Turma & " = @IDTurma) AND (" & ProfessorSumario.Columns.Fk_OfertaTurno & " IN " & UtilService.BuildIN(listaTurnos, "") & ") "
             query &= "ORDER BY " & ProfessorSumario.Columns.DataSumario & ", " & AnoLectivoTempoLectivoTurma.Columns.Tempo & " "
 
-            Dim dt As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, query, InovarMais.Core.SQL.Parameter("IDDisciplina", IDDisciplina), InovarMais.Core.SQL.Parameter("IDTurma", IDTurma))
+            Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, query, GalmelioMais.Core.SQL.Parameter("IDDisciplina", IDDisciplina), GalmelioMais.Core.SQL.Parameter("IDTurma", IDTurma))
 
             ' Numbers each summary within its module, in order of date and then slot number.
             ' Example: rows S10 module 5, S11 module 5, S12 module 7, S13 module 5 give {10:1,
@@ -301,11 +301,11 @@ Namespace DAL
 
             Dim FKModulo As Integer = 0
             Dim FKCF As Integer = 0
-            Dim dtSumarios As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, query,
-                                                                InovarMais.Core.SQL.Parameter("FKProfessor", FKProfessor),
-                                                                InovarMais.Core.SQL.Parameter("FKTurma", FKTurma),
-                                                                InovarMais.Core.SQL.Parameter("FKDisciplina", FKDisciplina),
-                                                                InovarMais.Core.SQL.Parameter("FKOfertaTurno", FKOfertaTurno))
+            Dim dtSumarios As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, query,
+                                                                GalmelioMais.Core.SQL.Parameter("FKProfessor", FKProfessor),
+                                                                GalmelioMais.Core.SQL.Parameter("FKTurma", FKTurma),
+                                                                GalmelioMais.Core.SQL.Parameter("FKDisciplina", FKDisciplina),
+                                                                GalmelioMais.Core.SQL.Parameter("FKOfertaTurno", FKOfertaTurno))
 
             If dtSumarios.Rows.Count > 0 Then
                 Dim ModuloService As New ModuloService
@@ -359,11 +359,11 @@ Namespace DAL
             SQL &= "WHERE  (" & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & " = @FK_Professor) AND " & UtilService.SQLDateEqual(HorarioData.DataColumn.QualifiedName, DataSumario.Date) & " AND (" & HorarioData.Fk_TurmaColumn.QualifiedName & " = @FK_Turma) AND "
             SQL &= "(NOT (" & HorarioData.Fk_OfertaTurnoColumn.QualifiedName & " IN (0, @FK_OfertaTurno))) AND (" & MatrizCurricular.Fk_DisciplinaColumn.QualifiedName & " = @FK_Disciplina) AND (" & HorarioData.TempoLectivoColumn.QualifiedName & " = @Tempo) "
 
-            Dim dtAulasProfessor As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, InovarMais.Core.SQL.Parameter("FK_Professor", FK_Professor),
-                InovarMais.Core.SQL.Parameter("FK_Turma", FK_Turma),
-                InovarMais.Core.SQL.Parameter("FK_OfertaTurno", FK_OfertaTurno),
-                InovarMais.Core.SQL.Parameter("FK_Disciplina", FK_Disciplina),
-                InovarMais.Core.SQL.Parameter("Tempo", Tempo))
+            Dim dtAulasProfessor As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("FK_Professor", FK_Professor),
+                GalmelioMais.Core.SQL.Parameter("FK_Turma", FK_Turma),
+                GalmelioMais.Core.SQL.Parameter("FK_OfertaTurno", FK_OfertaTurno),
+                GalmelioMais.Core.SQL.Parameter("FK_Disciplina", FK_Disciplina),
+                GalmelioMais.Core.SQL.Parameter("Tempo", Tempo))
 
             If dtAulasProfessor.Rows.Count = 0 Then Exit Sub
 
@@ -381,13 +381,13 @@ Namespace DAL
             SQL &= "AND (" & ProfessorSumario.Columns.Fk_Disciplina & " = @FK_Disciplina) AND (" & ProfessorSumario.Columns.Fk_OfertaTurno & " = @PKOfertaOutroTurno) AND (" & ProfessorSumario.Columns.Fk_Professor & " = @FK_Professor) "
             SQL &= "AND (" & ProfessorSumario.Columns.Fk_DistribuicaoModulo & " = @FK_DistribuicaoModulo) "
 
-            Dim dtSumarioAnterior As DataTable = InovarMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL,
-                                                                       InovarMais.Core.SQL.Parameter("FK_Turma", FK_Turma),
-                                                                       InovarMais.Core.SQL.Parameter("FK_TempoLectivo", FK_TempoLectivo),
-                                                                       InovarMais.Core.SQL.Parameter("FK_Disciplina", FK_Disciplina),
-                                                                       InovarMais.Core.SQL.Parameter("PKOfertaOutroTurno", PKOfertaOutroTurno),
-                                                                       InovarMais.Core.SQL.Parameter("FK_Professor", FK_Professor),
-                                                                       InovarMais.Core.SQL.Parameter("FK_DistribuicaoModulo", FK_DistribuicaoModulo))
+            Dim dtSumarioAnterior As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL,
+                                                                       GalmelioMais.Core.SQL.Parameter("FK_Turma", FK_Turma),
+                                                                       GalmelioMais.Core.SQL.Parameter("FK_TempoLectivo", FK_TempoLectivo),
+                                                                       GalmelioMais.Core.SQL.Parameter("FK_Disciplina", FK_Disciplina),
+                                                                       GalmelioMais.Core.SQL.Parameter("PKOfertaOutroTurno", PKOfertaOutroTurno),
+                                                                       GalmelioMais.Core.SQL.Parameter("FK_Professor", FK_Professor),
+                                                                       GalmelioMais.Core.SQL.Parameter("FK_DistribuicaoModulo", FK_DistribuicaoModulo))
 
             ' PKSumarioTurnoAnterior stays 0 when the other shift has no summary for this slot,
             ' date, discipline, teacher and module. In that case 0 is passed on.

@@ -5,8 +5,8 @@ Imports System.Linq
 Imports InovarDAL
 Imports SubSonic
 Imports InovarServices.EnsinoBasico
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 Imports SisoDb
 
 Namespace DAL

@@ -1,6 +1,6 @@
 Imports BriteRix.DALIDENT
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL
 Public Class UtilizadoresService

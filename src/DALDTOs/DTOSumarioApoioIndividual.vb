@@ -1,5 +1,5 @@
 Imports System.Collections.Generic
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Namespace DALDTOs
 ''' <summary>

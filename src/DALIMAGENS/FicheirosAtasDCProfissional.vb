@@ -6,7 +6,7 @@ Imports System.Web
 Imports System.Xml.Serialization
 Imports SubSonic
 Imports SubSonic.Utilities
-Imports InovarMais.Core
+Imports GalmelioMais.Core
 
 Namespace DALIMAGENS
 

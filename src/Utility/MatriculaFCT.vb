@@ -1,4 +1,4 @@
-Imports InovarMais.Core.Utility
+Imports GalmelioMais.Core.Utility
 Imports System.Data.SqlClient
 Imports BriteRix.DAL
 Namespace Utility

@@ -1,8 +1,8 @@
 Imports BriteRix.DALDTOs.Logs
 Imports BriteRix.DALIMAGENS
 Imports ServiceStack.Text
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Data
 
 Namespace DAL.Logs
     ''' <summary>
@@ -33,21 +33,21 @@ Namespace DAL.Logs
             _ip = ip
         End Sub
 
-        Public Sub SetLog(ByVal task As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem)
+        Public Sub SetLog(ByVal task As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
             SetLog(task, "", AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication, Nothing)
         End Sub
 
-        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem)
+        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
             SetLog(Of T)(task, obj, "", AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication)
         End Sub
 
-        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal adicional As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem)
+        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal adicional As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
             ' The resulting layout is JSON, then the separator, then the additional text. A large
             ' entry moves the JSON into the file.
             SetLog(task, String.Join(__SEPARADOR__, {obj.ToJson(), adicional}), AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication, Nothing)
         End Sub
 
-        Public Sub SetLog(ByVal task As String, ByVal description As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem, Optional ByVal file As Byte() = Nothing, Optional ByVal fileName As String = "")
+        Public Sub SetLog(ByVal task As String, ByVal description As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem, Optional ByVal file As Byte() = Nothing, Optional ByVal fileName As String = "")
 
             ' GetByteCount with ASCII counts one byte per character, so this triggers above 40 ×
             ' 1024 = 40,960 characters. The division is floating, so exactly 40,960 stays inline
@@ -91,7 +91,7 @@ Namespace DAL.Logs
             End Try
         End Sub
 
-        Public Sub SetLog(ByVal task As String, ByVal description As String, ByVal dt As DataTable, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem)
+        Public Sub SetLog(ByVal task As String, ByVal description As String, ByVal dt As DataTable, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
 
             ' An empty table produces no log entry at all.
             If dt.Rows.Count = 0 Then Exit Sub
@@ -119,7 +119,7 @@ Namespace DAL.Logs
 
         End Sub
 
-        Public Sub SetLog(ByVal task As String, ByVal dt As DataTable, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As InovarMais.Core.Shared.AppItem)
+        Public Sub SetLog(ByVal task As String, ByVal dt As DataTable, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
             SetLog(task, "", dt, AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication)
         End Sub
 
@@ -384,7 +384,7 @@ Namespace DAL.Logs
         ''' </summary>
         Public Shared Function GetLogInfo(ByVal horario As HorariosService.HorarioInovarAlunosParaLogs, ByVal idTurma As Integer, ByVal idDisciplina As Integer, ByVal idProfessor As Integer, ByVal dataInicio As Date?, ByVal dataTermo As Date?) As LogHorarioItem
             Dim logItem As New LogHorarioItem
-            logItem.Aplicacao = InovarMais.Core.Shared.AppItem.Profissional
+            logItem.Aplicacao = GalmelioMais.Core.Shared.AppItem.Profissional
             logItem.DataInicio = dataInicio
             logItem.DataTermo = dataTermo
             If horario IsNot Nothing Then

@@ -1,4 +1,4 @@
-Imports InovarMais.Core.Shared
+Imports GalmelioMais.Core.Shared
 
 Namespace DALDTOs.Logs
 
