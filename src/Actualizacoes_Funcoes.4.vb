@@ -7,6 +7,7 @@ Imports Utilities
 Imports InovarServices
 
 
+Imports BriteRix.Actualizacoes_Funcoes2
 Partial Public Class Actualizacoes_Funcoes
 
 

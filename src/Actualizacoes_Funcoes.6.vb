@@ -6,6 +6,7 @@ Imports Componentes.Enumerados
 Imports BriteRix.Gestao_Horarios_Funcoes
 Imports InovarDal.Auxiliar_Funcoes
 
+Imports BriteRix.Actualizacoes_Funcoes2
 Partial Public Class Actualizacoes_Funcoes
 
     ''' <summary>

@@ -25,14 +25,14 @@ Partial Public Class Actualizacoes_Funcoes2
             ' The behaviour record is matched through its enrolment and its teacher. Only
             ' shifts on the student's enrolment lines that this teacher taught yield a subject
             ' and class.
-            dsQueryDisciplina = DB.Select(Disciplina.Columns.Pk_Disciplina, OfertaCurricular.Columns.Fk_Turma).From(Matricula.Schema).
+            dsQueryDisciplina = DAL.DB.Select(DAL.Disciplina.Columns.Pk_Disciplina, OfertaCurricular.Columns.Fk_Turma).From(Matricula.Schema).
                 InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn).
                 InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn).
                 InnerJoin(ProfessorTurno.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).
                 InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).
                 InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn).
                 InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).
-                InnerJoin(Disciplina.Pk_DisciplinaColumn, MatrizCurricular.Fk_DisciplinaColumn).
+                InnerJoin(DAL.Disciplina.Pk_DisciplinaColumn, MatrizCurricular.Fk_DisciplinaColumn).
                 Where(Matricula.Pk_MatriculaColumn).IsEqualTo(CInt(vRow("FK_Matricula"))).
                 And(ProfessorTurno.Fk_ProfessorColumn).IsEqualTo(CInt(vRow("FK_Professor"))).ExecuteDataSet
 
@@ -263,7 +263,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
         ' This is read after the batch above, so it picks up both new and existing
         ' distribution rows for this module.
-        Dim vDsDistribuicaoModulo As DataSet = DB.Select(DistribuicaoModulo.Columns.Pk_DistribuicaoModulo, DistribuicaoModulo.Columns.Fk_OfertaCurricular) _
+        Dim vDsDistribuicaoModulo As DataSet = DAL.DB.Select(DistribuicaoModulo.Columns.Pk_DistribuicaoModulo, DistribuicaoModulo.Columns.Fk_OfertaCurricular) _
                             .From(DistribuicaoModulo.Schema) _
                             .Where(DistribuicaoModulo.Columns.Fk_OfertaCurricular).In(vOfertas) _
                             .And(DistribuicaoModulo.Columns.Fk_ModuloCurricular).IsEqualTo(IDModulo) _

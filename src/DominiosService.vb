@@ -12,7 +12,7 @@ Public Class DominiosService
     ''' The domains for one school year, subject and group, in ascending Ordem.
     ''' </summary>
     Public Function GetDominios(ByVal ano As Integer, ByVal idDisciplina As Integer, ByVal idGrupo As Integer) As List(Of Dominio)
-        Return DB.Select() _
+        Return DAL.DB.Select() _
                .From(Dominio.Schema).Where(Dominio.Columns.AnoLetivo).IsEqualTo(ano) _
                .And(Dominio.Columns.Fk_Disciplina).IsEqualTo(idDisciplina) _
                .And(Dominio.Columns.Fk_Grupo).IsEqualTo(idGrupo) _

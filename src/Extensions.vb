@@ -32,14 +32,14 @@ Module Extensions
 
 
     <Extension()>
-    Public Function ToDataTable(Of TKey, TValue)(dict As IDictionary(Of TKey, TValue)) As Data.DataTable
+    Public Function ToDataTable(Of TKey, TValue)(dict As IDictionary(Of TKey, TValue)) As DataTable
         ' The argument must actually be a Dictionary instance, or the cast throws.
         Return ToDataTable(CType(dict, Dictionary(Of TKey, TValue)))
     End Function
 
     <Extension()>
-    Public Function ToDataTable(Of TKey, TValue)(dict As Dictionary(Of TKey, TValue)) As Data.DataTable
-        Dim dt As New Data.DataTable
+    Public Function ToDataTable(Of TKey, TValue)(dict As Dictionary(Of TKey, TValue)) As DataTable
+        Dim dt As New DataTable
         dt.Columns.Add("Key", GetType(TKey))
         dt.Columns.Add("Value", GetType(TValue))
 
@@ -53,7 +53,7 @@ Module Extensions
     End Function
 
     <Extension()>
-    Public Function ToDataTable(dict As Dictionary(Of Integer, String)) As Data.DataTable
+    Public Function ToDataTable(dict As Dictionary(Of Integer, String)) As DataTable
         Return ToDataTable(Of Integer, String)(dict)
     End Function
 

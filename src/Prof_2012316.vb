@@ -9,7 +9,7 @@ Imports SubSonic
 ''' </summary>
 Friend Class Prof_2012316
     Inherits BriteRix.AtualizacaoHelper
-    Implements InovarUpdater.API.IUpdateBD
+    Implements IUpdateBD
 
     ''' <summary>
     ''' Course creation can return early, but the DELETE below still runs on every call, even when

@@ -9,7 +9,7 @@ Imports SubSonic
 ''' </summary>
 Friend Class Prof_2012317
     Inherits BriteRix.AtualizacaoHelper
-    Implements InovarUpdater.API.IUpdateBD
+    Implements IUpdateBD
 
     ''' <summary>
     ''' Course creation may exit early, but the module steps below always run.

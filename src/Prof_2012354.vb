@@ -4,7 +4,7 @@ Imports BriteRix.DAL
 
 Class Prof_2012354
     Inherits AtualizacaoHelper
-    Implements GalmelioUpdater.API.IUpdateBD
+    Implements IUpdateBD
 
     ''' <summary>
     ''' Indexes come first so the timetable inserts in RetificaHorarios can already use them on
@@ -154,13 +154,13 @@ Class Prof_2012354
         Return "2012.354"
     End Function
 
-    Public ReadOnly Property CreatedOn() As Date Implements GalmelioUpdater.API.IUpdateBD.CreatedOn
+    Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
             Return New Date(2017, 1, 4, 15, 10, 0)
         End Get
     End Property
 
-    Public Sub Run(ByVal pkEscola As Integer) Implements GalmelioUpdater.API.IUpdateBD.Run
+    Public Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
         MotherRun(pkEscola)
     End Sub
 End Class

@@ -2,7 +2,7 @@ Imports GalmelioMais.Core
 
 Class Prof_2012355
     Inherits AtualizacaoHelper
-    Implements GalmelioUpdater.API.IUpdateBD
+    Implements IUpdateBD
 
     ''' <summary>
     ''' Creates the same three indexes as Prof_2012354. The name check skips any index that
@@ -62,13 +62,13 @@ Class Prof_2012355
         Return "2012.355"
     End Function
 
-    Public ReadOnly Property CreatedOn() As Date Implements GalmelioUpdater.API.IUpdateBD.CreatedOn
+    Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
             Return New Date(2017, 1, 12, 15, 0, 0)
         End Get
     End Property
 
-    Public Sub Run(ByVal pkEscola As Integer) Implements GalmelioUpdater.API.IUpdateBD.Run
+    Public Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
         MotherRun(pkEscola)
     End Sub
 End Class

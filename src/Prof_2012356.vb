@@ -1,6 +1,6 @@
 Class Prof_2012356
     Inherits AtualizacaoHelper
-    Implements GalmelioUpdater.API.IUpdateBD
+    Implements IUpdateBD
 
     Public Overrides Sub ChildRun(ByVal pkEscola As Integer)
         ' Both new columns allow NULL. The last argument is passed as SQL literal text, so the
@@ -13,13 +13,13 @@ Class Prof_2012356
         Return "2012.356"
     End Function
 
-    Public ReadOnly Property CreatedOn() As Date Implements GalmelioUpdater.API.IUpdateBD.CreatedOn
+    Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
             Return New Date(2017, 1, 17, 18, 40, 0)
         End Get
     End Property
 
-    Public Sub Run(ByVal pkEscola As Integer) Implements GalmelioUpdater.API.IUpdateBD.Run
+    Public Sub Run(ByVal pkEscola As Integer) Implements IUpdateBD.Run
         MotherRun(pkEscola)
     End Sub
 End Class

@@ -1,4 +1,4 @@
-Imports Updates = UpdatesProfissional.AREA_UFCD_812_V3
+Imports Updates = BriteRix.AREA_UFCD_812_V3
 
 ''' <summary>
 ''' Update step that installs the newer training-area catalogue.

@@ -1,7 +1,7 @@
 Imports GalmelioServices
 Imports BriteRix.ProfissionaisDAL
 Imports GalmelioMais.Core.Extensions
-Imports Utils = UpdatesProfissional.Utils
+Imports Utils = BriteRix.Utils
 
 ''' <summary>
 ''' Update step that adds six courses with internal codes 90198 to 90203 in order. Each goes through

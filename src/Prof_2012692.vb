@@ -1,6 +1,6 @@
 Imports GalmelioServices
 Imports BriteRix.ProfissionaisDAL
-Imports Utils = UpdatesProfissional.Utils
+Imports Utils = BriteRix.Utils
 
 ''' <summary>
 ''' Update step that first creates UC areas missing from courses made by updates 684 to 690, then

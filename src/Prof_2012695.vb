@@ -1,7 +1,7 @@
 Imports GalmelioServices
 Imports BriteRix.ProfissionaisDAL
 Imports GalmelioMais.Core.Extensions
-Imports Utils = UpdatesProfissional.Utils
+Imports Utils = BriteRix.Utils
 
 ''' <summary>
 ''' Update step that adds the Técnico/a Auxiliar de Saúde course through

@@ -1,6 +1,6 @@
 Imports GalmelioServices
 Imports BriteRix.ProfissionaisDAL
-Imports Utils = UpdatesProfissional.Utils
+Imports Utils = BriteRix.Utils
 Imports SQL = GalmelioMais.Core.SQL
 Imports GalmelioMais.Core.Shared
 Imports GalmelioMais.Core.Extensions.Data

@@ -10,7 +10,6 @@ Namespace DAL
 ''' <summary>
 ''' Strongly-typed collection for the AreaFormacao class.
 ''' </summary>
-<Serializable()> _
 Public Partial Class AreaFormacaoCollection
 	Inherits ActiveList(Of AreaFormacao, AreaFormacaoCollection)
 

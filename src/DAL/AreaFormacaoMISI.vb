@@ -10,7 +10,6 @@ Namespace DAL
 ''' <summary>
 ''' Strongly-typed collection for the AreaFormacaoMISI class.
 ''' </summary>
-<Serializable()> _
 Public Partial Class AreaFormacaoMISICollection
 	Inherits ActiveList(Of AreaFormacaoMISI, AreaFormacaoMISICollection)
 

@@ -10,7 +10,6 @@ Namespace DAL
 ''' <summary>
 ''' Strongly-typed collection for the ArquivoIdentificacao class.
 ''' </summary>
-<Serializable()> _
 Public Partial Class ArquivoIdentificacaoCollection
 	Inherits ActiveList(Of ArquivoIdentificacao, ArquivoIdentificacaoCollection)
 

@@ -9,7 +9,7 @@ Namespace DAL
     ''' Strongly-typed collection for the Curso class.
     ''' </summary>
     <Serializable()> _
-    Public Class CursoCollection
+    Partial Public Class CursoCollection
         Inherits ActiveList(Of Curso, CursoCollection)
         ''' <summary>
         ''' Typed list of Curso records, used when loading several courses at once.

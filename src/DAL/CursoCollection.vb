@@ -2,12 +2,8 @@ Imports SubSonic
 
 Namespace DAL
 
-    <Serializable()> _
-    Public Class CursoCollection
+    Partial Public Class CursoCollection
         Inherits ActiveList(Of Curso, CursoCollection)
-
-        Public Sub New()
-        End Sub
 
         ''' <summary>
         ''' Filter the collection removing those not matching the where conditions in the collection 

@@ -52,8 +52,8 @@ End Class
 ''' This is an ActiveRecord class which wraps the V_CursosCEF_Efa_Prof_Memisi table.
 ''' </summary>
 <System.ComponentModel.DataObject()> _
-Partial Public Class CursosCEF_Efa_Prof_Memisi
-    Inherits ReadOnlyRecord(Of CursosCEF_Efa_Prof_Memisi)
+Partial Public Class VCursosCEF_Efa_Prof_Memisi
+    Inherits ReadOnlyRecord(Of VCursosCEF_Efa_Prof_Memisi)
 
 #Region "Schema and Query Accessor"
 

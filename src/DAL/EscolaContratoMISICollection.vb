@@ -30,7 +30,7 @@ Namespace DAL
 						End Select
 					End If
 					If remove Then
-						Remove(item)
+						Me.Remove(item)
 						Exit For
 					End If
 				Next

@@ -18,5 +18,7 @@ Public Interface ISige3Service
     ''' Takes an existing client instead of a url.
     ''' </summary>
     Function VerificaLigacaoWebServiceSigeOK(ByVal ws As Sige3ws36.SIGE3WebServiceSoapClient) As Boolean
+    Function DaEquivalenciaEscaloesSIGE3(ByVal IDEscola As Integer, ByVal AnoLectivo As Integer) As DTOConfigEscalaoSIGE3
+    Sub GravaEquivalenciaEscaloesSIGE3(ByVal IDEscola As Integer, ByVal AnoLectivo As Integer, ByVal D As DTOConfigEscalaoSIGE3, ByVal UtilizadorLOG As String)
 End Interface
 End Namespace

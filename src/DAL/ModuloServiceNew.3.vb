@@ -8,9 +8,9 @@ Imports GalmelioMais.Core
 Namespace DAL
 Partial Public Class ModuloServiceNew
 
-    Public Function GetAlertasDisciplinasModulosParaAutorizarNotas(ByVal IdEscola As Integer, ByVal AnoLetivo As Integer, ByVal FKProfessorDTParaFiltroSeNecessario As Integer, ByVal cnnStrUtilizadores As String) As List(Of DTOComunicaoAlertaParaGalmelioAlunos)
+    Public Function GetAlertasDisciplinasModulosParaAutorizarNotas(ByVal IdEscola As Integer, ByVal AnoLetivo As Integer, ByVal FKProfessorDTParaFiltroSeNecessario As Integer, ByVal cnnStrUtilizadores As String) As List(Of DTOComunicaoAlertaParaInovarAlunos)
         Dim tService As New TurmaService
-        Dim listaReturn As New List(Of DTOComunicaoAlertaParaGalmelioAlunos)
+        Dim listaReturn As New List(Of DTOComunicaoAlertaParaInovarAlunos)
 
         Try
             Dim autorizacaoNotasPorDT As Boolean = False
@@ -99,7 +99,7 @@ Partial Public Class ModuloServiceNew
                 End If
                 Dim strMensagemAviso As String = "Existe(m) notas por validar na(s) seguinte(s) turma(s): " & vbNewLine & String.Join(vbNewLine, listaLinhasMsg.ToArray())
                 strMensagemAviso &= vbNewLine & vbNewLine & "A funcionalidade encontra-se disponivel em 'Avaliações » Validar Classificações'."
-                listaReturn.Add(New DTOComunicaoAlertaParaGalmelioAlunos(FkProfDT, emailUser, "Validação de Classificações", strMensagemAviso))
+                listaReturn.Add(New DTOComunicaoAlertaParaInovarAlunos(FkProfDT, emailUser, "Validação de Classificações", strMensagemAviso))
             Next
 
         Catch ex As Exception
@@ -131,9 +131,9 @@ Partial Public Class ModuloServiceNew
         End If
     End Function
 
-    Public Function GetAlertasSumariosTerminadosAlunosSemNotas(ByVal IdEscola As Integer, ByVal AnoLetivo As Integer, ByVal FKProfessorParaFiltroSeNecessario As Integer, ByVal cnnStrUtilizadores As String) As List(Of DTOComunicaoAlertaParaGalmelioAlunos)
+    Public Function GetAlertasSumariosTerminadosAlunosSemNotas(ByVal IdEscola As Integer, ByVal AnoLetivo As Integer, ByVal FKProfessorParaFiltroSeNecessario As Integer, ByVal cnnStrUtilizadores As String) As List(Of DTOComunicaoAlertaParaInovarAlunos)
         Dim tService As New TurmaService
-        Dim listaReturn As New List(Of DTOComunicaoAlertaParaGalmelioAlunos)
+        Dim listaReturn As New List(Of DTOComunicaoAlertaParaInovarAlunos)
 
         Try
             Dim autorizacaoNotasPorDT As Boolean = False
@@ -328,7 +328,7 @@ Partial Public Class ModuloServiceNew
 
                 '#CRIAR NOVA MENSAGEM DO BLOCO DE LINHAS PARA ENVIAR POR E-MAIL AO PROFESSOR
                 Dim mensagemAviso As String = "Existe(m) módulos por avaliar: " & vbNewLine & String.Join(vbNewLine, dictMensagensParaEnviarPorEmailPorProfessor(keyMessage).ToArray)
-                listaReturn.Add(New DTOComunicaoAlertaParaGalmelioAlunos(IDProfessorAtribuido, emailProfessorAtribuido, "Módulos por Avaliar", mensagemAviso))
+                listaReturn.Add(New DTOComunicaoAlertaParaInovarAlunos(IDProfessorAtribuido, emailProfessorAtribuido, "Módulos por Avaliar", mensagemAviso))
             Next
 
         Catch ex As Exception

@@ -155,7 +155,7 @@ Namespace DAL
         ''' Syncs every student who has an identity record, class by class. Item1 counts the
         ''' students sent; Item2 is always "".
         ''' </summary>
-        Public Function CreateUsers(url As String, ListaT As List(Of DTOTurmas), ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, AtualizarFoto As Boolean, Utilizador As String, EnderecoIP As String) As Tuple(Of Integer, String) Implements ISige3Service.CreateUsers
+        Public Function CreateUsers(url As String, ListaT As List(Of DTOTurmas), ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, AtualizarFoto As Boolean, Utilizador As String, EnderecoIP As String, PBar As GalmelioMais.Core.[Shared].ProgressReporter) As Tuple(Of Integer, String) Implements ISige3Service.CreateUsers
 
             Dim TurmaService As New TurmaService
             Dim UtilService As New UtilService
@@ -297,7 +297,7 @@ Namespace DAL
                             If (ExportarEscaloesSase) Then
                                 If (MT.EscalaoAse IsNot DBNull.Value) Then
                                     If (Trim(MT.EscalaoAse) = "") Then
-                                        IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal
+                                        IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal_Regular
                                     Else
                                         IDEscalaoSige = DaEscalaoSige(webService, MT.EscalaoAse, DTOEquivEsc).ID
                                     End If
@@ -306,7 +306,7 @@ Namespace DAL
                             End If
 
                             '280417 altera para ficar invalidado
-                            If (IDEscalaoSige = 0) Then IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal
+                            If (IDEscalaoSige = 0) Then IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal_Regular
                             ' An ID of 0 at this point means no normal level is configured either,
                             ' so no level is sent. A save that returned 0 is also skipped.
                             If (IDEscalaoSige <> 0 And ResultadoID.Value <> 0) Then
@@ -334,7 +334,7 @@ Namespace DAL
         ''' Single-student version. The level always comes from the enrolment, and the class name
         ''' comes from Turma.Designacao. It returns 1 when the student is sent and 0 otherwise.
         ''' </summary>
-        Public Function CreateUser(url As String, PKTurma As Integer, PKALuno As Integer, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, Utilizador As String, EnderecoIP As String) As Integer Implements ISige3Service.CreateUser
+        Public Function CreateUser(url As String, PKTurma As Integer, PKALuno As Integer, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, AtualizarFoto As Boolean, ExportaHorarioAluno As Boolean, Utilizador As String, EnderecoIP As String, PBar As GalmelioMais.Core.[Shared].ProgressReporter) As Integer Implements ISige3Service.CreateUser
             Dim TurmaService As New TurmaService
             Dim UtilService As New UtilService
             Dim MatricualaService As New MatriculaService
@@ -441,14 +441,14 @@ Namespace DAL
                     ' Unlike CreateUsers, the level already on the server is never kept here.
                     If (MT.EscalaoAse IsNot DBNull.Value) Then
                         If (Trim(MT.EscalaoAse) = "") Then
-                            IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal
+                            IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal_Regular
                         Else
                             IDEscalaoSige = DaEscalaoSige(webService, MT.EscalaoAse, DTOEquivEsc).ID
                         End If
                     End If
 
                     '280417 altera para ficar invalidado
-                    If (IDEscalaoSige = 0) Then IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal
+                    If (IDEscalaoSige = 0) Then IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal_Regular
                     If (IDEscalaoSige <> 0 And ResultadoID.Value <> 0) Then
                         webService.SetEscalaoAsync(ResultadoID.Value, IDEscalaoSige)
                     End If
@@ -504,6 +504,10 @@ Namespace DAL
 
         End Function
 
+        Public Function VerificaLigacaoWebServiceSigeOK(ws As Sige3ws36.SIGE3WebServiceSoapClient) As Boolean Implements ISige3Service.VerificaLigacaoWebServiceSigeOK
+            Return VerificaLigacaoWebServiceSigeOK(ws.Endpoint.Address.Uri.ToString())
+        End Function
+
         ''' <summary>
         ''' Regimes are compared trimmed and upper-cased. If none matches, the first regime is used;
         ''' if the server has none, a blank WSRegimeEnsino is returned.
@@ -557,7 +561,7 @@ Namespace DAL
 
                 ' The normal level ID is known only when a configuration is passed in; otherwise
                 ' it stays 0.
-                IDEscalaoSigeNormal = EquivEscaloesSIGE3.PK_EscalaoSIGENormal
+                IDEscalaoSigeNormal = EquivEscaloesSIGE3.PK_EscalaoSIGENormal_Regular
 
             End If
 
@@ -659,8 +663,8 @@ Namespace DAL
 
             ' Se Existem Equivalencia apresenta na Configuracao consulta Tabelas
             Ds = DALIDENT.DB.Select(DALIDENT.EquivEscalaoSIGE3.Columns.Pk_EquivEscalaoSIGE3,
-                           DALIDENT.EquivEscalaoSIGE3.Columns.IDEscalaoNormalSIGE3,
-                           DALIDENT.EquivEscalaoSIGE3.Columns.EscalaoNormalSIGE3) _
+                           DALIDENT.EquivEscalaoSIGE3.Columns.IDEscalaoNormalSIGE3_Regular,
+                           DALIDENT.EquivEscalaoSIGE3.Columns.EscalaoNormalSIGE3_Regular) _
                 .From(DALIDENT.EquivEscalaoSIGE3.Schema) _
                 .Where(DALIDENT.EquivEscalaoSIGE3.Columns.Fk_Escola).IsEqualTo(IDEscola) _
                 .And(DALIDENT.EquivEscalaoSIGE3.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
@@ -671,8 +675,8 @@ Namespace DAL
             ' for rows with a foreign key of 0.
             For Each Linha As DataRow In Ds.Tables(0).Rows
                 _PK_EscalaoSIGE = Linha("Pk_EquivEscalaoSIGE3")
-                _PK_EscalaoSIGENormal = Linha("IDEscalaoNormalSIGE3")
-                _Nome_EscalaoSIGENormal = Linha("EscalaoNormalSIGE3")
+                _PK_EscalaoSIGENormal = Linha("IDEscalaoNormalSIGE3_Regular")
+                _Nome_EscalaoSIGENormal = Linha("EscalaoNormalSIGE3_Regular")
             Next
 
             Ds = DALIDENT.DB.Select(DALIDENT.EquivEscalaoSIGE3Escalo.Columns.Pk_EquivEscalaoSIGE3Escaloes,
@@ -701,7 +705,7 @@ Namespace DAL
                 XXEM.Add(New DTOEquivaEscalaoSIGE3(0, -1, "--", ListaEscaloesEBOLD_Escola_utilizados(I)))
             Next
 
-            Dim Equiv As New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, XXEM)
+            Dim Equiv As New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, 0, "", 0, "", XXEM)
 
             Return Equiv
 
@@ -716,8 +720,8 @@ Namespace DAL
             With OBJMestre
                 .Fk_Escola = IDEscola
                 .AnoLectivo = AnoLectivo
-                .IDEscalaoNormalSIGE3 = D.PK_EscalaoSIGENormal
-                .EscalaoNormalSIGE3 = D.Nome_EscalaoSIGENormal
+                .IDEscalaoNormalSIGE3_Regular = D.PK_EscalaoSIGENormal_Regular
+                .EscalaoNormalSIGE3_Regular = D.Nome_EscalaoSIGENormal_Regular
                 .Save(UtilizadorLOG)
             End With
 

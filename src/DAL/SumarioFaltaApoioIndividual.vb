@@ -43,7 +43,7 @@ Public Class SumarioOrientadorAlunoCollection
                 ' Once an item is removed, the remaining conditions are skipped so the same item
                 ' is never removed twice.
                 If remove Then
-                    Remove(item)
+                    Me.Remove(item)
                     Exit For
                 End If
             Next

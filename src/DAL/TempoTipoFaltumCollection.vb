@@ -34,7 +34,7 @@ Namespace DAL
 		                End Select
 		            End If
 		            If remove Then
-		                [Remove](item)
+		                Me.Remove(item)
 		                ' Once the item is removed, its remaining conditions are skipped.
 		                Exit For
 		            End If

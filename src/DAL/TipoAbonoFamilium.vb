@@ -13,7 +13,6 @@ Namespace DAL
 	''' <summary>
 	''' Strongly-typed collection for the TipoAbonoFamilium class.
 	''' </summary>
-	<Serializable()> _
 	Partial Public Class TipoAbonoFamiliumCollection
 		Inherits ActiveList(Of TipoAbonoFamilium, TipoAbonoFamiliumCollection)
 

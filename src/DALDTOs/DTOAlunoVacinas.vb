@@ -74,7 +74,7 @@ Public Class DTOAlunoVacinas
     ''' <summary>
     ''' If dto is Nothing, this throws NullReferenceException as soon as its first member is read.
     ''' </summary>
-    Public Sub New(dto As Global.InovarServices.DALDTOs.DTOAlunoVacinas)
+    Public Sub New(dto As Global.BriteRix.DALDTOs.DTOAlunoVacinas)
         Me.New(dto.PK_BoletimVacinas, dto.FK_Vacina, dto.Vacina, dto.DataTexto, dto.ProximaDoseTexto, dto.Obrigatoria)
     End Sub
 
@@ -82,8 +82,8 @@ Public Class DTOAlunoVacinas
     ''' This method and the constructor above copy the same six values. A field added to either type
     ''' must be added to both, or it is lost in the conversion.
     ''' </summary>
-    Public Function ToDTOInovarServices() As Global.InovarServices.DALDTOs.DTOAlunoVacinas
-        Return New Global.InovarServices.DALDTOs.DTOAlunoVacinas(PK_BoletimVacinas, FK_Vacina, Vacina, DataTexto, ProximaDoseTexto, Obrigatoria)
+    Public Function ToDTOInovarServices() As Global.BriteRix.DALDTOs.DTOAlunoVacinas
+        Return New Global.BriteRix.DALDTOs.DTOAlunoVacinas(PK_BoletimVacinas, FK_Vacina, Vacina, DataTexto, ProximaDoseTexto, Obrigatoria)
     End Function
 
 End Class

@@ -17,7 +17,7 @@ Namespace DALDTOs
         ''' Returns Nothing for a Nothing input. The result always has an empty Sala, so only the
         ''' key, the abbreviation and Activa carry over.
         ''' </summary>
-        Public Shared Function FromGalmelioServicesDTOHorarioSala(ByVal dto As GalmelioServices.DALDTOs.DTOHorarioSala) As DTOHorarioSala
+        Public Shared Function FromGalmelioServicesDTOHorarioSala(ByVal dto As DTOHorarioSala) As DTOHorarioSala
             If IsNothing(dto) Then Return Nothing
             Return New DTOHorarioSala(dto.Pk_Sala, "", dto.Abreviatura, dto.Activa)
         End Function

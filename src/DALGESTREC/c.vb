@@ -567,7 +567,7 @@ Public Class UtilVencimentoCollection
                 ' The item is removed as soon as one condition fails, so later conditions are not
                 ' checked for it.
                 If remove Then
-                    Remove(item)
+                    Me.Remove(item)
                     ' Leaving the condition loop right after removal stops the same, already
                     ' removed item from being tested or removed again.
                     Exit For

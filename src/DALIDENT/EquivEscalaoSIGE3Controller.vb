@@ -76,9 +76,9 @@ Namespace DALIDENT
 
             item.AnoLectivo = AnoLectivo
 
-            item.IDEscalaoNormalSIGE3 = IDEscalaoNormalSIGE3
+            item.IDEscalaoNormalSIGE3_Regular = IDEscalaoNormalSIGE3
 
-            item.EscalaoNormalSIGE3 = EscalaoNormalSIGE3
+            item.EscalaoNormalSIGE3_Regular = EscalaoNormalSIGE3
 
             item.CreatedOn = CreatedOn
 
@@ -108,9 +108,9 @@ Namespace DALIDENT
 
             item.AnoLectivo = AnoLectivo
 
-            item.IDEscalaoNormalSIGE3 = IDEscalaoNormalSIGE3
+            item.IDEscalaoNormalSIGE3_Regular = IDEscalaoNormalSIGE3
 
-            item.EscalaoNormalSIGE3 = EscalaoNormalSIGE3
+            item.EscalaoNormalSIGE3_Regular = EscalaoNormalSIGE3
 
             item.CreatedOn = CreatedOn
 

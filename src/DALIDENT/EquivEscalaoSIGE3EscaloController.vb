@@ -107,7 +107,7 @@ Namespace DALIDENT
 			Dim item As EquivEscalaoSIGE3Escalo = New EquivEscalaoSIGE3Escalo()
 			
 			item.Fk_EquivEscalaoSIGE3 = Fk_EquivEscalaoSIGE3
-			item.EscalaoGalmelio = EscalaoGalmelio
+			item.EscalaoInovar = EscalaoGalmelio
 			item.IDEscalaoSIGE3 = IDEscalaoSIGE3
 			item.EscalaoSIGE3 = EscalaoSIGE3
 			item.CreatedOn = CreatedOn
@@ -137,7 +137,7 @@ Namespace DALIDENT
 			' and CreatedBy, or those are overwritten.
 			item.Pk_EquivEscalaoSIGE3Escaloes = Pk_EquivEscalaoSIGE3Escaloes
 			item.Fk_EquivEscalaoSIGE3 = Fk_EquivEscalaoSIGE3
-			item.EscalaoGalmelio = EscalaoGalmelio
+			item.EscalaoInovar = EscalaoGalmelio
 			item.IDEscalaoSIGE3 = IDEscalaoSIGE3
 			item.EscalaoSIGE3 = EscalaoSIGE3
 			item.CreatedOn = CreatedOn

@@ -783,6 +783,7 @@ Namespace DALIDENT
             ''' named Columns.
             ''' </summary>
             Public x As Integer
+            Public Shared MyCascaisID As String = "MyCascaisID"
         End Structure
 
 #End Region

@@ -7,6 +7,7 @@ Imports System.Diagnostics
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
+Imports BriteRix.Sige3ws36
 
 Namespace Sige3ws
     

@@ -5,6 +5,7 @@ Imports System.Data
 Imports System.Web
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
+Imports BriteRix.Sige3ws36
 
 
 Namespace Sige3ws

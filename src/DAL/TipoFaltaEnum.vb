@@ -1,0 +1,11 @@
+Namespace DAL
+''' <summary>
+''' The kinds of absence (D_TipoFalta.PK_TipoFalta, TempoTipoFalta.FK_TipoFalta) that recoveries
+''' count: 1 unjustified (I) and 4 justified (J); 2, 3 and 5 are material, disciplinary and
+''' punctuality.
+''' </summary>
+Public Enum TipoFaltaEnum As Integer
+    Injustificada = 1
+    Justificada = 4
+End Enum
+End Namespace

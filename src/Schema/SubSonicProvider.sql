@@ -1,0 +1,914 @@
+-- Schema of the SubSonicProvider database (SQL Server, T-SQL): the tables that the jobs use.
+-- Tables and columns that the update steps create (CriaTabela, CriaCampo) are left to them.
+
+CREATE TABLE [dbo].[A_SumarioApoioIndividualMotivoNaoNumerado] (
+    [PK_SumarioApoioIndividualMotivoNaoNumerado] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Sumario] INT NULL,
+    [FK_Motivo] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_AreaFormacao] (
+    [PK_AreaFormacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_SistemaEnsino] INT NULL,
+    [Designacao] VARCHAR(250) NOT NULL,
+    [CodigoME] NVARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_AreaFormacaoMISI] (
+    [PK_AreaFormacaoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodigoMisi] INT NOT NULL,
+    [Designacao] VARCHAR(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ComponenteFormacao] (
+    [PK_ComponenteFormacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(100) NOT NULL,
+    [Abreviatura] VARCHAR(50) NOT NULL,
+    [Ordem] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ComponenteFormacaoDordaZo] (
+    [PK_ComponenteFormacaoDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ComponenteFormacao] INT NOT NULL,
+    [IDComponenteDordaZo] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_Curso] (
+    [PK_Curso] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Nome] VARCHAR(200) NOT NULL,
+    [Abreviatura] VARCHAR(50) NULL,
+    [AnoInicial] INT NOT NULL DEFAULT ((1)),
+    [Duracao] INT NOT NULL DEFAULT ((1)),
+    [FK_SistemaEnsino] INT NOT NULL,
+    [FK_NivelEnsino] INT NOT NULL,
+    [FK_TipoAvaliacao] INT NOT NULL,
+    [FK_TipologiaCurso] INT NOT NULL,
+    [FK_AreaFormacao] INT NOT NULL,
+    [FK_AreaFormacaoMisi] INT NULL,
+    [SaidaProfissional] VARCHAR(100) NULL,
+    [FamiliaProfissional] VARCHAR(100) NULL,
+    [Portaria] VARCHAR(200) NULL,
+    [DataPortaria] VARCHAR(100) NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NOT NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NOT NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [CursoComUC] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_CursoDordaZo] (
+    [PK_CursoDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Curso] INT NOT NULL,
+    [FK_SistemaEnsino] INT NOT NULL,
+    [IdCursoDordaZo] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_Disciplina] (
+    [PK_Disciplina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [NomeExtenso] VARCHAR(255) NOT NULL,
+    [NomeReduzido] VARCHAR(50) NULL,
+    [Sigla] VARCHAR(50) NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [CodigoInternoDiscipExtra] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_DisciplinaDordaZo] (
+    [PK_DisciplinaDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Disciplina] INT NULL,
+    [IdDisciplinaDordaZo] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_DistribuicaoCurricular] (
+    [PK_DistribuicaoCurricular] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_MatrizCurricular] INT NOT NULL,
+    [Ano] INT NOT NULL,
+    [Ordem] INT NULL,
+    [CargaHorariaMaxima] INT NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_GrupoOpcaoDisciplinar] (
+    [PK_GrupoOpcaoDisciplinar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(255) NOT NULL,
+    [Abreviatura] VARCHAR(255) NULL,
+    [Minimo] INT NULL,
+    [Maximo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_GrupoOpcaoDisciplinarDordaZo] (
+    [PK_GrupoOpcaoDisciplinarDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_GrupoOpcaoDisciplinar] INT NOT NULL,
+    [IdGrupoDisciplinarDordaZo] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_MatrizCurricular] (
+    [PK_MatrizCurricular] INT NULL,
+    [FK_Curso] INT NULL,
+    [Ordem] INT NULL,
+    [CargaHorariaTotal] FLOAT NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_GrupoOpcaoDisciplinar] INT NULL,
+    [FK_ComponenteFormacao] INT NULL,
+    [TemAvaliacaoExterna] BIT NULL DEFAULT ((0)),
+    [FK_TipoAvaliacao] INT NULL DEFAULT ((0)),
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ModuloCurricular] (
+    [PK_ModuloCurricular] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Numero] INT NULL,
+    [Codigo] VARCHAR(50) NULL,
+    [Designacao] VARCHAR(255) NULL,
+    [CargaHoraria] FLOAT NULL,
+    [NaoEditavel] BIT NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NOT NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [AnoLetivoDeInicio] INT NULL,
+    [AnoLetivoDeTermo] INT NULL,
+    [DoTipoUC] BIT NULL,
+    [PontosUC] FLOAT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ModuloCurricularDordaZo] (
+    [PK_ModuloCurricularDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ModuloCurricular] INT NOT NULL,
+    [IdModuloDordaZo] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ModuloCurricularExtensao] (
+    [PK_ModuloCurricularExtensao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_Modulo] INT NULL,
+    [AnoLetivoInicial] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_ModuloDisciplina] (
+    [PK_ModuloDisciplina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ModuloCurricular] INT NULL,
+    [FK_MatrizCurricular] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_NivelEnsino] (
+    [PK_NivelEnsino] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(255) NOT NULL,
+    [Abreviatura] VARCHAR(100) NOT NULL,
+    [Tipo] VARCHAR(50) NULL,
+    [Ordem] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_SistemaEnsino] (
+    [PK_SistemaEnsino] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(100) NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_TipoAvaliacao] (
+    [PK_TipoAvaliacao] INT NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(50) NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[C_TipologiaCurso] (
+    [PK_TipologiaCurso] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(50) NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_AgrupamentosMISI] (
+    [PK_AgrupamentoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Cod_Agrupamento] INT NULL,
+    [Nome_Agrupamento] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_AnoLectivo] (
+    [PK_AnoLectivo] INT NULL,
+    [FK_Escola] INT NULL,
+    [Ano] INT NULL,
+    [AnoLectivo] VARCHAR(50) NULL,
+    [Activo] BIT NULL,
+    [PeriodoActivo] INT NULL,
+    [P1DataInicio] DATETIME NULL,
+    [P1DataFim] DATETIME NULL,
+    [P2DataInicio] DATETIME NULL,
+    [P2DataFim] DATETIME NULL,
+    [P3DataInicio] DATETIME NULL,
+    [P3DataFim] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [ValorMaximoFaltasParaNotas] FLOAT NULL,
+    [BloquearNumOrdemTurma] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_AnoLectivoTempoLectivo] (
+    [PK_AnoLectivoTempoLectivo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_AnoLectivo] INT NULL,
+    [Tempo] INT NULL,
+    [HoraInicio] VARCHAR(50) NULL,
+    [HoraTermo] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_AnoLectivoTempoLectivoTurma] (
+    [PK_AnoLectivoTempoLectivo] INT NULL,
+    [FK_AnoLectivo] INT NULL,
+    [Tempo] INT NULL,
+    [HoraInicio] VARCHAR(50) NULL,
+    [HoraTermo] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(100) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(100) NULL,
+    [FK_TurmaSeAplicavel] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ArquivoIdentificacao] (
+    [PK_ArquivoIdentificacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ID_Arquivo_Dordazo] INT NULL,
+    [Distrito] VARCHAR(255) NULL,
+    [Descr] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ClasseProfissaoMISI] (
+    [PK_ClasseProfissaoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodClasseProf] VARCHAR(50) NULL,
+    [Classe_Profissao] VARCHAR(255) NULL,
+    [IDDordazo] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ConcelhosMISI] (
+    [PK_ConcelhosMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodConc] VARCHAR(50) NULL,
+    [Concelho] VARCHAR(255) NULL,
+    [ConcelhoAscii] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_Configuracao] (
+    [PK_Configuracao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [NumeroNaPautaProcesso] BIT NULL,
+    [TotalFaltasPorAnoLectivo] BIT NULL,
+    [ServidorGestRec] VARCHAR(50) NULL,
+    [SMTP] VARCHAR(50) NULL,
+    [LoginSMTP] VARCHAR(50) NULL,
+    [PasswSMTP] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [AutorizacaoNotasPeloDT] BIT NULL,
+    [UsaObjetivosDeAvaliacao] BIT NULL,
+    [TipoMXPortaria235] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_DisciplinaTurmaMISIAlunos] (
+    [PK_DisciplinaTurmaMISIAlunos] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NULL,
+    [FK_OfertaCurricular] INT NULL,
+    [FK_MatrizCurricular] INT NULL,
+    [FK_Matricula] INT NULL,
+    [ParametroDisciplina] VARCHAR(100) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_DistritosMISI] (
+    [PK_DistritosMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodDist] VARCHAR(50) NULL,
+    [Distrito] VARCHAR(255) NULL,
+    [DistritoAscii] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_EncarregadoEducacao] (
+    [PK_EncarregadoEducacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Tipo] INT NULL,
+    [Nome] VARCHAR(255) NULL,
+    [Residencia] VARCHAR(255) NULL,
+    [FK_CodigoPostal] INT NULL,
+    [Telefone] VARCHAR(50) NULL,
+    [Telemovel] VARCHAR(50) NULL,
+    [Fax] VARCHAR(50) NULL,
+    [Email] VARCHAR(255) NULL,
+    [TipoDocumentoIdentificacao] INT NULL,
+    [Sexo] VARCHAR(10) NULL,
+    [EmailInstitucional] VARCHAR(500) NULL,
+    [IgnoraSincronizacao] BIT NULL,
+    [CodigoEnquadramento] VARCHAR(100) NULL,
+    [PlataformaConsentimento] VARCHAR(2000) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_EscolasMISI] (
+    [PK_EscolaMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Cod_Escola] INT NULL,
+    [Agrup_ID] INT NULL,
+    [Nome] VARCHAR(255) NULL,
+    [Sede] VARCHAR(255) NULL,
+    [Freguesia] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_EscolasPrivadoMISI] (
+    [PK_EscolasPrivadoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Codigo] VARCHAR(50) NULL,
+    [Designacao] VARCHAR(255) NULL,
+    [DRE] VARCHAR(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_FeriadosAnoLetivo] (
+    [PK_FeriadosAnoLetivo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [AnoLetivo] INT NULL,
+    [Descricao] VARCHAR(255) NULL,
+    [Dia] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_FormacaoAcademicaMISI] (
+    [PK_FormacaoAcademicaMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodFormacao] INT NULL,
+    [FormacaoAcademica] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_FreguesiasMISI] (
+    [PK_FreguesiasMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodFreg] VARCHAR(50) NULL,
+    [Freguesia] VARCHAR(255) NULL,
+    [FreguesiaAscii] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_LogAlteracaoModulos] (
+    [FK_Modulo] INT NULL,
+    [NumeroAntigo] INT NULL,
+    [CodigoAntigo] VARCHAR(50) NULL,
+    [DescricaoAntiga] VARCHAR(255) NULL,
+    [AnoLetivoInicioAntigo] INT NULL,
+    [AnoLetivoTermoAntigo] INT NULL,
+    [NumeroNovo] INT NULL,
+    [CodigoNovo] VARCHAR(50) NULL,
+    [DescricaoNova] VARCHAR(255) NULL,
+    [AnoLetivoInicioNovo] INT NULL,
+    [AnoLetivoTermoNovo] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_LogVersao] (
+    [PK_LogVersao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [Dia] DATETIME NULL,
+    [Versao] VARCHAR(50) NULL,
+    [LogURL] VARCHAR(200) NULL,
+    [Erro] VARCHAR(2000) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_NacionalidadeMISI] (
+    [PK_NacionalidadeMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Sigla] VARCHAR(50) NULL,
+    [Nacionalidade] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_NomeAnoEscolar] (
+    [PK_NomeAnoEscolar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] VARCHAR(10) NULL,
+    [OrdemNoNivel] INT NULL,
+    [FK_NivelEnsino] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ParentescoMISI] (
+    [ID] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodPar] INT NULL,
+    [Parentesco] VARCHAR(255) NULL,
+    [IDDordazo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ProfissaoMISI] (
+    [PK_ProfissaoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodProf] VARCHAR(50) NULL,
+    [Profissao] VARCHAR(255) NULL,
+    [Classe_id] VARCHAR(50) NULL,
+    [IDDordazoN] INT NULL,
+    [IDDordazoT] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ProfissoesExemplosMISI] (
+    [PK_ProfissoesExemplosMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ID_Prof_5] VARCHAR(50) NULL,
+    [Profissao] VARCHAR(255) NULL,
+    [ID_Prof_4] VARCHAR(50) NULL,
+    [ID_Prof_2] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_SistemaSaude] (
+    [PK_SistemaSaude] INT NULL,
+    [Codigo_SistemaSaude_Dordazo] INT NULL,
+    [Nome] VARCHAR(255) NULL,
+    [Sigla] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_SituacaoEmpregoMISI] (
+    [PK_SituacaoEmpregoMISI] INT NULL,
+    [CodSitEmp] INT NULL,
+    [SituacaoEmp] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_SituacaoMatricula] (
+    [PK_SituacaoMatricula] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Abreviatura] VARCHAR(50) NULL,
+    [Descricao] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_SituacaoMatriculaNivelEnsino] (
+    [PK_SituacaoMatriculaNivelEnsino] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_SituacaoMatricula] INT NULL,
+    [FK_NivelEnsino] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_TipoAbonoFamilia] (
+    [PK_TipoAbonoFamilia] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Tipo] INT NULL,
+    [Descricao] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_TipoFalta] (
+    [PK_TipoFalta] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [TipoFalta] INT NULL,
+    [Letra] VARCHAR(50) NULL,
+    [Descricao] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_TipoTransporte] (
+    [PK_TipoTransporte] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Codigo_Transporte_Dordazo] VARCHAR(50) NULL,
+    [Ordem] INT NULL,
+    [Designacao] VARCHAR(255) NULL,
+    [ID_DAPP] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_TipoVacina] (
+    [PK_TipoVacina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Vacina] VARCHAR(50) NULL,
+    [Obrigatoria] BIT NULL,
+    [ID_Utilizador] INT NULL,
+    [ID_Posto] INT NULL,
+    [Data_Hora_Alt] DATETIME NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_Turma] (
+    [PK_Turma] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Fk_Ano] INT NOT NULL,
+    [AnoLectivo] INT NOT NULL,
+    [Designacao] NVARCHAR(50) NOT NULL,
+    [NumeroOfertaCurso] INT NOT NULL,
+    [Fk_ProfessorDirectorTurma] INT NOT NULL,
+    [Fk_ProfessorDirectorCurso] INT NOT NULL,
+    [CreatedOn] DATETIME NOT NULL,
+    [CreatedBy] VARCHAR(MAX) NOT NULL,
+    [ModifiedOn] DATETIME NOT NULL,
+    [ModifiedBy] VARCHAR(MAX) NOT NULL,
+    [DTDiaSemanaAtende] INT NOT NULL,
+    [Fk_TempoLectivoDTTempoAtende] INT NOT NULL,
+    [Fk_EscolaAgrupamento] INT NOT NULL,
+    [ExportarTurmaParaMISI] BIT NOT NULL,
+    [ExportarFSE] BIT NOT NULL,
+    [Fk_ProfessorDirectorCurso_Deleted] INT NOT NULL,
+    [Fk_ProfessorDirectorTurma_Deleted] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_VersaoWeb] (
+    [PK_VersaoWeb] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [Versao] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[H_HorarioProfessores] (
+    [PK_HorarioProfessores] INT NULL,
+    [FK_HorarioDatas] INT NULL,
+    [FK_Professor] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_DistribuicaoModulo] (
+    [PK_DistribuicaoModulo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_OfertaCurricular] INT NULL,
+    [FK_ModuloCurricular] INT NULL,
+    [Ordem] INT NULL,
+    [Precedencia] INT NULL,
+    [Numero] INT NULL,
+    [CargaHoraria] FLOAT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_FCTPraticaSimuladaEstagio] (
+    [PK_FCTPraticaSimuladaEstagio] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatriculaModulo] INT NULL,
+    [HorasPS] FLOAT NULL,
+    [NotaPS] FLOAT NULL,
+    [DataNotaPS] DATETIME NULL,
+    [HorasEstagio] FLOAT NULL,
+    [NotaEstagio] FLOAT NULL,
+    [DataNotaEstagio] DATETIME NULL,
+    [HorasAno] FLOAT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_Habilitacao] (
+    [PK_Habilitacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Matricula] INT NULL,
+    [PAP] FLOAT NULL,
+    [FCT] FLOAT NULL,
+    [MCD] FLOAT NULL,
+    [MediaCurso] FLOAT NULL,
+    [DataCartaCurso] DATETIME NULL,
+    [MediaAcessoES] FLOAT NULL,
+    [TermoLivro] VARCHAR(50) NULL,
+    [TermoFolha] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [CertificadoDiplomaDL54] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_LinhaMatricula] (
+    [PK_LinhaMatricula] INT NULL,
+    [FK_Matricula] INT NULL,
+    [FK_OfertaTurno] INT NULL,
+    [FK_SituacaoMatricula] INT NULL,
+    [DataSituacao] DATETIME NULL,
+    [ClassificacaoFinal] FLOAT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [ObservacoesClassifDisciplina] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_LinhaMatriculaFalta] (
+    [PK_LinhaMatriculaFalta] INT NULL,
+    [FK_LinhaMatricula] INT NULL,
+    [DataFalta] DATETIME NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_LinhaMatriculaModulo] (
+    [PK_LinhaMatriculaModulo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatricula] INT NULL,
+    [FK_DistribuicaoModulo] INT NULL,
+    [Nota] FLOAT NULL,
+    [DataNota] DATETIME NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [NotaProvisoria] FLOAT NULL,
+    [DataNotaProvisoria] DATETIME NULL,
+    [AutorizouNota] BIT NULL,
+    [DataAutorizouNota] DATETIME NULL,
+    [UtilizadorAutorizouNota] VARCHAR(100) NULL,
+    [TemCargaHorariaFCTIndividual] BIT NULL,
+    [ValorCargaHorariaFCTIndividual] FLOAT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_LinhaMatriculaRegistoAvaliacao] (
+    [PK_LinhaMatriculaRegistoAvaliacao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatricula] INT NULL,
+    [DataAvaliacao] DATETIME NULL,
+    [TipoAvaliacao] VARCHAR(255) NULL,
+    [Nota] FLOAT NULL,
+    [Comentarios] VARCHAR(255) NULL,
+    [FK_Professor] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_Matricula] (
+    [PK_Matricula] INT NULL,
+    [FK_Aluno] INT NULL,
+    [NumeroOrdemTurma] INT NULL,
+    [EncarregadoEducacao] INT NULL,
+    [Observacoes] VARCHAR(MAX) NULL,
+    [AutorizaSairLivre] BIT NULL,
+    [AutorizaSairAlmoco] BIT NULL,
+    [AutorizaSairTempo] BIT NULL,
+    [TrabalhadorEstudante] BIT NULL,
+    [EscalaoAse] VARCHAR(50) NULL,
+    [UsaTransporte] BIT NULL,
+    [FK_ContratoME] INT NULL,
+    [Zona] INT NULL,
+    [TemComputador] BIT NULL,
+    [TemInternet] BIT NULL,
+    [HorasApoio] FLOAT NULL,
+    [AbandonouApoio] BIT NULL,
+    [ActividadeOrientacao] BIT NULL,
+    [HorasActividade] FLOAT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL,
+    [AlunoRepetente] BIT NULL,
+    [NumeroALPortalMatriculas] VARCHAR(50) NULL,
+    [HabilitacaoPrincipalSeNecessario] BIT NULL,
+    [DataAlteracaoEscalao] DATETIME NULL,
+    [AgrupadorDeMatricula] VARCHAR(150) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_OfertaCurricular] (
+    [PK_OfertaCurricular] INT NULL,
+    [FK_DistribuicaoCurricular] INT NULL,
+    [CargaHoraria] FLOAT NULL,
+    [Ordem] INT NULL,
+    [NumMaximoFaltas] FLOAT NULL,
+    [FK_Turma] INT NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_OfertaCurricularDordaZo] (
+    [PK_OfertaCurricularDordazo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ID_CursoDordaZo] INT NOT NULL,
+    [AnoInicial] INT NOT NULL,
+    [TurmaAno1] INT NOT NULL,
+    [TurmaAno2] INT NOT NULL,
+    [TurmaAno3] INT NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_OfertaTurno] (
+    [PK_OfertaTurno] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_OfertaCurricular] INT NULL,
+    [Numero] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_PeriodosFCT] (
+    [PK_PeriodosFCT] INT NULL,
+    [FK_Turma] INT NULL,
+    [NomePeriodo] VARCHAR(255) NULL,
+    [Inicio] DATETIME NULL,
+    [Termo] DATETIME NULL,
+    [Ordem] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_PlanificacaoCurso] (
+    [PK_PlanificacaoCurso] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma1] INT NULL,
+    [FK_Turma2] INT NULL,
+    [FK_Turma3] INT NULL,
+    [NomePlanificacao] VARCHAR(255) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_PlanificacaoCursoHoras] (
+    [PK_PlanificacaoCursoHoras] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_PlanificacaoCurso] INT NULL,
+    [FK_MatrizCurricular] INT NULL,
+    [FK_DistribuicaoModulo1] INT NULL,
+    [FK_DistribuicaoModulo2] INT NULL,
+    [FK_DistribuicaoModulo3] INT NULL,
+    [FK_Modulo] INT NULL,
+    [Horas1Ano1P] FLOAT NULL,
+    [Horas1Ano2P] FLOAT NULL,
+    [Horas1Ano3P] FLOAT NULL,
+    [Tempos1Ano1P] FLOAT NULL,
+    [Tempos1Ano2P] FLOAT NULL,
+    [Tempos1Ano3P] FLOAT NULL,
+    [Horas2Ano1P] FLOAT NULL,
+    [Horas2Ano2P] FLOAT NULL,
+    [Horas2Ano3P] FLOAT NULL,
+    [Tempos2Ano1P] FLOAT NULL,
+    [Tempos2Ano2P] FLOAT NULL,
+    [Tempos2Ano3P] FLOAT NULL,
+    [Horas3Ano1P] FLOAT NULL,
+    [Horas3Ano2P] FLOAT NULL,
+    [Horas3Ano3P] FLOAT NULL,
+    [Tempos3Ano1P] FLOAT NULL,
+    [Tempos3Ano2P] FLOAT NULL,
+    [Tempos3Ano3P] FLOAT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(250) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(250) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_ProfessorTurno] (
+    [PK_ProfessorTurno] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_OfertaTurno] INT NULL,
+    [FK_Professor] INT NULL,
+    [Inicio] DATETIME NULL,
+    [Fim] DATETIME NULL,
+    [Activo] BIT NULL,
+    [FK_ProfessorSubstitui] INT NULL,
+    [CreatedOn] DATETIME NOT NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_TempoTipoFalta] (
+    [PK_TempoTipoFalta] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatriculaFalta] INT NULL,
+    [Fk_TipoFalta] INT NULL,
+    [Tempo] INT NULL,
+    [FK_MotivoJustificacaoFalta] INT NULL,
+    [IdSincro] INT NULL,
+    [FK_ProfessorSumario] INT NULL,
+    [HoraInicio] VARCHAR(10) NULL,
+    [HoraTermo] VARCHAR(10) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_Turma] (
+    [PK_Turma] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Ano] INT NULL,
+    [AnoLectivo] INT NULL,
+    [Designacao] VARCHAR(50) NULL,
+    [NumeroOfertaCurso] INT NULL,
+    [FK_ProfessorDirectorTurma] INT NULL,
+    [FK_ProfessorDirectorCurso] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_Professor] (
+    [PK_Professor] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Nome] VARCHAR(255) NULL,
+    [NomeReduzido] VARCHAR(50) NULL,
+    [NumeroContribuinte] VARCHAR(50) NULL,
+    [Email] VARCHAR(255) NULL,
+    [Apagado] BIT NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedBy] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorAgenda] (
+    [PK_ProfessorAgenda] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NULL,
+    [FK_Professor] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_AnoLectivoTempoLectivo] INT NULL,
+    [Data] DATETIME NULL
+)
+GO
+
+CREATE TABLE [dbo].[T_CODIGOS_POSTAIS] (
+    [ID] INT NULL,
+    [IDCodigoPostal_Dordazo] INT NULL,
+    [Codigo] VARCHAR(50) NULL,
+    [CP3] VARCHAR(50) NULL,
+    [Localidade] VARCHAR(255) NULL,
+    [Antigos] BIT NULL
+)
+GO
+

@@ -1,0 +1,426 @@
+' SQL Server stand-in over SQLite: turns the T-SQL forms that the project sends into SQLite, statement
+' by statement. GO batches and IF [NOT] EXISTS (...) blocks become TSqlSteps that StandInCommand runs
+' in turn. Only the forms that the project's statements use are translated.
+Imports System.Text.RegularExpressions
+
+''' <summary>One SQLite statement, or an IF whose Condition (a SELECT giving 0 or 1) picks a branch.</summary>
+Public Class TSqlStep
+    Public Sql As String
+    Public Condition As String
+    Public ThenSteps As New List(Of TSqlStep)
+    Public ElseSteps As New List(Of TSqlStep)
+End Class
+
+Public Module TSqlTranslator
+
+    Private ReadOnly TokenPattern As New Regex(
+        "\s+|--[^\n]*|/\*.*?\*/|[Nn]?'(?:[^']|'')*'|\[[^\]]*\]|""[^""]*""|[\p{L}_@#$][\p{L}\p{N}_@#$]*|\d+(?:\.\d+)?|<=|>=|<>|!=|\|\||.",
+        RegexOptions.Singleline Or RegexOptions.Compiled)
+
+    Private ReadOnly CharTypes As String() = {"CHAR", "VARCHAR", "NCHAR", "NVARCHAR", "TEXT", "NTEXT"}
+
+    Private Const TablesView As String =
+        "(SELECT name COLLATE NOCASE AS TABLE_NAME, 'dbo' AS TABLE_SCHEMA, 'main' AS TABLE_CATALOG, " &
+        "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%')"
+    Private Const ColumnsView As String =
+        "(SELECT m.name COLLATE NOCASE AS TABLE_NAME, p.name COLLATE NOCASE AS COLUMN_NAME, 'dbo' AS TABLE_SCHEMA, 'main' AS TABLE_CATALOG, " &
+        "p.cid + 1 AS ORDINAL_POSITION, replace(lower(CASE WHEN instr(p.type, '(') > 0 THEN substr(p.type, 1, instr(p.type, '(') - 1) ELSE p.type END), 'integer', 'int') AS DATA_TYPE, " &
+        "CASE WHEN instr(p.type, '(') > 0 THEN CAST(substr(p.type, instr(p.type, '(') + 1) AS INTEGER) END AS CHARACTER_MAXIMUM_LENGTH, " &
+        "CASE WHEN p.""notnull"" = 0 AND p.pk = 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE, p.dflt_value AS COLUMN_DEFAULT " &
+        "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table','view'))"
+    Private Const IndexesView As String = "(SELECT name COLLATE NOCASE AS name FROM sqlite_master WHERE type = 'index')"
+
+    ''' <summary>The steps that run a T-SQL command text on SQLite.</summary>
+    Public Function Translate(tsql As String) As List(Of TSqlStep)
+        Dim steps As New List(Of TSqlStep)
+        For Each batch In Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+            Dim t = Tokenize(batch)
+            Dim pos = 0
+            steps.AddRange(Block(t, pos, False))
+        Next
+        Return steps
+    End Function
+
+    Private Function Tokenize(sql As String) As List(Of String)
+        Dim t As New List(Of String)
+        For Each m As Match In TokenPattern.Matches(sql)
+            Dim s = m.Value
+            If s.StartsWith("--") OrElse s.StartsWith("/*") Then s = " "
+            If s.Length > 1 AndAlso (s(0) = "N"c OrElse s(0) = "n"c) AndAlso s(1) = "'"c Then s = s.Substring(1)
+            t.Add(s)
+        Next
+        Return t
+    End Function
+
+    Private Function Up(t As String) As String
+        Return t.ToUpperInvariant()
+    End Function
+
+    Private Function IsWs(t As String) As Boolean
+        Return t.Length > 0 AndAlso Char.IsWhiteSpace(t(0))
+    End Function
+
+    Private Function Bare(t As String) As String
+        If t.StartsWith("[") OrElse t.StartsWith("""") Then Return t.Substring(1, t.Length - 2)
+        Return t
+    End Function
+
+    Private Function Quote(s As String) As String
+        Return "'" & s.Replace("'", "''") & "'"
+    End Function
+
+    ''' <summary>Index of the next token after i that is not white space, or t.Count.</summary>
+    Private Function NextTok(t As List(Of String), i As Integer) As Integer
+        i += 1
+        While i < t.Count AndAlso IsWs(t(i))
+            i += 1
+        End While
+        Return i
+    End Function
+
+    Private Function Skip(t As List(Of String), i As Integer) As Integer
+        While i < t.Count AndAlso IsWs(t(i))
+            i += 1
+        End While
+        Return i
+    End Function
+
+    Private Function UpAt(t As List(Of String), i As Integer) As String
+        Return If(i < t.Count, Up(t(i)), "")
+    End Function
+
+    ''' <summary>Index of the ")" that closes the "(" at i.</summary>
+    Private Function Closing(t As List(Of String), i As Integer) As Integer
+        Dim depth = 0
+        For j = i To t.Count - 1
+            If t(j) = "(" Then depth += 1
+            If t(j) = ")" Then
+                depth -= 1
+                If depth = 0 Then Return j
+            End If
+        Next
+        Return t.Count - 1
+    End Function
+
+    ''' <summary>Splits t(from..upto-1) at the commas outside parentheses.</summary>
+    Private Function SplitCommas(t As List(Of String), from As Integer, upto As Integer) As List(Of List(Of String))
+        Dim parts As New List(Of List(Of String)) From {New List(Of String)}
+        Dim depth = 0
+        For j = from To upto - 1
+            If t(j) = "(" Then depth += 1
+            If t(j) = ")" Then depth -= 1
+            If t(j) = "," AndAlso depth = 0 Then
+                parts.Add(New List(Of String))
+            Else
+                parts(parts.Count - 1).Add(t(j))
+            End If
+        Next
+        Return parts
+    End Function
+
+    ' ---- statements and control flow ----
+
+    Private Function Block(t As List(Of String), ByRef pos As Integer, untilEnd As Boolean) As List(Of TSqlStep)
+        Dim steps As New List(Of TSqlStep)
+        Do
+            pos = Skip(t, pos)
+            While pos < t.Count AndAlso t(pos) = ";"
+                pos = Skip(t, pos + 1)
+            End While
+            If pos >= t.Count Then Exit Do
+            If untilEnd AndAlso Up(t(pos)) = "END" Then
+                pos += 1
+                Exit Do
+            End If
+            steps.AddRange(One(t, pos))
+        Loop
+        Return steps
+    End Function
+
+    ''' <summary>One statement, an IF with its branches, or a BEGIN ... END block, from pos.</summary>
+    Private Function One(t As List(Of String), ByRef pos As Integer) As List(Of TSqlStep)
+        Dim u = Up(t(pos))
+        If u = "BEGIN" AndAlso Not {"TRAN", "TRANSACTION"}.Contains(UpAt(t, NextTok(t, pos))) Then
+            pos += 1
+            Return Block(t, pos, True)
+        End If
+        If u = "IF" Then
+            Dim i = NextTok(t, pos)
+            Dim negate = UpAt(t, i) = "NOT"
+            If negate Then i = NextTok(t, i)
+            If UpAt(t, i) <> "EXISTS" Then Throw New NotSupportedException("SQL Server stand-in: IF without EXISTS")
+            Dim open = NextTok(t, i)
+            Dim close = Closing(t, open)
+            Dim s As New TSqlStep With {
+                .Condition = "SELECT " & If(negate, "NOT ", "") & "EXISTS " & String.Concat(Expr(t.GetRange(open, close - open + 1)))}
+            pos = NextTok(t, close)
+            s.ThenSteps = One(t, pos)
+            Dim e = Skip(t, pos)
+            If UpAt(t, e) = ";" Then e = NextTok(t, e)
+            If UpAt(t, e) = "ELSE" Then
+                pos = NextTok(t, e)
+                s.ElseSteps = One(t, pos)
+            End If
+            Return New List(Of TSqlStep) From {s}
+        End If
+        ' A plain statement runs to ";", to the END or ELSE of the block around it, or to the first
+        ' word of a next statement: T-SQL needs no separator between statements.
+        Dim start = pos, depth = 0, cases = 0, first = u, sawValues = False, prev = ""
+        While pos < t.Count
+            Dim w = Up(t(pos))
+            If IsWs(w) Then
+                pos += 1
+                Continue While
+            End If
+            If w = "(" Then depth += 1
+            If w = ")" Then depth -= 1
+            If w = "CASE" Then cases += 1
+            If depth = 0 AndAlso (w = ";" OrElse cases = 0 AndAlso (w = "END" OrElse w = "ELSE")) Then Exit While
+            If w = "END" AndAlso cases > 0 Then cases -= 1
+            If depth = 0 AndAlso w = "VALUES" Then sawValues = True
+            If depth = 0 AndAlso pos > start AndAlso prev <> "ON" AndAlso prev <> "FOR" AndAlso
+                Not (first = "ALTER" AndAlso (w = "ALTER" OrElse w = "DROP")) AndAlso (
+                {"INSERT", "DELETE", "CREATE", "ALTER", "DROP", "IF", "BEGIN", "EXEC", "EXECUTE", "DECLARE", "PRINT"}.Contains(w) OrElse
+                w = "UPDATE" AndAlso prev <> "ON" OrElse
+                w = "SET" AndAlso first <> "UPDATE" OrElse
+                w = "SELECT" AndAlso Not {"UNION", "ALL", "EXCEPT", "INTERSECT"}.Contains(prev) AndAlso
+                    (first = "INSERT" AndAlso sawValues OrElse {"UPDATE", "DELETE", "SET", "EXEC", "CREATE", "ALTER", "DROP"}.Contains(first))) Then Exit While
+            prev = w
+            pos += 1
+        End While
+        Return Statement(t.GetRange(start, pos - start)).Select(Function(q) New TSqlStep With {.Sql = q}).ToList()
+    End Function
+
+    Private Function Statement(t As List(Of String)) As List(Of String)
+        Dim w = t.Where(Function(x) Not IsWs(x)).Select(Function(x) Up(Bare(x))).ToList()
+        Dim none As New List(Of String)
+        Dim at = Function(k As Integer) If(k < w.Count, w(k), "")
+        If at(0) = "SET" AndAlso at(1) <> "" AndAlso Not at(1).StartsWith("@") Then Return none
+        If {"BEGIN", "COMMIT", "ROLLBACK"}.Contains(at(0)) AndAlso {"TRAN", "TRANSACTION", ""}.Contains(at(1)) Then Return none
+        If at(0) = "CREATE" AndAlso at(1) = "TABLE" Then Return New List(Of String) From {CreateTable(t)}
+        If at(0) = "CREATE" AndAlso w.Take(4).Contains("INDEX") Then Return New List(Of String) From {CreateIndex(t)}
+        If at(0) = "ALTER" AndAlso at(1) = "TABLE" Then Return AlterTable(t)
+        If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
+        Return New List(Of String) From {String.Concat(Expr(t))}
+    End Function
+
+    ' ---- DDL ----
+
+    Private Function TableName(t As List(Of String), ByRef i As Integer) As String
+        ' [dbo].[T], dbo.T or T, from i; leaves i after the name.
+        i = Skip(t, i)
+        Dim name = t(i)
+        If NextTok(t, i) < t.Count AndAlso t(NextTok(t, i)) = "." Then
+            i = NextTok(t, NextTok(t, i))
+            name = t(i)
+        End If
+        i += 1
+        Return name
+    End Function
+
+    Private Function CreateTable(t As List(Of String)) As String
+        Dim i = NextTok(t, NextTok(t, NextTok(t, -1)))
+        Dim name = TableName(t, i)
+        Dim open = Skip(t, i)
+        Dim close = Closing(t, open)
+        Dim identity As String = Nothing
+        Dim items As New List(Of String)
+        For Each part In SplitCommas(t, open + 1, close)
+            If part.All(AddressOf IsWs) Then Continue For
+            Dim first = Up(Bare(part.First(Function(x) Not IsWs(x))))
+            If {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(first) Then
+                items.Add("#" & String.Concat(Clean(part)))
+            Else
+                Dim id As String = Nothing
+                items.Add(ColumnDef(part, id))
+                If id IsNot Nothing Then identity = id
+            End If
+        Next
+        ' A table-level key on the IDENTITY column is already the column's INTEGER PRIMARY KEY.
+        Dim kept = items.Where(Function(x) Not x.StartsWith("#") OrElse identity Is Nothing OrElse
+                                    Not Regex.IsMatch(x, "PRIMARY\s+KEY\s*\(\s*[\[""]?" & Regex.Escape(identity) & "[\]""]?\s*(ASC|DESC)?\s*\)", RegexOptions.IgnoreCase))
+        Return "CREATE TABLE " & name & " (" & String.Join(", ", kept.Select(Function(x) x.TrimStart("#"c).Trim())) & ")"
+    End Function
+
+    ''' <summary>Drops what SQLite has no use for: CLUSTERED, WITH (...) options, ON [PRIMARY], (MAX).</summary>
+    Private Function Clean(part As List(Of String)) As List(Of String)
+        Dim o As New List(Of String)
+        Dim i = 0
+        While i < part.Count
+            Dim u = Up(part(i))
+            Dim n = NextTok(part, i)
+            If u = "CLUSTERED" OrElse u = "NONCLUSTERED" OrElse u = "ROWGUIDCOL" Then
+                i += 1
+            ElseIf u = "WITH" AndAlso UpAt(part, n) = "(" Then
+                i = Closing(part, n) + 1
+            ElseIf u = "ON" AndAlso Up(Bare(If(n < part.Count, part(n), ""))) = "PRIMARY" Then
+                i = n + 1
+            ElseIf u = "(" AndAlso UpAt(part, n) = "MAX" Then
+                i = NextTok(part, n) + 1
+            Else
+                o.Add(part(i))
+                i += 1
+            End If
+        End While
+        Return o
+    End Function
+
+    ''' <summary>A column definition; an IDENTITY column becomes INTEGER PRIMARY KEY AUTOINCREMENT.</summary>
+    Private Function ColumnDef(part As List(Of String), ByRef identity As String) As String
+        Dim c = Clean(part)
+        Dim i = Skip(c, 0)
+        Dim name = c(i)
+        If c.Any(Function(x) Up(x) = "IDENTITY") Then
+            identity = Bare(name)
+            Return name & " INTEGER PRIMARY KEY AUTOINCREMENT"
+        End If
+        ' Text compares without regard to case, as under SQL Server's default collation.
+        Dim ty = NextTok(c, i)
+        If ty < c.Count AndAlso CharTypes.Contains(Up(Bare(c(ty)))) Then
+            Dim after = NextTok(c, ty)
+            If after < c.Count AndAlso c(after) = "(" Then ty = Closing(c, after)
+            c.Insert(ty + 1, " COLLATE NOCASE")
+        End If
+        Return String.Concat(Expr(c)).Trim()
+    End Function
+
+    Private Function CreateIndex(t As List(Of String)) As String
+        Dim c = Clean(t)
+        Dim inc = c.FindIndex(Function(x) Up(x) = "INCLUDE")
+        If inc >= 0 Then c.RemoveRange(inc, Closing(c, NextTok(c, inc)) - inc + 1)
+        Return String.Concat(Expr(c))
+    End Function
+
+    Private Function AlterTable(t As List(Of String)) As List(Of String)
+        Dim i = NextTok(t, NextTok(t, NextTok(t, -1)))
+        Dim name = TableName(t, i)
+        Dim verb = NextTok(t, i - 1)
+        Dim what = NextTok(t, verb)
+        Dim result As New List(Of String)
+        Select Case Up(t(verb))
+            Case "ADD"
+                If UpAt(t, what) = "CONSTRAINT" OrElse UpAt(t, what) = "PRIMARY" Then Return result
+                If UpAt(t, what) = "COLUMN" Then what = NextTok(t, what)
+                For Each part In SplitCommas(t, what, t.Count)
+                    Dim id As String = Nothing
+                    result.Add("ALTER TABLE " & name & " ADD COLUMN " & ColumnDef(part, id))
+                Next
+            Case "DROP"
+                If UpAt(t, what) <> "COLUMN" Then Return result
+                For Each part In SplitCommas(t, NextTok(t, what), t.Count)
+                    result.Add("ALTER TABLE " & name & " DROP COLUMN " & String.Concat(part).Trim())
+                Next
+        End Select
+        ' ALTER COLUMN changes a declared type only: SQLite keeps any value in any column.
+        Return result
+    End Function
+
+    Private Function Rename(t As List(Of String)) As String
+        Dim args = t.Where(Function(x) x.StartsWith("'")).Select(Function(x) x.Substring(1, x.Length - 2)).ToList()
+        If args.Count > 2 AndAlso args(2).ToUpperInvariant() = "COLUMN" Then
+            Dim dot = args(0).LastIndexOf("."c)
+            Return "ALTER TABLE [" & args(0).Substring(0, dot) & "] RENAME COLUMN [" & args(0).Substring(dot + 1) & "] TO [" & args(1) & "]"
+        End If
+        Return "ALTER TABLE [" & args(0) & "] RENAME TO [" & args(1) & "]"
+    End Function
+
+    ' ---- expressions ----
+
+    Private Function Expr(t As List(Of String)) As List(Of String)
+        Dim o As New List(Of String)
+        Dim limits As New Dictionary(Of Integer, String)
+        Dim depth = 0
+        Dim i = 0
+        While i < t.Count
+            Dim tok = t(i)
+            Dim u = Up(tok)
+            Dim nx = NextTok(t, i)
+            Dim nu = UpAt(t, nx)
+            Dim call_ = nu = "("
+            If (u = "DBO" OrElse u = "[DBO]") AndAlso nu = "." Then
+                i = nx + 1
+                Continue While
+            End If
+            If u = "WITH" AndAlso call_ AndAlso UpAt(t, NextTok(t, nx)) = "NOLOCK" Then
+                i = Closing(t, nx) + 1
+                Continue While
+            End If
+            Select Case u
+                Case "("
+                    depth += 1
+                    o.Add(tok)
+                Case ")"
+                    If limits.ContainsKey(depth) Then o.Add(" LIMIT " & limits(depth)) : limits.Remove(depth)
+                    depth -= 1
+                    o.Add(tok)
+                Case "TOP"
+                    ' TOP n moves to a LIMIT n at the end of its SELECT.
+                    If call_ Then
+                        Dim c = Closing(t, nx)
+                        limits(depth) = String.Concat(Expr(t.GetRange(nx + 1, c - nx - 1)))
+                        i = c + 1
+                    Else
+                        limits(depth) = t(nx)
+                        i = nx + 1
+                    End If
+                    If UpAt(t, NextTok(t, i - 1)) = "PERCENT" Then
+                        ' TOP 100 PERCENT (in views and subqueries) limits nothing.
+                        limits.Remove(depth)
+                        i = NextTok(t, i - 1) + 1
+                    End If
+                    Continue While
+                Case "SCOPE_IDENTITY", "@@IDENTITY"
+                    o.Add("last_insert_rowid()")
+                    If call_ Then i = NextTok(t, nx)
+                Case "@@ROWCOUNT"
+                    o.Add("changes()")
+                Case "ISNULL"
+                    o.Add(If(call_, "IFNULL", tok))
+                Case "LEFT", "RIGHT"
+                    o.Add(If(call_, "TSQL_" & u, tok))
+                Case "GETUTCDATE"
+                    o.Add(If(call_, "strftime('%Y-%m-%d %H:%M:%f', 'now')", tok))
+                    If call_ Then i = NextTok(t, nx)
+                Case "CONVERT", "DATEADD", "DATEDIFF", "DATEPART"
+                    If Not call_ Then
+                        o.Add(tok)
+                    Else
+                        ' The type or datepart goes to the function as text.
+                        Dim parts = SplitCommas(t, nx + 1, Closing(t, nx))
+                        o.Add(u & "(" & Quote(String.Concat(parts(0)).Trim()))
+                        depth += 1
+                        i = nx + 1 + parts(0).Count
+                        Continue While
+                    End If
+                Case "CAST"
+                    If Not call_ Then
+                        o.Add(tok)
+                    Else
+                        Dim c = Closing(t, nx)
+                        Dim asAt = t.FindLastIndex(c, c - nx, Function(x) Up(x) = "AS")
+                        o.Add("CONVERT(" & Quote(String.Concat(t.GetRange(asAt + 1, c - asAt - 1)).Trim()) & ", ")
+                        o.AddRange(Expr(t.GetRange(nx + 1, asAt - nx - 1)))
+                        o.Add(")")
+                        i = c + 1
+                        Continue While
+                    End If
+                Case "INFORMATION_SCHEMA"
+                    Dim v = NextTok(t, nx)
+                    o.Add(If(UpAt(t, v) = "COLUMNS", ColumnsView, TablesView))
+                    i = v + 1
+                    Continue While
+                Case "SYSINDEXES"
+                    o.Add(IndexesView)
+                Case "+"
+                    ' + between strings joins them.
+                    Dim prev = o.LastOrDefault(Function(x) Not IsWs(x))
+                    o.Add(If(prev IsNot Nothing AndAlso prev.StartsWith("'") OrElse nx < t.Count AndAlso t(nx).StartsWith("'"), "||", tok))
+                Case Else
+                    o.Add(tok)
+            End Select
+            i += 1
+        End While
+        If limits.ContainsKey(0) Then o.Add(" LIMIT " & limits(0))
+        Return o
+    End Function
+End Module
