@@ -1,7 +1,7 @@
 Imports SubSonic
 Imports GalmelioMais.Core
 Imports System.Text
-Imports GalmelioDal.Actualizacoes_Funcoes
+Imports BriteRix.Actualizacoes_Funcoes
 
 Public Class AREA_UFCD_346
 

@@ -4,7 +4,7 @@ Imports System.Web
 Imports SubSonic
 Imports GalmelioDal
 Imports System.Text
-Imports Actualizacoes_Funcoes
+Imports BriteRix.Actualizacoes_Funcoes
 
 ''' <summary>
 ''' Holds a single update step that seeds qualification 521051 in the UFCD catalogue. It has no

@@ -109,7 +109,7 @@ Public Class AREA_UFCD_522_V2
         ' Nothing has been written before this line. Every row is sent in this one call, using the
         ' same provider connection string as the two checks. The third argument is passed through
         ' to ExecuteSQL unchanged.
-        ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, cmdCriaNovaArea.ToString, 6000)
+        Actualizacoes_Funcoes.ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, cmdCriaNovaArea.ToString, 6000)
 
     End Sub
 

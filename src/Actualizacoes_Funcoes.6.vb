@@ -7,6 +7,7 @@ Imports BriteRix.Gestao_Horarios_Funcoes
 Imports InovarDal.Auxiliar_Funcoes
 
 Imports BriteRix.Actualizacoes_Funcoes2
+Imports BriteRix.Actualizacoes_Funcoes3
 Partial Public Class Actualizacoes_Funcoes
 
     ''' <summary>

@@ -19,10 +19,13 @@ Public MustInherit Class AtualizacaoHelper
         Dim v As String = Version()
         If v <> "" AndAlso VersaoJaAplicada(pkEscola, v) Then Exit Sub
         ChildRun(pkEscola)
-        If v <> "" Then Call New DAL.ActualizacaoService().GravaVersaoWeb(pkEscola, v)
+        If v <> "" Then
+            SQL.X(SubSonicHelper.ConnString.SubsonicProviderHelpers.ProfissionalOld, "INSERT INTO D_VersaoWeb (FK_Escola, Versao, CreatedOn, CreatedBy) VALUES (@IDEscola, @Versao, GETDATE(), @By)",
+                  SQL.Parameter("IDEscola", pkEscola), SQL.Parameter("Versao", v), SQL.Parameter("By", By()))
+        End If
     End Sub
 
-    Public Shared Function VersaoJaAplicada(ByVal pkEscola As Integer, ByVal Versao As String) As Boolean
+    Private Shared Function VersaoJaAplicada(ByVal pkEscola As Integer, ByVal Versao As String) As Boolean
         Dim s As String = "SELECT PK_VersaoWeb FROM D_VersaoWeb WHERE (FK_Escola = @IDEscola) AND (Versao = @Versao)"
         Return SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.ProfissionalOld, s, SQL.Parameter("IDEscola", pkEscola), SQL.Parameter("Versao", Versao)).Rows.Count <> 0
     End Function
@@ -48,16 +51,18 @@ Public MustInherit Class AtualizacaoHelper
     End Function
 
     ''' <summary>
-    ''' Adds the column when the table lacks it. ValorDefeito, when given, is SQL literal text (or
-    ''' a number) written into the rows that the table already has, on the call that adds the column.
+    ''' Adds the column when the table lacks it, and says whether it did. ValorDefeito, when given,
+    ''' is SQL literal text (or a number) written into the rows that the table already has, on the
+    ''' call that adds the column.
     ''' </summary>
-    Public Shared Sub CriaCampo(ByVal NomeProvider As String, ByVal Campo As String, ByVal Tabela As String, ByVal Tipo As String, Optional ByVal ValorDefeito As Object = Nothing)
-        If VerificaExisteCampoTabela(NomeProvider, Tabela, Campo) Then Exit Sub
+    Public Shared Function CriaCampo(ByVal NomeProvider As String, ByVal Campo As String, ByVal Tabela As String, ByVal Tipo As String, Optional ByVal ValorDefeito As Object = Nothing) As Boolean
+        If VerificaExisteCampoTabela(NomeProvider, Tabela, Campo) Then Return False
         SQL.X(Cnn(NomeProvider), "ALTER TABLE [dbo].[" & Tabela & "] ADD [" & Campo & "] " & Tipo)
         If ValorDefeito IsNot Nothing Then
             SQL.X(Cnn(NomeProvider), "UPDATE [dbo].[" & Tabela & "] SET [" & Campo & "] = " & CStr(ValorDefeito))
         End If
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' Creates the table when missing: an INT IDENTITY key (ChavePrimaria, or PK_ and the name

@@ -11,8 +11,8 @@ Friend Class Prof_2012388
 
         ' These two catalogues are created on every run, even when the course already existed or
         ' its creation stopped early. Both receive the same version string that Version returns.
-        Dim pkAreaUFCD213 As Integer = UpdatesProfissional.AREA_UFCD_213_V3.CriaAreaUFCD_213_V3("SubSonicProvider", "2012.388")
-        Dim pkAreaUFCD812 As Integer = UpdatesProfissional.AREA_UFCD_812_V3.CriaAreaUFCD_812_V3("SubSonicProvider", "2012.388")
+        UpdatesProfissional.AREA_UFCD_213_V3.CriaAreaUFCD_213_V3("SubSonicProvider", "2012.388")
+        UpdatesProfissional.AREA_UFCD_812_V3.CriaAreaUFCD_812_V3("SubSonicProvider", "2012.388")
 
     End Sub
 

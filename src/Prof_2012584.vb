@@ -462,7 +462,7 @@ Friend Class Prof_2012584
                 SQL.Parameter(Of String)("NomeDisciplina", NomeDisciplina))
 
         If dt.Rows.Count > 0 Then
-            Return Extensions.Data.DataRows.[Try](Of Integer)(dt.Rows(0), "PK_Disciplina", 0)
+            Return GalmelioMais.Core.Extensions.Data.DataRows.[Try](Of Integer)(dt.Rows(0), "PK_Disciplina", 0)
         Else
             Return 0
         End If

@@ -1,5 +1,5 @@
 Imports InovarDal
-Imports InovarDal.SubSonicHelper
+Imports BriteRix.SubSonicHelper
 Imports GalmelioMais.Core
 Imports SubSonic
 

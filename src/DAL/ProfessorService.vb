@@ -107,7 +107,7 @@ Namespace DAL
         ''' ProviderUserKey to teacher name only for accounts that were created and linked here;
         ''' existing teachers and taken logins add nothing.
         ''' </summary>
-        Public Function GravaProfessor(Lista As List(Of GalmelioServices.DALDTOs.DTOProfessores), LoginPretendido As String, PasswPretendida As String, LoginBI As Boolean, PasswBI As Boolean, user As String, ip As String) As Generic.Dictionary(Of Integer, String)
+        Public Function GravaProfessor(Lista As List(Of DALDTOs.DTOProfessores), LoginPretendido As String, PasswPretendida As String, LoginBI As Boolean, PasswBI As Boolean, user As String, ip As String) As Generic.Dictionary(Of Integer, String)
             Dim ListaR As New Generic.Dictionary(Of Integer, String)
 
             Dim ServicoEB As New GalmelioServices.EnsinoBasico.DocenteService

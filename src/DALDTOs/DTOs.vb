@@ -1,4 +1,4 @@
-Imports InovarServices.GLOBAL_
+Imports BriteRix.DAL
 
 Namespace DALDTOs
 

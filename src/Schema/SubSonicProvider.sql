@@ -93,8 +93,8 @@ GO
 
 CREATE TABLE [dbo].[C_DisciplinaDordaZo] (
     [PK_DisciplinaDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    [FK_Disciplina] INT NULL,
-    [IdDisciplinaDordaZo] VARCHAR(50) NULL
+    [FK_Disciplina] INT NOT NULL,
+    [IdDisciplinaDordaZo] VARCHAR(50) NOT NULL
 )
 GO
 
@@ -129,15 +129,15 @@ CREATE TABLE [dbo].[C_GrupoOpcaoDisciplinarDordaZo] (
 GO
 
 CREATE TABLE [dbo].[C_MatrizCurricular] (
-    [PK_MatrizCurricular] INT NULL,
-    [FK_Curso] INT NULL,
-    [Ordem] INT NULL,
+    [PK_MatrizCurricular] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Curso] INT NOT NULL,
+    [Ordem] INT NOT NULL,
     [CargaHorariaTotal] FLOAT NULL,
-    [FK_Disciplina] INT NULL,
+    [FK_Disciplina] INT NOT NULL,
     [FK_GrupoOpcaoDisciplinar] INT NULL,
-    [FK_ComponenteFormacao] INT NULL,
-    [TemAvaliacaoExterna] BIT NULL DEFAULT ((0)),
-    [FK_TipoAvaliacao] INT NULL DEFAULT ((0)),
+    [FK_ComponenteFormacao] INT NOT NULL,
+    [TemAvaliacaoExterna] BIT NOT NULL DEFAULT ((0)),
+    [FK_TipoAvaliacao] INT NOT NULL DEFAULT ((0)),
     [CreatedOn] DATETIME NULL DEFAULT (getdate()),
     [CreatedBy] VARCHAR(50) NULL,
     [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
@@ -232,7 +232,7 @@ CREATE TABLE [dbo].[D_AgrupamentosMISI] (
 GO
 
 CREATE TABLE [dbo].[D_AnoLectivo] (
-    [PK_AnoLectivo] INT NULL,
+    [PK_AnoLectivo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_Escola] INT NULL,
     [Ano] INT NULL,
     [AnoLectivo] VARCHAR(50) NULL,
@@ -263,7 +263,7 @@ CREATE TABLE [dbo].[D_AnoLectivoTempoLectivo] (
 GO
 
 CREATE TABLE [dbo].[D_AnoLectivoTempoLectivoTurma] (
-    [PK_AnoLectivoTempoLectivo] INT NULL,
+    [PK_AnoLectivoTempoLectivo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_AnoLectivo] INT NULL,
     [Tempo] INT NULL,
     [HoraInicio] VARCHAR(50) NULL,
@@ -490,7 +490,7 @@ CREATE TABLE [dbo].[D_ProfissoesExemplosMISI] (
 GO
 
 CREATE TABLE [dbo].[D_SistemaSaude] (
-    [PK_SistemaSaude] INT NULL,
+    [PK_SistemaSaude] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Codigo_SistemaSaude_Dordazo] INT NULL,
     [Nome] VARCHAR(255) NULL,
     [Sigla] VARCHAR(50) NULL
@@ -498,7 +498,7 @@ CREATE TABLE [dbo].[D_SistemaSaude] (
 GO
 
 CREATE TABLE [dbo].[D_SituacaoEmpregoMISI] (
-    [PK_SituacaoEmpregoMISI] INT NULL,
+    [PK_SituacaoEmpregoMISI] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [CodSitEmp] INT NULL,
     [SituacaoEmp] VARCHAR(255) NULL
 )
@@ -586,9 +586,9 @@ CREATE TABLE [dbo].[D_VersaoWeb] (
 GO
 
 CREATE TABLE [dbo].[H_HorarioProfessores] (
-    [PK_HorarioProfessores] INT NULL,
-    [FK_HorarioDatas] INT NULL,
-    [FK_Professor] INT NULL,
+    [PK_HorarioProfessores] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_HorarioDatas] INT NOT NULL,
+    [FK_Professor] INT NOT NULL,
     [CreatedOn] DATETIME NULL,
     [CreatedBy] VARCHAR(250) NULL,
     [ModifiedOn] DATETIME NULL,
@@ -652,7 +652,7 @@ CREATE TABLE [dbo].[M_Habilitacao] (
 GO
 
 CREATE TABLE [dbo].[M_LinhaMatricula] (
-    [PK_LinhaMatricula] INT NULL,
+    [PK_LinhaMatricula] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_Matricula] INT NULL,
     [FK_OfertaTurno] INT NULL,
     [FK_SituacaoMatricula] INT NULL,
@@ -667,7 +667,7 @@ CREATE TABLE [dbo].[M_LinhaMatricula] (
 GO
 
 CREATE TABLE [dbo].[M_LinhaMatriculaFalta] (
-    [PK_LinhaMatriculaFalta] INT NULL,
+    [PK_LinhaMatriculaFalta] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_LinhaMatricula] INT NULL,
     [DataFalta] DATETIME NULL
 )
@@ -705,7 +705,7 @@ CREATE TABLE [dbo].[M_LinhaMatriculaRegistoAvaliacao] (
 GO
 
 CREATE TABLE [dbo].[M_Matricula] (
-    [PK_Matricula] INT NULL,
+    [PK_Matricula] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_Aluno] INT NULL,
     [NumeroOrdemTurma] INT NULL,
     [EncarregadoEducacao] INT NULL,
@@ -724,7 +724,7 @@ CREATE TABLE [dbo].[M_Matricula] (
     [AbandonouApoio] BIT NULL,
     [ActividadeOrientacao] BIT NULL,
     [HorasActividade] FLOAT NULL,
-    [CreatedOn] DATETIME NULL DEFAULT (getdate()),
+    [CreatedOn] DATETIME NOT NULL DEFAULT (getdate()),
     [CreatedBy] VARCHAR(50) NULL,
     [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
     [ModifiedBy] VARCHAR(50) NULL,
@@ -737,7 +737,7 @@ CREATE TABLE [dbo].[M_Matricula] (
 GO
 
 CREATE TABLE [dbo].[M_OfertaCurricular] (
-    [PK_OfertaCurricular] INT NULL,
+    [PK_OfertaCurricular] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_DistribuicaoCurricular] INT NULL,
     [CargaHoraria] FLOAT NULL,
     [Ordem] INT NULL,
@@ -746,7 +746,7 @@ CREATE TABLE [dbo].[M_OfertaCurricular] (
     [FK_Escola] INT NULL,
     [CreatedOn] DATETIME NULL DEFAULT (getdate()),
     [CreatedBy] VARCHAR(50) NULL,
-    [ModifiedOn] DATETIME NULL DEFAULT (getdate()),
+    [ModifiedOn] DATETIME NOT NULL DEFAULT (getdate()),
     [ModifiedBy] VARCHAR(50) NULL
 )
 GO
@@ -769,12 +769,12 @@ CREATE TABLE [dbo].[M_OfertaTurno] (
 GO
 
 CREATE TABLE [dbo].[M_PeriodosFCT] (
-    [PK_PeriodosFCT] INT NULL,
-    [FK_Turma] INT NULL,
-    [NomePeriodo] VARCHAR(255) NULL,
+    [PK_PeriodosFCT] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NOT NULL,
+    [NomePeriodo] VARCHAR(255) NOT NULL,
     [Inicio] DATETIME NULL,
     [Termo] DATETIME NULL,
-    [Ordem] INT NULL,
+    [Ordem] INT NOT NULL,
     [CreatedOn] DATETIME NULL,
     [CreatedBy] VARCHAR(250) NULL,
     [ModifiedOn] DATETIME NULL,
@@ -903,7 +903,7 @@ CREATE TABLE [dbo].[P_ProfessorAgenda] (
 GO
 
 CREATE TABLE [dbo].[T_CODIGOS_POSTAIS] (
-    [ID] INT NULL,
+    [ID] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [IDCodigoPostal_Dordazo] INT NULL,
     [Codigo] VARCHAR(50) NULL,
     [CP3] VARCHAR(50) NULL,

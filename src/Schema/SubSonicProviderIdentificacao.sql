@@ -2,7 +2,7 @@
 -- Tables and columns that the update steps create (CriaTabela, CriaCampo) are left to them.
 
 CREATE TABLE [dbo].[D_MotivoDisciplinar] (
-    [PK_MotivoDisciplinar] INT NULL,
+    [PK_MotivoDisciplinar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Codigo] VARCHAR(50) NULL,
     [Descricao] VARCHAR(255) NULL,
     [FK_Escola] INT NULL,

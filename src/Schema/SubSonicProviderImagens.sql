@@ -21,7 +21,7 @@ CREATE TABLE [dbo].[Imagem] (
 GO
 
 CREATE TABLE [dbo].[LogHorario] (
-    [PK_LogHorario] INT NULL,
+    [PK_LogHorario] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [IP] VARCHAR(50) NULL,
     [Tipo] VARCHAR(250) NULL,
     [AnoTurma] VARCHAR(50) NULL,

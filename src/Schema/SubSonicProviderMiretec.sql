@@ -2,7 +2,7 @@
 -- Tables and columns that the update steps create (CriaTabela, CriaCampo) are left to them.
 
 CREATE TABLE [dbo].[IDENT] (
-    [NUMERO] INT NULL,
+    [NUMERO] INT NOT NULL PRIMARY KEY,
     [NOME] VARCHAR(100) NULL,
     [PAI] VARCHAR(100) NULL,
     [MAE] VARCHAR(100) NULL,
@@ -16,10 +16,10 @@ CREATE TABLE [dbo].[IDENT] (
     [TELEFONE3] VARCHAR(15) NULL,
     [FAX] VARCHAR(15) NULL,
     [EMAIL] VARCHAR(50) NULL,
-    [Deslocado] BIT NULL DEFAULT (0),
+    [Deslocado] BIT NOT NULL DEFAULT (0),
     [Tempo_Percurso] INT NULL DEFAULT (0),
     [N_BENEF] VARCHAR(20) NULL,
-    [FOTOGRAFIA] BIT NULL DEFAULT (0),
+    [FOTOGRAFIA] BIT NOT NULL DEFAULT (0),
     [ID_Servico_Social] INT NULL DEFAULT (0),
     [ID_Naturalidade] INT NULL,
     [ID_Nacionalidade] INT NULL,
@@ -54,8 +54,8 @@ CREATE TABLE [dbo].[IDENT] (
     [ID_SituacaoEmp_Mae] INT NULL,
     [ID_Naturalidade_Mae] INT NULL,
     [ID_Naturalidade_Pai] INT NULL,
-    [Falecido_Pai] BIT NULL DEFAULT (0),
-    [Falecido_Mae] BIT NULL DEFAULT (0),
+    [Falecido_Pai] BIT NOT NULL DEFAULT (0),
+    [Falecido_Mae] BIT NOT NULL DEFAULT (0),
     [SubsidioEntidade] INT NULL,
     [SubsidioNumero] VARCHAR(20) NULL,
     [NIB] VARCHAR(21) NULL,
@@ -100,7 +100,7 @@ CREATE TABLE [dbo].[Ident_Boletim] (
 GO
 
 CREATE TABLE [dbo].[Ident_Vacinas] (
-    [ID_Vacina] INT NULL,
+    [ID_Vacina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Vacina] VARCHAR(50) NULL,
     [Obrigatoria] BIT NOT NULL DEFAULT ((0)),
     [ID_Utilizador] INT NULL DEFAULT ((0)),

@@ -101,13 +101,13 @@ Public Class StandInCommand
 
     Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
         Dim all = Steps()
-        Dim last = all.LastOrDefault()
         Dim sql = "SELECT 0 WHERE 0"
-        If last IsNot Nothing AndAlso last.Condition Is Nothing Then
-            all.RemoveAt(all.Count - 1)
-            sql = last.Sql
+        If all.All(Function(s) s.Condition Is Nothing) Then
+            ' One SQLite command: each SELECT in it gives a result set, as in a T-SQL batch.
+            If all.Count > 0 Then sql = String.Join(";" & vbLf, all.Select(Function(s) s.Sql))
+        Else
+            Run(all)
         End If
-        Run(all)
         Dim c = Inner(sql)
         Return New StandInDataReader(c.ExecuteReader(behavior And CommandBehavior.CloseConnection), c)
     End Function

@@ -51,9 +51,10 @@ Public Class StandInConnection
 
     Public Overrides Sub Open()
         Inner.Open()
-        ' Another connection may be writing the same file: wait for it as SQL Server would.
+        ' Mono.Data.Sqlite sets journal_mode=Delete on open. WAL lets one connection write while others
+        ' hold readers open, as they may under SQL Server; a writer waits for another as it would there.
         Using c = Inner.CreateCommand()
-            c.CommandText = "PRAGMA busy_timeout = 30000"
+            c.CommandText = "PRAGMA journal_mode = WAL; PRAGMA busy_timeout = 30000"
             c.ExecuteNonQuery()
         End Using
     End Sub

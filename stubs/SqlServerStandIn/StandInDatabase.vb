@@ -9,17 +9,12 @@ Public NotInheritable Class StandInDatabase
     Public Shared Sub CreateFromScript(connectionString As String, scriptPath As String)
         Dim script = IO.File.ReadAllText(scriptPath)
         Dim builder As New DbConnectionStringBuilder() With {.ConnectionString = connectionString}
-        Dim file = CStr(builder("Data Source"))
+        Dim file = CStr(builder("Data Source")).Replace("|DataDirectory|", CStr(AppDomain.CurrentDomain.GetData("DataDirectory")))
         For Each f In {file, file & "-wal", file & "-shm"}
             If IO.File.Exists(f) Then IO.File.Delete(f)
         Next
         Using cn As New StandInConnection(connectionString)
             cn.Open()
-            ' WAL lets one connection write while others hold readers open, as they may under SQL Server.
-            Using c = cn.Inner.CreateCommand()
-                c.CommandText = "PRAGMA journal_mode = WAL"
-                c.ExecuteNonQuery()
-            End Using
             Using tx = cn.BeginTransaction(), cmd = cn.CreateCommand()
                 cmd.Transaction = tx
                 cmd.CommandText = script

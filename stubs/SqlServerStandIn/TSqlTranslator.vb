@@ -201,6 +201,8 @@ Public Module TSqlTranslator
         If at(0) = "CREATE" AndAlso w.Take(4).Contains("INDEX") Then Return New List(Of String) From {CreateIndex(t)}
         If at(0) = "ALTER" AndAlso at(1) = "TABLE" Then Return AlterTable(t)
         If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
+        If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
+        If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
         Return New List(Of String) From {String.Concat(Expr(t))}
     End Function
 
@@ -322,6 +324,142 @@ Public Module TSqlTranslator
             Return "ALTER TABLE [" & args(0).Substring(0, dot) & "] RENAME COLUMN [" & args(0).Substring(dot + 1) & "] TO [" & args(1) & "]"
         End If
         Return "ALTER TABLE [" & args(0) & "] RENAME TO [" & args(1) & "]"
+    End Function
+
+    ' ---- UPDATE ... FROM and DELETE alias FROM ----
+
+    Private Function NoDbo(t As List(Of String)) As List(Of String)
+        Dim o As New List(Of String)
+        Dim i = 0
+        While i < t.Count
+            If (Up(t(i)) = "DBO" OrElse Up(t(i)) = "[DBO]") AndAlso UpAt(t, NextTok(t, i)) = "." Then
+                i = NextTok(t, i) + 1
+            Else
+                o.Add(t(i))
+                i += 1
+            End If
+        End While
+        Return o
+    End Function
+
+    ''' <summary>Index of the first word w at parenthesis depth 0 from i on, or t.Count.</summary>
+    Private Function TopLevel(t As List(Of String), i As Integer, ParamArray words() As String) As Integer
+        Dim depth = 0
+        For j = i To t.Count - 1
+            If t(j) = "(" Then depth += 1
+            If t(j) = ")" Then depth -= 1
+            If depth = 0 AndAlso words.Contains(Up(t(j))) Then Return j
+        Next
+        Return t.Count
+    End Function
+
+    ''' <summary>
+    ''' UPDATE T SET T.c = X.c FROM T INNER JOIN X ON cond WHERE w becomes SQLite's
+    ''' UPDATE T SET c = X.c FROM X WHERE (cond) AND (w): SQLite's FROM leaves out the target, and
+    ''' its SET names bare columns.
+    ''' </summary>
+    Private Function UpdateFrom(t As List(Of String)) As List(Of String)
+        Dim setAt = TopLevel(t, 0, "SET")
+        If setAt = t.Count Then Return t
+        Dim target = Bare(t(NextTok(t, NextTok(t, -1))))
+        Dim fromAt = TopLevel(t, setAt, "FROM")
+        ' SET a.b = ... assigns b.
+        Dim o = StripSetQualifiers(t.GetRange(0, fromAt), setAt)
+        If fromAt = t.Count Then Return o
+        Dim whereAt = TopLevel(t, fromAt, "WHERE")
+        Dim first = NextTok(t, fromAt)
+        Dim after = NextTok(t, first)
+        Dim alias_ = Bare(t(first))
+        If after < whereAt AndAlso Not {"INNER", "JOIN", "LEFT", ",", "WHERE"}.Contains(UpAt(t, after)) Then
+            If UpAt(t, after) = "AS" Then after = NextTok(t, after)
+            alias_ = Bare(t(after))
+            after = NextTok(t, after)
+        End If
+        If Not alias_.Equals(target, StringComparison.OrdinalIgnoreCase) Then Return t
+        If alias_ <> Bare(t(first)) Then
+            ' UPDATE alias ... FROM Table alias: SQLite updates Table AS alias.
+            Dim nameAt = NextTok(t, NextTok(t, -1))
+            o(nameAt) = t(first) & " AS " & alias_
+        End If
+        Dim cond As New List(Of String)
+        If UpAt(t, after) = "," Then
+            after = NextTok(t, after)
+        Else
+            If UpAt(t, after) = "INNER" Then after = NextTok(t, after)
+            If UpAt(t, after) <> "JOIN" Then Return t
+            after = NextTok(t, after)
+            Dim onAt = TopLevel(t, after, "ON")
+            Dim condEnd = TopLevel(t, onAt, "INNER", "LEFT", "RIGHT", "JOIN", "CROSS", "WHERE")
+            cond = t.GetRange(onAt + 1, condEnd - onAt - 1)
+            o.Add(" FROM ")
+            o.AddRange(t.GetRange(after, onAt - after))
+            o.AddRange(t.GetRange(condEnd, whereAt - condEnd))
+            after = whereAt
+        End If
+        If after < whereAt Then
+            o.Add(" FROM ")
+            o.AddRange(t.GetRange(after, whereAt - after))
+        End If
+        Dim where = t.GetRange(Math.Min(whereAt + 1, t.Count), Math.Max(t.Count - whereAt - 1, 0))
+        If cond.Count > 0 OrElse where.Count > 0 Then
+            o.Add(" WHERE ")
+            If cond.Count > 0 Then o.Add("(") : o.AddRange(cond) : o.Add(")")
+            If cond.Count > 0 AndAlso where.Count > 0 Then o.Add(" AND ")
+            If where.Count > 0 Then o.Add("(") : o.AddRange(where) : o.Add(")")
+        End If
+        Return o
+    End Function
+
+    Private Function StripSetQualifiers(t As List(Of String), setAt As Integer) As List(Of String)
+        Dim o As New List(Of String)
+        Dim depth = 0
+        Dim i = 0
+        While i < t.Count
+            If t(i) = "(" Then depth += 1
+            If t(i) = ")" Then depth -= 1
+            Dim prev = o.LastOrDefault(Function(x) Not IsWs(x))
+            Dim n = NextTok(t, i)
+            If i > setAt AndAlso depth = 0 AndAlso (Up(prev & "") = "SET" OrElse prev = ",") AndAlso UpAt(t, n) = "." Then
+                i = NextTok(t, n)
+                Continue While
+            End If
+            o.Add(t(i))
+            i += 1
+        End While
+        Return o
+    End Function
+
+    ''' <summary>DELETE a FROM T a INNER JOIN ... WHERE w deletes the rows of T that the join finds.</summary>
+    Private Function DeleteFrom(t As List(Of String)) As List(Of String)
+        Dim aliasAt = NextTok(t, NextTok(t, -1))
+        Dim fromAt = TopLevel(t, aliasAt, "FROM")
+        If fromAt = t.Count Then
+            ' DELETE T WHERE ...: FROM is optional in T-SQL.
+            t.Insert(aliasAt, "FROM ")
+            Return t
+        End If
+        Dim alias_ = Bare(t(aliasAt))
+        Dim table = alias_
+        For j = fromAt + 1 To t.Count - 1
+            If Not IsWs(t(j)) AndAlso Bare(t(j)).Equals(alias_, StringComparison.OrdinalIgnoreCase) Then
+                Dim p = j - 1
+                While p > fromAt AndAlso IsWs(t(p))
+                    p -= 1
+                End While
+                If Up(t(p)) = "AS" Then
+                    p -= 1
+                    While IsWs(t(p))
+                        p -= 1
+                    End While
+                End If
+                If Not {"FROM", "JOIN", ",", "ON", "=", "AND", "OR", "(", "."}.Contains(Up(t(p))) Then table = Bare(t(p))
+                Exit For
+            End If
+        Next
+        Dim o As New List(Of String) From {"DELETE FROM [" & table & "] WHERE rowid IN (SELECT [" & alias_ & "].rowid "}
+        o.AddRange(t.GetRange(fromAt, t.Count - fromAt))
+        o.Add(")")
+        Return o
     End Function
 
     ' ---- expressions ----

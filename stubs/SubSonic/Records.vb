@@ -261,6 +261,15 @@ Namespace Global.SubSonic
             Return schema.Provider.ExecuteQuery(qc)
         End Function
 
+        ''' <summary>Deletes the rows whose column holds the value, flagging them where Delete(keyID) would.</summary>
+        Public Shared Function Delete(columnName As String, oValue As Object) As Integer
+            Dim schema = TableSchemaOfT
+            Dim flag = If(schema.Columns.GetColumn("IsDeleted"), schema.Columns.GetColumn("Deleted"))
+            Dim qc As New QueryCommand(If(flag Is Nothing, "DELETE FROM " & schema.QualifiedName, "UPDATE " & schema.QualifiedName & " SET [" & flag.ColumnName & "] = 1") & " WHERE [" & columnName & "] = @p0", schema.Provider.Name)
+            qc.NewParameter(oValue)
+            Return schema.Provider.ExecuteQuery(qc)
+        End Function
+
         ''' <summary>Removes the row with this key physically. Returns the rows affected.</summary>
         Public Shared Function Destroy(keyID As Object) As Integer
             Dim schema = TableSchemaOfT

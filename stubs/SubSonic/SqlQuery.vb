@@ -148,7 +148,6 @@ Namespace Global.SubSonic
         Friend Provider As DataProvider
         Friend ReadOnly SelectColumns As New List(Of Object)
         Friend IsDistinct As Boolean
-        Friend TopCount As String
         Friend ReadOnly FromTables As New List(Of TableSchema.Table)
         Friend ReadOnly Joins As New List(Of Join)
         Friend ReadOnly Constraints As New List(Of Constraint)
@@ -227,10 +226,6 @@ Namespace Global.SubSonic
             Return NewConstraint("OR", columnName)
         End Function
 
-        Public Function [Or](column As TableSchema.TableColumn) As Constraint
-            Return NewConstraint("OR", column.QualifiedName)
-        End Function
-
         ''' <summary>AND ( condition ... up to CloseExpression.</summary>
         Public Function AndExpression(columnName As String) As Constraint
             _openParen = True
@@ -258,11 +253,6 @@ Namespace Global.SubSonic
 
         Public Function Distinct() As SqlQuery
             IsDistinct = True
-            Return Me
-        End Function
-
-        Public Function Top(count As String) As SqlQuery
-            TopCount = count
             Return Me
         End Function
 
@@ -355,7 +345,6 @@ Namespace Global.SubSonic
             Dim cmd As New QueryCommand("", ActiveProvider.Name)
             Dim sb As New Text.StringBuilder("SELECT ")
             If IsDistinct Then sb.Append("DISTINCT ")
-            If Not String.IsNullOrEmpty(TopCount) Then sb.Append("TOP ").Append(CInt(TopCount)).Append(" ")
             sb.Append(SelectList())
             ' A page is numbered by ROW_NUMBER() in the query's order (else by its first column).
             If PageSize > 0 Then sb.Append(", ROW_NUMBER() OVER (ORDER BY ").Append(If(Orders.Count > 0, String.Join(", ", Orders), FirstColumnText())).Append(") AS [RowNumber]")
