@@ -83,6 +83,6 @@ Public Class Utilizadores
     ''' returns for this key.
     ''' </summary>
     Public Function GetSerializedModel() As BigDataForMP
-        Return NewModelPersistence.DeSerializeModel(Of BigDataForMP)("Profissional-Utilizadores")
+        Return ModelPersister.GetModels(Of BigDataForMP)("Profissional-Utilizadores").Values.FirstOrDefault
     End Function
 End Class

@@ -8,6 +8,12 @@ Imports GalmelioMais.Core
 Imports BriteRix.AnoLectivoCode
 Imports System
 Imports System.ServiceModel
+Imports BriteRix.Actualizacoes_Funcoes
+Imports BriteRix.Actualizacoes_Funcoes2
+Imports BriteRix.Actualizacoes_Funcoes3
+Imports BriteRix.Actualizacoes_Funcoes4
+Imports BriteRix.Actualizacoes_Scripts_Modulos
+Imports BriteRix.Actualizacoes_Excel
 
 Namespace DAL
 

@@ -524,5 +524,30 @@ Partial Public Class CursoService
 
     End Function
 
+    ''' <summary>
+    ''' The technical component's (14) workload for the class, or for every class of its course
+    ''' offer unless counting is per curricular year: Item1 the CargaHoraria sum, Item2 the same
+    ''' converted by each year's lesson length (45 minutes when none), as GetMaximoFaltasMXTurma does.
+    ''' </summary>
+    Private Function GetTotalHorasTemposComponenteTecnica(FKTurma As Integer, PorAnoCurricular As Boolean) As Tuple(Of Double, Double)
+        Dim StrSql As String = "SELECT " & OfertaCurricular.CargaHorariaColumn.QualifiedName & ", ISNULL(" & AnoLectivo.NumMinutosTempoLetivoColumn.QualifiedName & ",0) AS NumMinutosTempoLetivo FROM " & Tables.Turma &
+            " INNER JOIN " & Tables.OfertaCurricular & " ON " & Turma.Pk_TurmaColumn.QualifiedName & " = " & OfertaCurricular.Fk_TurmaColumn.QualifiedName &
+            " INNER JOIN " & Tables.DistribuicaoCurricular & " ON " & OfertaCurricular.Fk_DistribuicaoCurricularColumn.QualifiedName & " = " & DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn.QualifiedName &
+            " INNER JOIN " & Tables.MatrizCurricular & " ON " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " = " & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName &
+            " LEFT OUTER JOIN " & Tables.AnoLectivo & " ON " & Turma.AnoLectivoColumn.QualifiedName & " = " & AnoLectivo.AnoColumn.QualifiedName &
+            " WHERE " & MatrizCurricular.Fk_ComponenteFormacaoColumn.QualifiedName & " = 14 AND " &
+            If(PorAnoCurricular, Turma.Pk_TurmaColumn.QualifiedName & " = @FKTurma", Turma.NumeroOfertaCursoColumn.QualifiedName & " = @NumeroOfertaCurso")
+        Dim Dt As DataTable = SQL.Q(GalmelioMais.Core.[Shared].BdItem.Profissional, StrSql, SQL.Parameter("FKTurma", FKTurma), SQL.Parameter("NumeroOfertaCurso", New Turma(FKTurma).NumeroOfertaCurso))
+        Dim Tempos As Double = 0.0
+        Dim Horas As Double = 0.0
+        For Each Linha As DataRow In Dt.Rows
+            Dim TempoLetivoRef As Double = Linha.[Try](Of Double)("NumMinutosTempoLetivo", 0.0)
+            If TempoLetivoRef = 0 Then TempoLetivoRef = 45
+            Tempos += Linha.[Try](Of Double)("CargaHoraria", 0.0)
+            Horas += Linha.[Try](Of Double)("CargaHoraria", 0.0) / (TempoLetivoRef / 60)
+        Next
+        Return Tuple.Create(Tempos, Horas)
+    End Function
+
 End Class
 End Namespace

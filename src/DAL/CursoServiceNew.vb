@@ -1,4 +1,5 @@
 Imports GalmelioMais.Core
+Imports GalmelioMais.Core.SQL
 Imports GalmelioMais.Core.shared
 Imports GalmelioMais.Core.Extensions
 Imports GalmelioMais.Core.Extensions.Data
@@ -68,7 +69,7 @@ Public Class CursoServiceNew
 
         Dim e As Double = 0
         Dim cp As Double = 0
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("Comp", 14), Lparam.ToArray)
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("Comp", 14), Lparam.ToArray)
 
         Return dt.Distinct("Pk_MatrizCurricular").ToList
     End Function
@@ -79,7 +80,7 @@ Public Class CursoServiceNew
         Dim strSql As String = "SELECT DISTINCT " & Disciplina.Pk_DisciplinaColumn.QualifiedName & " "
         strSql &= "FROM " & Tables.Disciplina & " "
         strSql &= "WHERE (" & Disciplina.Cod_MisiColumn.QualifiedName & " IN " & UtilService.BuildIN(LcodMisi, "") & ") "
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.EmptyParam)
 
         Return dt.Distinct("Pk_Disciplina").ToList
     End Function
@@ -94,7 +95,7 @@ Public Class CursoServiceNew
         strSql &= "AND (" & PlanificacaoCurso.Fk_Turma3Column.QualifiedName & " = @FKTurma3) AND (" & PlanificacaoCurso.DeletedOnColumn.QualifiedName & " IS NULL) "
         strSql &= "ORDER BY " & PlanificacaoCurso.CreatedOnColumn.QualifiedName & " DESC"
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3))
         For Each dr As DataRow In dt.Rows
             Lres.Add(New DTOGenericoPK_Valor(dr.Try("Pk_PlanificacaoCurso", 0), dr.Try("NomePlanificacao", "")))
         Next dr
@@ -112,7 +113,7 @@ Public Class CursoServiceNew
         strSql &= "AND (" & PlanificacaoCurso.Fk_Turma3Column.QualifiedName & " = @FKTurma3) AND (" & PlanificacaoCurso.DeletedOnColumn.QualifiedName & " IS NULL) "
         strSql &= "AND (" & PlanificacaoCurso.NomePlanificacaoColumn.QualifiedName & " = @NomePlanif) "
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3), SQL.Parameter("NomePlanif", If(NomePlanif, "")))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3), SQL.Parameter("NomePlanif", If(NomePlanif, "")))
         If dt.Rows.Count = 0 Then Return 0
         Return dt.Rows(0).Try("Pk_PlanificacaoCurso", 0)
     End Function
@@ -127,7 +128,7 @@ Public Class CursoServiceNew
         strSql &= "AND (" & PlanificacaoCurso.Fk_Turma3Column.QualifiedName & " = @FKTurma3) AND (" & PlanificacaoCurso.DeletedOnColumn.QualifiedName & " IS NULL) "
         strSql &= "AND (ISNULL(" & PlanificacaoCurso.UltimaPlanificacaoAplicadaColumn.QualifiedName & ", 0) <> 0) "
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKTurma1", FKTurma1), SQL.Parameter("FKTurma2", FKTurma2), SQL.Parameter("FKTurma3", FKTurma3))
         If dt.Rows.Count = 0 Then Return 0
         Return dt.Rows(0).Try("Pk_PlanificacaoCurso", 0)
     End Function
@@ -153,7 +154,7 @@ Public Class CursoServiceNew
         strSql &= "WHERE (" & PlanificacaoCurso.DeletedOnColumn.QualifiedName & " IS NULL) "
         strSql &= " AND (" & PlanificacaoCursoHora.Fk_PlanificacaoCursoColumn.QualifiedName & " = @FKPlanificacaoCurso) "
 
-        Dim dtC As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKPlanificacaoCurso", FKPlanificacaoCurso))
+        Dim dtC As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKPlanificacaoCurso", FKPlanificacaoCurso))
         If dtC.Rows.Count = 0 Then Return Dres
         Dim LPKMatriz As List(Of Integer) = dtC.Distinct("FK_MatrizCurricular").ToList
         '*** Lista de modulos (coloca-se os diferentes ciclos)
@@ -169,7 +170,7 @@ Public Class CursoServiceNew
 
         ' A single query fetches the order of every referenced distribution. Rows below are
         ' matched in memory instead of querying per module.
-        Dim dtModulo As DataTable = Q(BD.Item1, strSql, SQL.EmptyParam)
+        Dim dtModulo As DataTable = Q(BdItem.Principal, strSql, SQL.EmptyParam)
 
         '*** Composição final por disciplina, potencialmente com 3 ciclos de modulos
         For Each PKMatriz As Integer In LPKMatriz
@@ -501,13 +502,13 @@ Public Class CursoServiceNew
         strSql &= "WHERE (" & PlanificacaoCurso.Fk_Turma1Column.QualifiedName & " = @PFk_Turma1) AND (" & PlanificacaoCurso.Fk_Turma2Column.QualifiedName & " = @PFk_Turma2) "
         strSql &= "AND (" & PlanificacaoCurso.Fk_Turma3Column.QualifiedName & " = @PFk_Turma3) AND (" & PlanificacaoCurso.DeletedOnColumn.QualifiedName & " IS NULL) "
         strSql &= "AND (" & PlanificacaoCurso.Pk_PlanificacaoCursoColumn.QualifiedName & " <> " & PKPlanificacao & ") "
-        Dim dtL As DataTable = Q(BD.Item1, strSql, SQL.Parameter("PFk_Turma1", objPlanif.Fk_Turma1), SQL.Parameter("PFk_Turma2", objPlanif.Fk_Turma2), SQL.Parameter("PFk_Turma3", objPlanif.Fk_Turma3))
+        Dim dtL As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("PFk_Turma1", objPlanif.Fk_Turma1), SQL.Parameter("PFk_Turma2", objPlanif.Fk_Turma2), SQL.Parameter("PFk_Turma3", objPlanif.Fk_Turma3))
         For Each dr As DataRow In dtL.Rows
             Dim pk As Integer = dr.Try("Pk_PlanificacaoCurso", 0)
             ' Each sibling is updated by its own key. Soft-deleted plans are excluded by the query
             ' above and keep whatever flag they had.
             Dim sqlU As String = "UPDATE " & Tables.PlanificacaoCurso & " SET " & PlanificacaoCurso.Columns.UltimaPlanificacaoAplicada & " = 0 WHERE (" & PlanificacaoCurso.Columns.Pk_PlanificacaoCurso & " = @PK)"
-            X(BD.Item1, sqlU, SQL.Parameter("PK", pk))
+            X(BdItem.Principal, sqlU, SQL.Parameter("PK", pk))
         Next dr
         objPlanif.UltimaPlanificacaoAplicada = True
         objPlanif.Save(UtilizadorLOG)
@@ -560,7 +561,7 @@ Public Class CursoServiceNew
         End If
         strSql &= "GROUP BY " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " "
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKTurma", FKTurma), LpParam.ToArray)
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKTurma", FKTurma), LpParam.ToArray)
         Return dt.Rows.Count > 0
     End Function
     ''' <summary>
@@ -604,7 +605,7 @@ Public Class CursoServiceNew
         strSql &= "FROM " & Tables.DistribuicaoCurricular & " "
         strSql &= "WHERE (" & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " = @FKMatriz) AND (" & DistribuicaoCurricular.AnoColumn.QualifiedName & " = @Ano) "
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKMatriz", FKMatriz), SQL.Parameter("Ano", Ano))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKMatriz", FKMatriz), SQL.Parameter("Ano", Ano))
         If dt.Rows.Count = 0 Then Return 0
         Return dt.Rows(0).Try("Pk_DistribuicaoCurricular", 0)
     End Function
@@ -639,7 +640,7 @@ Public Class CursoServiceNew
         strSql &= "FROM " & Tables.MatrizCurricular & " "
         strSql &= "WHERE (" & MatrizCurricular.Fk_CursoColumn.QualifiedName & " = @FKCursoInicial) "
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKCursoInicial", FKCursoInicial))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKCursoInicial", FKCursoInicial))
 
         For Each dr As DataRow In dt.Rows
             Dim PKMatrizInicial As Integer = dr.Try("Pk_MatrizCurricular", 0)
@@ -675,7 +676,7 @@ Public Class CursoServiceNew
             strSql = "SELECT " & ModuloDisciplina.Fk_ModuloCurricularColumn.QualifiedName & " "
             strSql &= "FROM " & Tables.ModuloDisciplina & " "
             strSql &= "WHERE (" & ModuloDisciplina.Fk_MatrizCurricularColumn.QualifiedName & " = @FKMatrizInicial)"
-            Dim dtd As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKMatrizInicial", PKMatrizInicial))
+            Dim dtd As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKMatrizInicial", PKMatrizInicial))
             ' Module links are recreated for the new matrix. The modules themselves are shared,
             ' not copied.
             For Each drd As DataRow In dtd.Rows
@@ -695,7 +696,7 @@ Public Class CursoServiceNew
 
             ' Only offers of the given classes that use the original matrix are affected. Each one
             ' gets its own new distribution copy, even when several offers shared one before.
-            dtd = Q(BD.Item1, strSql, SQL.Parameter("FKMatrizInicial", PKMatrizInicial))
+            dtd = Q(BdItem.Principal, strSql, SQL.Parameter("FKMatrizInicial", PKMatrizInicial))
             For Each drd As DataRow In dtd.Rows
                 Dim PkOferta As Integer = drd.Try("Pk_OfertaCurricular", 0)
                 Dim PKDistri As Integer = drd.Try("Fk_DistribuicaoCurricular", 0)
@@ -804,7 +805,7 @@ Public Class CursoServiceNew
                 Dim strSql As String = "SELECT " & DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn.QualifiedName & " "
                 strSql &= "FROM " & Tables.DistribuicaoCurricular & " "
                 strSql &= "WHERE (" & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " = @FKMatrizCurricular) AND (" & DistribuicaoCurricular.AnoColumn.QualifiedName & " = " & i & ")"
-                Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKMatrizCurricular", PkMatriz))
+                Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKMatrizCurricular", PkMatriz))
                 ' A missing year leaves that year's distribution key at 0.
                 If dt.Rows.Count > 0 Then
                     Select Case i
@@ -849,7 +850,7 @@ Public Class CursoServiceNew
                 Dim strSql As String = "SELECT " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " "
                 strSql &= "FROM " & Tables.OfertaCurricular & " "
                 strSql &= "WHERE (" & OfertaCurricular.Fk_DistribuicaoCurricularColumn.QualifiedName & " = @FKDist) AND (" & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = @FKTurma)"
-                Dim dtxx As DataTable = Q(BD.Item1, strSql, SQL.Parameter("FKDist", PKDistrCurricular), SQL.Parameter("FKTurma", IDTurmaNovoAno))
+                Dim dtxx As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKDist", PKDistrCurricular), SQL.Parameter("FKTurma", IDTurmaNovoAno))
                 ' An existing offer for this distribution and class is skipped, so repeated calls
                 ' do not duplicate offers.
                 If dtxx.Rows.Count > 0 Then Continue For
@@ -896,7 +897,7 @@ Public Class CursoServiceNew
         strSql &= Tables.Disciplina & " ON " & MatrizCurricular.Fk_DisciplinaColumn.QualifiedName & " = " & Disciplina.Pk_DisciplinaColumn.QualifiedName & " "
         strSql &= "WHERE (" & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " = @PKOfertaC) AND (" & Disciplina.CodigoInternoDiscipExtraColumn.QualifiedName & " = '3')"
 
-        Dim dt As DataTable = Q(BD.Item1, strSql, SQL.Parameter("PKOfertaC", FKOfertaCurricular))
+        Dim dt As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("PKOfertaC", FKOfertaCurricular))
         If dt.Rows.Count > 0 Then Return True
         Return False
 

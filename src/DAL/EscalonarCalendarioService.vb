@@ -1,4 +1,4 @@
-Imports GalmelioServices.Calendarios
+Imports BriteRix.Calendarios
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 Imports System.ServiceModel

@@ -17,7 +17,7 @@ Imports SubSonic
 Imports ServiceStack.Text
 Imports UpdatesProfissional
 Imports InovarServices.GLOBAL_.Profissional
-Imports BriteRix.DAL.HorariosService.HorarioInovarAlunos
+Imports BriteRix.DAL.HorariosService.HorarioGalmelioAlunos
 Imports GalmelioMais.Core.Extensions.Sql
 Imports System.Web
 
@@ -61,9 +61,9 @@ Namespace DAL
       Next
 
       'tempo lectivo
-      Dim TemposLectivos As List(Of InovarServices.DALDTOs.DTOTempoLectivo) = ProfissionalAnoLectivoService.DaListaTemposLectivos(1, AnoLectivo, idTurma, "", "").ToList()
+      Dim TemposLectivos As List(Of DTOTempoLectivo) = ProfissionalAnoLectivoService.DaListaTemposLectivos(1, AnoLectivo, idTurma, "", "").ToList()
       If TemposLectivos Is Nothing Then
-        TemposLectivos = New List(Of InovarServices.DALDTOs.DTOTempoLectivo)
+        TemposLectivos = New List(Of DTOTempoLectivo)
       End If
       ' Grid height is the highest positive tempo defined for the class, e.g. tempos 1 to 10 give
       ' 10 rows; with none defined it stays at 15.
@@ -139,7 +139,7 @@ Namespace DAL
       DadosOferta.AcceptChanges()
 
       'colocar as horas dos tempos letivos
-      Dim hashSalas = InovarServices.EnsinoBasico.UtilService.HashSala(DaHorariosPorDatas.Tables(0).Distinct(Of Integer)(HorarioData.Columns.Fk_Sala))
+      Dim hashSalas = UtilService.HashSala(DaHorariosPorDatas.Tables(0).Distinct(Of Integer)(HorarioData.Columns.Fk_Sala))
 
       ' Keyed by the culture-formatted short date followed by the tempo number, so all cells of
       ' one weekday and tempo share one DTOHorarioDatas and its detail list.
@@ -337,12 +337,12 @@ Namespace DAL
     ''' <param name="fkAluno">aluno a quem pertence o horário</param>
     ''' <param name="DataInicio">Data Inicial do periodo a consultar</param>
     ''' <param name="DataFim">Data Final do periodo a consultar</param>
-    ''' <returns>IEnumerable(Of HorarioInovarAlunos)</returns>
+    ''' <returns>IEnumerable(Of HorarioGalmelioAlunos)</returns>
     ''' <remarks>
     ''' '''Pode ser usado pelo Inovar mais e pelo Inovar Mob
     ''' Só aluna aulas com lesão
     ''' </remarks>
-    Public Shared Function DaHorarioAlunoEntreDatas(fkAluno As Integer, DataInicio As Date, DataFim As Date, AnoLectivo As Integer, SumariosPorHoraInicioFim As Boolean) As IEnumerable(Of HorarioInovarAlunos)
+    Public Shared Function DaHorarioAlunoEntreDatas(fkAluno As Integer, DataInicio As Date, DataFim As Date, AnoLectivo As Integer, SumariosPorHoraInicioFim As Boolean) As IEnumerable(Of HorarioGalmelioAlunos)
 
       ' Returns an empty list without querying when an id is 0, a date is left at Date.MinValue or
       ' Date.MaxValue, or the range is inverted.
@@ -351,7 +351,7 @@ Namespace DAL
           {Date.MinValue, Date.MaxValue}.Contains(DataFim)) OrElse
           DataInicio > DataFim Then
 
-        Return New List(Of HorarioInovarAlunos)
+        Return New List(Of HorarioGalmelioAlunos)
       End If
 
       ' Shifts the student is enrolled in for this school year, skipping enrolment lines with
@@ -389,7 +389,7 @@ Namespace DAL
     ''' <param name="SumariosPorHoraInicioFim">Indica se se faz GroupBy das aulas por hora de início e termo (Específico para TorviNex)</param>
     ''' <param name="dataFiltro">Devolver apenas resultados alterados após a data</param>
     ''' <param name="NomeAbreviado">Devolver apenas as primeiras duas palavras do nome do aluno</param>
-    ''' <returns>IEnumerable(Of HorarioInovarAlunos)</returns>
+    ''' <returns>IEnumerable(Of HorarioGalmelioAlunos)</returns>
     ''' <remarks>
     ''' '''Pode ser usado pelo Inovar mais e pelo Inovar Mob
     ''' Só aluna aulas com lesão
@@ -397,7 +397,7 @@ Namespace DAL
     Public Shared Function DaHorarioAlunoEntreDatas(fkMatricula As Integer, DataInicio As Date, DataFim As Date,
                                                     SumariosPorHoraInicioFim As Boolean,
                                                     dataFiltro As Date?,
-                                                    Optional NomeAbreviado As Boolean = False) As IEnumerable(Of HorarioInovarAlunos)
+                                                    Optional NomeAbreviado As Boolean = False) As IEnumerable(Of HorarioGalmelioAlunos)
 
       ' Same empty-result guard as the student overload, keyed on the enrolment instead of student
       ' and year.
@@ -406,7 +406,7 @@ Namespace DAL
           {Date.MinValue, Date.MaxValue}.Contains(DataFim)) OrElse
           DataInicio > DataFim Then
 
-        Return New List(Of HorarioInovarAlunos)
+        Return New List(Of HorarioGalmelioAlunos)
       End If
 
       ' Filtering by enrolment already fixes the school year, so no year condition is added.
@@ -434,13 +434,13 @@ Namespace DAL
 
     End Function
 
-    Private Shared Function DaHorarioAlunoEntreDatasCommon(queryWhere As String, SumariosPorHoraInicioFim As Boolean, Optional NomeAbreviado As Boolean = False) As IEnumerable(Of HorarioInovarAlunos)
+    Private Shared Function DaHorarioAlunoEntreDatasCommon(queryWhere As String, SumariosPorHoraInicioFim As Boolean, Optional NomeAbreviado As Boolean = False) As IEnumerable(Of HorarioGalmelioAlunos)
 
-      Dim res As New List(Of HorarioInovarAlunos)
+      Dim res As New List(Of HorarioGalmelioAlunos)
 
       Dim sql = DaQueryHorariosBase(queryWhere, True)
 
-      Return DaHorarioInovarAlunosAPartirDaQueryBase(sql, SumariosPorHoraInicioFim, NomeAbreviado)
+      Return DaHorarioGalmelioAlunosAPartirDaQueryBase(sql, SumariosPorHoraInicioFim, NomeAbreviado)
 
     End Function
     ''' <summary>

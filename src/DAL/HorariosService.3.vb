@@ -25,7 +25,7 @@ Partial Public Class HorariosService
                                                     UtilizadorLOG As String, _
                                                     Optional SoAdicionar As Boolean = False)
 
-        Dim oUtilService As New GalmelioServices.GLOBAL_.UtilService
+        Dim oUtilService As New UtilService
 
         'Buscar todos os registos na estrutura de Horários com esta Disciplina
         Dim currentHorarioProfessores As New HorarioProfessoreCollection

@@ -6,7 +6,6 @@ Imports GalmelioMais.Core
 Imports Updates
 Imports BriteRix.DALDTOs
 Imports BriteRix.DAL.Logs
-Imports SubSonic.ActiveRecord
 Imports ElEstudanteDAL.DAL
 Imports SubSonic
 Imports AgregarDAL.DAL
@@ -24,7 +23,7 @@ Namespace DAL
             Dim LogServ As New LogHorarioService(user, ip)
 
             'get PKs of horariosDatas 
-            Dim dt = SQL.Q(SQL.BdItem._1, DB.Select(HorarioData.Columns.Pk_HorarioDatas, HorarioProfessore.Columns.Pk_HorarioProfessores) _
+            Dim dt = SQL.Q([Shared].BdItem.Principal, DB.Select(HorarioData.Columns.Pk_HorarioDatas, HorarioProfessore.Columns.Pk_HorarioProfessores) _
                                                         .From(HorarioData.Schema) _
                                                         .InnerJoin(HorarioProfessore.Fk_HorarioDatasColumn, HorarioData.Pk_HorarioDatasColumn) _
                                                         .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, HorarioData.Fk_OfertaCurricularColumn) _
@@ -46,7 +45,7 @@ Namespace DAL
 
             ' Only log rows for idProfessor are kept. lRefLog is Nothing when none remain, and
             ' GetLogInfo then gets only the explicit ids.
-            Dim ll As List(Of HorarioInovarAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios, UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
+            Dim ll As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios, UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
             Dim lRefLog = ll.FirstOrDefault
 
             Dim strLogInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
@@ -81,7 +80,7 @@ Namespace DAL
             End If
 
             'get DT with PKs of horariosDatas and PK professor-horario-data
-            Dim dt = SQL.Q(SQL.BdItem._1, DB.Select(HorarioData.Columns.Pk_HorarioDatas, HorarioProfessore.Columns.Pk_HorarioProfessores) _
+            Dim dt = SQL.Q([Shared].BdItem.Principal, DB.Select(HorarioData.Columns.Pk_HorarioDatas, HorarioProfessore.Columns.Pk_HorarioProfessores) _
                                                 .From(HorarioData.Schema).
                                                  InnerJoin(HorarioProfessore.Fk_HorarioDatasColumn, HorarioData.Pk_HorarioDatasColumn).
                                                  InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, HorarioData.Fk_OfertaCurricularColumn).
@@ -126,7 +125,7 @@ Namespace DAL
             ' The log lists only slots deleted entirely; removing the link from shared slots is
             ' not logged. It is built before ApagaDoHorario runs, from the PKs it is about to
             ' delete.
-            Dim ll As List(Of HorarioInovarAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios.Except(LPKsHorariosComMultiplosProfessores), UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
+            Dim ll As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios.Except(LPKsHorariosComMultiplosProfessores), UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
             Dim lRefLog = ll.FirstOrDefault
 
             Dim strLogInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
@@ -157,7 +156,7 @@ Namespace DAL
 
             Dim LogServ As New LogHorarioService(user, ip)
 
-            Dim ll As IEnumerable(Of HorarioInovarAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKs, False, False)
+            Dim ll As IEnumerable(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKs, False, False)
 
             ' Groups the log rows by slot PK. Each group gives one log entry and one delete, and
             ' its first row is the reference for the delete. Lookup groups are never empty, so
@@ -187,7 +186,7 @@ Namespace DAL
                                           HorarioData.Columns.HoraInicio & " = @horaInicio",
                                           HorarioData.Columns.HoraTermo & " = @horaTermo",
                                           "DATEPART(dw, " & HorarioData.Columns.Data & ") = DATEPART(dw, " & "'" & lRefLog.Dia.Date.ToSqlDate & "')")
-                SQL.X(SQL.BdItem._1, query, SQL.Parameter("horaInicio", lRefLog.HoraInicio),
+                SQL.X([Shared].BdItem.Principal, query, SQL.Parameter("horaInicio", lRefLog.HoraInicio),
                                             New SqlClient.SqlParameter() {SQL.Parameter("horaTermo", lRefLog.HoraTermo)})
             Next
 
@@ -324,8 +323,8 @@ Namespace DAL
             End If
         End Function
 
-        Public Function DaSumariosDoHorario(pkDisciplina As Integer, pkOfertaTurno As Integer, pkTurma As Integer, data As DateTime, horaInicio As String) As List(Of HorarioInovarAlunos)
-            Dim Rslt = New List(Of HorarioInovarAlunos)
+        Public Function DaSumariosDoHorario(pkDisciplina As Integer, pkOfertaTurno As Integer, pkTurma As Integer, data As DateTime, horaInicio As String) As List(Of HorarioGalmelioAlunos)
+            Dim Rslt = New List(Of HorarioGalmelioAlunos)
 
             ' Summaries with shift 0 also match. Sorting by shift descending puts rows for a
             ' positive pkOfertaTurno before shift 0 ones. horaInicio must equal the stored start
@@ -342,7 +341,7 @@ Namespace DAL
                                                                                                                  pkTurma), SQL.Parameter("pkOfertaTurno", pkOfertaTurno), SQL.Parameter("horaInicio", horaInicio)})
 
             For Each r As DataRow In dtSumario.Rows
-                Rslt.Add(New HorarioInovarAlunos(r.Try("Pk_ProfessorSumario", 0), data.Date, r.Try("Fk_TempoLectivo", 0), r.Try(Of String)("HoraInicio", ""), r.Try(Of String)("HoraFim", ""), r.Try("Fk_OfertaTurno", 0), 0, r.Try(ProfessorSumario.Columns.Fk_Professor, 0), r.Try("Fk_Turma", 0), r.Try("Fk_Disciplina", 0), "", "", "", "", "", "", 0, 0, 0, 0, 0, 0))
+                Rslt.Add(New HorarioGalmelioAlunos(r.Try("Pk_ProfessorSumario", 0), data.Date, r.Try("Fk_TempoLectivo", 0), r.Try(Of String)("HoraInicio", ""), r.Try(Of String)("HoraFim", ""), r.Try("Fk_OfertaTurno", 0), 0, r.Try(ProfessorSumario.Columns.Fk_Professor, 0), r.Try("Fk_Turma", 0), r.Try("Fk_Disciplina", 0), "", "", "", "", "", "", 0, 0, 0, 0, 0, 0))
             Next
             Return Rslt
         End Function

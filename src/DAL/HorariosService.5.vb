@@ -29,7 +29,7 @@ Namespace DAL
             Dim LDisciplinasOpt As New List(Of Integer)
             If D.Rows.Count > 0 Then LDisciplinasOpt = D.ColumnAsList(Of Integer)("Fk_OfertaCurricular").ToList()
 
-            Dim HorariosIniciaiseFins As List(Of HorarioInovarAlunos) = DaHorarioTurmaEntreDatas(FKTurma, DiaInicio, DiaFim, TurmaObj.AnoLectivo, True)
+            Dim HorariosIniciaiseFins As List(Of HorarioGalmelioAlunos) = DaHorarioTurmaEntreDatas(FKTurma, DiaInicio, DiaFim, TurmaObj.AnoLectivo, True)
             ' Periods are built from the full lesson list, before lessons with bad hours are
             ' removed below.
             Dim LTemposTurnoDoDia As List(Of Tempo) = ConstroiListaTemposP077_SumariosInicioFim(HorariosIniciaiseFins)
@@ -60,7 +60,7 @@ Namespace DAL
             If IncluirNomeReduzidoDocente Then
 
                 If HorariosIniciaiseFins IsNot Nothing Then
-                    Dim LFKProfessores = (From m As HorarioInovarAlunos In HorariosIniciaiseFins
+                    Dim LFKProfessores = (From m As HorarioGalmelioAlunos In HorariosIniciaiseFins
                                           Select m.FK_Professor).Distinct().ToList()
                     ' Short names are fetched in one call for the distinct teacher ids.
                     DictNomesReduzidosProfessores = New ProfessorWebServise().GetNomeReduzidoProfessores(LFKProfessores)
@@ -69,7 +69,7 @@ Namespace DAL
 
             ' Key is (DayOfWeek number, period index). All lessons that fall in the same cell are
             ' gathered in one list.
-            Dim DictDisciplinasDataTime = New Dictionary(Of Tuple(Of Integer, Integer), List(Of HorarioInovarAlunos))
+            Dim DictDisciplinasDataTime = New Dictionary(Of Tuple(Of Integer, Integer), List(Of HorarioGalmelioAlunos))
             For Each tempo In LTemposTurnoDoDia
                 DT.Rows.Add("{0} - {1}".FormatWith(tempo.HoraInicio, tempo.HoraTermo))
             Next
@@ -95,7 +95,7 @@ Namespace DAL
                     Dim I As Integer = LTemposTurnoDoDia.FindIndex(Function(T) HoraFicaEntre(MAtual.HoraInicio, T.HoraInicio, T.HoraTermo) OrElse HoraFicaEntre(MAtual.HoraTermo, T.HoraInicio, T.HoraTermo) OrElse (HoraAntes(MAtual.HoraInicio, T.HoraInicio) AndAlso HoraDepois(MAtual.HoraTermo, T.HoraTermo)))
                     Dim TU As Tuple(Of Integer, Integer) = Tuple.Create(CInt(D2), I)
                     If Not DictDisciplinasDataTime.ContainsKey(TU) Then
-                        DictDisciplinasDataTime(TU) = New List(Of HorarioInovarAlunos)
+                        DictDisciplinasDataTime(TU) = New List(Of HorarioGalmelioAlunos)
                     End If
                     DictDisciplinasDataTime(TU).Add(MAtual)
                 Next
@@ -165,7 +165,7 @@ Namespace DAL
             Dim LDisciplinasOpt As New List(Of Integer)
             If D.Rows.Count > 0 Then LDisciplinasOpt = D.ColumnAsList(Of Integer)("Fk_OfertaCurricular").ToList()
 
-            Dim HorariosIniciaiseFins As List(Of HorarioInovarAlunos) = DaHorarioTurmaEntreDatas(FKTurma, DiaInicio, DiaFim, TurmaObj.AnoLectivo, True)
+            Dim HorariosIniciaiseFins As List(Of HorarioGalmelioAlunos) = DaHorarioTurmaEntreDatas(FKTurma, DiaInicio, DiaFim, TurmaObj.AnoLectivo, True)
             Dim LTemposTurnoDoDia As List(Of Tempo) = ConstroiListaTemposP077_SumariosInicioFim(HorariosIniciaiseFins)
 
             HorariosIniciaiseFins.RemoveAll(Function(x)
@@ -190,7 +190,7 @@ Namespace DAL
             If IncluirNomeReduzidoDocente Then
 
                 If HorariosIniciaiseFins IsNot Nothing Then
-                    Dim LFKProfessores = (From m As HorarioInovarAlunos In HorariosIniciaiseFins
+                    Dim LFKProfessores = (From m As HorarioGalmelioAlunos In HorariosIniciaiseFins
                                           Select m.FK_Professor).Distinct().ToList()
                     DictNomesReduzidosProfessores = New ProfessorWebServise().GetNomeReduzidoProfessores(LFKProfessores)
                 End If
@@ -262,7 +262,7 @@ Namespace DAL
                 DTOut.Columns.Add("Sala_Sabado", GetType(String))
                 DTOut.AcceptChanges()
 
-                Dim DictDisciplinasDataTime = New Dictionary(Of Tuple(Of Integer, Integer), List(Of HorarioInovarAlunos))
+                Dim DictDisciplinasDataTime = New Dictionary(Of Tuple(Of Integer, Integer), List(Of HorarioGalmelioAlunos))
                 Dim LOfCurGeral As New List(Of Integer)
                 ' Rows are added in period order, so a row index is also a period index, as in the
                 ' class table.
@@ -286,7 +286,7 @@ Namespace DAL
                         Dim I As Integer = LTemposTurnoDoDia.FindIndex(Function(T) HoraFicaEntre(MAtual.HoraInicio, T.HoraInicio, T.HoraTermo) OrElse HoraFicaEntre(MAtual.HoraTermo, T.HoraInicio, T.HoraTermo) OrElse (HoraAntes(MAtual.HoraInicio, T.HoraInicio) AndAlso HoraDepois(MAtual.HoraTermo, T.HoraTermo)))
                         Dim TU As Tuple(Of Integer, Integer) = Tuple.Create(CInt(D2), I)
                         If Not DictDisciplinasDataTime.ContainsKey(TU) Then
-                            DictDisciplinasDataTime(TU) = New List(Of HorarioInovarAlunos)
+                            DictDisciplinasDataTime(TU) = New List(Of HorarioGalmelioAlunos)
                         End If
                         DictDisciplinasDataTime(TU).Add(MAtual)
                     Next

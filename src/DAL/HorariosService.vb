@@ -89,7 +89,7 @@ Partial Public Class HorariosService
 
         ' Teacher names are fetched once for all distinct teachers instead of once per row. A
         ' teacher missing from the lookup gets Nothing as the name.
-        Dim hashProfessores As Dictionary(Of Integer, String) = GalmelioServices.EnsinoBasico.UtilService.HashNomesProfessores(Professores)
+        Dim hashProfessores As Dictionary(Of Integer, String) = UtilService.HashNomesProfessores(Professores)
 
         Dim ano As AnoLectivoCollection = DB.Select.From(AnoLectivo.Schema).Where(AnoLectivo.Columns.Ano).IsEqualTo(pAnoLectivo) _
                                   .ExecuteAsCollection(Of AnoLectivoCollection)()
@@ -103,7 +103,7 @@ Partial Public Class HorariosService
                                                          .Where(AnoLectivoTempoLectivoTurma.Columns.Fk_AnoLectivo).IsEqualTo(ano.First().Pk_AnoLectivo).And(AnoLectivoTempoLectivoTurma.Columns.Tempo).In(q).And(AnoLectivoTempoLectivoTurma.Columns.Fk_TurmaSeAplicavel).IsEqualTo(idTurma) _
                                                                                        .ExecuteAsCollection(Of AnoLectivoTempoLectivoTurmaCollection)()
         ' Rooms are looked up once by their distinct ids and then indexed per row by idSala.
-        Dim hashSalas = GalmelioServices.GLOBAL_.SalasService.HashSalas(DataTables.Distinct(data, HorarioData.Columns.Fk_Sala))
+        Dim hashSalas = UtilService.HashSala(DataTables.Distinct(data, HorarioData.Columns.Fk_Sala))
         ' Read each row from the data table.
         For Each row As DataRow In data.Rows
             Dim horaInicio As String = DataRows.Try(Of String)(row, HorarioData.Columns.HoraInicio, "")

@@ -3,6 +3,7 @@ Imports GalmelioMais.Core.Extensions.Data
 Imports BriteRix.DALIDENT
 Imports InovarDal.DALMISI
 Imports ServiceStack.Text
+Imports ServiceStack.StringExtensions
 Imports System.IO
 Imports System.IO.Compression
 
@@ -301,15 +302,15 @@ Public Class LogService
 
         Dim Obj As New DTOEE
 
-        Dim Nac As New Nacionalidade_Misi(EncEdu.Fk_Nacionalidade)
-        Dim Nat As New Nacionalidade_Misi(EncEdu.Fk_Naturalidade)
+        Dim Nac As New NacionalidadeMISI(EncEdu.Fk_Nacionalidade)
+        Dim Nat As New NacionalidadeMISI(EncEdu.Fk_Naturalidade)
         Dim CodP As New T_Codigos_Postai(EncEdu.Fk_CodigoPostal)
-        Dim Distr As New Distritos_Misi(EncEdu.Fk_Distrito)
-        Dim Conc As New Concelhos_Misi(EncEdu.Fk_Concelho)
-        Dim Freg As New Freguesias_Misi(EncEdu.Fk_Freguesia)
+        Dim Distr As New DistritosMISI(EncEdu.Fk_Distrito)
+        Dim Conc As New ConcelhosMISI(EncEdu.Fk_Concelho)
+        Dim Freg As New FreguesiasMISI(EncEdu.Fk_Freguesia)
         Dim AF As New AreaFormacao(EncEdu.Fk_FormacaoProfissional)
-        Dim PROF As New Profissao_Misi(EncEdu.Fk_Profissao)
-        Dim SEM As New SituacaoEmprego_Misi(EncEdu.Fk_SituacaoEmprego)
+        Dim PROF As New ProfissaoMISI(EncEdu.Fk_Profissao)
+        Dim SEM As New SituacaoEmpregoMISI(EncEdu.Fk_SituacaoEmprego)
 
         Obj.Tipo = EncEdu.Tipo
         Obj.Nome = EncEdu.Nome

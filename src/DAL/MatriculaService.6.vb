@@ -424,7 +424,7 @@ Namespace DAL
             For Each row As DataRow In dt.Rows
 
                 ' A null postal-code key is read as 0 before loading the postal code row.
-                Dim codigoPostal As New DALMISI.T_Codigos_Postai(DataRows.Try(row, EncarregadoEducacao.Columns.Fk_CodigoPostal, 0))
+                Dim codigoPostal As New T_Codigos_Postai(DataRows.Try(row, EncarregadoEducacao.Columns.Fk_CodigoPostal, 0))
 
                 retorno.Add(DataRows.Try(row, EncarregadoEducacao.Columns.Tipo, "0"))
                 retorno.Add(DataRows.Try(row, EncarregadoEducacao.Columns.Nome, ""))

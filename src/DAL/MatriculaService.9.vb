@@ -9,6 +9,7 @@ Imports BriteRix.DALDTOs
 Imports BriteRix.DALIDENT
 Imports GalmelioMais.Core
 Imports GalmelioMais.Core.Extensions.Data
+Imports DALEntities = BriteRix.DAL
 
 Namespace DAL
 

@@ -4,6 +4,8 @@ Imports GalmelioMais.Core.Extensions.Data
 Imports GalmelioMais.Core
 Imports GalmelioMais.Core.[Shared]
 Imports ServiceStack.Text
+Imports ServiceStack
+Imports GalmelioMais.Core.SQL
 
 Namespace DAL
   Public Class ModuloNaoLecionadoService

@@ -292,6 +292,21 @@ Namespace DAL
 
         End Sub
 
+        ''' <summary>
+        ''' Writes one completion row: the module of one class, tied to its module distribution.
+        ''' </summary>
+        Private Sub SaveModuloConcluido(FKEscola As Integer, FKTurma As Integer, FKDisciplina As Integer, FKComponenteFormacao As Integer, FKModulo As Integer, FKDistribuicaoModulo As Integer, DataConcluido As Date, UtilizadorLOG As String)
+            Dim Regs As New ModuloConcluido()
+            Regs.Fk_Escola = FKEscola
+            Regs.Fk_Turma = FKTurma
+            Regs.Fk_Disciplina = FKDisciplina
+            Regs.Fk_ComponenteFormacao = FKComponenteFormacao
+            Regs.Fk_Modulo = FKModulo
+            Regs.Fk_DistribuicaoModulo = FKDistribuicaoModulo
+            Regs.DataConcluido = DataConcluido
+            Regs.Save(UtilizadorLOG)
+        End Sub
+
         Public Sub RemoveRegistosDuplicadosAvaliacoes_MesmoAluno(DT As DataTable)
 
             Dim lstduplicados As New List(Of DataRow)

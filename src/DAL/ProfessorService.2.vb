@@ -1,4 +1,5 @@
 Imports GalmelioMais.Core
+Imports GalmelioMais.Core.SQL
 Imports GalmelioMais.Core.Extensions
 Imports GalmelioMais.Core.Extensions.Data
 Imports GalmelioMais.Core.Shared

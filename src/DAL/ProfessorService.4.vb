@@ -1,5 +1,7 @@
 Imports SubSonic
 Imports GalmelioMais.Core
+Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core.Extensions.Dates
 Imports BriteRix.DALIDENT.DB
 Imports BriteRix.DALDTOs
 Imports BriteRix.DALEXT

@@ -3,6 +3,7 @@ Imports BriteRix.DALDTOs
 Imports BriteRix.DAL
 
 Imports GalmelioMais.Core.SQL
+Imports GalmelioMais.Core
 Imports InovarMais.BLL.ModDSD
 
 Namespace DAL
@@ -102,10 +103,10 @@ Namespace DAL
             End If
 
             Dim Qry As String = "SELECT " & ProfessorTurno.Pk_ProfessorTurnoColumn.QualifiedName & ", " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " "
-            Qry = Qry & "FROM " & GalmelioMais.Core.Tables.ProfessorTurno & " INNER JOIN "
-            Qry = Qry & GalmelioMais.Core.Tables.OfertaTurno & " ON " & ProfessorTurno.Fk_OfertaTurnoColumn.QualifiedName & " = " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
-            Qry = Qry & GalmelioMais.Core.Tables.Turma & " INNER JOIN "
-            Qry = Qry & GalmelioMais.Core.Tables.OfertaCurricular & " ON " & Turma.Pk_TurmaColumn.QualifiedName & " = " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " ON " & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & " = " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " AND "
+            Qry = Qry & "FROM " & Tables.ProfessorTurno & " INNER JOIN "
+            Qry = Qry & Tables.OfertaTurno & " ON " & ProfessorTurno.Fk_OfertaTurnoColumn.QualifiedName & " = " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
+            Qry = Qry & Tables.Turma & " INNER JOIN "
+            Qry = Qry & Tables.OfertaCurricular & " ON " & Turma.Pk_TurmaColumn.QualifiedName & " = " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " ON " & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & " = " & Turma.Fk_ProfessorDirectorTurmaColumn.QualifiedName & " AND "
             Qry = Qry & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " "
             ' The shift assignment being removed is excluded, so at least one row means the
             ' director keeps another assignment in the class.
@@ -362,7 +363,7 @@ Namespace DAL
                     If Not DsDadosGestRec.Tables(0).Rows.Count = 0 Then
                         If Not DsDadosGestRec.Tables(0).Rows(0)("Morada") Is DBNull.Value Then Morada = DsDadosGestRec.Tables(0).Rows(0)("Morada")
                         If Not DsDadosGestRec.Tables(0).Rows(0)("ID_CodPostal") Is DBNull.Value Then
-                            Dim iCp As New InovarDal.DALMISI.T_Codigos_Postai(CInt(DsDadosGestRec.Tables(0).Rows(0)("ID_CodPostal")))
+                            Dim iCp As New T_Codigos_Postai(CInt(DsDadosGestRec.Tables(0).Rows(0)("ID_CodPostal")))
                             ' The postal code is built as main code, hyphen, then the three-digit
                             ' suffix. For example, Codigo 4700 and CP3 123 give "4700-123".
                             CodPostal = iCp.Codigo & "-" & iCp.CP3
@@ -380,7 +381,7 @@ Namespace DAL
                 ' Values must follow the column order above. Country, CAP number and CAP expiry
                 ' are always empty, and the link type and independent flag are fixed for every
                 ' trainer.
-                Dados.Rows.Add(Tipo, Formador.NumeroContribuinte, Formador.NumID, Formador.Nome, Morada, CodPostal, Pais, Formador.Telefone, "2 - Interno Permanente", "Não", "", "")
+                Dados.Rows.Add(Tipo, Formador.NumeroContribuinte, Formador.NumeroIdentificacao, Formador.Nome, Morada, CodPostal, Pais, Formador.Telefone, "2 - Interno Permanente", "Não", "", "")
                 Dados.AcceptChanges()
             Next
 

@@ -31,7 +31,7 @@ Namespace DAL
                 ' IIf evaluates both branches, so DaPrimeiroUltimoNome runs even when NomeReduzido
                 ' is filled.
                 Professores.Add(New DTOProfessores(ccx.Nome, IIf(Trim(ccx.NomeReduzido) = "", ServicoUtil.DaPrimeiroUltimoNome(ccx.Nome), ccx.NomeReduzido), ccx.NumeroContribuinte,
-                                                   ccx.Email, IDEscola, ccx.Pk_Professor, ccx.Telefone, ccx.NumID, "", "", ccx.ProfessorExternoEscola))
+                                                   ccx.Email, IDEscola, ccx.Pk_Professor, ccx.Telefone, ccx.NumeroIdentificacao, "", "", ccx.ProfessorExterno))
 
             Next
 
@@ -129,9 +129,9 @@ Namespace DAL
                 ' flag is set. A non-blank LoginPretendido or PasswPretendida overrides both for
                 ' every teacher in the list.
                 Dim CodigoUser As String = OProfessor.NumeroContribuinte
-                If LoginBI Then CodigoUser = OProfessor.NumID
+                If LoginBI Then CodigoUser = OProfessor.NumeroIdentificacao
                 Dim CodigoPassw As String = OProfessor.NumeroContribuinte
-                If PasswBI Then CodigoPassw = OProfessor.NumID
+                If PasswBI Then CodigoPassw = OProfessor.NumeroIdentificacao
 
                 If Trim(LoginPretendido) <> "" Then CodigoUser = LoginPretendido
                 If Trim(PasswPretendida) <> "" Then CodigoPassw = PasswPretendida
@@ -399,7 +399,7 @@ Namespace DAL
             ' ProfessorExternoEscola teachers.
             Dim ListaProfessores As New List(Of Professor)
             If SoExternos Then
-                ListaProfessores = New ProfessorCollection().Where(Professor.Columns.ProfessorExternoEscola, True).Load.GetList
+                ListaProfessores = New ProfessorCollection().Where(Professor.Columns.ProfessorExterno, True).Load.GetList
             Else
                 ListaProfessores = New ProfessorCollection().Load.GetList
             End If

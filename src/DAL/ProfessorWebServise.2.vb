@@ -73,15 +73,15 @@ Partial Public Class ProfessorWebServise
                 ' ignored.
                 Select Case CInt(AllRows("Fk_TipoFalta"))
 
-                    Case enumTipoFalta.Injustificada
+                    Case TipoFaltaEnum.Injustificada
                         Falta_Injustificada = 1
-                    Case enumTipoFalta.Justificada
+                    Case TipoFaltaEnum.Justificada
                         Falta_Justificada = 1
-                    Case enumTipoFalta.Material
+                    Case TipoFaltaEnum.Material
                         Falta_Material = 1
-                    Case enumTipoFalta.Disciplinar
+                    Case TipoFaltaEnum.Disciplinar
                         Falta_Disciplinar = 1
-                    Case enumTipoFalta.Pontualidade
+                    Case TipoFaltaEnum.Pontualidade
                         Falta_Pontualidade = 1
                 End Select
 
@@ -160,11 +160,11 @@ Partial Public Class ProfessorWebServise
             End If
 
 
-            If LF.Falta_Injustificada = 1 Then ListaTipoFaltas.Add(enumTipoFalta.Injustificada)
-            If LF.Falta_Material = 1 Then ListaTipoFaltas.Add(enumTipoFalta.Material)
-            If LF.Falta_Disciplinar = 1 Then ListaTipoFaltas.Add(enumTipoFalta.Disciplinar)
-            If LF.Falta_Justificada = 1 Then ListaTipoFaltas.Add(enumTipoFalta.Justificada)
-            If LF.Falta_Pontualidade = 1 Then ListaTipoFaltas.Add(enumTipoFalta.Pontualidade)
+            If LF.Falta_Injustificada = 1 Then ListaTipoFaltas.Add(TipoFaltaEnum.Injustificada)
+            If LF.Falta_Material = 1 Then ListaTipoFaltas.Add(TipoFaltaEnum.Material)
+            If LF.Falta_Disciplinar = 1 Then ListaTipoFaltas.Add(TipoFaltaEnum.Disciplinar)
+            If LF.Falta_Justificada = 1 Then ListaTipoFaltas.Add(TipoFaltaEnum.Justificada)
+            If LF.Falta_Pontualidade = 1 Then ListaTipoFaltas.Add(TipoFaltaEnum.Pontualidade)
 
             ' With no flags set, this student's marks for this slot are cleared. Only the slot
             ' records with this Tempo are removed; records for other slots on the same line stay.

@@ -199,8 +199,8 @@ Namespace DAL
             ' ID. With duplicate IDs the first match wins.
             Dim dtoP As New DTOProfessores("", "", "", "", 0, FKProfessor, "", "", "", "", False)
 
-            If LdtoD.Exists(Function(x) x.IDProfessor = FKProfessor) Then
-                dtoP = LdtoD.Where(Function(x) x.IDProfessor = FKProfessor).FirstOrDefault
+            If LdtoD.Exists(Function(x) x.PK_Professor = FKProfessor) Then
+                dtoP = LdtoD.Where(Function(x) x.PK_Professor = FKProfessor).FirstOrDefault
             End If
 
             Return dtoP

@@ -461,7 +461,7 @@ Namespace DAL
             '"tempo lectivo não é parametro!!
             Dim ListaAlunosP As List(Of DALDTOs.DTOAlunosDaDisciplinaDoProfessor)
             'aqui evoca-se com directorTurma True para se vein todos os alunos da turma
-            ListaAlunosP = DaListaAlunosProfessor_InovarAlunos(IDTurma, 0, True)
+            ListaAlunosP = DaListaAlunosProfessorDirectorTurmaSintesesGlobais(IDTurma)
             ' Slot 0 and empty hours pass no slot or time to the common builder.
             Return DaListaAlunosParaFaltas_Common(0, DataSumario, "", "", ListaAlunosP)
 

@@ -12,11 +12,11 @@ Imports GalmelioMais.Core.SQL
 Imports GalmelioMais.Core.SharedEnums
 Imports GalmelioMais.Core.SharedEnums.OcorrenciaActividadeEnumsSTR
 Imports BriteRix.OrmModelExtraService
-Imports InovarDal.IdentOrmModel
-Imports InovarDal.DataStructRegular
-Imports InovarDal.OrmBaseDAL
+Imports BriteRix.IdentOrmModel
+Imports BriteRix.DataStructRegular
+Imports BriteRix.OrmBaseDAL
 Imports BriteRix.UseHelper
-Imports InovarServices.PeriodosConfiguraveis
+Imports BriteRix.PeriodosConfiguraveis
 
 
 Namespace DAL

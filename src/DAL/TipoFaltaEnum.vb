@@ -6,6 +6,9 @@ Namespace DAL
 ''' </summary>
 Public Enum TipoFaltaEnum As Integer
     Injustificada = 1
+    Material = 2
+    Disciplinar = 3
     Justificada = 4
+    Pontualidade = 5
 End Enum
 End Namespace

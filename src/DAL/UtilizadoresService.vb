@@ -110,7 +110,7 @@ Public Class UtilizadoresService
         Col.Where(ControloAcesso.Columns.Fk_Utilizador, IDUtilizador).OrderByDesc(ControloAcesso.Columns.DataEntrada).Load()
         Dim NomeUtilizador As String = ""
 
-        Dim U As System.Web.Security.MembershipUser = InovarServices.InovarMembership.GetUser(IDUtilizador)
+        Dim U As System.Web.Security.MembershipUser = GalmelioMembership.GetUser(IDUtilizador)
 
         'Pode ser Aluno
         Dim Lig As New LigacaoUtilizadorProfessor(LigacaoUtilizadorProfessor.Columns.Fk_Utilizador, IDUtilizador)
@@ -230,7 +230,7 @@ Public Class UtilizadoresService
                 nome = rowsDT.First.Try("Nome", "")
             End If
             If nome = "" Then
-                Dim U As System.Web.Security.MembershipUser = InovarServices.InovarMembership.GetUser(IDutilizadore)
+                Dim U As System.Web.Security.MembershipUser = GalmelioMembership.GetUser(IDutilizadore)
                 If U IsNot Nothing Then
                     nome = U.UserName
                 End If
@@ -305,7 +305,7 @@ Public Class UtilizadoresService
 
     Public Function CheckUtilizadorInovar(Login As String, Passw As String) As Boolean
 
-        If (UCase(Login) = "INOVAR" Or UCase(Login) = "APRESENTACAO") And (New InovarServices.GLOBAL_.UtilService().ToMD5(Passw) = "<PASSWORD_HASH>") Then
+        If (UCase(Login) = "INOVAR" Or UCase(Login) = "APRESENTACAO") And (New UtilService().ToMD5(Passw) = "<PASSWORD_HASH>") Then
             Return True
         Else
             Return False

@@ -52,7 +52,11 @@ Public Class StandInCommand
         If CommandType = CommandType.StoredProcedure Then
             Throw New NotSupportedException("SQL Server stand-in: stored procedures don't run on SQLite (" & CommandText & ")")
         End If
-        Return TSqlTranslator.Translate(CommandText)
+        Dim result = TSqlTranslator.Translate(CommandText, AddressOf _connection.IsDateColumn)
+        For Each name In TSqlTranslator.Databases
+            _connection.Attach(name)
+        Next
+        Return result
     End Function
 
     Private Function Inner(sql As String) As SqliteCommand

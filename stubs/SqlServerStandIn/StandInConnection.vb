@@ -59,6 +59,45 @@ Public Class StandInConnection
         End Using
     End Sub
 
+    Private _dateColumns As HashSet(Of String)
+    Private ReadOnly _attached As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+
+    ''' <summary>The SQLite file that a connection string names.</summary>
+    Friend Shared Function FileOf(connectionString As String) As String
+        Dim builder As New DbConnectionStringBuilder() With {.ConnectionString = connectionString}
+        Return CStr(builder("Data Source")).Replace("|DataDirectory|", CStr(AppDomain.CurrentDomain.GetData("DataDirectory")))
+    End Function
+
+    ''' <summary>Attaches the database called name, the file of that name beside this one, as SQL Server
+    ''' reaches another database of the same server by its name.</summary>
+    Friend Sub Attach(name As String)
+        If _attached.Contains(name) Then Return
+        Dim file = FileOf(ConnectionString)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "ATTACH DATABASE @file AS [" & name & "]"
+            c.Parameters.Add(New SqliteParameter("@file", IO.Path.Combine(IO.Path.GetDirectoryName(file), name & IO.Path.GetExtension(file))))
+            c.ExecuteNonQuery()
+        End Using
+        _attached.Add(name)
+    End Sub
+
+    ''' <summary>Whether some table of this database declares a column of that name as a date.</summary>
+    Friend Function IsDateColumn(name As String) As Boolean
+        If _dateColumns Is Nothing Then
+            _dateColumns = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+            Using c = Inner.CreateCommand()
+                c.CommandText = "SELECT DISTINCT p.name FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
+                                "WHERE m.type = 'table' AND upper(p.type) IN ('DATETIME', 'DATE', 'SMALLDATETIME', 'DATETIME2')"
+                Using r = c.ExecuteReader()
+                    While r.Read()
+                        _dateColumns.Add(r.GetString(0))
+                    End While
+                End Using
+            End Using
+        End If
+        Return _dateColumns.Contains(name)
+    End Function
+
     Public Overrides Sub Close()
         Inner.Close()
     End Sub

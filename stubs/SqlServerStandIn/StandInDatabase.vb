@@ -8,8 +8,7 @@ Public NotInheritable Class StandInDatabase
     ''' replaced) and runs the T-SQL script (CREATE TABLE ..., GO batches) on it.</summary>
     Public Shared Sub CreateFromScript(connectionString As String, scriptPath As String)
         Dim script = IO.File.ReadAllText(scriptPath)
-        Dim builder As New DbConnectionStringBuilder() With {.ConnectionString = connectionString}
-        Dim file = CStr(builder("Data Source")).Replace("|DataDirectory|", CStr(AppDomain.CurrentDomain.GetData("DataDirectory")))
+        Dim file = StandInConnection.FileOf(connectionString)
         For Each f In {file, file & "-wal", file & "-shm"}
             If IO.File.Exists(f) Then IO.File.Delete(f)
         Next

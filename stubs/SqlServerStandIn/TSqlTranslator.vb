@@ -4,14 +4,14 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>One SQLite statement, or an IF whose Condition (a SELECT giving 0 or 1) picks a branch.</summary>
-Public Class TSqlStep
+Friend Class TSqlStep
     Public Sql As String
     Public Condition As String
     Public ThenSteps As New List(Of TSqlStep)
     Public ElseSteps As New List(Of TSqlStep)
 End Class
 
-Public Module TSqlTranslator
+Friend Module TSqlTranslator
 
     Private ReadOnly TokenPattern As New Regex(
         "\s+|--[^\n]*|/\*.*?\*/|[Nn]?'(?:[^']|'')*'|\[[^\]]*\]|""[^""]*""|[\p{L}_@#$][\p{L}\p{N}_@#$]*|\d+(?:\.\d+)?|<=|>=|<>|!=|\|\||.",
@@ -30,8 +30,16 @@ Public Module TSqlTranslator
         "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table','view'))"
     Private Const IndexesView As String = "(SELECT name COLLATE NOCASE AS name FROM sqlite_master WHERE type = 'index')"
 
-    ''' <summary>The steps that run a T-SQL command text on SQLite.</summary>
-    Public Function Translate(tsql As String) As List(Of TSqlStep)
+    <ThreadStatic> Private _isDateColumn As Func(Of String, Boolean)
+
+    ''' <summary>The other databases that the last translated text names, as in [Ident].[dbo].[T].</summary>
+    <ThreadStatic> Friend Databases As HashSet(Of String)
+
+    ''' <summary>The steps that run a T-SQL command text on SQLite. isDateColumn tells whether a column
+    ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it.</summary>
+    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing) As List(Of TSqlStep)
+        _isDateColumn = isDateColumn
+        Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim steps As New List(Of TSqlStep)
         For Each batch In Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
             Dim t = Tokenize(batch)
@@ -464,10 +472,23 @@ Public Module TSqlTranslator
 
     ' ---- expressions ----
 
+    Private ReadOnly Comparisons As String() = {"=", "<", ">", "<=", ">=", "<>", "!=", "BETWEEN"}
+
+    ''' <summary>'20120901' or '2012-09-01' as stored dates are written: '2012-09-01 00:00:00'.</summary>
+    Private Function DateLiteral(tok As String) As String
+        Dim m = Regex.Match(tok, "^'(\d{4})(-?)(\d\d)\2(\d\d)( \d\d:\d\d)?(:\d\d)?(\.\d+)?'$")
+        If Not m.Success Then Return tok
+        Dim y = CInt(m.Groups(1).Value), mo = CInt(m.Groups(3).Value), d = CInt(m.Groups(4).Value)
+        If y < 1900 OrElse y > 2100 OrElse mo < 1 OrElse mo > 12 OrElse d < 1 OrElse d > DateTime.DaysInMonth(y, mo) Then Return tok
+        Return "'" & m.Groups(1).Value & "-" & m.Groups(3).Value & "-" & m.Groups(4).Value &
+            If(m.Groups(5).Success, m.Groups(5).Value, " 00:00") & If(m.Groups(6).Success, m.Groups(6).Value, ":00") & m.Groups(7).Value & "'"
+    End Function
+
     Private Function Expr(t As List(Of String)) As List(Of String)
         Dim o As New List(Of String)
         Dim limits As New Dictionary(Of Integer, String)
         Dim depth = 0
+        Dim between = False, compared = ""
         Dim i = 0
         While i < t.Count
             Dim tok = t(i)
@@ -476,6 +497,8 @@ Public Module TSqlTranslator
             Dim nu = UpAt(t, nx)
             Dim call_ = nu = "("
             If (u = "DBO" OrElse u = "[DBO]") AndAlso nu = "." Then
+                ' Db.dbo.T names a table of another database, which the connection attaches as Db.
+                If o.Count > 1 AndAlso o(o.Count - 1) = "." Then Databases.Add(Bare(o(o.Count - 2)))
                 i = nx + 1
                 Continue While
             End If
@@ -549,11 +572,26 @@ Public Module TSqlTranslator
                     Continue While
                 Case "SYSINDEXES"
                     o.Add(IndexesView)
+                Case "BETWEEN"
+                    between = True
+                    compared = o.LastOrDefault(Function(x) Not IsWs(x))
+                    o.Add(tok)
                 Case "+"
                     ' + between strings joins them.
                     Dim prev = o.LastOrDefault(Function(x) Not IsWs(x))
                     o.Add(If(prev IsNot Nothing AndAlso prev.StartsWith("'") OrElse nx < t.Count AndAlso t(nx).StartsWith("'"), "||", tok))
                 Case Else
+                    ' A date literal takes the form that dates are stored in, as SQL Server converts it
+                    ' for a datetime column; a bare 'yyyyMMdd' only where it is compared or assigned.
+                    Dim sig = o.Where(Function(x) Not IsWs(x)).ToList()
+                    Dim prev = Up(If(sig.LastOrDefault(), ""))
+                    If Comparisons.Contains(prev) AndAlso prev <> "BETWEEN" AndAlso sig.Count > 1 Then compared = sig(sig.Count - 2)
+                    If tok.StartsWith("'") AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse
+                            (Comparisons.Contains(prev) OrElse prev = "AND" AndAlso between) AndAlso
+                            (_isDateColumn Is Nothing OrElse _isDateColumn(Bare(If(compared, ""))))) Then
+                        tok = DateLiteral(tok)
+                    End If
+                    If prev = "AND" AndAlso Not IsWs(tok) Then between = False
                     o.Add(tok)
             End Select
             i += 1

@@ -29,7 +29,7 @@ Namespace DAL.Logs
         End Enum
 
         Sub New(ByVal utilizador As String, ByVal ip As String)
-            _utilizador = InovarServices.EnsinoBasico.UtilService.BuildBySubSonic(utilizador, " r" & My.Application.Info.Version.Revision, CInt(LogHorario.CreatedByColumn.MaxLength))
+            _utilizador = UtilService.BuildBySubSonic(utilizador, " r" & My.Application.Info.Version.Revision, CInt(LogHorario.CreatedByColumn.MaxLength))
             _ip = ip
         End Sub
 
@@ -136,7 +136,7 @@ Namespace DAL.Logs
 
         Public Function GetLogWithDetails(ByVal task As String) As IEnumerable(Of LogHorarioItem)
             Dim lst As New List(Of LogHorarioItem)
-            Dim sharedService As New InovarServices.GLOBAL_.UtilService()
+            Dim sharedService As New UtilService()
             ' Any failure ends the loop silently and returns only the items gathered so far.
             Try
                 For Each log As Tuple(Of LogType, List(Of Integer)) In GetLogIDsFromLogAndArchivedLog(task)
@@ -220,7 +220,7 @@ Namespace DAL.Logs
 
         Public Function GetLogsAsDataTableWithDetails(ByVal task As String) As IEnumerable(Of LogItem)
             Dim lst As New List(Of LogHorarioItem)
-            Dim sharedService As New InovarServices.GLOBAL_.UtilService()
+            Dim sharedService As New UtilService()
             ' Any failure ends the loop silently and returns only the items gathered so far.
             Try
                 For Each log As Tuple(Of LogType, List(Of Integer)) In GetLogIDsFromLogAndArchivedLog(task)
@@ -382,7 +382,7 @@ Namespace DAL.Logs
         ''' When horario is given, its values are used and the IDs are ignored. Otherwise only IDs
         ''' above zero are looked up, and Aplicacao is always Profissional.
         ''' </summary>
-        Public Shared Function GetLogInfo(ByVal horario As HorariosService.HorarioInovarAlunosParaLogs, ByVal idTurma As Integer, ByVal idDisciplina As Integer, ByVal idProfessor As Integer, ByVal dataInicio As Date?, ByVal dataTermo As Date?) As LogHorarioItem
+        Public Shared Function GetLogInfo(ByVal horario As HorariosService.HorarioGalmelioAlunosParaLogs, Optional ByVal idTurma As Integer = 0, Optional ByVal idDisciplina As Integer = 0, Optional ByVal idProfessor As Integer = 0, Optional ByVal dataInicio As Date? = Nothing, Optional ByVal dataTermo As Date? = Nothing) As LogHorarioItem
             Dim logItem As New LogHorarioItem
             logItem.Aplicacao = GalmelioMais.Core.Shared.AppItem.Profissional
             logItem.DataInicio = dataInicio
