@@ -63,14 +63,15 @@ Partial Public Class Actualizacoes_Funcoes
     ''' Creates a course and returns its key. Each entry of Disciplinas is
     ''' "FK_Disciplina#Ordem#CargaHorariaTotal#FK_GrupoOpcaoDisciplinar#FK_ComponenteFormacao" (an empty
     ''' field is stored as NULL) and becomes one row of the course's curricular matrix;
-    ''' ModulosPorDisciplina links each discipline's modules to that row. The callers check first
+    ''' ModulosPorDisciplina links each discipline's modules to that row. The callers give no
+    ''' assessment type, typology or training area, so those keys are 0. The callers check first
     ''' whether the course exists.
     ''' </summary>
     Public Shared Function CriaNovoCurso(ByVal NomeProvider As String, ByVal IDEscola As Integer, ByVal Nome As String, ByVal AnoInicial As Integer, ByVal Duracao As Integer, ByVal FK_SistemaEnsino As Integer, ByVal FK_NivelEnsino As Integer,
                                          ByVal Disciplinas As List(Of String), ByVal ModulosPorDisciplina As Dictionary(Of Integer, List(Of Integer)), ByVal CodigoReferenciaUFCD As String, ByVal Portaria As String, ByVal LogVersao As String) As Integer
         Dim cnn As String = DataService.GetInstance(NomeProvider).DefaultConnectionString
-        Dim s As String = "INSERT INTO C_Curso (Nome, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Portaria, FK_Escola, CodigoReferenciaUFCD, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
-                          "VALUES (@Nome, @AnoInicial, @Duracao, @FK_SistemaEnsino, @FK_NivelEnsino, @Portaria, @IDEscola, @CodigoReferenciaUFCD, GETDATE(), @LogVersao, GETDATE(), @LogVersao); SELECT SCOPE_IDENTITY()"
+        Dim s As String = "INSERT INTO C_Curso (Nome, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, FK_TipoAvaliacao, FK_TipologiaCurso, FK_AreaFormacao, Portaria, FK_Escola, CodigoReferenciaUFCD, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
+                          "VALUES (@Nome, @AnoInicial, @Duracao, @FK_SistemaEnsino, @FK_NivelEnsino, 0, 0, 0, @Portaria, @IDEscola, @CodigoReferenciaUFCD, GETDATE(), @LogVersao, GETDATE(), @LogVersao); SELECT SCOPE_IDENTITY()"
         Dim pkCurso As Integer = CInt(SQL.Q(cnn, s, SQL.Parameter("Nome", Nome), SQL.Parameter("AnoInicial", AnoInicial), SQL.Parameter("Duracao", Duracao),
                                             SQL.Parameter("FK_SistemaEnsino", FK_SistemaEnsino), SQL.Parameter("FK_NivelEnsino", FK_NivelEnsino), SQL.Parameter("Portaria", If(Portaria, "")),
                                             SQL.Parameter("IDEscola", IDEscola), SQL.Parameter("CodigoReferenciaUFCD", CStr(CodigoReferenciaUFCD)), SQL.Parameter("LogVersao", If(LogVersao, ""))).Rows(0)(0))

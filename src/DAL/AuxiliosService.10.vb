@@ -249,7 +249,7 @@ Namespace DAL
             End If
 
 
-            Dim utilService = New GLOBAL_.UtilService()
+            Dim utilService = New UtilService()
 
             'Preencher os tempos com os horários do ano lectivo corespondente
             Dim tempovsanoLeitivo = tempos.Select(Function(tempo) New With

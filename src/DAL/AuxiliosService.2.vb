@@ -153,7 +153,7 @@ Partial Public Class AuxiliosService
    Public Function CreateCodigoPostal(CP4 As String, CP3 As String, Localidade As String, UtilizadorLOG As String) As Integer
 
       ' The postal code is saved as current, not old, and the new key is returned.
-      Dim NovoCP As New InovarDal.DALMISI.T_Codigos_Postai(0)
+      Dim NovoCP As New T_Codigos_Postai(0)
       NovoCP.IDCodigoPostal_Dordazo = 0
 
       NovoCP.Codigo = CP4

@@ -8,7 +8,7 @@ Partial Public Class AuxiliosService
     ''' <summary>
     ''' Connection for the student identity tables (I_IdentAluno).
     ''' </summary>
-    Dim cnnIdent As String
+    Dim cnnIdent As String = SubSonic.DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString
 
 
     ''' <summary>
@@ -72,8 +72,8 @@ Partial Public Class AuxiliosService
         sql &= "WHERE (" & UtilService.SQLIsBetween("M_LinhaMatriculaModulo.DataNota", DataInicio.Date, DataFim.Date) & ") AND (M_LinhaMatriculaModulo.NotaPorEquivalencia <> 1) AND "
         sql &= "(M_Turma.AnoLectivo = @AnoLetivo) AND (M_LinhaMatriculaModulo.Nota <> 0)"
 
-        Dim dtl As DataTable = SQL.Q(cnn, sql, _
-          SQL.Parameter("AnoLetivo", AnoLetivo))
+        Dim dtl As DataTable = GalmelioMais.Core.SQL.Q(cnn, sql, _
+          GalmelioMais.Core.SQL.Parameter("AnoLetivo", AnoLetivo))
 
         ' The early return keeps the column layout, so callers always get the same schema.
         If dtl.Rows.Count = 0 Then Return dtRet
@@ -200,7 +200,7 @@ Partial Public Class AuxiliosService
         sql &= "ORDER BY AnoLectivo, FK_Ano "
 
 
-        Dim dtMatriculas As DataTable = SQL.Q(cnn, sql, SQL.EmptyParam)
+        Dim dtMatriculas As DataTable = GalmelioMais.Core.SQL.Q(cnn, sql, GalmelioMais.Core.SQL.EmptyParam)
 
 
         If dtMatriculas.Rows.Count = 0 Then Return lsDTODisciplinasHabilitacoes
@@ -212,7 +212,7 @@ Partial Public Class AuxiliosService
         ' for all students.
         sql = "SELECT PK_IdentAluno, NOME, NumeroProcesso FROM I_IdentAluno WHERE (PK_IdentAluno IN " & UtilService.BuildIN(lsIdsAlunos, "") & ")"
 
-        Dim dtIdentAluno As DataTable = SQL.Q(cnnIdent, sql, SQL.EmptyParam)
+        Dim dtIdentAluno As DataTable = GalmelioMais.Core.SQL.Q(cnnIdent, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         For Each r As DataRow In dtMatriculas.Rows
 
@@ -274,7 +274,7 @@ Partial Public Class AuxiliosService
         sql &= "GROUP BY M_Matricula.FK_Aluno "
 
 
-        Dim dtMatriculas As DataTable = SQL.Q(cnn, sql, SQL.EmptyParam)
+        Dim dtMatriculas As DataTable = GalmelioMais.Core.SQL.Q(cnn, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         For Each dr As DataRow In dtMatriculas.Rows
 
@@ -368,7 +368,7 @@ Partial Public Class AuxiliosService
         sql &= "GROUP BY M_Habilitacao.PK_Habilitacao, M_Habilitacao.FK_Matricula, M_Habilitacao.PAP, M_Habilitacao.FCT, M_Habilitacao.MCD, M_Habilitacao.MediaAcessoES, M_Matricula.FK_Aluno "
         sql &= "HAVING (M_Habilitacao.MCD <> 0) AND (M_Habilitacao.MediaAcessoES <> 0) AND (M_Habilitacao.PAP <> 0) AND (M_Habilitacao.FCT <> 0) "
 
-        Dim dt As DataTable = SQL.Q(cnn, sql, SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(cnn, sql, GalmelioMais.Core.SQL.EmptyParam)
 
 
         For Each dr As DataRow In dt.Rows

@@ -10,7 +10,7 @@ Partial Public Class AuxiliosService
     ''' <summary>
     ''' Connection string used by every query in this class.
     ''' </summary>
-    Private cnn As String
+    Private cnn As String = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
 
 
 #Region "SIGE3"
@@ -180,6 +180,43 @@ Partial Public Class AuxiliosService
 
         Return LstRet
 
+    End Function
+
+    ''' <summary>
+    ''' The absences of the classes of school year AnoLetivo between DataMin and DataMax, one row per
+    ''' absence slot: PK_Turma, Disciplina (the subject's full name), FK_Aluno, DataFalta, Tempo and
+    ''' TipoFalta (the type's letter, "I", "J" ...).
+    ''' </summary>
+    Private Function GetTabelaFaltas(ByVal AnoLetivo As Integer, ByVal DataMin As Date, ByVal DataMax As Date) As DataTable
+        Dim strSQL As String = "SELECT M_Turma.PK_Turma, C_Disciplina.NomeExtenso AS Disciplina, M_Matricula.FK_Aluno, M_LinhaMatriculaFalta.DataFalta, M_TempoTipoFalta.Tempo, D_TipoFalta.Letra AS TipoFalta "
+        strSQL &= "FROM M_TempoTipoFalta INNER JOIN D_TipoFalta ON M_TempoTipoFalta.Fk_TipoFalta = D_TipoFalta.PK_TipoFalta "
+        strSQL &= "INNER JOIN M_LinhaMatriculaFalta ON M_TempoTipoFalta.FK_LinhaMatriculaFalta = M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta "
+        strSQL &= "INNER JOIN M_LinhaMatricula ON M_LinhaMatriculaFalta.FK_LinhaMatricula = M_LinhaMatricula.PK_LinhaMatricula "
+        strSQL &= "INNER JOIN M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula "
+        strSQL &= "INNER JOIN M_OfertaTurno ON M_LinhaMatricula.FK_OfertaTurno = M_OfertaTurno.PK_OfertaTurno "
+        strSQL &= "INNER JOIN M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular "
+        strSQL &= "INNER JOIN M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma "
+        strSQL &= "INNER JOIN C_DistribuicaoCurricular ON M_OfertaCurricular.FK_DistribuicaoCurricular = C_DistribuicaoCurricular.PK_DistribuicaoCurricular "
+        strSQL &= "INNER JOIN C_MatrizCurricular ON C_DistribuicaoCurricular.FK_MatrizCurricular = C_MatrizCurricular.PK_MatrizCurricular "
+        strSQL &= "INNER JOIN C_Disciplina ON C_MatrizCurricular.FK_Disciplina = C_Disciplina.PK_Disciplina "
+        strSQL &= "WHERE (M_Turma.AnoLectivo = @AnoLetivo) AND (" & UtilService.SQLIsBetween("M_LinhaMatriculaFalta.DataFalta", DataMin, DataMax) & ")"
+        Return SQL.Q(cnn, strSQL, SQL.Parameter("AnoLetivo", AnoLetivo))
+    End Function
+
+    ''' <summary>
+    ''' The lesson summaries of the classes of school year AnoLetivo between DataMin and DataMax:
+    ''' PK_Turma, Disciplina (full name), Tempo (the grid slot), Codigo and Designacao of the module,
+    ''' and DataSumario.
+    ''' </summary>
+    Private Function GetTabelaSumarios(ByVal AnoLetivo As Integer, ByVal DataMin As Date, ByVal DataMax As Date) As DataTable
+        Dim strSQL As String = "SELECT M_Turma.PK_Turma, C_Disciplina.NomeExtenso AS Disciplina, D_AnoLectivoTempoLectivoTurma.Tempo, C_ModuloCurricular.Codigo, C_ModuloCurricular.Designacao, P_ProfessorSumario.DataSumario "
+        strSQL &= "FROM P_ProfessorSumario INNER JOIN M_Turma ON P_ProfessorSumario.FK_Turma = M_Turma.PK_Turma "
+        strSQL &= "INNER JOIN C_Disciplina ON P_ProfessorSumario.FK_Disciplina = C_Disciplina.PK_Disciplina "
+        strSQL &= "INNER JOIN D_AnoLectivoTempoLectivoTurma ON P_ProfessorSumario.FK_TempoLectivo = D_AnoLectivoTempoLectivoTurma.PK_AnoLectivoTempoLectivo "
+        strSQL &= "INNER JOIN M_DistribuicaoModulo ON P_ProfessorSumario.FK_DistribuicaoModulo = M_DistribuicaoModulo.PK_DistribuicaoModulo "
+        strSQL &= "INNER JOIN C_ModuloCurricular ON M_DistribuicaoModulo.FK_ModuloCurricular = C_ModuloCurricular.PK_ModuloCurricular "
+        strSQL &= "WHERE (M_Turma.AnoLectivo = @AnoLetivo) AND (" & UtilService.SQLIsBetween("P_ProfessorSumario.DataSumario", DataMin, DataMax) & ")"
+        Return SQL.Q(cnn, strSQL, SQL.Parameter("AnoLetivo", AnoLetivo))
     End Function
 
 #End Region

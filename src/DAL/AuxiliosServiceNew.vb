@@ -4,9 +4,10 @@ Imports GalmelioMais.Core.Extensions
 Imports GalmelioMais.Core.Extensions.Data
 Imports GalmelioMais.Core.[Shared]
 Imports ServiceStack.Text
+Imports ServiceStack
 Imports SubSonic
 Imports System.Collections.Concurrent
-Imports InovarDal.DataStructRegular
+Imports BriteRix.DataStructRegular
 
 Namespace DAL
 ''' <summary>
@@ -475,7 +476,7 @@ Public Class AuxiliosServiceNew
         ' updates
         If lsts.Any Then
             ' The column's max length is passed along with the suffixed user name.
-            Dim usermod = InovarServices.EnsinoBasico.UtilService.BuildBySubSonic($"{user}_(aux_configs)", ip, Turma.ModifiedByColumn.MaxLength)
+            Dim usermod = UtilService.BuildBySubSonic($"{user}_(aux_configs)", ip, Turma.ModifiedByColumn.MaxLength)
             ' All updates go in one batch separated by ";", sharing one user and one local
             ' timestamp.
             SQL.X(BdItem.Principal, String.Join(";", lsts), New SqlClient.SqlParameter("pUser", usermod), New SqlClient.SqlParameter("pDate", Now))

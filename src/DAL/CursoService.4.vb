@@ -120,8 +120,8 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(Curso.NomeColumn, "NomeCurso", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.Count)
+          New Aggregate(Curso.NomeColumn, "NomeCurso", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
@@ -152,8 +152,8 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(Curso.Pk_CursoColumn, "IDCurso", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.Count)
+          New Aggregate(Curso.Pk_CursoColumn, "IDCurso", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _

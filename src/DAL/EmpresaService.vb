@@ -1,4 +1,4 @@
-Imports GalmelioDal.DALMISI
+Imports BriteRix.DAL
 Imports GalmelioMais.Core.Extensions.Data
 Imports GalmelioMais.Core.Shared
 Imports SubSonic

@@ -30,7 +30,7 @@ Partial Public Class EstatutoAlunoService
             sqlFaltaBuscaTurma &= "WHERE (M_LinhaMatricula.FK_Matricula IN " & UtilService.BuildIN(LFKMatriculas, "") & ") "
             sqlFaltaBuscaTurma &= "ORDER BY M_OfertaCurricular.FK_Turma "
 
-            Dim dtFaltaTurma As DataTable = SQL.Q(SQL.BdItems.SubSonic_Provider, sqlFaltaBuscaTurma, SQL.EmptyParam)
+            Dim dtFaltaTurma As DataTable = SQL.Q([Shared].BdItem.Principal, sqlFaltaBuscaTurma, SQL.EmptyParam)
 
             For Each r As DataRow In dtFaltaTurma.Rows
                 ' A missing class reads as 0 and a missing date as 1900-01-01; the time is dropped
@@ -250,7 +250,7 @@ Partial Public Class EstatutoAlunoService
 
         s &= "Where ( " & EstatutoAlunoSumarioRecupera.Pk_EstatutoAlunoSumarioRecuperaColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaSumario, "") & ") "
 
-        Dim dt As DataTable = SQL.Q(SQL.BdItems.SubSonic_Provider, s, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q([Shared].BdItem.Principal, s, SQL.EmptyParam)
 
         For Each r As DataRow In dt.Rows
             Dim FK_TempoTipoFalta As Integer = DataRows.Try(r, "Pk_TempoTipoFalta", 0)

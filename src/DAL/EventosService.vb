@@ -486,6 +486,14 @@ Namespace DAL
             Return l
         End Function
 
+        ''' <summary>
+        ''' The identity records of the students, by key; a key with no record is left out.
+        ''' </summary>
+        Private Function DaIdentAlunos(ByVal listaIDAlunos As List(Of Integer)) As Dictionary(Of Integer, IdentAluno)
+            If listaIDAlunos.Count = 0 Then Return New Dictionary(Of Integer, IdentAluno)
+            Return New IdentAlunoCollection().Where(IdentAluno.Columns.Pk_IdentAluno, Comparison.In, listaIDAlunos).Load().GetList().ToDictionary(Function(a) a.Pk_IdentAluno)
+        End Function
+
 #End Region
     End Class
 End Namespace

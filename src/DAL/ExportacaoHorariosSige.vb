@@ -199,7 +199,7 @@ Namespace DAL
                     ' "_12_30_7".
                     sigeH.ExternalID = idDay & "_" & Horas(0) & "_" & FKDiscip & "_" & IDTurma & "_" & FKALuno
                     sigeH.Utilizador = Utilizador
-                    Dim salaInovar As New InovarDal.DALIDENT.Sala(K.FK_Sala)
+                    Dim salaInovar As New Sala(K.FK_Sala)
                     Dim ws7sala As New WSSala With {
                         .ExternalID = "I9_PROF_" & salaInovar.Pk_Sala,
                         .Nome = salaInovar.Abreviatura,
@@ -224,7 +224,7 @@ Namespace DAL
                             ' For these NIFs the timetable is sent once per teacher, with room and
                             ' teacher NumeroContribuinte. For all other NIFs it is sent once
                             ' without them.
-                            If Not IsIn(escolaNIF, "600018105", "600079660") Then 'Fim Fase II EA
+                            If Not escolaNIF.IsIn( "600018105", "600079660") Then 'Fim Fase II EA
                                 Dim resultHorario = ws.SalvarHorarioExternalID(sigeH)
                                 If Not resultHorario.Ok Then
                                     erro = "Turma » " & NomeTurma & vbNewLine & vbNewLine &
@@ -247,7 +247,7 @@ Namespace DAL
                         Catch ex As Exception
                             ' The Catch repeats the same sending once. In the per-teacher branch,
                             ' teachers already sent before the exception are sent again.
-                            If Not IsIn(escolaNIF, "600018105", "600079660") Then 'Fim Fase II EA
+                            If Not escolaNIF.IsIn( "600018105", "600079660") Then 'Fim Fase II EA
                                 Dim resultHorario = ws.SalvarHorarioExternalID(sigeH)
                                 If Not resultHorario.Ok Then
                                     erro = "Turma » " & NomeTurma & vbNewLine & vbNewLine &
@@ -321,7 +321,7 @@ Namespace DAL
             Dim LIDSProf As List(Of Integer) = Lists.Distinct(ProfTurnoAll, ProfessorTurno.Columns.Fk_Professor).ToList
             ' -1 keeps the IN list from being empty when no teacher is linked to these classes.
             If LIDSProf.Count = 0 Then LIDSProf.Add(-1)
-            Dim ProfsAll As ProfessorCollection = New ProfessorCollection().Where(Professor.Columns.Pk_Professor, Comparison.In, LIDSProf).Load
+            Dim ProfsAll As DALIDENT.ProfessorCollection = New DALIDENT.ProfessorCollection().Where(DALIDENT.Professor.Columns.Pk_Professor, Comparison.In, LIDSProf).Load
             Dim LPerfis As New List(Of DTOProfessores)
             For Each p In ProfsAll
                 LPerfis.Add(New DTOProfessores(p.Nome, p.NomeReduzido, p.NumeroContribuinte, p.Email, p.Fk_Escola, p.Pk_Professor, p.Telefone, p.NumID, CStr(p.Apagado), CStr(p.Fk_Pessoal), p.ProfessorExternoEscola))
@@ -706,7 +706,7 @@ Namespace DAL
             Return result
         End Function
 
-        Private Sub FillHorariosParaGravarSIGE(ByVal DOfertasAlunos As Dictionary(Of Integer, List(Of Integer)), ByVal FKAluno As Integer, ByVal FKOfertaTurno As Integer, ByVal DPKDiscip As Dictionary(Of Integer, Integer), ByVal FKOfertaCurricular As Integer, ByVal FKSala As Integer, ByVal FKProfessor As Integer, ByVal profsIdent As ProfessorCollection, ByVal HoraInicio As Date, ByVal HoraFim As Date, ByVal idDay As Integer, ByVal DiaDaSemana As DiasSemana)
+        Private Sub FillHorariosParaGravarSIGE(ByVal DOfertasAlunos As Dictionary(Of Integer, List(Of Integer)), ByVal FKAluno As Integer, ByVal FKOfertaTurno As Integer, ByVal DPKDiscip As Dictionary(Of Integer, Integer), ByVal FKOfertaCurricular As Integer, ByVal FKSala As Integer, ByVal FKProfessor As Integer, ByVal profsIdent As DALIDENT.ProfessorCollection, ByVal HoraInicio As Date, ByVal HoraFim As Date, ByVal idDay As Integer, ByVal DiaDaSemana As DiasSemana)
             ' A student with active shifts only gets details for those shifts. A student with no
             ' entry in DOfertasAlunos gets every detail of the slot.
             If DOfertasAlunos.ContainsKey(FKAluno) Then
@@ -728,7 +728,7 @@ Namespace DAL
                     salaSige.Nome = "N/A"
                     salaSige.Sala = "N/A"
                 Else
-                    Dim ISal As New InovarDal.DALIDENT.Sala(FKSala)
+                    Dim ISal As New Sala(FKSala)
                     salaSige.Nome = ISal.Abreviatura
                     salaSige.Sala = ISal.Abreviatura
                 End If

@@ -1662,7 +1662,7 @@ Public Class FCTService
         Dim LDTO As New List(Of DTODossierAlunoFCTPAP)
         Dim Ds As DataSet
 
-        Ds = DB.Select().From(DALIMAGENS.DossierFCT_AlunoProfissional.Schema).Where(DALIMAGENS.DossierFCT_AlunoProfissional.Columns.Fk_MatriculaAlunoFCTEstagio).IsEqualTo(IDMatriculaFCTEstagio).
+        Ds = DALIMAGENS.DB.Select().From(DALIMAGENS.DossierFCT_AlunoProfissional.Schema).Where(DALIMAGENS.DossierFCT_AlunoProfissional.Columns.Fk_MatriculaAlunoFCTEstagio).IsEqualTo(IDMatriculaFCTEstagio).
                                                     OrderDesc(DALIMAGENS.DossierFCT_AlunoProfissional.Columns.Data).ExecuteDataSet()
 
         For Each row As DataRow In Ds.Tables(0).Rows
@@ -1713,7 +1713,7 @@ Public Class FCTService
         Dim LDTO As New List(Of DTODossierAlunoFCTPAP)
         Dim Ds As DataSet
 
-        Ds = DB.Select().From(DALIMAGENS.DossierPAP_AlunoProfissional.Schema).Where(DALIMAGENS.DossierPAP_AlunoProfissional.Columns.Fk_MatriculaAlunoPAP).IsEqualTo(IDMatriculaPAP).
+        Ds = DALIMAGENS.DB.Select().From(DALIMAGENS.DossierPAP_AlunoProfissional.Schema).Where(DALIMAGENS.DossierPAP_AlunoProfissional.Columns.Fk_MatriculaAlunoPAP).IsEqualTo(IDMatriculaPAP).
                                                     OrderDesc(DALIMAGENS.DossierPAP_AlunoProfissional.Columns.Data).ExecuteDataSet()
 
         For Each row As DataRow In Ds.Tables(0).Rows

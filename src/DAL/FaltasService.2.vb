@@ -106,7 +106,7 @@ Partial Public Class FaltasService
         SQL += "GROUP BY " & MatrizCurricular.Columns.Fk_Disciplina & ", " & MatrizCurricular.Fk_GrupoOpcaoDisciplinarColumn.QualifiedName & " "
 
         dtSituacoesBDFaltasDistintas = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, GalmelioMais.Core.SQL.Parameter("IDTurma", IDTurma))
-        Extensions.Data.DataTables.UnNullify(dtSituacoesBDFaltasDistintas)
+        GalmelioMais.Core.Extensions.Data.DataTables.UnNullify(dtSituacoesBDFaltasDistintas)
         Dim LSituacoesDistintas As List(Of Integer) = New List(Of Integer)
         Dim LIDsDisciplinasDistintas As List(Of Integer) = New List(Of Integer)
 
@@ -115,8 +115,8 @@ Partial Public Class FaltasService
         'cria lista para identificar situações distintas
         If (IDDisciplinaParaConsulta = 0) Then 'disciplina generica (tem todas as disciplinas)
             For Each Linha As DataRow In DT.Rows
-                iFkDisciplina = Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_Disciplina", 0)
-                iFkGrupoOpcao = Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_GrupoOpcaoDisciplinar", 0)
+                iFkDisciplina = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_Disciplina", 0)
+                iFkGrupoOpcao = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_GrupoOpcaoDisciplinar", 0)
 
                 'Se é segunda matrícula não adiciona os Transferidos (ou Anuladops de Ano Anterior)
                 If {0, 21, 24}.Contains(iFkGrupoOpcao) AndAlso dtSituacoesBDFaltasDistintas.Select("FK_Disciplina = " & iFkDisciplina & " AND Fk_GrupoOpcaoDisciplinar = " & iFkGrupoOpcao & "").Length > 0 Then
@@ -128,13 +128,13 @@ Partial Public Class FaltasService
                 ' situation, so both must be added or skipped as one.
                 If Not LIDsDisciplinasDistintas.Contains(iFkDisciplina) Then
                     LIDsDisciplinasDistintas.Add(iFkDisciplina)
-                    LSituacoesDistintas.Add(Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_SituacaoMatricula", 0))
+                    LSituacoesDistintas.Add(GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_SituacaoMatricula", 0))
                 End If
             Next
         Else
             For Each Linha As DataRow In DT.Rows
-                iFkDisciplina = Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_Disciplina", 0)
-                iFkGrupoOpcao = Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_GrupoOpcaoDisciplinar", 0)
+                iFkDisciplina = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_Disciplina", 0)
+                iFkGrupoOpcao = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_GrupoOpcaoDisciplinar", 0)
 
                 'Se é segunda matrícula não adiciona os Transferidos (ou Anuladops de Ano Anterior)
                 If {0, 21, 24}.Contains(iFkGrupoOpcao) AndAlso dtSituacoesBDFaltasDistintas.Select("FK_Disciplina = " & iFkDisciplina & " AND Fk_GrupoOpcaoDisciplinar = " & iFkGrupoOpcao & "").Length > 0 Then
@@ -146,7 +146,7 @@ Partial Public Class FaltasService
                 End If
                 If Not LIDsDisciplinasDistintas.Contains(iFkDisciplina) Then
                     LIDsDisciplinasDistintas.Add(iFkDisciplina)
-                    LSituacoesDistintas.Add(Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_SituacaoMatricula", 0))
+                    LSituacoesDistintas.Add(GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Integer)(Linha, "Fk_SituacaoMatricula", 0))
                 End If
             Next
         End If
@@ -207,7 +207,7 @@ Partial Public Class FaltasService
                 For Each Linha In dtOCAlunoDisc.Select("FK_Disciplina = " & LIDsDisciplinasDistintas(i) & "")
                     TotalTemposOriginal += 1
                     ' Missing start or end times default to "00:00".
-                    TotHorasOriginal += UtilService.CalculaDiferencaEntreHoras(Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraInicio, "00:00"), Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraTermo, "00:00"))
+                    TotHorasOriginal += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraTermo, "00:00"))
                 Next
             Else
                 'OUTRA SITUACAO'
@@ -218,7 +218,7 @@ Partial Public Class FaltasService
                     TemAusenciasNoSumarios_Guiao = True
                     For Each Linha In dtOCAlunoDisc.Select("FK_disciplina = " & LIDsDisciplinasDistintas(i) & "")
                         TotalTemposGuiao += 1
-                        TotHorasGuiao += UtilService.CalculaDiferencaEntreHoras(Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraInicio, "00:00"), Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraTermo, "00:00"))
+                        TotHorasGuiao += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, TempoTipoFaltum.Columns.HoraTermo, "00:00"))
                     Next
 
                     ' This compares full Date values, time of day included.
@@ -250,7 +250,7 @@ Partial Public Class FaltasService
                     'constroi view ProfessorSumario para disciplina e aluno
                     For Each Linha In dtPautas.Select("FK_Disciplina = " & LIDsDisciplinasDistintas(i) & "")
                         TotalTempos += 1
-                        TotHoras += UtilService.CalculaDiferencaEntreHoras(Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraInicio, "00:00"), Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraFim, "00:00"))
+                        TotHoras += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraFim, "00:00"))
                     Next
 
                     ' Periods and hours of NF modules after their start date are taken off the
@@ -267,7 +267,7 @@ Partial Public Class FaltasService
                         'constroi view ProfessorSumario para disciplina e aluno
                         For Each Linha In dtPautas.Select("FK_Disciplina = " & LIDsDisciplinasDistintas(i) & "")
                             TotalTempos += 1
-                            TotHoras += UtilService.CalculaDiferencaEntreHoras(Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraInicio, "00:00"), Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraFim, "00:00"))
+                            TotHoras += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraFim, "00:00"))
                         Next
 
                         Dim TModNF = GetTemposEHorasModuloNF(IDMatricula, DS2, LAlunosModulos_EF_NF)
@@ -352,17 +352,17 @@ Partial Public Class FaltasService
             If (DS2 IsNot Nothing) Then
                 If (DS2.Tables.Count > 0) Then
                     For Each LinhaSumario As DataRow In DS2.Tables(0).Rows
-                        Dim fkDistribuiçãoModulo = Extensions.Data.DataRows.Try(LinhaSumario, "Fk_DistribuicaoModulo", 0)
+                        Dim fkDistribuiçãoModulo = GalmelioMais.Core.Extensions.Data.DataRows.Try(LinhaSumario, "Fk_DistribuicaoModulo", 0)
                         ' A missing DataSumario becomes 1900-01-01, so such a row is counted only
                         ' if the module date is earlier still.
-                        Dim dataSumario = Extensions.Data.DataRows.Try(Of Date)(LinhaSumario, "DataSumario", New Date(1900, 1, 1)).Date
+                        Dim dataSumario = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of Date)(LinhaSumario, "DataSumario", New Date(1900, 1, 1)).Date
 
                         'Caso o sumário esteja associado a um módulo da EF-NF
                         If LAlunosModulos_EF_NF(IDMatricula).Exists(Function(x) x.Item1 = fkDistribuiçãoModulo) Then
                             'Caso o sumário seja na data de início do módulo ou anterior, não é contabilizado
                             If LAlunosModulos_EF_NF(IDMatricula).FirstOrDefault(Function(x) x.Item1 = fkDistribuiçãoModulo).Item3 < dataSumario Then
                                 TotalTempos += 1
-                                TotalHoras += UtilService.CalculaDiferencaEntreHoras(Extensions.Data.DataRows.Try(LinhaSumario, ProfessorSumario.Columns.HoraInicio, "00:00"), Extensions.Data.DataRows.Try(LinhaSumario, ProfessorSumario.Columns.HoraFim, "00:00"))
+                                TotalHoras += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(LinhaSumario, ProfessorSumario.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(LinhaSumario, ProfessorSumario.Columns.HoraFim, "00:00"))
                             End If
                         End If
                     Next

@@ -177,5 +177,58 @@ Namespace DAL
             Return Resultado
         End Function
 
+        ''' <summary>
+        ''' Deletes the absence PKLinhaMatriculaFalta with its slots (M_TempoTipoFalta), each first
+        ''' recorded as deleted by the program Origem.
+        ''' </summary>
+        Public Sub ApagaFaltaAluno(ByVal PKLinhaMatriculaFalta As Integer, ByVal NomeUtilizador As String, ByVal Origem As String, ByVal UtilizadorLOG As String, ByVal EnderecoIP As String)
+            For Each t As DataRow In DB.Select(TempoTipoFaltum.Columns.Pk_TempoTipoFalta).From(TempoTipoFaltum.Schema).Where(TempoTipoFaltum.Columns.Fk_LinhaMatriculaFalta).IsEqualTo(PKLinhaMatriculaFalta).ExecuteDataSet().Tables(0).Rows
+                GravaRegistoApagouFaltaAluno(PKLinhaMatriculaFalta, CInt(t(0)), NomeUtilizador, Origem, UtilizadorLOG, EnderecoIP)
+                TempoTipoFaltum.Delete(CInt(t(0)))
+            Next
+            LinhaMatriculaFaltum.Delete(PKLinhaMatriculaFalta)
+        End Sub
+
+        ''' <summary>The days, in order, on which the enrolment has absences between DataInicio and DataFim.</summary>
+        Public Function DaListaDiasFaltasAluno(ByVal IDMatricula As Integer, ByVal DataInicio As Date, ByVal DataFim As Date) As List(Of Date)
+            Return DB.Select(LinhaMatriculaFaltum.Columns.DataFalta).From(LinhaMatriculaFaltum.Schema).
+                InnerJoin(LinhaMatricula.Pk_LinhaMatriculaColumn, LinhaMatriculaFaltum.Fk_LinhaMatriculaColumn).
+                Where(LinhaMatricula.Columns.Fk_Matricula).IsEqualTo(IDMatricula).
+                And(LinhaMatriculaFaltum.Columns.DataFalta).IsGreaterThanOrEqualTo(DataInicio.Date).
+                And(LinhaMatriculaFaltum.Columns.DataFalta).IsLessThan(DataFim.Date.AddDays(1)).
+                ExecuteDataSet().Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0)).Date).Distinct().OrderBy(Function(d) d).ToList()
+        End Function
+
+        ''' <summary>
+        ''' Keeps in D_ApagouFaltaAluno a copy of the absence slot PKTempoTipoFalta of the absence
+        ''' IDLinhaFalta that is about to be deleted, with the program (TipoPrograma) that deletes it.
+        ''' </summary>
+        Public Sub GravaRegistoApagouFaltaAluno(ByVal IDLinhaFalta As Integer, ByVal PKTempoTipoFalta As Integer, ByVal NomeUtilizador As String, ByVal TipoPrograma As String, ByVal UtilizadorLOG As String, ByVal EnderecoIP As String)
+            Dim falta As New LinhaMatriculaFaltum(IDLinhaFalta)
+            Dim tempo As New TempoTipoFaltum(PKTempoTipoFalta)
+            Dim reg As New ApagouFaltaAluno() With {.Fk_LinhaMatriculaFalta = IDLinhaFalta, .Fk_TempoTipoFalta = PKTempoTipoFalta, .Fk_TipoFalta = tempo.Fk_TipoFalta, .Tempo = tempo.Tempo,
+                                                   .Fk_LinhaMatricula = falta.Fk_LinhaMatricula, .DataFalta = falta.DataFalta, .TipoPrograma = TipoPrograma,
+                                                   .Fk_MotivoJustificacaoFalta = tempo.Fk_MotivoJustificacaoFalta, .Fk_ProfessorSumario = tempo.Fk_ProfessorSumario, .HoraInicio = tempo.HoraInicio, .HoraTermo = tempo.HoraTermo}
+            reg.Save(UtilizadorLOG)
+        End Sub
+
+        ''' <summary>
+        ''' Sets the types of absence of slot Tempo of the absence IDLinhaFalta to ListaTipoFaltas: the
+        ''' types not in the list are recorded as deleted and deleted, the missing ones are added with
+        ''' the slot's times and summary.
+        ''' </summary>
+        Public Sub ActualizaFaltaAluno(ByVal IDLinhaFalta As Integer, ByVal Tempo As Integer, ByVal HoraInicio As String, ByVal HoraTermo As String, ByVal ListaTipoFaltas As List(Of Integer), ByVal NomeUtilizador As String, ByVal UtilizadorLOG As String, ByVal FKSumario As Integer, ByVal EnderecoIP As String)
+            Dim existentes = DB.Select().From(TempoTipoFaltum.Schema).Where(TempoTipoFaltum.Columns.Fk_LinhaMatriculaFalta).IsEqualTo(IDLinhaFalta).
+                And(TempoTipoFaltum.Columns.Tempo).IsEqualTo(Tempo).ExecuteAsCollection(Of TempoTipoFaltumCollection)()
+            For Each t As TempoTipoFaltum In existentes.Where(Function(x) Not ListaTipoFaltas.Contains(x.Fk_TipoFalta)).ToList()
+                GravaRegistoApagouFaltaAluno(IDLinhaFalta, t.Pk_TempoTipoFalta, NomeUtilizador, "ActualizaFaltaAluno", UtilizadorLOG, EnderecoIP)
+                TempoTipoFaltum.Delete(t.Pk_TempoTipoFalta)
+            Next
+            For Each tipo In ListaTipoFaltas.Distinct().Where(Function(x) Not existentes.Any(Function(t) t.Fk_TipoFalta = x))
+                Call New TempoTipoFaltum() With {.Fk_LinhaMatriculaFalta = IDLinhaFalta, .Fk_TipoFalta = tipo, .Tempo = Tempo, .HoraInicio = HoraInicio, .HoraTermo = HoraTermo, .Fk_ProfessorSumario = FKSumario}.Save(UtilizadorLOG)
+            Next
+        End Sub
+
+
     End Class
 End Namespace

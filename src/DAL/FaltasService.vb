@@ -3,6 +3,7 @@ Imports GalmelioMais.Core.Extensions.Data
 Imports SubSonic
 Imports GalmelioMais.Core
 Imports GalmelioDal
+Imports BriteRix.DAL.UtilService
 Imports BriteRix.DALDTOs
 Imports System.Data.SqlClient
 Imports System.Linq

@@ -80,6 +80,16 @@ Partial Public Class HorariosService
     End Class
 
     ''' <summary>
+    ''' The timetable lessons that a lesson summary stands for: the class's lessons of its day and
+    ''' shift in its slot (at its start time when summaries go by start and end time), one per teacher.
+    ''' </summary>
+    Public Function DaHorarioPeloSumario(Sumario As ProfessorSumario) As List(Of Horario)
+        Dim PorHoraInicioFim As Boolean = UtilService.GetSumariosPorHoraInicioFim()
+        Return DaHorarioDia(Sumario.Fk_Turma, Sumario.DataSumario, New Turma(Sumario.Fk_Turma).AnoLectivo, PorHoraInicioFim) _
+            .Where(Function(h) h.FK_OfertaTurno = Sumario.Fk_OfertaTurno AndAlso If(PorHoraInicioFim, h.HoraInicio = Sumario.HoraInicio, h.FK_TempoLectivo = Sumario.Fk_TempoLectivo)).ToList()
+    End Function
+
+    ''' <summary>
     ''' The timetable query the readers share: one row per cell and teacher, the teacher being the
     ''' cell's own (HorarioProfessore) or else the shift's (ProfessorTurno), with the class, subject,
     ''' room and the class's grid slot. Where is added as it is; with ComProfessores False the teacher
@@ -175,6 +185,16 @@ Public Class ProfissionalAnoLectivoService
                 Order By t.Tempo
                 Select New DALDTOs.DTOTempoLectivo With {.Tempo = t.Tempo, .Inicio = t.HoraInicio, .Fim = t.HoraTermo}).ToList()
     End Function
+End Class
+End Namespace
+
+Namespace DAL
+''' <summary>The school's rooms (H_Sala).</summary>
+Public Class SalasService
+    ''' <summary>Deletes the room; UtilizadorLOG names who did it.</summary>
+    Public Sub ApagaSala(IDSala As Integer, UtilizadorLOG As String)
+        Sala.Delete(IDSala)
+    End Sub
 End Class
 End Namespace
 

@@ -90,7 +90,7 @@ Partial Public Class ImpressoesServiceNew
             If EntreDatas Then
                 ' This filter runs after the summaries are loaded and compares only the date part
                 ' of the measure date.
-                If Not UtilService.CDateMinha(DTOMedida.Data_Medida).Date.IsBetween(DataInicio, DataFim) Then
+                If Not UtilService.CDateMinha(DTOMedida.Data_Medida).Date.Between(DataInicio, DataFim) Then
                     Continue For
                 End If
             End If

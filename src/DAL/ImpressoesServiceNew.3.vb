@@ -239,7 +239,7 @@ Partial Public Class ImpressoesServiceNew
 
                 If DictQuantidadeAulas.ContainsKey(KeyMatrizCurricular) Then
 
-                    Dim Assiduidade As DTOAssiduidadeMatriculaModulo = DictQuantidadeAulas(KeyMatrizCurricular).Find(Function(e) e.FK_Aluno = GuardaIDALuno)
+                    Dim Assiduidade As DTOAssiduidadeMatriculaModulo = DictQuantidadeAulas(KeyMatrizCurricular).Find(Function(e) e.PK_Aluno = GuardaIDALuno)
 
                     If Assiduidade IsNot Nothing Then
                         QuantidadeFaltas = Assiduidade.Assiduidade_Numerico

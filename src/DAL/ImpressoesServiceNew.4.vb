@@ -240,7 +240,7 @@ Partial Public Class ImpressoesServiceNew
                 Dim Trovato As Boolean = False
                 Dim unica As String = iddisc & "#" & IDModuloCurr & "#" & idcomp
                 If DTOAssLsit.ContainsKey(unica) Then
-                    Dim dto = DTOAssLsit(unica).Find(Function(x) x.FK_Aluno = IDAluno)
+                    Dim dto = DTOAssLsit(unica).Find(Function(x) x.PK_Aluno = IDAluno)
                     If dto IsNot Nothing Then
                         textressult = dto.Assiduidade_Numerico
                     End If

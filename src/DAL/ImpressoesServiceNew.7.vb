@@ -243,9 +243,9 @@ Partial Public Class ImpressoesServiceNew
         ' one.
         sql &= "GROUP BY " & ProfessorSumario.Columns.Pk_ProfessorSumario & ", " & ProfessorSumario.Columns.Fk_OfertaTurno & ", " & ProfessorSumario.Columns.DataSumario & ", " & ProfessorSumario.Columns.Fk_DistribuicaoModulo & ", " & ProfessorSumario.Columns.HoraInicio & ", " & ProfessorSumario.Columns.HoraFim
 
-        Dim ActivitiesByTurma As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, _
+        Dim ActivitiesByTurma As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, _
                                                    sql, _
-                                                   SQL.Parameter(Of Integer)("IDTurma", IDTurma))
+                                                   GalmelioMais.Core.SQL.Parameter(Of Integer)("IDTurma", IDTurma))
 
         Dim DictModulosAlunos = (New ModuloService).GetListaAlunosComModulos_EF_NF(ActivitiesByTurma.Distinct("Fk_DistribuicaoModulo").ToList)
         Dim DictModulosAlunosAltaDMDtFim = (New ModuloService).GetListaAlunosDistribuicaoModulos_NF(ActivitiesByTurma.Distinct("Fk_DistribuicaoModulo").ToList)
@@ -278,9 +278,9 @@ Partial Public Class ImpressoesServiceNew
         ' Grouping on Tempo keeps one row per absence time slot, so each slot counts once.
         sqlFaltas &= "GROUP BY " & LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta & ", " & LinhaMatricula.Columns.Fk_Matricula & ", " & LinhaMatriculaFaltum.Columns.DataFalta & ", " & TempoTipoFaltum.Columns.Tempo & ", " & LinhaMatricula.Columns.Fk_SituacaoMatricula & ", " & LinhaMatricula.Columns.DataSituacao & ", " & TempoTipoFaltum.Columns.HoraInicio & ", " & TempoTipoFaltum.Columns.HoraTermo
 
-        Dim FaltasPossiveisTableToIgnore As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString,
+        Dim FaltasPossiveisTableToIgnore As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString,
                                                               sqlFaltas,
-                                                              SQL.Parameter(Of Integer)("IDTurma", IDTurma))
+                                                              GalmelioMais.Core.SQL.Parameter(Of Integer)("IDTurma", IDTurma))
 
         Dim DictPlanosRecuperadas As New Dictionary(Of Integer, List(Of DALDTOs.DTOMedidasCorretRecupSumariosFaltas))
         ' Without recovered lessons requested the dictionary stays empty, so Planos is empty for
@@ -413,7 +413,7 @@ Partial Public Class ImpressoesServiceNew
                             Dim TotSumariosQueRecuperaram As Integer = 0
                             Dim TotSumariosQueRecuperaramTimeSpan As TimeSpan = Nothing
 
-                            For Each rec In Planos.Where(Function(x) x._DataInicioSumario.Date = dia.Date)
+                            For Each rec In Planos.Where(Function(x) x._DataSumarioDate.Date = dia.Date)
 
                                 TotSumariosQueRecuperaram += 1
                                 TotSumariosQueRecuperaramTimeSpan += US.CalculaDiferencaEntreHoras(rec._DataInicioSumario, rec._DataFimSumario)
@@ -445,7 +445,7 @@ Partial Public Class ImpressoesServiceNew
 
                                 Dim TotSumariosQueRecuperaram As Integer = 0
                                 Dim TotSumariosQueRecuperaramTimeSpan As TimeSpan = Nothing
-                                For Each rec In Planos.Where(Function(x) x._DataInicioSumario.Date = dia.Date)
+                                For Each rec In Planos.Where(Function(x) x._DataSumarioDate.Date = dia.Date)
 
                                     TotSumariosQueRecuperaram += 1
 
@@ -587,7 +587,7 @@ Partial Public Class ImpressoesServiceNew
                         Dim TotSumariosQueRecuperaram As Integer = 0
                         Dim TotSumariosQueRecuperaramTimeSpan As TimeSpan = Nothing
 
-                        For Each rec In Planos.Where(Function(x) x._DataInicioSumario.Date = dia.Date)
+                        For Each rec In Planos.Where(Function(x) x._DataSumarioDate.Date = dia.Date)
 
                             TotSumariosQueRecuperaram += 1
                             TotSumariosQueRecuperaramTimeSpan += US.CalculaDiferencaEntreHoras(rec._DataInicioSumario, rec._DataFimSumario)

@@ -228,7 +228,7 @@ Namespace DAL
                     Dim TimeSpan_RI As New TimeSpan
                     Dim TimeSpan_RE As New TimeSpan
 
-                    For Each item As DTOFaltasAlunoDisciplinaDiscriminado In lDTOFaltasAlunoDisciplinaDiscriminado.Where(Function(x) x.FK_LinhaMatriculaModulo = PK_LinhaMatriculaModulo)
+                    For Each item As DTOFaltasAlunoDisciplinaDiscriminado In lDTOFaltasAlunoDisciplinaDiscriminado.Where(Function(x) x.PK_Modulo = PK_Modulo)
 
                         Dim TempoFaltaAluno As TimeSpan = UtilService.CalculaDiferencaEntreHoras(item.HoraInicio, item.HoraFim)
 
@@ -250,7 +250,7 @@ Namespace DAL
 
                         ' A recovery applies to one specific absence only when the absence id,
                         ' type and lesson slot all match.
-                        Dim lDTOMedidasCorretRecupSumariosFaltasUMPorModulo As List(Of DTOMedidasCorretRecupSumariosFaltas) = lDTOMedidasCorretRecupSumariosFaltas.Where(Function(m) m._FKLinhaMatriculaFalta = IDFalta AndAlso m._FKTipoFalta = TipoFalta AndAlso m._TempoLectivo = TempoLectivo).ToList
+                        Dim lDTOMedidasCorretRecupSumariosFaltasUMPorModulo As List(Of DTOMedidasCorretRecupSumariosFaltas) = lDTOMedidasCorretRecupSumariosFaltas.Where(Function(m) m.FK_LinhaMatriculaFalta = IDFalta AndAlso m.FK_Falta = TipoFalta AndAlso m.Tipo_Falta = TempoLectivo).ToList
 
 
                         'MODULOS FALTAS 1 DISCIPLINA 

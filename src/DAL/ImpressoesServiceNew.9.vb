@@ -303,7 +303,7 @@ Namespace DAL
                             Dim ListaMedsCorrRecupSumFaltasAluno As List(Of DTOMedidasCorretRecupSumariosFaltas) = New List(Of DTOMedidasCorretRecupSumariosFaltas)
                             If listaFaltasRecupSumariosFaltasPorMatric.ContainsKey(idMatCurAntigo) AndAlso ListaLinhas.Count > 0 Then
                                 Dim listaFaltasTodosAnos As List(Of DTOMedidasCorretRecupSumariosFaltas) = listaFaltasRecupSumariosFaltasPorMatric(idMatCurAntigo)
-                                ListaMedsCorrRecupSumFaltasAluno = listaFaltasTodosAnos.Where(Function(c) ListaLinhas.Contains(c._Fk_LinhaMatricula)).ToList
+                                ListaMedsCorrRecupSumFaltasAluno = listaFaltasTodosAnos.Where(Function(c) ListaLinhas.Contains(c.PK_MedidaCorretSumarioFaltas)).ToList
                             End If
                             ' Sessions, time and absences restart for every school year, and
                             ' HorasFaltas is assigned below rather than added, so only the last
@@ -385,12 +385,12 @@ Namespace DAL
                                         If IDDisciplina = 323 AndAlso Not IncluirSumariosNormaisFCT Then
                                         Else
                                             If FaltasRecuperadasPelaDataSumario Then
-                                                For Each oFaltaRec As DTOMedidasCorretRecupSumariosFaltas In ListaMedsCorrRecupSumFaltasAluno.Where(Function(c) c._DataInicioSumario.Date <= DataLimiteAbandono)
+                                                For Each oFaltaRec As DTOMedidasCorretRecupSumariosFaltas In ListaMedsCorrRecupSumFaltasAluno.Where(Function(c) c._DataSumarioDate.Date <= DataLimiteAbandono)
                                                     numFaltasRecup += 1
                                                     tempoFaltasRecup += UtilService.CalculaDiferencaEntreHoras(oFaltaRec._DataInicioSumario, oFaltaRec._DataFimSumario)
                                                 Next
                                             Else
-                                                For Each oFaltaRec As DTOMedidasCorretivasRecuperacao In listaMedCorrRec.Where(Function(c) c.Fk_Matricula = idMatCurAntigo AndAlso c.DataSituacao.Date <= DataLimiteAbandono)
+                                                For Each oFaltaRec As DTOMedidasCorretivasRecuperacao In listaMedCorrRec.Where(Function(c) c.Fk_Matricula = idMatCurAntigo AndAlso UtilService.CDateMinha(c.Data_Medida).Date <= DataLimiteAbandono)
                                                     numFaltasRecup += (oFaltaRec.RecupFaltas_Injust + oFaltaRec.RecupFaltas_Justificadas)
                                                     tempoFaltasRecup += (oFaltaRec.RecupFaltas_InjustHoras + oFaltaRec.RecupFaltas_JustificadasHoras)
                                                 Next
@@ -434,7 +434,7 @@ Namespace DAL
                                             ' Records here were already limited to this subject's
                                             ' lines when the list was built; this also limits them
                                             ' to the report range.
-                                            For Each oFaltaRec As DTOMedidasCorretRecupSumariosFaltas In ListaMedsCorrRecupSumFaltasAluno.Where(Function(c) c._DataInicioSumario.Date >= DataInicio AndAlso c._DataInicioSumario.Date <= DataFim)
+                                            For Each oFaltaRec As DTOMedidasCorretRecupSumariosFaltas In ListaMedsCorrRecupSumFaltasAluno.Where(Function(c) c._DataSumarioDate.Date >= DataInicio AndAlso c._DataSumarioDate.Date <= DataFim)
                                                 numFaltasRecup += 1
                                                 tempoFaltasRecup += UtilService.CalculaDiferencaEntreHoras(oFaltaRec._DataInicioSumario, oFaltaRec._DataFimSumario)
                                             Next

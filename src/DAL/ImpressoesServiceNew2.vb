@@ -1290,7 +1290,7 @@ Public Class ImpressoesServiceNew2
 
         Dim fctserv As New FCTService
         Dim utillserv As New UtilService
-        Dim impserv As New ImpressoesService
+        Dim impserv As New ImpressoesServiceNew
 
         Dim TabelaImp As New DataTable
 
@@ -1360,7 +1360,7 @@ Public Class ImpressoesServiceNew2
             ' Placement days are added to the month's day list unless that day is already in it.
             ListadasStrings.AddRange(ListaDatas0.Select(Function(x) CStr(x.Day)).Where(Function(x) Not ListadasStrings.Contains(x)))
 
-            ResultadoGlobal.Add(impserv.ImprimirHorasAlunosDiario(IDTurma, mes, AnoLectivo, ListadasStrings, MinimoHorasSR, ValorFormulaParaMinutosTempoLectivo, IncluirFaltasRecuperadas, 0, IncluirAssiduidadeFCT, IncluirSumariosNormaisFCT, SumariosPorHoraInicioFim, FaltasRecuperadasPelaDataSumario, New List(Of Integer)()))
+            ResultadoGlobal.Add(impserv.ImprimirHorasAlunosDiario_V2(IDTurma, mes, AnoLectivo, ListadasStrings, MinimoHorasSR, ValorFormulaParaMinutosTempoLectivo, IncluirFaltasRecuperadas, 0, IncluirAssiduidadeFCT, IncluirSumariosNormaisFCT, SumariosPorHoraInicioFim, New List(Of Integer)()))
 
         Next
 

@@ -110,7 +110,7 @@ Namespace DAL
         Public Function GravaProfessor(Lista As List(Of DALDTOs.DTOProfessores), LoginPretendido As String, PasswPretendida As String, LoginBI As Boolean, PasswBI As Boolean, user As String, ip As String) As Generic.Dictionary(Of Integer, String)
             Dim ListaR As New Generic.Dictionary(Of Integer, String)
 
-            Dim ServicoEB As New GalmelioServices.EnsinoBasico.DocenteService
+            Dim ServicoEB As New DocenteService
 
             For Each OProfessor In Lista
                 ' Must be read before GravaDocente, because that call overwrites PK_Professor with
@@ -139,11 +139,11 @@ Namespace DAL
                 ' A blank login gets no account, for example when the chosen field is empty on the
                 ' DTO.
                 If gguidRGen AndAlso Trim(CodigoUser) <> "" Then
-                    Dim Membro As MembershipUser = GalmelioServices.GalmelioMembership.GetUser(CodigoUser)
+                    Dim Membro As MembershipUser = GalmelioMembership.GetUser(CodigoUser)
                     ' An existing login is left alone: no role is given and no link to this
                     ' teacher is made.
                     If Membro Is Nothing Then
-                        Dim NovoMembroGalmelio As MembershipUser = GalmelioServices.GalmelioMembership.CreateUser(CodigoUser, CodigoPassw, OProfessor.Email)
+                        Dim NovoMembroGalmelio As MembershipUser = GalmelioMembership.CreateUser(CodigoUser, CodigoPassw, OProfessor.Email)
 
                         If ServicoEB.VerificaSeDocenteTemUtilizador(OProfessor.PK_Professor) = True Then
                             Continue For

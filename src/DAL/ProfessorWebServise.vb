@@ -221,7 +221,7 @@ Namespace DAL
                 If Sumario.Fk_Professor = IDProfessor Then Return True
                 ServicoHorarios = New HorariosService
                 Horarios = ServicoHorarios.DaHorarioPeloSumario(Sumario)
-                Return Horarios.Any(Function(x) x.IDProfessor = IDProfessor)
+                Return Horarios.Any(Function(x) x.FK_Professor = IDProfessor)
             End If
             Return True
         End Function

@@ -902,6 +902,15 @@ CREATE TABLE [dbo].[P_ProfessorAgenda] (
 )
 GO
 
+-- The documents of the SisoDb stand-in (src/SisoDB.vb keeps its models in the main database).
+CREATE TABLE [dbo].[SisoDocuments] (
+    [StructureName] NVARCHAR(200) NOT NULL,
+    [StructureId] INT NOT NULL,
+    [Json] NVARCHAR(MAX) NOT NULL,
+    PRIMARY KEY ([StructureName], [StructureId])
+)
+GO
+
 CREATE TABLE [dbo].[T_CODIGOS_POSTAIS] (
     [ID] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [IDCodigoPostal_Dordazo] INT NULL,

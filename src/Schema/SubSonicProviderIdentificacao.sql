@@ -15,6 +15,26 @@ CREATE TABLE [dbo].[D_MotivoDisciplinar] (
 )
 GO
 
+CREATE TABLE [dbo].[D_Organizacao] (
+    [Id] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Designacao] NVARCHAR(100) NULL,
+    [AnoLetivo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_OrganizacaoPeriodo] (
+    [Id] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Organizacao] INT NULL,
+    [Designacao] NVARCHAR(100) NULL,
+    [DesignacaoExtensaIntercalarCurta] NVARCHAR(100) NULL,
+    [Inicio] DATETIME NULL,
+    [Fim] DATETIME NULL,
+    [Intercalar] BIT NULL,
+    [Ativo] BIT NULL,
+    [IdOrganizacaoPeriodoBase] INT NULL
+)
+GO
+
 CREATE TABLE [dbo].[D_PenaDisciplinar] (
     [PK_PenaDisciplinar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Codigo] VARCHAR(50) NULL,

@@ -52,7 +52,8 @@ Public Class StandInCommand
         If CommandType = CommandType.StoredProcedure Then
             Throw New NotSupportedException("SQL Server stand-in: stored procedures don't run on SQLite (" & CommandText & ")")
         End If
-        Dim result = TSqlTranslator.Translate(CommandText, AddressOf _connection.IsDateColumn)
+        Dim result = TSqlTranslator.Translate(CommandText, AddressOf _connection.IsDateColumn,
+                                               IO.Path.GetFileNameWithoutExtension(StandInConnection.FileOf(_connection.ConnectionString)))
         For Each name In TSqlTranslator.Databases
             _connection.Attach(name)
         Next

@@ -31,14 +31,17 @@ Friend Module TSqlTranslator
     Private Const IndexesView As String = "(SELECT name COLLATE NOCASE AS name FROM sqlite_master WHERE type = 'index')"
 
     <ThreadStatic> Private _isDateColumn As Func(Of String, Boolean)
+    <ThreadStatic> Private _ownDb As String
 
     ''' <summary>The other databases that the last translated text names, as in [Ident].[dbo].[T].</summary>
     <ThreadStatic> Friend Databases As HashSet(Of String)
 
     ''' <summary>The steps that run a T-SQL command text on SQLite. isDateColumn tells whether a column
-    ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it.</summary>
-    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing) As List(Of TSqlStep)
+    ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it; ownDb is the connection's own
+    ''' database, whose name before .dbo. is dropped.</summary>
+    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing, Optional ownDb As String = Nothing) As List(Of TSqlStep)
         _isDateColumn = isDateColumn
+        _ownDb = ownDb
         Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim steps As New List(Of TSqlStep)
         For Each batch In Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
@@ -211,7 +214,7 @@ Friend Module TSqlTranslator
         If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
         If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
-        Return New List(Of String) From {String.Concat(Expr(t))}
+        Return New List(Of String) From {String.Concat(Expr(NestedJoins(t)))}
     End Function
 
     ' ---- DDL ----
@@ -470,6 +473,79 @@ Friend Module TSqlTranslator
         Return o
     End Function
 
+    ' ---- nested joins ----
+
+    Private ReadOnly ClauseEnds As String() = {"ON", "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "EXCEPT", "INTERSECT", "OPTION", ",", ")", ";"}
+
+    Private Function IsJoinWord(t As List(Of String), i As Integer) As Boolean
+        Dim u = UpAt(t, i)
+        If u = "LEFT" OrElse u = "RIGHT" Then Return UpAt(t, NextTok(t, i)) <> "("
+        Return u = "INNER" OrElse u = "FULL" OrElse u = "CROSS" OrElse u = "JOIN"
+    End Function
+
+    ''' <summary>The tokens from i up to the next join word or end of a clause at this depth (a table and
+    ''' its alias, or an ON condition); leaves i there.</summary>
+    Private Function Upto(t As List(Of String), ByRef i As Integer) As List(Of String)
+        Dim start = i
+        While i < t.Count
+            If t(i) = "(" Then
+                i = Closing(t, i) + 1
+                Continue While
+            End If
+            If i > Skip(t, start) AndAlso (IsJoinWord(t, i) OrElse ClauseEnds.Contains(Up(t(i)))) Then Exit While
+            i += 1
+        End While
+        Return t.GetRange(start, i - start)
+    End Function
+
+    ''' <summary>
+    ''' The joins that follow o from i. T-SQL's A JOIN B JOIN C ON c1 ON c2 (the ONs close in reverse
+    ''' order) becomes A JOIN (B JOIN C ON c1) ON c2, the form that SQLite reads.
+    ''' </summary>
+    Private Function Joins(t As List(Of String), ByRef i As Integer, o As List(Of String)) As List(Of String)
+        Do
+            Dim j = Skip(t, i)
+            If Not IsJoinWord(t, j) Then Exit Do
+            Dim cross = UpAt(t, j) = "CROSS"
+            While {"INNER", "LEFT", "RIGHT", "FULL", "CROSS", "OUTER"}.Contains(UpAt(t, j))
+                j = NextTok(t, j)
+            End While
+            If UpAt(t, j) <> "JOIN" Then Exit Do
+            o.AddRange(t.GetRange(i, j + 1 - i))
+            i = j + 1
+            Dim right = Upto(t, i)
+            If Not cross AndAlso IsJoinWord(t, Skip(t, i)) Then
+                o.Add(" (")
+                o.AddRange(Joins(t, i, right))
+                o.Add(") ")
+            Else
+                o.AddRange(right)
+            End If
+            If UpAt(t, Skip(t, i)) = "ON" Then
+                o.AddRange(t.GetRange(i, Skip(t, i) + 1 - i))
+                i = Skip(t, i) + 1
+                o.AddRange(Upto(t, i))
+            End If
+        Loop
+        Return o
+    End Function
+
+    ''' <summary>Each FROM clause with its nested joins in parentheses; the last FROM first, so that a
+    ''' subquery's FROM is done before the FROM around it.</summary>
+    Private Function NestedJoins(t As List(Of String)) As List(Of String)
+        For f = t.Count - 1 To 0 Step -1
+            If Up(t(f)) <> "FROM" Then Continue For
+            Dim i = f + 1
+            Dim o = Joins(t, i, Upto(t, i))
+            If o.Count <> i - f - 1 Then
+                t = New List(Of String)(t)
+                t.RemoveRange(f + 1, i - f - 1)
+                t.InsertRange(f + 1, o)
+            End If
+        Next
+        Return t
+    End Function
+
     ' ---- expressions ----
 
     Private ReadOnly Comparisons As String() = {"=", "<", ">", "<=", ">=", "<>", "!=", "BETWEEN"}
@@ -497,8 +573,15 @@ Friend Module TSqlTranslator
             Dim nu = UpAt(t, nx)
             Dim call_ = nu = "("
             If (u = "DBO" OrElse u = "[DBO]") AndAlso nu = "." Then
-                ' Db.dbo.T names a table of another database, which the connection attaches as Db.
-                If o.Count > 1 AndAlso o(o.Count - 1) = "." Then Databases.Add(Bare(o(o.Count - 2)))
+                ' Db.dbo.T names a table of another database, which the connection attaches as Db;
+                ' the connection's own database is main.
+                If o.Count > 1 AndAlso o(o.Count - 1) = "." Then
+                    If Bare(o(o.Count - 2)).Equals(_ownDb, StringComparison.OrdinalIgnoreCase) Then
+                        o.RemoveRange(o.Count - 2, 2)
+                    Else
+                        Databases.Add(Bare(o(o.Count - 2)))
+                    End If
+                End If
                 i = nx + 1
                 Continue While
             End If

@@ -127,6 +127,10 @@ Namespace Global.SubSonic
             SyncLock _schemas
                 If _schemas.ContainsKey(tableName) Then Return _schemas(tableName)
             End SyncLock
+            RegisterRecordSchemas()
+            SyncLock _schemas
+                If _schemas.ContainsKey(tableName) Then Return _schemas(tableName)
+            End SyncLock
             Dim tbl As New TableSchema.Table(tableName, TableType.Table, Me)
             tbl.Columns = New TableSchema.TableColumnCollection()
             Dim cmd As New QueryCommand("SELECT COLUMN_NAME, DATA_TYPE, CHARACTER_MAXIMUM_LENGTH, IS_NULLABLE, COLUMN_DEFAULT, TABLE_SCHEMA FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = @tableName ORDER BY ORDINAL_POSITION", Name)
@@ -146,6 +150,41 @@ Namespace Global.SubSonic
             If tbl.Columns.Count > 0 Then AddSchema(tableName, tbl)
             Return tbl
         End Function
+
+        Private Shared ReadOnly _registerLock As New Object()
+        Private Shared _recordsRegistered As Boolean
+
+        ''' <summary>
+        ''' Has each record class of the loaded assemblies build its schema, which it adds to its
+        ''' provider: a table's schema by name is then the one its class declares, keys included.
+        ''' </summary>
+        Private Shared Sub RegisterRecordSchemas()
+            SyncLock _registerLock
+                If _recordsRegistered Then Return
+                _recordsRegistered = True
+                For Each asm In AppDomain.CurrentDomain.GetAssemblies()
+                    If asm.IsDynamic OrElse Not asm.GetReferencedAssemblies().Any(Function(n) n.Name = "SubSonic") Then Continue For
+                    Dim types As Type()
+                    Try
+                        types = asm.GetTypes()
+                    Catch ex As Reflection.ReflectionTypeLoadException
+                        types = ex.Types.Where(Function(x) x IsNot Nothing).ToArray()
+                    End Try
+                    For Each t In types
+                        Dim b = t.BaseType
+                        While b IsNot Nothing AndAlso Not (b.IsGenericType AndAlso b.GetGenericTypeDefinition() Is GetType(RecordBase(Of )))
+                            b = b.BaseType
+                        End While
+                        If b Is Nothing OrElse t.IsAbstract OrElse b.GetGenericArguments()(0) IsNot t Then Continue For
+                        Try
+                            b.GetProperty("TableSchemaOfT", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing, Nothing)
+                        Catch ex As Exception
+                            ' A class whose schema can't be built here (its provider isn't configured) is left out.
+                        End Try
+                    Next
+                Next
+            End SyncLock
+        End Sub
 
         Private Shared Function SqlTypeToDbType(sqlType As String) As DbType
             Select Case sqlType.ToLowerInvariant()

@@ -179,6 +179,11 @@ Namespace Global.SubSonic
             Return Me
         End Function
 
+        ''' <summary>The table called tableName, its schema from the query's provider.</summary>
+        Public Function From(tableName As String) As SqlQuery
+            Return From(ActiveProvider.GetTableSchema(tableName))
+        End Function
+
         Friend Function From(Of T As {RecordBase(Of T), New})() As SqlQuery
             Return From(RecordBase(Of T).TableSchemaOfT)
         End Function
@@ -191,6 +196,21 @@ Namespace Global.SubSonic
         ''' <summary>Joins the table of fromColumn, on fromColumn = toColumn.</summary>
         Public Function InnerJoin(fromColumn As TableSchema.TableColumn, toColumn As TableSchema.TableColumn) As SqlQuery
             Return AddJoin("INNER JOIN", fromColumn, toColumn)
+        End Function
+
+        ''' <summary>
+        ''' Joins the table called tableName to a table of the query through the foreign key between
+        ''' them: a column of one whose ForeignKeyTableName is the other, on the other's primary key.
+        ''' </summary>
+        Public Function InnerJoin(tableName As String) As SqlQuery
+            Dim other = ActiveProvider.GetTableSchema(tableName)
+            For Each t In AllTables().ToList()
+                Dim fk = t.Columns.FirstOrDefault(Function(c) c.IsForeignKey AndAlso String.Equals(c.ForeignKeyTableName, other.Name, StringComparison.OrdinalIgnoreCase))
+                If fk IsNot Nothing AndAlso other.PrimaryKey IsNot Nothing Then Return AddJoin("INNER JOIN", other.PrimaryKey, fk)
+                fk = other.Columns.FirstOrDefault(Function(c) c.IsForeignKey AndAlso String.Equals(c.ForeignKeyTableName, t.Name, StringComparison.OrdinalIgnoreCase))
+                If fk IsNot Nothing AndAlso t.PrimaryKey IsNot Nothing Then Return AddJoin("INNER JOIN", fk, t.PrimaryKey)
+            Next
+            Throw New InvalidOperationException("SubSonic: no foreign key joins " & tableName & " to the query's tables.")
         End Function
 
         Public Function LeftOuterJoin(fromColumn As TableSchema.TableColumn, toColumn As TableSchema.TableColumn) As SqlQuery

@@ -1,6 +1,7 @@
 Imports BriteRix.DALDTOs.Logs
 Imports BriteRix.DALIMAGENS
 Imports ServiceStack.Text
+Imports ServiceStack
 Imports GalmelioMais.Core.Extensions
 Imports GalmelioMais.Core.Extensions.Data
 
@@ -41,7 +42,7 @@ Namespace DAL.Logs
             SetLog(Of T)(task, obj, "", AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication)
         End Sub
 
-        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal adicional As String, ByVal AnoTurma As String, ByVal Turma As String, ByVal Disciplina As String, ByVal Professor As String, ByVal DataInicio As Date?, ByVal DataTermo As Date?, ByVal Aplication As GalmelioMais.Core.Shared.AppItem)
+        Public Sub SetLog(Of T As {Class, New})(ByVal task As String, ByVal obj As T, ByVal adicional As String, Optional ByVal AnoTurma As String = "", Optional ByVal Turma As String = "", Optional ByVal Disciplina As String = "", Optional ByVal Professor As String = "", Optional ByVal DataInicio As Date? = Nothing, Optional ByVal DataTermo As Date? = Nothing, Optional ByVal Aplication As GalmelioMais.Core.Shared.AppItem = Nothing)
             ' The resulting layout is JSON, then the separator, then the additional text. A large
             ' entry moves the JSON into the file.
             SetLog(task, String.Join(__SEPARADOR__, {obj.ToJson(), adicional}), AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication, Nothing)
