@@ -90,12 +90,12 @@ Public MustInherit Class AtualizacaoHelper
 
     Public Shared Sub AlteraNomeTabela(ByVal NomeProvider As String, ByVal Tabela As String, ByVal NovoNome As String)
         If Not VerificaExisteTabela(NomeProvider, Tabela) OrElse VerificaExisteTabela(NomeProvider, NovoNome) Then Exit Sub
-        SQL.X(Cnn(NomeProvider), "EXEC sp_rename @Tabela, @NovoNome", SQL.Parameter("Tabela", Tabela), SQL.Parameter("NovoNome", NovoNome))
+        SQL.X(Cnn(NomeProvider), "EXEC sp_rename '" & Tabela & "', '" & NovoNome & "'")
     End Sub
 
     Public Shared Sub AlteraNomeCampoNaTabela(ByVal NomeProvider As String, ByVal Tabela As String, ByVal Campo As String, ByVal NovoNome As String)
         If Not VerificaExisteCampoTabela(NomeProvider, Tabela, Campo) OrElse VerificaExisteCampoTabela(NomeProvider, Tabela, NovoNome) Then Exit Sub
-        SQL.X(Cnn(NomeProvider), "EXEC sp_rename @Campo, @NovoNome, 'COLUMN'", SQL.Parameter("Campo", Tabela & "." & Campo), SQL.Parameter("NovoNome", NovoNome))
+        SQL.X(Cnn(NomeProvider), "EXEC sp_rename '" & Tabela & "." & Campo & "', '" & NovoNome & "', 'COLUMN'")
     End Sub
 #End Region
 

@@ -113,6 +113,40 @@ Public Class Utils
     End Sub
 
     ''' <summary>
+    ''' Gives the UC courses (CursoComUC) the technical placeholder subjects they lack, in the
+    ''' technical component with no hours. CodigoInternoCurso 0 takes every UC course; Ordem 0 puts
+    ''' each new row after the course's last position.
+    ''' </summary>
+    Public Shared Sub GaranteNovasDisciplinasTecnicasCursosUC(ByVal NomeProvider As String, ByVal LogVersao As String, ByVal CodigoInternoCurso As Integer, ByVal Ordem As Integer)
+        Dim cursos As DataTable = SQL.Q(Cnn(NomeProvider), "SELECT PK_Curso FROM C_Curso WHERE (CursoComUC = 1) AND (@CodigoInterno = 0 OR CodigoInternoCurso = @CodigoInterno)",
+                                        SQL.Parameter("CodigoInterno", CodigoInternoCurso))
+        For Each curso As DataRow In cursos.Rows
+            For Each codigo In CodigosDisciplinasTecnicasBase
+                Dim pkDisciplina As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, codigo)
+                If pkDisciplina = 0 Then Continue For
+                SQL.X(Cnn(NomeProvider), "INSERT INTO C_MatrizCurricular (FK_Curso, FK_Disciplina, Ordem, CargaHorariaTotal, FK_ComponenteFormacao, TemAvaliacaoExterna, FK_TipoAvaliacao, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
+                      "SELECT @PKCurso, @Disciplina, CASE WHEN @Ordem = 0 THEN (SELECT ISNULL(MAX(Ordem), 0) + 1 FROM C_MatrizCurricular WHERE FK_Curso = @PKCurso) ELSE @Ordem END, 0, 14, 0, 2, GETDATE(), @LogVersao, GETDATE(), @LogVersao " &
+                      "WHERE NOT EXISTS (SELECT 1 FROM C_MatrizCurricular WHERE FK_Curso = @PKCurso AND FK_Disciplina = @Disciplina)",
+                      SQL.Parameter("PKCurso", CInt(curso(0))), SQL.Parameter("Disciplina", pkDisciplina), SQL.Parameter("Ordem", Ordem), SQL.Parameter("LogVersao", LogVersao))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' In the UC courses, a technical subject that stands twice in the plan keeps its first row;
+    ''' the later rows and their module links are deleted.
+    ''' </summary>
+    Public Shared Sub RemoveDuplicatasDisciplinasTecnicasCursosUC(ByVal NomeProvider As String, ByVal LogVersao As String)
+        Dim repetidas As String = "SELECT M.PK_MatrizCurricular FROM C_MatrizCurricular M INNER JOIN C_Curso C ON C.PK_Curso = M.FK_Curso " &
+                                  "WHERE C.CursoComUC = 1 AND M.FK_ComponenteFormacao = 14 AND EXISTS (SELECT 1 FROM C_MatrizCurricular P " &
+                                  "WHERE P.FK_Curso = M.FK_Curso AND P.FK_Disciplina = M.FK_Disciplina AND P.FK_ComponenteFormacao = 14 AND P.PK_MatrizCurricular < M.PK_MatrizCurricular)"
+        For Each r As DataRow In SQL.Q(Cnn(NomeProvider), repetidas).Rows
+            SQL.X(Cnn(NomeProvider), "DELETE FROM C_ModuloDisciplina WHERE FK_MatrizCurricular = @PK", SQL.Parameter("PK", CInt(r(0))))
+            SQL.X(Cnn(NomeProvider), "DELETE FROM C_MatrizCurricular WHERE PK_MatrizCurricular = @PK", SQL.Parameter("PK", CInt(r(0))))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Adds to the course with CodigoInternoCurso the scientific subjects it lacks, after its last
     ''' plan position, with their hours.
     ''' </summary>

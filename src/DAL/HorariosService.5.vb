@@ -1,4 +1,6 @@
 Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Shared
+Imports BriteRix.DAL.UtilService
 Imports GalmelioMais.Core.Extensions.Data
 Imports GalmelioMais.Core.Extensions
 Imports InovarDal
@@ -135,8 +137,8 @@ Namespace DAL
 
                 ' Several lessons in the same cell are stacked one per line, and their rooms are
                 ' listed in the same order.
-                DT(kvp.Key.Item2)(NomeCelula) = String.Join(vbCrLf, LEmps)
-                DT(kvp.Key.Item2)(Sala) = String.Join(vbCrLf, LSalas)
+                DT.Rows(kvp.Key.Item2)(NomeCelula) = String.Join(vbCrLf, LEmps)
+                DT.Rows(kvp.Key.Item2)(Sala) = String.Join(vbCrLf, LSalas)
             Next
             DT.AcceptChanges()
 
@@ -316,8 +318,8 @@ Namespace DAL
                         LSalas.Add(str2)
                     Next
 
-                    DTOut(kvp.Key.Item2)(NomeCelula) = String.Join(vbCrLf, LEmps)
-                    DTOut(kvp.Key.Item2)(Sala) = String.Join(vbCrLf, LSalas)
+                    DTOut.Rows(kvp.Key.Item2)(NomeCelula) = String.Join(vbCrLf, LEmps)
+                    DTOut.Rows(kvp.Key.Item2)(Sala) = String.Join(vbCrLf, LSalas)
                 Next
                 DTOut.AcceptChanges()
 

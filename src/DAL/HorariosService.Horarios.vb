@@ -32,6 +32,20 @@ Partial Public Class HorariosService
         Public Property FK_MatrizCurricular As Integer
         Public Property FK_AnoLectivoTempoLectivo As Integer
 
+        ''' <summary>The lesson's weekday, as a DayOfWeek number (Sunday 0).</summary>
+        Public ReadOnly Property DiaSemana_FLOAT As Integer
+            Get
+                Return Dia.DayOfWeek
+            End Get
+        End Property
+
+        ''' <summary>The lesson's calendar day, without the time.</summary>
+        Public ReadOnly Property DiaCalend As Date
+            Get
+                Return Dia.Date
+            End Get
+        End Property
+
         Public Sub New()
         End Sub
 
@@ -78,6 +92,27 @@ Partial Public Class HorariosService
             Me.FK_TempoLectivo = FK_TempoLectivo : Me.FK_Sala = FK_Sala : Me.FK_OfertaTurno = FK_OfertaTurno : Me.FK_OfertaCurricular = FK_OfertaCurricular : Me.PKHorario = PKHorario
         End Sub
     End Class
+
+    ''' <summary>One period of a printed timetable: its start and end time ("HH:mm").</summary>
+    Public Class Tempo
+        Public Property HoraInicio As String
+        Public Property HoraTermo As String
+    End Class
+
+    ''' <summary>
+    ''' The holidays (by day) that the printed class timetable leaves out; Nothing, the default,
+    ''' keeps every lesson.
+    ''' </summary>
+    Public Property FeriadosDictionary As Dictionary(Of Date, String)
+
+    ''' <summary>
+    ''' The periods of a printed timetable when summaries go by start and end time: each distinct
+    ''' start and end time of the lessons, in order of start and then of end.
+    ''' </summary>
+    Private Function ConstroiListaTemposP077_SumariosInicioFim(Horarios As List(Of HorarioGalmelioAlunos)) As List(Of Tempo)
+        Return Horarios.Select(Function(h) Tuple.Create(h.HoraInicio, h.HoraTermo)).Distinct().OrderBy(Function(t) t.Item1).ThenBy(Function(t) t.Item2) _
+            .Select(Function(t) New Tempo With {.HoraInicio = t.Item1, .HoraTermo = t.Item2}).ToList()
+    End Function
 
     ''' <summary>
     ''' The timetable lessons that a lesson summary stands for: the class's lessons of its day and

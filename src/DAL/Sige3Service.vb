@@ -289,7 +289,9 @@ Namespace DAL
 
                             ' The Async proxy call returns without waiting for the server, so a
                             ' failure here does not stop the loop.
-                            webService.AddGroupToUserAsync(ResultadoID.Value, 1)
+                            ' Each Async call gets its own state object: the proxy refuses a call while another
+                            ' with the same state (none counts as one) is outstanding.
+                            webService.AddGroupToUserAsync(ResultadoID.Value, 1, New Object)
 
                             ' When exporting, a blank local level maps to the configured normal
                             ' level. A DBNull level leaves the ID at 0, so the fallback below
@@ -310,7 +312,7 @@ Namespace DAL
                             ' An ID of 0 at this point means no normal level is configured either,
                             ' so no level is sent. A save that returned 0 is also skipped.
                             If (IDEscalaoSige <> 0 And ResultadoID.Value <> 0) Then
-                                webService.SetEscalaoAsync(ResultadoID.Value, IDEscalaoSige)
+                                webService.SetEscalaoAsync(ResultadoID.Value, IDEscalaoSige, New Object)
                             End If
 
                             webService.UtilizadorAdicionarTurma(ResultadoID.Value, TurmaSige.[ID])
@@ -433,7 +435,7 @@ Namespace DAL
 
                     ' Entrada no SIGE3 WSUtilizador
                     Dim ResultadoID As ResultOfInt64 = webService.SalvarUtilzador2(Alunosige)
-                    webService.AddGroupToUserAsync(ResultadoID.Value, 1)
+                    webService.AddGroupToUserAsync(ResultadoID.Value, 1, New Object)
 
 
                     Dim IDEscalaoSige As Integer = 0
@@ -450,7 +452,7 @@ Namespace DAL
                     '280417 altera para ficar invalidado
                     If (IDEscalaoSige = 0) Then IDEscalaoSige = DTOEquivEsc.PK_EscalaoSIGENormal_Regular
                     If (IDEscalaoSige <> 0 And ResultadoID.Value <> 0) Then
-                        webService.SetEscalaoAsync(ResultadoID.Value, IDEscalaoSige)
+                        webService.SetEscalaoAsync(ResultadoID.Value, IDEscalaoSige, New Object)
                     End If
 
                     webService.UtilizadorAdicionarTurma(ResultadoID.Value, TurmaSige.[ID])

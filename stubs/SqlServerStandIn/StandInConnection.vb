@@ -16,12 +16,19 @@ Public Class StandInConnection
         Me.ConnectionString = connectionString
     End Sub
 
+    Private _connectionString As String
+
+    ''' <summary>The connection string as given. SQLite opens the file in WAL mode, which lets one
+    ''' connection write while others hold readers open, as they may under SQL Server (Mono.Data.Sqlite
+    ''' sets the journal back to Delete on each open unless the string names it), and doesn't wait for
+    ''' each write to reach the disk: these databases are made afresh for each run.</summary>
     Public Overrides Property ConnectionString As String
         Get
-            Return Inner.ConnectionString
+            Return _connectionString
         End Get
         Set(value As String)
-            Inner.ConnectionString = value
+            _connectionString = value
+            Inner.ConnectionString = value & ";Journal Mode=WAL;Synchronous=Off"
         End Set
     End Property
 
@@ -51,10 +58,9 @@ Public Class StandInConnection
 
     Public Overrides Sub Open()
         Inner.Open()
-        ' Mono.Data.Sqlite sets journal_mode=Delete on open. WAL lets one connection write while others
-        ' hold readers open, as they may under SQL Server; a writer waits for another as it would there.
+        ' A writer waits for another as it would under SQL Server.
         Using c = Inner.CreateCommand()
-            c.CommandText = "PRAGMA journal_mode = WAL; PRAGMA busy_timeout = 30000"
+            c.CommandText = "PRAGMA busy_timeout = 30000"
             c.ExecuteNonQuery()
         End Using
     End Sub

@@ -386,7 +386,7 @@ Friend Module TSqlTranslator
             alias_ = Bare(t(after))
             after = NextTok(t, after)
         End If
-        If Not alias_.Equals(target, StringComparison.OrdinalIgnoreCase) Then Return t
+        If Not alias_.Equals(target, StringComparison.OrdinalIgnoreCase) Then Return UpdateJoined(t, o, fromAt, whereAt, target)
         If alias_ <> Bare(t(first)) Then
             ' UPDATE alias ... FROM Table alias: SQLite updates Table AS alias.
             Dim nameAt = NextTok(t, NextTok(t, -1))
@@ -419,6 +419,53 @@ Friend Module TSqlTranslator
             If where.Count > 0 Then o.Add("(") : o.AddRange(where) : o.Add(")")
         End If
         Return o
+    End Function
+
+    Private Function PrevSig(t As List(Of String), i As Integer) As Integer
+        i -= 1
+        While i > 0 AndAlso IsWs(t(i))
+            i -= 1
+        End While
+        Return i
+    End Function
+
+    ''' <summary>
+    ''' UPDATE T SET ... FROM A JOIN X [AS] T ON ... WHERE w, the target joined after the first table,
+    ''' becomes UPDATE X AS [__target] SET ... FROM A JOIN (SELECT rowid AS [__rowid], * FROM X) AS T ON ...
+    ''' WHERE [__target].rowid = T.[__rowid] AND (w): SQLite's FROM can't name the target, and its ON
+    ''' conditions can't reach it.
+    ''' </summary>
+    Private Function UpdateJoined(t As List(Of String), o As List(Of String), fromAt As Integer, whereAt As Integer, target As String) As List(Of String)
+        For j = fromAt + 1 To whereAt - 1
+            If IsWs(t(j)) OrElse Not Bare(t(j)).Equals(target, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim start = j, p = PrevSig(t, j)
+            If {"JOIN", "FROM", ","}.Contains(Up(t(p))) Then
+                ' The table itself, and its alias when it has one.
+                Dim n = NextTok(t, j)
+                If UpAt(t, n) = "AS" Then n = NextTok(t, n)
+                If n < whereAt AndAlso Not {"ON", "INNER", "LEFT", "RIGHT", "FULL", "CROSS", "JOIN", ",", ")"}.Contains(UpAt(t, n)) Then
+                    If Not Bare(t(n)).Equals(target, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    j = n
+                End If
+            Else
+                If Up(t(p)) = "AS" Then p = PrevSig(t, p)
+                If Not {"JOIN", "FROM", ","}.Contains(Up(t(PrevSig(t, p)))) Then Continue For
+                start = p
+            End If
+            Dim table = Bare(t(start))
+            o(NextTok(t, NextTok(t, -1))) = "[" & table & "] AS [__target]"
+            o.AddRange(t.GetRange(fromAt, start - fromAt))
+            o.Add("(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]")
+            o.AddRange(t.GetRange(j + 1, whereAt - j - 1))
+            o.Add(" WHERE [__target].rowid = [" & target & "].[__rowid]")
+            If whereAt < t.Count Then
+                o.Add(" AND (")
+                o.AddRange(t.GetRange(whereAt + 1, t.Count - whereAt - 1))
+                o.Add(")")
+            End If
+            Return o
+        Next
+        Return t
     End Function
 
     Private Function StripSetQualifiers(t As List(Of String), setAt As Integer) As List(Of String)

@@ -1,7 +1,6 @@
 Imports BriteRix.DALDTOs.Logs
 Imports BriteRix.DALIMAGENS
 Imports ServiceStack.Text
-Imports ServiceStack
 Imports GalmelioMais.Core.Extensions
 Imports GalmelioMais.Core.Extensions.Data
 

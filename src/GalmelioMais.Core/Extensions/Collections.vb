@@ -66,6 +66,12 @@ Namespace Extensions.Collections
             Return String.Join(",", items)
         End Function
 
+        ''' <summary>True when the sequence is there and holds at least one item.</summary>
+        <Extension()>
+        Public Function HasItems(Of T)(items As IEnumerable(Of T)) As Boolean
+            Return items IsNot Nothing AndAlso items.Any()
+        End Function
+
     End Module
 
     Public Module Dictionaries
