@@ -15,7 +15,7 @@ Imports GalmelioDal
 ''' the D_ tables. Each one returns without action when its file is missing. Errors are logged in
 ''' the web version and shown in a message box on the desktop.
 ''' </summary>
-Public Class Actualizacoes_Excel
+Partial Public Class Actualizacoes_Excel
 
 #Region "MISI"
 

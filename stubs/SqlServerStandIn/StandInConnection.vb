@@ -20,15 +20,16 @@ Public Class StandInConnection
 
     ''' <summary>The connection string as given. SQLite opens the file in WAL mode, which lets one
     ''' connection write while others hold readers open, as they may under SQL Server (Mono.Data.Sqlite
-    ''' sets the journal back to Delete on each open unless the string names it), and doesn't wait for
-    ''' each write to reach the disk: these databases are made afresh for each run.</summary>
+    ''' sets the journal back to Delete on each open unless the string names it), doesn't wait for
+    ''' each write to reach the disk (these databases are made afresh for each run), and keeps closed
+    ''' connections in a pool, as SQL Server's client does.</summary>
     Public Overrides Property ConnectionString As String
         Get
             Return _connectionString
         End Get
         Set(value As String)
             _connectionString = value
-            Inner.ConnectionString = value & ";Journal Mode=WAL;Synchronous=Off"
+            Inner.ConnectionString = value & ";Journal Mode=WAL;Synchronous=Off;Pooling=True"
         End Set
     End Property
 
@@ -79,6 +80,15 @@ Public Class StandInConnection
     Friend Sub Attach(name As String)
         If _attached.Contains(name) Then Return
         Dim file = FileOf(ConnectionString)
+        Using c = Inner.CreateCommand()
+            ' A connection from the pool may have it attached already.
+            c.CommandText = "SELECT COUNT(*) FROM pragma_database_list WHERE name = @name"
+            c.Parameters.Add(New SqliteParameter("@name", name))
+            If Convert.ToInt64(c.ExecuteScalar()) > 0 Then
+                _attached.Add(name)
+                Return
+            End If
+        End Using
         Using c = Inner.CreateCommand()
             c.CommandText = "ATTACH DATABASE @file AS [" & name & "]"
             c.Parameters.Add(New SqliteParameter("@file", IO.Path.Combine(IO.Path.GetDirectoryName(file), name & IO.Path.GetExtension(file))))

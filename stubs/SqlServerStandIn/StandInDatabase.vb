@@ -9,6 +9,8 @@ Public NotInheritable Class StandInDatabase
     Public Shared Sub CreateFromScript(connectionString As String, scriptPath As String)
         Dim script = IO.File.ReadAllText(scriptPath)
         Dim file = StandInConnection.FileOf(connectionString)
+        ' Pooled connections to the file that is replaced (or to an older one) go.
+        SqliteConnection.ClearAllPools()
         For Each f In {file, file & "-wal", file & "-shm"}
             If IO.File.Exists(f) Then IO.File.Delete(f)
         Next
