@@ -70,11 +70,13 @@ Partial Public Class Actualizacoes_Funcoes
     Public Shared Function CriaNovoCurso(ByVal NomeProvider As String, ByVal IDEscola As Integer, ByVal Nome As String, ByVal AnoInicial As Integer, ByVal Duracao As Integer, ByVal FK_SistemaEnsino As Integer, ByVal FK_NivelEnsino As Integer,
                                          ByVal Disciplinas As List(Of String), ByVal ModulosPorDisciplina As Dictionary(Of Integer, List(Of Integer)), ByVal CodigoReferenciaUFCD As String, ByVal Portaria As String, ByVal LogVersao As String) As Integer
         Dim cnn As String = DataService.GetInstance(NomeProvider).DefaultConnectionString
-        Dim s As String = "INSERT INTO C_Curso (Nome, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, FK_TipoAvaliacao, FK_TipologiaCurso, FK_AreaFormacao, Portaria, FK_Escola, CodigoReferenciaUFCD, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
-                          "VALUES (@Nome, @AnoInicial, @Duracao, @FK_SistemaEnsino, @FK_NivelEnsino, 0, 0, 0, @Portaria, @IDEscola, @CodigoReferenciaUFCD, GETDATE(), @LogVersao, GETDATE(), @LogVersao); SELECT SCOPE_IDENTITY()"
+        Dim s As String = "INSERT INTO C_Curso (Nome, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, FK_TipoAvaliacao, FK_TipologiaCurso, FK_AreaFormacao, Portaria, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
+                          "VALUES (@Nome, @AnoInicial, @Duracao, @FK_SistemaEnsino, @FK_NivelEnsino, 0, 0, 0, @Portaria, @IDEscola, GETDATE(), @LogVersao, GETDATE(), @LogVersao); SELECT SCOPE_IDENTITY()"
         Dim pkCurso As Integer = CInt(SQL.Q(cnn, s, SQL.Parameter("Nome", Nome), SQL.Parameter("AnoInicial", AnoInicial), SQL.Parameter("Duracao", Duracao),
                                             SQL.Parameter("FK_SistemaEnsino", FK_SistemaEnsino), SQL.Parameter("FK_NivelEnsino", FK_NivelEnsino), SQL.Parameter("Portaria", If(Portaria, "")),
-                                            SQL.Parameter("IDEscola", IDEscola), SQL.Parameter("CodigoReferenciaUFCD", CStr(CodigoReferenciaUFCD)), SQL.Parameter("LogVersao", If(LogVersao, ""))).Rows(0)(0))
+                                            SQL.Parameter("IDEscola", IDEscola), SQL.Parameter("LogVersao", If(LogVersao, ""))).Rows(0)(0))
+        ' C_Curso gets CodigoReferenciaUFCD only in 2012.289; the older course steps run before it exists.
+        If VerificaExisteCampoTabela("C_Curso", "CodigoReferenciaUFCD", NomeProvider) Then SQL.X(cnn, "UPDATE C_Curso SET CodigoReferenciaUFCD = @Codigo WHERE (PK_Curso = @PK)", SQL.Parameter("Codigo", CStr(CodigoReferenciaUFCD)), SQL.Parameter("PK", pkCurso))
         For Each entrada As String In Disciplinas
             Dim c() As String = entrada.Split("#"c)
             Dim Campo = Function(i As Integer) As Object

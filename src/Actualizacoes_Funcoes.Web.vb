@@ -41,6 +41,14 @@ Partial Public Class Actualizacoes_Funcoes
         SQL.X(Cnn(NomeProvider), s & ")", SQL.EmptyParam)
     End Sub
 
+    ''' <summary>
+    ''' Creates the main database's table when it is missing: an INT IDENTITY key named PK_ and the
+    ''' name after the table's prefix, the given columns and the four audit columns.
+    ''' </summary>
+    Public Shared Sub CriaTabela(ByVal NomeTabela As String, ByVal Campos As Dictionary(Of String, String))
+        AtualizacaoHelper.CriaTabela("SubSonicProvider", NomeTabela, Campos, "")
+    End Sub
+
     ''' <summary>Drops the named constraint of the main database's table, when the table has it.</summary>
     Public Shared Sub RetiraConstraints(ByVal Tabela As String, ByVal NomeConstraint As String)
         Dim s As String = "SELECT CONSTRAINT_NAME FROM INFORMATION_SCHEMA.TABLE_CONSTRAINTS WHERE (TABLE_NAME = @Tabela) AND (CONSTRAINT_NAME = @Constraint)"
@@ -137,12 +145,22 @@ Partial Public Class Actualizacoes_Funcoes
         EliminaModulosErradosDisciplina_InsereCorrectos(NomeProvider, IDCurso, IDMatriz, IDNovoModuloParaReferencia, NomeCurso, NomeDisciplina, VersaoWeb, False)
     End Sub
 
+    ''' <summary>
+    ''' Gives each listed matrix row of French (beginners) the subject's six modules (internal codes
+    ''' 4331 to 4336, the modules that the other steps give "Francês (Iniciação)") that it lacks.
+    ''' </summary>
+    Public Shared Sub VerificaModulosFrancesIniciacao(ByVal Matrizes As List(Of Integer))
+        For Each IDMatriz As Integer In Matrizes
+            For n As Integer = 1 To 6
+                Dim pk As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330 + n)
+                If pk <> 0 Then Actualizacoes_Funcoes2.InsereModuloComMatriz(IDMatriz, n, "", "", 0, 1, pk, LogVersaoWeb)
+            Next
+        Next
+    End Sub
+
     ' The module lists that these steps check are not known: no file gives the modules, hours or
     ' matrix rows they stand for, so they change nothing.
     Public Shared Sub VerificaModulosFQCursoTCCMedicoes()
-    End Sub
-
-    Public Shared Sub VerificaModulosFrancesIniciacao(ByVal Cursos As List(Of Integer))
     End Sub
 
     Public Shared Sub VerificaMudarModulosFisica(ByVal IDMatriz As Integer)
@@ -413,7 +431,9 @@ Partial Public Class Actualizacoes_Funcoes
         CriaCursoPeloNome(NomeProvider, "Curso Básico em Instrumento", 7, 3, 2, 4)
     End Sub
 
+    ''' <summary>2012.288 corrects the name to "Percussão"; a course under that name is the same course.</summary>
     Public Shared Sub CriaNovoCursoInstrumentistaSoproPercursao(ByVal NomeProvider As String)
+        If SQL.Q(Cnn(NomeProvider), "SELECT PK_Curso FROM C_Curso WHERE (Nome = @Nome)", SQL.Parameter("Nome", "Instrumentista de Sopro e de Percussão (A Partir de 2006/2007)")).Rows.Count <> 0 Then Exit Sub
         CriaCursoPeloNome(NomeProvider, "Instrumentista de Sopro e de Percursão (A Partir de 2006/2007)", 10, 3, 2, 5)
     End Sub
 
@@ -662,6 +682,21 @@ Partial Public Class Actualizacoes_Funcoes
         Next
     End Sub
 
+    ''' <summary>
+    ''' The timetable-import map of teachers (H_CorrespondenciasHorariosProfissional, see
+    ''' Profissional.BdMapBase) is now kept under "Professores" alone, for every school year: when
+    ''' there is no such row, the newest per-year row ("Professores" and the year) takes that key.
+    ''' </summary>
+    Public Shared Sub RemoveAnoLetivoCorrespondenciasHorariosProfessor(ByVal NomeProvider As String)
+        If Not VerificaExisteTabela("H_CorrespondenciasHorariosProfissional", NomeProvider) Then Exit Sub
+        Dim dt As DataTable = SQL.Q(Cnn(NomeProvider), "SELECT PK_ProgressoImportacao, Item FROM H_CorrespondenciasHorariosProfissional WHERE (Item LIKE @Prefixo) ORDER BY PK_ProgressoImportacao DESC",
+                                    SQL.Parameter("Prefixo", "Professores%"))
+        Dim porAno = dt.AsEnumerable().Where(Function(r) CStr(r("Item")).Length > 11 AndAlso CStr(r("Item")).Substring(11).All(AddressOf Char.IsDigit)).ToList()
+        If porAno.Count = 0 OrElse dt.AsEnumerable().Any(Function(r) CStr(r("Item")) = "Professores") Then Exit Sub
+        SQL.X(Cnn(NomeProvider), "UPDATE H_CorrespondenciasHorariosProfissional SET Item = @Item WHERE (PK_ProgressoImportacao = @PK)",
+              SQL.Parameter("Item", "Professores"), SQL.Parameter("PK", porAno(0)("PK_ProgressoImportacao")))
+    End Sub
+
     ' The lists and rules behind these steps are given nowhere (the new parish codes, the new ENES
     ' codes, which lines, summaries or documents are wrong), so they change nothing.
     Public Shared Sub CheckNovasFreguesiasMISI(ByVal NomeProvider As String, ByVal CodigoFreguesiaReferencia As String)
@@ -676,8 +711,6 @@ Partial Public Class Actualizacoes_Funcoes
     Public Shared Sub RectificaSituacaoLinhaMatriculaModulosRepetidos()
     End Sub
 
-    Public Shared Sub RemoveAnoLetivoCorrespondenciasHorariosProfessor(ByVal NomeProvider As String)
-    End Sub
 
     Public Shared Sub VerificaSituacaoSinteses()
     End Sub

@@ -13,7 +13,7 @@ Partial Public Class Actualizacoes_Funcoes2
     End Sub
 
     Public Shared Sub CorrigeTextoModulo(ByVal Designacao As String, ByVal IDModulo As Integer, ByVal LogVersao As String, Optional ByVal CodigoInterno As Integer = 0)
-        If IDModulo = 0 Then IDModulo = DaIDModuloPeloCodigoInterno(CodigoInterno)
+        If IDModulo = 0 AndAlso CodigoInterno <> 0 Then IDModulo = DaIDModuloPeloCodigoInterno(CodigoInterno)
         If IDModulo = 0 Then Exit Sub
         SQL.X(BdItem.SubSonicProvider, "UPDATE C_ModuloCurricular SET Designacao = @Designacao, ModifiedOn = GETDATE(), ModifiedBy = @LogVersao WHERE (PK_ModuloCurricular = @IDModulo)",
               SQL.Parameter("Designacao", Designacao), SQL.Parameter("LogVersao", If(LogVersao = "", "INOVAR +AZ - ATUALIZAÇÃO", LogVersao)), SQL.Parameter("IDModulo", IDModulo))

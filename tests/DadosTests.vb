@@ -6,6 +6,7 @@ Public Class DadosTests
     Public Sub AMainDatabaseRecordIsSavedLoadedListedJoinedAndDeleted()
         Using bd As New BasesDeDados()
             Dim tipo As New TipoAvaliacao()
+            tipo.Pk_TipoAvaliacao = 2
             tipo.Designacao = "Interna"
             tipo.Save("teste")
             Dim matriz As New MatrizCurricular()

@@ -17,6 +17,7 @@ Module Program
         Next
 
         Dim tipo As New TipoAvaliacao()
+        tipo.Pk_TipoAvaliacao = 1
         tipo.Designacao = "Avaliação interna"
         tipo.Save("exemplo")
         Console.WriteLine("saved TipoAvaliacao {0}; read back: {1}", tipo.Pk_TipoAvaliacao, New TipoAvaliacao(tipo.Pk_TipoAvaliacao).Designacao)

@@ -7,7 +7,7 @@ Namespace DAL
 ''' enrolled in, over the (up to three) classes of the course's cycle, the enrolment line of its
 ''' latest year, with its final classification. Grades are rounded as the qualification sheets show them.
 ''' </summary>
-Public Class HabilitacaoService
+Partial Public Class HabilitacaoService
 
     ''' <summary>
     ''' One row per subject and training component, ordered by the curricular matrix: Pk_Disciplina,

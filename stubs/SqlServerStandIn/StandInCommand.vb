@@ -70,6 +70,11 @@ Public Class StandInCommand
             If Not name.StartsWith("@") AndAlso Not name.StartsWith(":") AndAlso Not name.StartsWith("$") Then name = "@" & name
             Dim q As New SqliteParameter(name, If(p.Value, DBNull.Value))
             If TypeOf q.Value Is Boolean Then q.Value = If(CBool(q.Value), 1, 0)
+            ' SQL Server's unambiguous 'yyyyMMdd HH:mm:ss.fff', which it converts for a datetime column,
+            ' is kept in the form that dates are kept here.
+            If TypeOf q.Value Is String AndAlso Text.RegularExpressions.Regex.IsMatch(CStr(q.Value), "^\d{8} \d\d:\d\d") Then
+                q.Value = TSqlTranslator.DateLiteral("'" & CStr(q.Value) & "'").Trim("'"c)
+            End If
             c.Parameters.Add(q)
         Next
         Return c

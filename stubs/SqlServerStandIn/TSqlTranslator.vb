@@ -598,7 +598,7 @@ Friend Module TSqlTranslator
     Private ReadOnly Comparisons As String() = {"=", "<", ">", "<=", ">=", "<>", "!=", "BETWEEN"}
 
     ''' <summary>'20120901' or '2012-09-01' as stored dates are written: '2012-09-01 00:00:00'.</summary>
-    Private Function DateLiteral(tok As String) As String
+    Friend Function DateLiteral(tok As String) As String
         Dim m = Regex.Match(tok, "^'(\d{4})(-?)(\d\d)\2(\d\d)( \d\d:\d\d)?(:\d\d)?(\.\d+)?'$")
         If Not m.Success Then Return tok
         Dim y = CInt(m.Groups(1).Value), mo = CInt(m.Groups(3).Value), d = CInt(m.Groups(4).Value)
