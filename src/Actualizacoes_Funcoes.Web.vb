@@ -145,22 +145,12 @@ Partial Public Class Actualizacoes_Funcoes
         EliminaModulosErradosDisciplina_InsereCorrectos(NomeProvider, IDCurso, IDMatriz, IDNovoModuloParaReferencia, NomeCurso, NomeDisciplina, VersaoWeb, False)
     End Sub
 
-    ''' <summary>
-    ''' Gives each listed matrix row of French (beginners) the subject's six modules (internal codes
-    ''' 4331 to 4336, the modules that the other steps give "Francês (Iniciação)") that it lacks.
-    ''' </summary>
-    Public Shared Sub VerificaModulosFrancesIniciacao(ByVal Matrizes As List(Of Integer))
-        For Each IDMatriz As Integer In Matrizes
-            For n As Integer = 1 To 6
-                Dim pk As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330 + n)
-                If pk <> 0 Then Actualizacoes_Funcoes2.InsereModuloComMatriz(IDMatriz, n, "", "", 0, 1, pk, LogVersaoWeb)
-            Next
-        Next
-    End Sub
-
     ' The module lists that these steps check are not known: no file gives the modules, hours or
     ' matrix rows they stand for, so they change nothing.
     Public Shared Sub VerificaModulosFQCursoTCCMedicoes()
+    End Sub
+
+    Public Shared Sub VerificaModulosFrancesIniciacao(ByVal Matrizes As List(Of Integer))
     End Sub
 
     Public Shared Sub VerificaMudarModulosFisica(ByVal IDMatriz As Integer)

@@ -31,6 +31,15 @@ Public Class BDsUpdater
     ''' </summary>
     Public Sub Run(ByVal DesdeAno As Integer, ByVal ParaNoPrimeiroErro As Boolean)
         Erro = ""
+        ' The schema helpers that are no step (CriaTabelasHabilitacao and the like: no version, a
+        ' Run of their own) make what the steps rely on, so they run first, each time.
+        For Each t In GetType(BDsUpdater).Assembly.GetTypes().Where(Function(x) GetType(AtualizacaoHelper).IsAssignableFrom(x) AndAlso Not x.IsAbstract AndAlso Not GetType(IUpdateBD).IsAssignableFrom(x))
+            Try
+                t.GetMethod("Run", Type.EmptyTypes).Invoke(Activator.CreateInstance(t, True), Nothing)
+            Catch ex As Exception
+                Erro &= t.Name & ": " & ex.GetBaseException().Message & vbCrLf
+            End Try
+        Next
         For Each passo In DaPassos()
             If passo.CreatedOn.Year < DesdeAno Then Continue For
             Try

@@ -1,18 +1,48 @@
 Imports System.IO
 
 ' A test's own databases: the five made afresh from src/Schema in a temporary folder, which the
-' connection strings of App.config reach through |DataDirectory|.
+' connection strings of App.config reach through |DataDirectory|. Actualizadas() gives them brought up
+' to date by ActualizacaoService.FazActualizacoesWeb: that run is made once, and each test gets a copy.
 Public Class BasesDeDados
     Implements IDisposable
 
-    Public Shared ReadOnly Nomes As String() = {"SubSonicProvider", "SubSonicProviderIdentificacao", "SubSonicProviderImagens", "SubSonicProviderGestRec", "SubSonicProviderMiretec"}
-    Public ReadOnly Pasta As String = Path.Combine(Path.GetTempPath(), "britérix-" & Guid.NewGuid().ToString("N"))
+    Public Const Versao As String = "2026.1"
+    Public Shared ReadOnly Nomes As String() = {"SubSonicProvider", "SubSonicProviderIdentificacao", "SubSonicProviderImagens", "SubSonicProviderGestRec", "SubSonicProviderMiretec", "Utilizadores"}
+    Public Shared ErrosActualizacao As List(Of String)
+    Private Shared PastaActualizada As String
+    Public ReadOnly Pasta As String = NovaPasta()
 
     Public Sub New()
-        Directory.CreateDirectory(Pasta)
+        CriaDoEsquema(Pasta)
+    End Sub
+
+    Private Sub New(origem As String)
+        For Each ficheiro In Directory.GetFiles(origem)
+            File.Copy(ficheiro, Path.Combine(Pasta, Path.GetFileName(ficheiro)))
+        Next
         AppDomain.CurrentDomain.SetData("DataDirectory", Pasta)
+    End Sub
+
+    Public Shared Function Actualizadas() As BasesDeDados
+        If PastaActualizada Is Nothing Then
+            Dim pasta = NovaPasta()
+            CriaDoEsquema(pasta)
+            ErrosActualizacao = New BriteRix.DAL.ActualizacaoService().FazActualizacoesWeb(1, Versao, "")
+            PastaActualizada = pasta
+        End If
+        Return New BasesDeDados(PastaActualizada)
+    End Function
+
+    Private Shared Function NovaPasta() As String
+        Dim pasta = Path.Combine(Path.GetTempPath(), "britérix-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(pasta)
+        Return pasta
+    End Function
+
+    Private Shared Sub CriaDoEsquema(pasta As String)
+        AppDomain.CurrentDomain.SetData("DataDirectory", pasta)
         For Each nome In Nomes
-            Dim cs = System.Configuration.ConfigurationManager.ConnectionStrings(nome).ConnectionString.Replace("|DataDirectory|", Pasta)
+            Dim cs = System.Configuration.ConfigurationManager.ConnectionStrings(nome).ConnectionString.Replace("|DataDirectory|", pasta)
             SqlServerStandIn.StandInDatabase.CreateFromScript(cs, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Schema", nome & ".sql"))
         Next
     End Sub

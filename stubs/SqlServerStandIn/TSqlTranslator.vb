@@ -29,6 +29,9 @@ Friend Module TSqlTranslator
         "CASE WHEN p.""notnull"" = 0 AND p.pk = 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE, p.dflt_value AS COLUMN_DEFAULT " &
         "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table','view'))"
     Private Const IndexesView As String = "(SELECT name COLLATE NOCASE AS name FROM sqlite_master WHERE type = 'index')"
+    ''' <summary>SQLite keeps no catalogue of named constraints (and ALTER TABLE ... DROP CONSTRAINT drops nothing here).</summary>
+    Private Const ConstraintsView As String =
+        "(SELECT name COLLATE NOCASE AS TABLE_NAME, 'dbo' AS TABLE_SCHEMA, NULL AS CONSTRAINT_NAME, NULL AS CONSTRAINT_TYPE FROM sqlite_master WHERE 0)"
 
     <ThreadStatic> Private _isDateColumn As Func(Of String, Boolean)
     <ThreadStatic> Private _ownDb As String
@@ -697,7 +700,7 @@ Friend Module TSqlTranslator
                     End If
                 Case "INFORMATION_SCHEMA"
                     Dim v = NextTok(t, nx)
-                    o.Add(If(UpAt(t, v) = "COLUMNS", ColumnsView, TablesView))
+                    o.Add(If(UpAt(t, v) = "COLUMNS", ColumnsView, If(UpAt(t, v) = "TABLE_CONSTRAINTS", ConstraintsView, TablesView)))
                     i = v + 1
                     Continue While
                 Case "SYSINDEXES"
