@@ -6,7 +6,7 @@ Imports System.IO
 Public Class BasesDeDados
     Implements IDisposable
 
-    Public Const Versao As String = "2026.1"
+    Public Const Versao As String = "2026.001"
     Public Shared ReadOnly Nomes As String() = {"SubSonicProvider", "SubSonicProviderIdentificacao", "SubSonicProviderImagens", "SubSonicProviderGestRec", "SubSonicProviderMiretec", "Utilizadores"}
     Public Shared ErrosActualizacao As List(Of String)
     Private Shared PastaActualizada As String
@@ -21,6 +21,16 @@ Public Class BasesDeDados
             File.Copy(ficheiro, Path.Combine(Pasta, Path.GetFileName(ficheiro)))
         Next
         AppDomain.CurrentDomain.SetData("DataDirectory", Pasta)
+    End Sub
+
+    Shared Sub New()
+        ' Under Mono the first use of WebConfigurationManager (a step reads system.web/globalization)
+        ' swaps this test AppDomain's configuration for the web one, which outside a web host sees
+        ' machine.config alone. The test host lets that swap happen once here and keeps its own .config.
+        Dim campo = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim propria = campo?.GetValue(Nothing)
+        System.Web.Configuration.WebConfigurationManager.GetSection("system.web/globalization")
+        If propria IsNot Nothing Then campo.SetValue(Nothing, propria)
     End Sub
 
     Public Shared Function Actualizadas() As BasesDeDados

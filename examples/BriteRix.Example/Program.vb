@@ -16,7 +16,7 @@ Module Program
             Console.WriteLine("database {0} made from its schema ({1})", nome, entrada.ProviderName)
         Next
 
-        Dim erros = New ActualizacaoService().FazActualizacoesWeb(1, "2026.1", "")
+        Dim erros = New ActualizacaoService().FazActualizacoesWeb(1, "2026.001", "")
         Console.WriteLine("brought up to date: {0} error(s){1}", erros.Count, String.Concat(erros.Select(Function(e) vbLf & "  " & e.Trim())))
         Console.WriteLine("version recorded: {0}", New ActualizacaoService().DaVersaoBaseDadosWeb(1))
 

@@ -921,3 +921,28 @@ CREATE TABLE [dbo].[T_CODIGOS_POSTAIS] (
 )
 GO
 
+
+-- Created here in full (Cursos_Ufcd_Profissional's columns): the update step that creates it
+-- (CriaTabela) leaves out UC and PontosDeCredito, which the steps 2012.696/697 write and no step adds.
+CREATE TABLE [dbo].[C_Cursos_UFCD_Profissional] (
+    [PK_Curso_UFCD_Profissional] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CodigoUFCD] VARCHAR(50) NULL,
+    [UFCD] VARCHAR(255) NULL,
+    [CargaHorariaUnidade] FLOAT NULL,
+    [CodigoReferencia] VARCHAR(50) NULL,
+    [CodigoArea] VARCHAR(50) NULL,
+    [Area] VARCHAR(255) NULL,
+    [Referencial] VARCHAR(255) NULL,
+    [NivelQNQ] VARCHAR(100) NULL,
+    [NivelQEQ] VARCHAR(100) NULL,
+    [Componente] VARCHAR(100) NULL,
+    [Sigla] VARCHAR(100) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(100) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(100) NULL,
+    [RegistoManual] BIT NULL,
+    [UC] BIT NULL,
+    [PontosDeCredito] FLOAT NULL
+)
+GO

@@ -74,6 +74,17 @@ Friend Module TSqlTranslator
         Return t.Length > 0 AndAlso Char.IsWhiteSpace(t(0))
     End Function
 
+    ''' <summary>The n-th last token of o that is not white space, or Nothing.</summary>
+    Private Function LastSig(o As List(Of String), n As Integer) As String
+        For j = o.Count - 1 To 0 Step -1
+            If Not IsWs(o(j)) Then
+                n -= 1
+                If n = 0 Then Return o(j)
+            End If
+        Next
+        Return Nothing
+    End Function
+
     Private Function Bare(t As String) As String
         If t.StartsWith("[") OrElse t.StartsWith("""") Then Return t.Substring(1, t.Length - 2)
         Return t
@@ -478,7 +489,7 @@ Friend Module TSqlTranslator
         While i < t.Count
             If t(i) = "(" Then depth += 1
             If t(i) = ")" Then depth -= 1
-            Dim prev = o.LastOrDefault(Function(x) Not IsWs(x))
+            Dim prev = LastSig(o, 1)
             Dim n = NextTok(t, i)
             If i > setAt AndAlso depth = 0 AndAlso (Up(prev & "") = "SET" OrElse prev = ",") AndAlso UpAt(t, n) = "." Then
                 i = NextTok(t, n)
@@ -614,7 +625,7 @@ Friend Module TSqlTranslator
         Dim o As New List(Of String)
         Dim limits As New Dictionary(Of Integer, String)
         Dim depth = 0
-        Dim between = False, compared = ""
+        Dim between = False, compared = "", escapes = 0
         Dim i = 0
         While i < t.Count
             Dim tok = t(i)
@@ -668,6 +679,18 @@ Friend Module TSqlTranslator
                     If call_ Then i = NextTok(t, nx)
                 Case "@@ROWCOUNT"
                     o.Add("changes()")
+                Case "{"
+                    ' The ODBC escape { fn F(...) } calls F.
+                    If nu = "FN" Then
+                        escapes += 1
+                        i = nx + 1
+                        Continue While
+                    End If
+                    o.Add(tok)
+                Case "}"
+                    If escapes > 0 Then escapes -= 1 Else o.Add(tok)
+                Case "UCASE"
+                    o.Add(If(call_, "UPPER", tok))
                 Case "ISNULL"
                     o.Add(If(call_, "IFNULL", tok))
                 Case "LEFT", "RIGHT"
@@ -707,18 +730,17 @@ Friend Module TSqlTranslator
                     o.Add(IndexesView)
                 Case "BETWEEN"
                     between = True
-                    compared = o.LastOrDefault(Function(x) Not IsWs(x))
+                    compared = LastSig(o, 1)
                     o.Add(tok)
                 Case "+"
                     ' + between strings joins them.
-                    Dim prev = o.LastOrDefault(Function(x) Not IsWs(x))
+                    Dim prev = LastSig(o, 1)
                     o.Add(If(prev IsNot Nothing AndAlso prev.StartsWith("'") OrElse nx < t.Count AndAlso t(nx).StartsWith("'"), "||", tok))
                 Case Else
                     ' A date literal takes the form that dates are stored in, as SQL Server converts it
                     ' for a datetime column; a bare 'yyyyMMdd' only where it is compared or assigned.
-                    Dim sig = o.Where(Function(x) Not IsWs(x)).ToList()
-                    Dim prev = Up(If(sig.LastOrDefault(), ""))
-                    If Comparisons.Contains(prev) AndAlso prev <> "BETWEEN" AndAlso sig.Count > 1 Then compared = sig(sig.Count - 2)
+                    Dim prev = Up(If(LastSig(o, 1), ""))
+                    If Comparisons.Contains(prev) AndAlso prev <> "BETWEEN" AndAlso LastSig(o, 2) IsNot Nothing Then compared = LastSig(o, 2)
                     If tok.StartsWith("'") AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse
                             (Comparisons.Contains(prev) OrElse prev = "AND" AndAlso between) AndAlso
                             (_isDateColumn Is Nothing OrElse _isDateColumn(Bare(If(compared, ""))))) Then
