@@ -67,7 +67,7 @@ Public Class StandInCommand
         If _transaction IsNot Nothing Then c.Transaction = _transaction.Inner
         For Each p As DbParameter In _holder.Parameters
             Dim name = p.ParameterName
-            If Not name.StartsWith("@") AndAlso Not name.StartsWith(":") AndAlso Not name.StartsWith("$") Then name = "@" & name
+            If Not name.StartsWith("@", StringComparison.Ordinal) AndAlso Not name.StartsWith(":", StringComparison.Ordinal) AndAlso Not name.StartsWith("$", StringComparison.Ordinal) Then name = "@" & name
             Dim q As New SqliteParameter(name, If(p.Value, DBNull.Value))
             If TypeOf q.Value Is Boolean Then q.Value = If(CBool(q.Value), 1, 0)
             ' SQL Server's unambiguous 'yyyyMMdd HH:mm:ss.fff', which it converts for a datetime column,

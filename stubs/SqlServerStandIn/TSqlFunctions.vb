@@ -1,6 +1,6 @@
-' SQL Server stand-in over SQLite: the T-SQL built-in functions that SQLite lacks, registered with
-' Mono.Data.Sqlite for every connection. TSqlTranslator passes a datepart or a CONVERT/CAST type
-' as a string literal ('day', 'DATETIME').
+' SQL Server stand-in over SQLite: the T-SQL built-in functions that SQLite lacks, reached through
+' one function registered with Mono.Data.Sqlite, TSQL('NAME', args...), which TSqlTranslator writes
+' for each call. It passes a datepart or a CONVERT/CAST type as a string literal ('day', 'DATETIME').
 Imports System.Globalization
 
 Friend Module TSqlFunctions
@@ -10,12 +10,7 @@ Friend Module TSqlFunctions
     Friend Sub Register()
         If _registered Then Return
         _registered = True
-        For Each t In {GetType(GetDateFunction), GetType(LenFunction), GetType(YearFunction), GetType(MonthFunction),
-                       GetType(DayFunction), GetType(DateAddFunction), GetType(DateDiffFunction), GetType(DatePartFunction),
-                       GetType(Convert2Function), GetType(Convert3Function), GetType(CharIndexFunction),
-                       GetType(CharIndex3Function), GetType(LeftFunction), GetType(RightFunction), GetType(IsNumericFunction)}
-            SqliteFunction.RegisterFunction(t)
-        Next
+        SqliteFunction.RegisterFunction(GetType(TSqlFunction))
     End Sub
 
     Private ReadOnly DateStyles As New Dictionary(Of Integer, String) From {
@@ -101,6 +96,32 @@ Friend Module TSqlFunctions
         Return s
     End Function
 End Module
+
+''' <summary>
+''' The one function registered with SQLite: TSQL('NAME', args...) runs the function below whose
+''' attribute names NAME with that many arguments. Mono.Data.Sqlite binds each registered function
+''' again on every open, which cost more than the statements themselves when each was registered.
+''' </summary>
+<SqliteFunction(Name:="TSQL", Arguments:=-1, FuncType:=FunctionType.Scalar)>
+Friend Class TSqlFunction
+    Inherits SqliteFunction
+
+    Private Shared ReadOnly Functions As Dictionary(Of String, SqliteFunction) =
+        {GetType(GetDateFunction), GetType(LenFunction), GetType(YearFunction), GetType(MonthFunction),
+         GetType(DayFunction), GetType(DateAddFunction), GetType(DateDiffFunction), GetType(DatePartFunction),
+         GetType(Convert2Function), GetType(Convert3Function), GetType(CharIndexFunction),
+         GetType(CharIndex3Function), GetType(LeftFunction), GetType(RightFunction), GetType(IsNumericFunction)}.ToDictionary(
+            Function(t)
+                Dim a = DirectCast(t.GetCustomAttributes(GetType(SqliteFunctionAttribute), False)(0), SqliteFunctionAttribute)
+                Return a.Name & "/" & a.Arguments
+            End Function,
+            Function(t) DirectCast(Activator.CreateInstance(t), SqliteFunction))
+
+    Public Overrides Function Invoke(args() As Object) As Object
+        Dim rest = args.Skip(1).ToArray()
+        Return Functions(CStr(args(0)) & "/" & rest.Length).Invoke(rest)
+    End Function
+End Class
 
 <SqliteFunction(Name:="GETDATE", Arguments:=0, FuncType:=FunctionType.Scalar)>
 Friend Class GetDateFunction

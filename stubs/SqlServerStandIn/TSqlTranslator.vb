@@ -55,14 +55,66 @@ Friend Module TSqlTranslator
         Return steps
     End Function
 
+    ''' <summary>The tokens of sql: white space, 'strings' (N'...' without its N), [names], "names", words,
+    ''' numbers, two-character operators and single characters; a comment becomes one space.</summary>
     Private Function Tokenize(sql As String) As List(Of String)
         Dim t As New List(Of String)
-        For Each m As Match In TokenPattern.Matches(sql)
-            Dim s = m.Value
-            If s.StartsWith("--") OrElse s.StartsWith("/*") Then s = " "
-            If s.Length > 1 AndAlso (s(0) = "N"c OrElse s(0) = "n"c) AndAlso s(1) = "'"c Then s = s.Substring(1)
-            t.Add(s)
-        Next
+        Dim i = 0, n = sql.Length
+        Dim isWord = Function(c As Char) Char.IsLetterOrDigit(c) OrElse Char.IsNumber(c) OrElse "_@#$".IndexOf(c) >= 0
+        While i < n
+            Dim c = sql(i), j = i + 1
+            Dim nx = If(j < n, sql(j), ControlChars.NullChar)
+            Dim closeAt = -1
+            If Char.IsWhiteSpace(c) Then
+                While j < n AndAlso Char.IsWhiteSpace(sql(j))
+                    j += 1
+                End While
+            ElseIf c = "-"c AndAlso nx = "-"c Then
+                j = sql.IndexOf(ControlChars.Lf, i)
+                If j < 0 Then j = n
+                t.Add(" ") : i = j : Continue While
+            ElseIf c = "/"c AndAlso nx = "*"c AndAlso sql.IndexOf("*/", i + 2, StringComparison.Ordinal) >= 0 Then
+                t.Add(" ") : i = sql.IndexOf("*/", i + 2, StringComparison.Ordinal) + 2 : Continue While
+            ElseIf c = "'"c OrElse (c = "N"c OrElse c = "n"c) AndAlso nx = "'"c Then
+                ' A string runs to the quote that no second quote follows (or, unclosed, to its last quote).
+                Dim k = If(c = "'"c, i + 1, i + 2)
+                Do
+                    Dim q = sql.IndexOf("'"c, k)
+                    If q < 0 Then Exit Do
+                    closeAt = q
+                    If q + 1 >= n OrElse sql(q + 1) <> "'"c Then Exit Do
+                    k = q + 2
+                Loop
+                If closeAt >= 0 Then
+                    t.Add(sql.Substring(If(c = "'"c, i, i + 1), closeAt + 1 - If(c = "'"c, i, i + 1))) : i = closeAt + 1 : Continue While
+                End If
+                If c <> "'"c Then
+                    While j < n AndAlso isWord(sql(j))
+                        j += 1
+                    End While
+                End If
+            ElseIf (c = "["c OrElse c = """"c) AndAlso sql.IndexOf(If(c = "["c, "]"c, """"c), j) >= 0 Then
+                j = sql.IndexOf(If(c = "["c, "]"c, """"c), j) + 1
+            ElseIf Char.IsLetter(c) OrElse "_@#$".IndexOf(c) >= 0 Then
+                While j < n AndAlso isWord(sql(j))
+                    j += 1
+                End While
+            ElseIf Char.IsDigit(c) Then
+                While j < n AndAlso Char.IsDigit(sql(j))
+                    j += 1
+                End While
+                If j + 1 < n AndAlso sql(j) = "."c AndAlso Char.IsDigit(sql(j + 1)) Then
+                    j += 1
+                    While j < n AndAlso Char.IsDigit(sql(j))
+                        j += 1
+                    End While
+                End If
+            ElseIf j < n AndAlso {"<=", ">=", "<>", "!=", "||"}.Contains(sql.Substring(i, 2)) Then
+                j += 1
+            End If
+            t.Add(sql.Substring(i, j - i))
+            i = j
+        End While
         Return t
     End Function
 
@@ -86,7 +138,7 @@ Friend Module TSqlTranslator
     End Function
 
     Private Function Bare(t As String) As String
-        If t.StartsWith("[") OrElse t.StartsWith("""") Then Return t.Substring(1, t.Length - 2)
+        If t.StartsWith("[", StringComparison.Ordinal) OrElse t.StartsWith("""", StringComparison.Ordinal) Then Return t.Substring(1, t.Length - 2)
         Return t
     End Function
 
@@ -220,7 +272,7 @@ Friend Module TSqlTranslator
         Dim w = t.Where(Function(x) Not IsWs(x)).Select(Function(x) Up(Bare(x))).ToList()
         Dim none As New List(Of String)
         Dim at = Function(k As Integer) If(k < w.Count, w(k), "")
-        If at(0) = "SET" AndAlso at(1) <> "" AndAlso Not at(1).StartsWith("@") Then Return none
+        If at(0) = "SET" AndAlso at(1) <> "" AndAlso Not at(1).StartsWith("@", StringComparison.Ordinal) Then Return none
         If {"BEGIN", "COMMIT", "ROLLBACK"}.Contains(at(0)) AndAlso {"TRAN", "TRANSACTION", ""}.Contains(at(1)) Then Return none
         If at(0) = "CREATE" AndAlso at(1) = "TABLE" Then Return New List(Of String) From {CreateTable(t)}
         If at(0) = "CREATE" AndAlso w.Take(4).Contains("INDEX") Then Return New List(Of String) From {CreateIndex(t)}
@@ -264,7 +316,7 @@ Friend Module TSqlTranslator
             End If
         Next
         ' A table-level key on the IDENTITY column is already the column's INTEGER PRIMARY KEY.
-        Dim kept = items.Where(Function(x) Not x.StartsWith("#") OrElse identity Is Nothing OrElse
+        Dim kept = items.Where(Function(x) Not x.StartsWith("#", StringComparison.Ordinal) OrElse identity Is Nothing OrElse
                                     Not Regex.IsMatch(x, "PRIMARY\s+KEY\s*\(\s*[\[""]?" & Regex.Escape(identity) & "[\]""]?\s*(ASC|DESC)?\s*\)", RegexOptions.IgnoreCase))
         Return "CREATE TABLE " & name & " (" & String.Join(", ", kept.Select(Function(x) x.TrimStart("#"c).Trim())) & ")"
     End Function
@@ -343,7 +395,7 @@ Friend Module TSqlTranslator
     End Function
 
     Private Function Rename(t As List(Of String)) As String
-        Dim args = t.Where(Function(x) x.StartsWith("'")).Select(Function(x) x.Substring(1, x.Length - 2)).ToList()
+        Dim args = t.Where(Function(x) x.StartsWith("'", StringComparison.Ordinal)).Select(Function(x) x.Substring(1, x.Length - 2)).ToList()
         If args.Count > 2 AndAlso args(2).ToUpperInvariant() = "COLUMN" Then
             Dim dot = args(0).LastIndexOf("."c)
             Return "ALTER TABLE [" & args(0).Substring(0, dot) & "] RENAME COLUMN [" & args(0).Substring(dot + 1) & "] TO [" & args(1) & "]"
@@ -693,8 +745,19 @@ Friend Module TSqlTranslator
                     o.Add(If(call_, "UPPER", tok))
                 Case "ISNULL"
                     o.Add(If(call_, "IFNULL", tok))
-                Case "LEFT", "RIGHT"
-                    o.Add(If(call_, "TSQL_" & u, tok))
+                Case "LEFT", "RIGHT", "LEN", "YEAR", "MONTH", "DAY", "CHARINDEX", "ISNUMERIC"
+                    ' T-SQL's functions run as TSQL('NAME', args) (TSqlFunctions).
+                    If Not call_ Then
+                        o.Add(tok)
+                    Else
+                        o.Add("TSQL('" & If(u = "LEFT" OrElse u = "RIGHT", "TSQL_" & u, u) & "', ")
+                        depth += 1
+                        i = nx + 1
+                        Continue While
+                    End If
+                Case "GETDATE"
+                    o.Add(If(call_, "TSQL('GETDATE')", tok))
+                    If call_ Then i = NextTok(t, nx)
                 Case "GETUTCDATE"
                     o.Add(If(call_, "strftime('%Y-%m-%d %H:%M:%f', 'now')", tok))
                     If call_ Then i = NextTok(t, nx)
@@ -704,7 +767,7 @@ Friend Module TSqlTranslator
                     Else
                         ' The type or datepart goes to the function as text.
                         Dim parts = SplitCommas(t, nx + 1, Closing(t, nx))
-                        o.Add(u & "(" & Quote(String.Concat(parts(0)).Trim()))
+                        o.Add("TSQL('" & u & "', " & Quote(String.Concat(parts(0)).Trim()))
                         depth += 1
                         i = nx + 1 + parts(0).Count
                         Continue While
@@ -715,7 +778,7 @@ Friend Module TSqlTranslator
                     Else
                         Dim c = Closing(t, nx)
                         Dim asAt = t.FindLastIndex(c, c - nx, Function(x) Up(x) = "AS")
-                        o.Add("CONVERT(" & Quote(String.Concat(t.GetRange(asAt + 1, c - asAt - 1)).Trim()) & ", ")
+                        o.Add("TSQL('CONVERT', " & Quote(String.Concat(t.GetRange(asAt + 1, c - asAt - 1)).Trim()) & ", ")
                         o.AddRange(Expr(t.GetRange(nx + 1, asAt - nx - 1)))
                         o.Add(")")
                         i = c + 1
@@ -735,13 +798,13 @@ Friend Module TSqlTranslator
                 Case "+"
                     ' + between strings joins them.
                     Dim prev = LastSig(o, 1)
-                    o.Add(If(prev IsNot Nothing AndAlso prev.StartsWith("'") OrElse nx < t.Count AndAlso t(nx).StartsWith("'"), "||", tok))
+                    o.Add(If(prev IsNot Nothing AndAlso prev.StartsWith("'", StringComparison.Ordinal) OrElse nx < t.Count AndAlso t(nx).StartsWith("'", StringComparison.Ordinal), "||", tok))
                 Case Else
                     ' A date literal takes the form that dates are stored in, as SQL Server converts it
                     ' for a datetime column; a bare 'yyyyMMdd' only where it is compared or assigned.
                     Dim prev = Up(If(LastSig(o, 1), ""))
                     If Comparisons.Contains(prev) AndAlso prev <> "BETWEEN" AndAlso LastSig(o, 2) IsNot Nothing Then compared = LastSig(o, 2)
-                    If tok.StartsWith("'") AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse
+                    If tok.StartsWith("'", StringComparison.Ordinal) AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse
                             (Comparisons.Contains(prev) OrElse prev = "AND" AndAlso between) AndAlso
                             (_isDateColumn Is Nothing OrElse _isDateColumn(Bare(If(compared, ""))))) Then
                         tok = DateLiteral(tok)

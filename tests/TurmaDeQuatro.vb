@@ -1,0 +1,61 @@
+Imports BriteRix.DAL
+
+' Test data: a professional course with one subject (PSI, module M1), a class of the 2026 school year and
+' four students (two girls, two boys) enrolled in it, each graded in M1, made through the DAL record classes.
+Public Class TurmaDeQuatro
+
+    Public Const AnoLetivo As Integer = 2026
+    Public ReadOnly Turma As New Turma()
+    Public ReadOnly OfertaCurricular As New OfertaCurricular()
+    Public ReadOnly OfertaTurno As New OfertaTurno()
+    Public ReadOnly Alunos As New List(Of DALIDENT.IdentAluno)
+    Public ReadOnly Matriculas As New List(Of Matricula)
+    Public ReadOnly Linhas As New List(Of LinhaMatricula)
+    Public ReadOnly Disciplina As New DAL.Disciplina() With {.NomeExtenso = "Programação e Sistemas de Informação", .Sigla = "PSI", .Fk_Escola = 1}
+    Public ReadOnly Componente As New ComponenteFormacao() With {.Designacao = "Técnica", .Abreviatura = "T", .Ordem = 3}
+    Public ReadOnly Modulo As New ModuloCurricular() With {.Numero = 1, .Codigo = "M1", .Designacao = "Algoritmia", .CargaHoraria = 30, .Fk_Escola = 1}
+    Public ReadOnly DistribuicaoModulo As New DistribuicaoModulo() With {.Ordem = 1, .Numero = 1, .CargaHoraria = 30}
+
+    Public Sub New()
+        Dim curso As New Curso() With {.Nome = "Técnico de Informática", .Fk_Escola = 1, .AnoInicial = AnoLetivo, .Duracao = 3}
+        curso.Save("teste")
+        Disciplina.Save("teste")
+        Componente.Save("teste")
+        Modulo.Save("teste")
+        Dim matriz As New MatrizCurricular() With {.Fk_Curso = curso.Pk_Curso, .Fk_Disciplina = Disciplina.Pk_Disciplina, .Fk_ComponenteFormacao = Componente.Pk_ComponenteFormacao, .Ordem = 1}
+        matriz.Save("teste")
+        Dim distribuicao As New DistribuicaoCurricular() With {.Fk_MatrizCurricular = matriz.Pk_MatrizCurricular, .Ano = 10, .Fk_Escola = 1}
+        distribuicao.Save("teste")
+        Turma.Fk_Ano = 14
+        Turma.AnoLectivo = AnoLetivo
+        Turma.Designacao = "A"
+        Turma.NumeroOfertaCurso = 1
+        Turma.Save("teste")
+        OfertaCurricular.Fk_DistribuicaoCurricular = distribuicao.Pk_DistribuicaoCurricular
+        OfertaCurricular.Fk_Turma = Turma.Pk_Turma
+        OfertaCurricular.Fk_Escola = 1
+        OfertaCurricular.CargaHoraria = 100
+        OfertaCurricular.Save("teste")
+        OfertaTurno.Fk_OfertaCurricular = OfertaCurricular.Pk_OfertaCurricular
+        OfertaTurno.Numero = 0
+        OfertaTurno.Save("teste")
+        DistribuicaoModulo.Fk_OfertaCurricular = OfertaCurricular.Pk_OfertaCurricular
+        DistribuicaoModulo.Fk_ModuloCurricular = Modulo.Pk_ModuloCurricular
+        DistribuicaoModulo.Save("teste")
+
+        For Each aluno In {("Ana", "F"), ("Bruno", "M"), ("Carla", "F"), ("Duarte", "M")}
+            Dim ident As New DALIDENT.IdentAluno() With {.Nome = aluno.Item1, .Sexo = aluno.Item2, .NumeroProcesso = 100 + Alunos.Count}
+            ident.Save("teste")
+            Alunos.Add(ident)
+            Dim matricula As New Matricula() With {.Fk_Aluno = ident.Pk_IdentAluno, .NumeroOrdemTurma = Alunos.Count}
+            matricula.Save("teste")
+            Matriculas.Add(matricula)
+            Dim linha As New LinhaMatricula() With {.Fk_Matricula = matricula.Pk_Matricula, .Fk_OfertaTurno = OfertaTurno.Pk_OfertaTurno, .Fk_SituacaoMatricula = 1, .DataSituacao = New Date(AnoLetivo, 9, 15)}
+            linha.Save("teste")
+            Linhas.Add(linha)
+            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = linha.Pk_LinhaMatricula, .Fk_DistribuicaoModulo = DistribuicaoModulo.Pk_DistribuicaoModulo,
+                .Nota = 10 + Alunos.Count, .DataNota = New Date(AnoLetivo, 12, 15), .Fk_SituacaoModulo = 1}.Save("teste")
+        Next
+    End Sub
+
+End Class
