@@ -10,7 +10,6 @@ Public Class ActualizacaoTests
     <Fact>
     Public Sub FreshDatabasesAreBroughtUpToDateAndASecondRunAddsNothing()
         Using bd = BasesDeDados.Actualizadas()
-            Console.WriteLine(String.Join(vbLf, BasesDeDados.ErrosActualizacao))
             Assert.Empty(BasesDeDados.ErrosActualizacao)
             Assert.Equal(2026001, New ActualizacaoService().DaVersaoBaseDadosWeb(1))
             Assert.True(Conta("C_Cursos_UFCD_Profissional") > 0)
@@ -19,6 +18,27 @@ Public Class ActualizacaoTests
 
             Assert.Empty(New ActualizacaoService().FazActualizacoesWeb(1, BasesDeDados.Versao, ""))
             Assert.Equal(contagens, {Conta("C_Curso"), Conta("C_MatrizCurricular"), Conta("C_ModuloCurricular"), Conta("C_Cursos_UFCD_Profissional")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASingleStepRunsOnceAndIsRecorded()
+        Using bd As New BasesDeDados()
+            Dim principal = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+            SQL.X(principal, "INSERT INTO D_EncarregadoEducacao (Nome, TipoDocumentoIdentificacao) VALUES (@Nome, @Tipo)", SQL.Parameter("Nome", "Rui"), SQL.Parameter("Tipo", 1))
+            SQL.X(principal, "INSERT INTO D_EncarregadoEducacao (Nome, TipoDocumentoIdentificacao) VALUES (@Nome, @Tipo)", SQL.Parameter("Nome", "Eva"), SQL.Parameter("Tipo", 2))
+            Dim passo = BDsUpdater.DaPassos().Single(Function(p) p.GetType().Name = "Prof_2012716")
+
+            passo.Run(1)
+            Dim paises = SQL.Q(principal, "SELECT FK_PaisEmissorDoc FROM D_EncarregadoEducacao ORDER BY Nome")
+            Assert.True(IsDBNull(paises.Rows(0)(0)))
+            Assert.Equal(620, CInt(paises.Rows(1)(0)))
+            Assert.Equal(1, SQL.Q(principal, "SELECT Versao FROM D_VersaoWeb WHERE Versao = @Versao", SQL.Parameter("Versao", "2012.716")).Rows.Count)
+
+            SQL.X(principal, "UPDATE D_EncarregadoEducacao SET FK_PaisEmissorDoc = NULL")
+            passo.Run(1)
+            Assert.True(IsDBNull(SQL.Q(principal, "SELECT FK_PaisEmissorDoc FROM D_EncarregadoEducacao WHERE Nome = @Nome", SQL.Parameter("Nome", "Rui")).Rows(0)(0)))
+            Assert.Equal(1, SQL.Q(principal, "SELECT Versao FROM D_VersaoWeb WHERE Versao = @Versao", SQL.Parameter("Versao", "2012.716")).Rows.Count)
         End Using
     End Sub
 

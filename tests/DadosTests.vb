@@ -72,4 +72,21 @@ Public Class DadosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AGestRecDatabaseRecordIsSavedListedAndDeleted()
+        Using bd As New BasesDeDados()
+            Dim util As New DALGESTREC.UtilVencimento()
+            util.Login = "asousa"
+            util.Nome = "Ana Sousa"
+            util.Senha = "x"
+            util.Tipo = 1
+            util.Save("teste")
+            Assert.True(util.Id > 0)
+            Assert.Equal("Ana Sousa", New DALGESTREC.UtilVencimento(util.Id).Nome)
+            Assert.Single(New DALGESTREC.UtilVencimentoController().FetchAll())
+            Call New DALGESTREC.UtilVencimentoController().Destroy(util.Id)
+            Assert.Empty(New DALGESTREC.UtilVencimentoController().FetchAll())
+        End Using
+    End Sub
+
 End Class

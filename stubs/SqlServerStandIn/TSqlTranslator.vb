@@ -13,10 +13,6 @@ End Class
 
 Friend Module TSqlTranslator
 
-    Private ReadOnly TokenPattern As New Regex(
-        "\s+|--[^\n]*|/\*.*?\*/|[Nn]?'(?:[^']|'')*'|\[[^\]]*\]|""[^""]*""|[\p{L}_@#$][\p{L}\p{N}_@#$]*|\d+(?:\.\d+)?|<=|>=|<>|!=|\|\||.",
-        RegexOptions.Singleline Or RegexOptions.Compiled)
-
     Private ReadOnly CharTypes As String() = {"CHAR", "VARCHAR", "NCHAR", "NVARCHAR", "TEXT", "NTEXT"}
 
     Private Const TablesView As String =
@@ -47,7 +43,8 @@ Friend Module TSqlTranslator
         _ownDb = ownDb
         Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim steps As New List(Of TSqlStep)
-        For Each batch In Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+        For Each batch In If(tsql.IndexOf("GO", StringComparison.OrdinalIgnoreCase) < 0, {tsql},
+                             Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
             Dim t = Tokenize(batch)
             Dim pos = 0
             steps.AddRange(Block(t, pos, False))
@@ -60,7 +57,7 @@ Friend Module TSqlTranslator
     Private Function Tokenize(sql As String) As List(Of String)
         Dim t As New List(Of String)
         Dim i = 0, n = sql.Length
-        Dim isWord = Function(c As Char) Char.IsLetterOrDigit(c) OrElse Char.IsNumber(c) OrElse "_@#$".IndexOf(c) >= 0
+        Dim isWord = Function(c As Char) Char.IsLetter(c) OrElse Char.IsNumber(c) OrElse "_@#$".IndexOf(c) >= 0
         While i < n
             Dim c = sql(i), j = i + 1
             Dim nx = If(j < n, sql(j), ControlChars.NullChar)
