@@ -284,7 +284,7 @@ Partial Public Class FaltasService
 
                 ' Summaries already linked to this student's listed absences are excluded with NOT
                 ' IN, so the same lesson is not listed a second time as J*.
-                Dim faltasDisc = (From c In ListaFaltasGlobal Where c.FK_Aluno = argIDAluno).ToList()
+                Dim faltasDisc = (From c In ListaFaltasGlobal Where c.PK_Aluno = argIDAluno).ToList()
 
                 If faltasDisc.Count > 0 Then
                     listaProSumario = (From c In faltasDisc Select c.FK_ProfessorSumario).Distinct.ToList

@@ -47,7 +47,7 @@ Namespace DAL
                 ' skipped.
                 If IDTurmaAnoAnterior <> 0 Then
                     'Verifica se o aluno está inscrito em alguma das Linhas Matrícula da Turma do Ano anterior
-                    Dim IDSituacaoMatriculaTransferido As Integer = DaIDSituacaoMatricula(SituacaoMatriculaEnum.Transferido, "X")
+                    Dim IDSituacaoMatriculaTransferido As Integer = DaIDSituacaoMatricula(BriteRix.SituacaoMatricula.Transferido, "X")
                     ' Worked out once per earlier class and shared by every student in the loop.
                     Dim NumeroModulos As Integer = DaNumeroTotalDisciplinasTurma(IDTurmaAnoAnterior)
                     Dim ListaIDModuloFormacaoTurma As List(Of String) = DaListaValoresOfertaCurricular(IDTurmaAnoAnterior)
