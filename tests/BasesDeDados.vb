@@ -38,6 +38,9 @@ Public Class BasesDeDados
             Dim pasta = NovaPasta()
             CriaDoEsquema(pasta)
             ErrosActualizacao = New BriteRix.DAL.ActualizacaoService().FazActualizacoesWeb(1, Versao, "")
+            ' Connections left to the finalizer close now, so SQLite's side files settle before the copies.
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
             PastaActualizada = pasta
         End If
         Return New BasesDeDados(PastaActualizada)

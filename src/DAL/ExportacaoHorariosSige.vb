@@ -224,7 +224,7 @@ Namespace DAL
                             ' For these NIFs the timetable is sent once per teacher, with room and
                             ' teacher NumeroContribuinte. For all other NIFs it is sent once
                             ' without them.
-                            If Not escolaNIF.IsIn( "600018105", "600079660") Then 'Fim Fase II EA
+                            If Not escolaNIF.IsIn("600018105", "600079660") Then 'Fim Fase II EA
                                 Dim resultHorario = ws.SalvarHorarioExternalID(sigeH)
                                 If Not resultHorario.Ok Then
                                     erro = "Turma » " & NomeTurma & vbNewLine & vbNewLine &
@@ -247,7 +247,7 @@ Namespace DAL
                         Catch ex As Exception
                             ' The Catch repeats the same sending once. In the per-teacher branch,
                             ' teachers already sent before the exception are sent again.
-                            If Not escolaNIF.IsIn( "600018105", "600079660") Then 'Fim Fase II EA
+                            If Not escolaNIF.IsIn("600018105", "600079660") Then 'Fim Fase II EA
                                 Dim resultHorario = ws.SalvarHorarioExternalID(sigeH)
                                 If Not resultHorario.Ok Then
                                     erro = "Turma » " & NomeTurma & vbNewLine & vbNewLine &
