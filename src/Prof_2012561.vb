@@ -1,4 +1,5 @@
 Imports GalmelioMais.Core.Extensions.Data
+Imports BriteRix.DAL.UtilService
 
 ''' <summary>
 ''' Copies the shared timetable rows of each school year (up to 2020) into per-class rows. The

@@ -28,12 +28,12 @@ Class Prof_2012580
         ' The parish is used only when the flag has a value and is true. Otherwise the
         ' municipality is used. If the lookup record is new, the value stays empty.
         If escola.ImprimeFreguesiaNosMapasHasValue AndAlso escola.ImprimeFreguesiaNosMapas Then
-            Dim freguesia As New InovarDal.DALMISI.Freguesias_Misi(escola.Fk_Freguesia)
+            Dim freguesia As New DAL.FreguesiasMISI(escola.Fk_Freguesia)
             If Not freguesia.IsNew Then
                 localidade = freguesia.Freguesia
             End If
         Else
-            Dim concelho As New InovarDal.DALMISI.Concelhos_Misi(escola.Fk_Concelho)
+            Dim concelho As New DAL.ConcelhosMISI(escola.Fk_Concelho)
             If Not concelho.IsNew Then
                 localidade = concelho.Concelho
             End If

@@ -148,7 +148,7 @@ Partial Public Class AuxiliosService
 
                         ' The comparison is strict, so attendance exactly equal to LimiteMinimo is
                         ' not listed.
-                        For Each dtafModulo In dtaf.Where(Function(x) x.Assiduidade_Percentagem < LimiteMinimo)
+                        For Each dtafModulo In dtaf.Where(Function(x) x.Assiduidade_Numerico < LimiteMinimo)
 
                             ' Both lookups throw KeyNotFoundException if the attendance list
                             ' returns a student or module line that was not collected from

@@ -573,7 +573,7 @@ Namespace DAL
 
             Dim numProcesso As Integer = New IdentAluno(AlunoIDAnteriores).NumeroProcesso
 
-            Dim ll As DataTable = New ImpressoesService().ImprimirRelacaoModulosConcluidosAtraso(PKT, LPKT, ListaDisciplinas2, 1, True, True, True, AlunoIDAnteriores)
+            Dim ll As DataTable = New ImpressoesServiceNew().ImprimirRelacaoModulosConcluidosAtraso(PKT, LPKT, ListaDisciplinas2, 1, True, True, True, AlunoIDAnteriores)
 
             Dim Medias As Double = 0.0
             Dim TTModulosPositivo As Integer = 0

@@ -946,3 +946,51 @@ CREATE TABLE [dbo].[C_Cursos_UFCD_Profissional] (
     [PontosDeCredito] FLOAT NULL
 )
 GO
+
+-- Created here in full (the update steps' columns, then the record class's): the steps that create
+-- these tables (CriaTabela) leave out D_ProtocoloEmpresa.FK_Protocolo (ProtocoloEmpresa), and
+-- M_ImportacaoProposta's DeletedOn, DeletedBy, PropostaIntercalar and M_ImportacaoPropostaAlteracao's
+-- DeletedOn, DeletedBy (ImportacaoPropostum, ImportacaoPropostaAlteracao), which no step adds.
+CREATE TABLE [dbo].[D_ProtocoloEmpresa] (
+    [PK_ProtocoloEmpresa] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Empresa] INT NULL,
+    [AnoLectivo] INT NULL,
+    [Clausula] VARCHAR(255) NULL,
+    [TituloClausula] VARCHAR(255) NULL,
+    [Contrato] TEXT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Protocolo] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_ImportacaoProposta] (
+    [PK_ImportacaoProposta] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NULL,
+    [FK_MomentoProposta] INT NULL,
+    [DataReuniao] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(255) NULL,
+    [PropostaIntercalar] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_ImportacaoPropostaAlteracao] (
+    [PK_ImportacaoPropostaAlteracao] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ImportacaoProposta] INT NULL,
+    [FK_Professor] INT NULL,
+    [DataReuniaoAlterada] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(255) NULL
+)
+GO

@@ -268,3 +268,46 @@ CREATE TABLE [dbo].[P_ProfessorFalta] (
 )
 GO
 
+
+-- Created here in full (the update step's columns, then the record class's): the steps that create
+-- these tables (CriaTabela) leave out D_EquivEscalaoSIGE3's _Regular/_Profissional/_Recorrente
+-- columns (EquivEscalaoSIGE3) and D_Professor.NumeroDeProcesso (DALIDENT.Professor), which no step adds.
+CREATE TABLE [dbo].[D_EquivEscalaoSIGE3] (
+    [PK_EquivEscalaoSIGE3] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [AnoLectivo] INT NULL,
+    [IDEscalaoNormalSIGE3] INT NULL,
+    [EscalaoNormalSIGE3] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [IDEscalaoNormalSIGE3_Regular] INT NULL,
+    [EscalaoNormalSIGE3_Regular] VARCHAR(50) NULL,
+    [IDEscalaoNormalSIGE3_Profissional] INT NULL,
+    [EscalaoNormalSIGE3_Profissional] VARCHAR(50) NULL,
+    [IDEscalaoNormalSIGE3_Recorrente] INT NULL,
+    [EscalaoNormalSIGE3_Recorrente] VARCHAR(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_Professor] (
+    [PK_Professor] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Nome] VARCHAR(255) NULL,
+    [NomeReduzido] VARCHAR(50) NULL,
+    [NumeroContribuinte] VARCHAR(50) NULL,
+    [Email] VARCHAR(255) NULL,
+    [Apagado] BIT NULL,
+    [Telefone] VARCHAR(50) NULL,
+    [NumBI] INT NULL,
+    [FK_Escola] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Pessoal] INT NULL,
+    [ProfessorExternoEscola] BIT NULL,
+    [NumID] VARCHAR(255) NULL,
+    [NumeroDeProcesso] INT NULL
+)
+GO
