@@ -25,6 +25,27 @@ Namespace DAL
             Return DS.Tables(0).Rows(0)("IDMatricula")
         End Function
 
+        ''' <summary>
+        ''' The situation (FK_SituacaoMatricula) of the student's line in the subject of the curricular
+        ''' matrix in those classes, the latest school year's when there are several; 0 when there is
+        ''' none or it has no situation.
+        ''' </summary>
+        Public Function GetSituacaoAlunoDisciplina(ByVal IDAluno As Integer, ByVal IDMatrizCurricular As Integer, ByVal ListaTurmas As List(Of Integer)) As Integer
+            If ListaTurmas.Count = 0 Then Return 0
+            Dim DS As DataSet = DB.Select(LinhaMatricula.Fk_SituacaoMatriculaColumn.QualifiedName).From(LinhaMatricula.Schema) _
+                    .InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn) _
+                    .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
+                    .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
+                    .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
+                    .InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn) _
+                    .Where(OfertaCurricular.Fk_TurmaColumn).In(ListaTurmas) _
+                    .And(DistribuicaoCurricular.Fk_MatrizCurricularColumn).IsEqualTo(IDMatrizCurricular) _
+                    .And(Matricula.Fk_AlunoColumn).IsEqualTo(IDAluno) _
+                    .OrderDesc(Turma.AnoLectivoColumn.QualifiedName).ExecuteDataSet()
+            If DS.Tables(0).Rows.Count = 0 OrElse IsDBNull(DS.Tables(0).Rows(0)(0)) Then Return 0
+            Return CInt(DS.Tables(0).Rows(0)(0))
+        End Function
+
         ''' <summary>True when the student has an enrolment in the class.</summary>
         Public Function VerificaAlunoMatriculado(ByVal IDAluno As Integer, ByVal IDTurma As Integer) As Boolean
             Return DaIDMatriculaAluno(IDAluno, IDTurma) <> 0
