@@ -994,3 +994,385 @@ CREATE TABLE [dbo].[M_ImportacaoPropostaAlteracao] (
     [DeletedBy] VARCHAR(255) NULL
 )
 GO
+
+-- Created here in full (as FazActualizacoesWeb leaves them, then the record class's columns that no
+-- update step adds): M_ActasDireccaoCursoOutrosElementos, D_ApagouFaltaAluno, M_EquipaPedagSinteseAvalIntercalar, M_EquipaPedagSinteseIntercalar, M_EquipaPedagogicaActas, M_EquipaPedagogicaActasOutrosElementos, M_EquipaPedagogicaActasTurmas, M_HabilitacaoDisciplina, H_HorarioDatas, D_InteracaoSIGELOG, M_LinhaMatricModuloHistorico, M_ModuloConcluido, M_ModulosFCTPeso, P_ProfessorSinteseFaltaIntercalar, P_ProfessorSinteseIntercalar, P_ProfessorSumario, P_ProfessorSumarioApagado, P_ProfessorSumarioLog, A_SumarioApoioIndividual, A_SumarioFaltaApoioIndividual.
+CREATE TABLE [dbo].[M_ActasDireccaoCursoOutrosElementos] (
+    [PK_ActaDireccaoCursoOutrosElementos] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ActaDireccaoCurso] INT NULL,
+    [Disciplina] VARCHAR(255) NULL,
+    [Professor] VARCHAR(255) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Utilizador] INT NULL,
+    [EMail] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_ApagouFaltaAluno] (
+    [PK_ApagouFaltaAluno] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatriculaFalta] INT NULL,
+    [FK_TempoTipoFalta] INT NULL,
+    [FK_TipoFalta] INT NULL,
+    [Tempo] INT NULL,
+    [FK_LinhaMatricula] INT NULL,
+    [DataFalta] DATETIME NULL,
+    [TipoPrograma] VARCHAR(255) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_MotivoJustificacaoFalta] INT NULL,
+    [FK_ProfessorSumario] INT NULL,
+    [HoraInicio] VARCHAR(10) NULL,
+    [HoraTermo] VARCHAR(10) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_EquipaPedagSinteseAvalIntercalar] (
+    [PK_EquipaPedagSinteseAvalIntercalar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_EquipaPedagSinteseIntercalar] INT NULL,
+    [FK_AvaliacaoQualitativa] INT NULL,
+    [DescrAvaliacaoQualitativa] VARCHAR(200) NULL,
+    [FK_TipoAvaliacaoQualitativa] INT NULL,
+    [DescrTipoAvaliacaoQualitativa] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_EquipaPedagSinteseIntercalar] (
+    [PK_EquipaPedagSinteseIntercalar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_SinteseIntercalarMomento] INT NULL,
+    [FK_Matricula] INT NULL,
+    [FK_Turma] INT NULL,
+    [FK_Aluno] INT NULL,
+    [Observacoes] TEXT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_EquipaPedagogicaActas] (
+    [PK_EquipaPedagogicaActas] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NULL,
+    [Data] DATETIME NULL,
+    [Hora] VARCHAR(10) NULL,
+    [FK_Presidente] INT NULL,
+    [FK_Secretario] INT NULL,
+    [Acta] TEXT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [ActaBloqueada] BIT NULL,
+    [FK_Presidente_Deleted] INT NULL,
+    [FK_Secretario_Deleted] INT NULL,
+    [NomeSala] VARCHAR(100) NULL,
+    [Numero] VARCHAR(10) NULL,
+    [FK_CalendarioAta] INT NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_EquipaPedagogicaActasOutrosElementos] (
+    [PK_EquipaPedagogicaActasOutrosElementos] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_EquipaPedagogicaActas] INT NULL,
+    [Disciplina] VARCHAR(255) NULL,
+    [Professor] VARCHAR(255) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Utilizador] INT NULL,
+    [EMail] VARCHAR(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_EquipaPedagogicaActasTurmas] (
+    [PK_EquipaPedagogicaActasTurmas] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_EquipaPedagogicaActas] INT NULL,
+    [FK_Turma] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_HabilitacaoDisciplina] (
+    [PK_HabilitacaoDisciplina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Habilitacao] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_ComponenteFormacao] INT NULL,
+    [NomeDisciplina] VARCHAR(255) NULL,
+    [NotaFinal] VARCHAR(255) NULL,
+    [NotaExame] VARCHAR(255) NULL,
+    [Ordem] INT NULL,
+    [RegistoManual] BIT NULL,
+    [Media] FLOAT NULL,
+    [Componente] VARCHAR(10) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[H_HorarioDatas] (
+    [PK_HorarioDatas] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Data] DATETIME NULL,
+    [TempoLectivo] INT NOT NULL DEFAULT 0,
+    [FK_OfertaTurno] INT NOT NULL DEFAULT 0,
+    [FK_Sala] INT NOT NULL DEFAULT 0,
+    [FK_Turma] INT NOT NULL DEFAULT 0,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_OfertaCurricular] INT NULL,
+    [FK_DoProfessor_UNUSED] INT NULL,
+    [HoraInicio] VARCHAR(10) NULL,
+    [HoraTermo] VARCHAR(10) NULL
+)
+GO
+
+CREATE TABLE [dbo].[D_InteracaoSIGELOG] (
+    [PK_InteracaoSIGELOG] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Turma] INT NULL,
+    [AnoLectivo] INT NULL,
+    [Tipo] VARCHAR(255) NULL,
+    [DataInteracao] DATETIME NULL,
+    [Utilizador] VARCHAR(255) NULL,
+    [EnderecoIP] VARCHAR(255) NULL,
+    [RegistoLog] VARCHAR(8000) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_LinhaMatricModuloHistorico] (
+    [PK_LinhaMatricModuloHistorico] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_LinhaMatriculaModulo] INT NULL,
+    [Nota] FLOAT NULL,
+    [DataNota] DATETIME NULL,
+    [NotaTipoProposta] BIT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [CriteriosDeAvaliacao] BIT NULL,
+    [EpocaRecuperacao] BIT NULL,
+    [FK_DocenteLancouNota] INT NULL,
+    [NotaObs] VARCHAR(500) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_ModuloConcluido] (
+    [PK_ModuloConcluido] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Escola] INT NULL,
+    [FK_Modulo] INT NULL,
+    [FK_DistribuicaoModulo] INT NULL,
+    [FK_Turma] INT NULL,
+    [DataConcluido] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_ComponenteFormacao] INT NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[M_ModulosFCTPeso] (
+    [PK_ModuloFCTPeso] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_OfertaCurricular1Ano] INT NULL,
+    [FK_OfertaCurricular2Ano] INT NULL,
+    [FK_OfertaCurricular3Ano] INT NULL,
+    [PesoModulo1Ano] FLOAT NULL,
+    [PesoModulo2Ano] FLOAT NULL,
+    [PesoModulo3Ano] FLOAT NULL,
+    [PesoUFCDS] FLOAT NULL,
+    [UsarConfiguracaoPorPeso] BIT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorSinteseFaltaIntercalar] (
+    [PK_ProfessorSinteseFaltaIntercalar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_ProfessorSinteseIntercalar] INT NULL,
+    [FK_TipoFalta] INT NULL,
+    [TotalDias] FLOAT NULL,
+    [TotalHoras] FLOAT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorSinteseIntercalar] (
+    [PK_ProfessorSinteseIntercalar] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_SinteseIntercalarMomento] INT NULL,
+    [FK_LinhaMatricula] INT NULL,
+    [Dificuldade] TEXT NULL,
+    [Estrategia] TEXT NULL,
+    [Observacoes] VARCHAR(5000) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorSumario] (
+    [PK_ProfessorSumario] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Professor] INT NULL,
+    [DataSumario] DATETIME NULL,
+    [FK_TempoLectivo] INT NULL,
+    [FK_Turma] INT NULL,
+    [FK_OfertaTurno] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [NumeroSumario] INT NULL,
+    [DescricaoSumario] TEXT NULL,
+    [DataGravacao] DATETIME NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_DistribuicaoModulo] INT NULL,
+    [HoraInicio] VARCHAR(50) NULL,
+    [HoraFim] VARCHAR(50) NULL,
+    [SumarioAulasConjuntas] VARCHAR(50) NULL,
+    [TipoSumario] INT NULL,
+    [FK_Professor_Deleted] INT NULL,
+    [AulaComParteAssincrona] INT NULL,
+    [SumarioNaoNumerado] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorSumarioApagado] (
+    [PK_ProfessorSumarioApagado] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Sumario] INT NULL,
+    [FK_Professor] INT NULL,
+    [DataSumario] DATETIME NULL,
+    [FK_TempoLectivo] INT NULL,
+    [FK_Turma] INT NULL,
+    [FK_OfertaTurno] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [NumeroSumario] INT NULL,
+    [Descricao] TEXT NULL,
+    [FK_DistribuicaoModulo] INT NULL,
+    [HoraInicio] VARCHAR(50) NULL,
+    [HoraFim] VARCHAR(50) NULL,
+    [FK_Utilizador] INT NULL,
+    [TipoUtilizador] VARCHAR(255) NULL,
+    [EnderecoIP] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Professor_Deleted] INT NULL,
+    [SumarioNaoNumerado] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[P_ProfessorSumarioLog] (
+    [PK_ProfessorSumarioLog] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Sumario] INT NULL,
+    [FK_ProfessorInicial] INT NULL,
+    [DataSumarioInicial] DATETIME NULL,
+    [FK_TempoLectivoInicial] INT NULL,
+    [FK_TurmaInicial] INT NULL,
+    [FK_OfertaTurnoInicial] INT NULL,
+    [FK_DisciplinaInicial] INT NULL,
+    [NumeroSumarioInicial] INT NULL,
+    [DescricaoInicial] TEXT NULL,
+    [FK_DistribuicaoModuloInicial] INT NULL,
+    [HoraInicioInicial] VARCHAR(50) NULL,
+    [HoraFimInicial] VARCHAR(50) NULL,
+    [FK_Professor] INT NULL,
+    [DataSumario] DATETIME NULL,
+    [FK_TempoLectivo] INT NULL,
+    [FK_Turma] INT NULL,
+    [FK_OfertaTurno] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [NumeroSumario] INT NULL,
+    [Descricao] TEXT NULL,
+    [FK_DistribuicaoModulo] INT NULL,
+    [HoraInicio] VARCHAR(50) NULL,
+    [HoraFim] VARCHAR(50) NULL,
+    [FK_Utilizador] INT NULL,
+    [TipoUtilizador] VARCHAR(255) NULL,
+    [EnderecoIP] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Professor_Deleted] INT NULL,
+    [FK_ProfessorInicial_Deleted] INT NULL,
+    [SumarioNaoNumeradoInicial] BIT NULL,
+    [SumarioNaoNumerado] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[A_SumarioApoioIndividual] (
+    [PK_SumarioApoioIndividual] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [DataSumario] DATETIME NULL,
+    [FK_TempoLectivo] INT NULL,
+    [NumeroSumario] INT NULL,
+    [DescricaoSumario] TEXT NULL,
+    [DataGravacao] DATETIME NULL,
+    [Grupo] VARCHAR(20) NULL,
+    [FK_Professor] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_Professor_Deleted] INT NULL,
+    [SemNumeracao] BIT NULL,
+    [NumeracaoCanceladaPelaGestao] BIT NULL
+)
+GO
+
+CREATE TABLE [dbo].[A_SumarioFaltaApoioIndividual] (
+    [PK_SumarioFaltaApoioIndividual] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Aluno] INT NULL,
+    [FK_TipoFalta] INT NULL,
+    [FK_Disciplina] INT NULL,
+    [FK_TempoLectivo] INT NULL,
+    [DataFalta] DATETIME NULL,
+    [FK_SumarioApoio] INT NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [FK_MotivoJustificacaoFalta] INT NULL
+)
+GO
+

@@ -311,3 +311,30 @@ CREATE TABLE [dbo].[D_Professor] (
     [NumeroDeProcesso] INT NULL
 )
 GO
+
+-- Created here in full (as FazActualizacoesWeb leaves them, then the record class's columns that no
+-- update step adds): E_EmailEnviado.
+CREATE TABLE [dbo].[E_EmailEnviado] (
+    [PK_EmailEnviado] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Programa] VARCHAR(50) NULL,
+    [FK_Turma] INT NULL,
+    [FK_Professor] INT NULL,
+    [NIFProfessor] INT NULL,
+    [DataEnvio] DATETIME NULL,
+    [EmailDe] VARCHAR(255) NULL,
+    [EmailPara] VARCHAR(255) NULL,
+    [Assunto] VARCHAR(255) NULL,
+    [TextoEmail] TEXT NULL,
+    [NomeDestinatario] VARCHAR(255) NULL,
+    [EnvioComSucesso] BIT NULL,
+    [FK_Utilizador] INT NULL,
+    [TipoUtilizador] VARCHAR(255) NULL,
+    [EnderecoIP] VARCHAR(50) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(50) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(50) NULL,
+    [ErroEnvio] VARCHAR(4000) NULL
+)
+GO
+
