@@ -38,9 +38,8 @@ Public Class BasesDeDados
             Dim pasta = NovaPasta()
             CriaDoEsquema(pasta)
             ErrosActualizacao = New BriteRix.DAL.ActualizacaoService().FazActualizacoesWeb(1, Versao, "")
-            ' Connections left to the finalizer close now, so SQLite's side files settle before the copies.
-            GC.Collect()
-            GC.WaitForPendingFinalizers()
+            ' The pooled connections close now, so SQLite folds its side files into each database before the copies.
+            Mono.Data.Sqlite.SqliteConnection.ClearAllPools()
             PastaActualizada = pasta
         End If
         Return New BasesDeDados(PastaActualizada)
