@@ -31,6 +31,10 @@ Public Class BasesDeDados
         Dim propria = campo?.GetValue(Nothing)
         System.Web.Configuration.WebConfigurationManager.GetSection("system.web/globalization")
         If propria IsNot Nothing Then campo.SetValue(Nothing, propria)
+        ' Nor does it see a site's web.config, where the web host registers its sign-in service: the test
+        ' host hands System.Web.Security.Membership the stand-in (stubs/SignIn) in its place.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(System.Web.Security.Membership).TypeHandle)
+        GetType(System.Web.Security.Membership).GetField("provider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SignIn.StandInMembershipProvider())
     End Sub
 
     Public Shared Function Actualizadas() As BasesDeDados

@@ -5,7 +5,7 @@ Imports BriteRix.DAL
 Public Class UtilizadoresTests
 
 
-    <Fact(Skip:="DaListaAcessosUtilizador asks the sign-in service (System.Web.Security.Membership) for the user; under Mono this test host has no membership provider (it reads machine.config only), so the call throws")>
+    <Fact>
     Public Sub AUsersEntryAndExitAreListedUnderTheTeachersName()
         Using bd = BasesDeDados.Actualizadas()
             Dim prof As New Professor(0) With {.Nome = "Ana Lopes"}
@@ -123,6 +123,24 @@ Public Class UtilizadoresTests
             v.Save("teste")
             Assert.True(s.VerificaVersaoNetJaExiste(2099001, 1))
             Assert.False(s.VerificaVersaoNetJaExiste(2099001, 2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheSerializedModelReturnsTheMigrationHistoryItHolds()
+        Using bd = BasesDeDados.Actualizadas()
+            Assert.Null(New BriteRix.Utilizadores().GetSerializedModel())
+            Dim historia As New List(Of BriteRix.Utilizadores.Historico) From {
+                New BriteRix.Utilizadores.Historico(4, 40, "ana", "ana.sousa", "a1", "b2", "Fusao", 7, 70, "Alunos", "Professor", "Ana Sousa", "ana@escola.pt")}
+            BriteRix.ModelPersister.UpsertWithKeySuplement(New BriteRix.Utilizadores.BigDataForMP(historia, "SELECT 1"), Guid.NewGuid(), "Profissional-Utilizadores")
+
+            Dim modelo = New BriteRix.Utilizadores().GetSerializedModel()
+
+            Assert.Equal("SELECT 1", modelo.Query)
+            Dim h = modelo.Historico.Single()
+            Assert.Equal(40, h.IDProfessorNovo)
+            Assert.Equal("ana.sousa", h.LogInNovo)
+            Assert.Equal("Ana Sousa", h.NomeProfessor)
         End Using
     End Sub
 
