@@ -432,10 +432,10 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.Count),
-          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.Count),
-          New Aggregate(MatrizCurricular.Fk_ComponenteFormacaoColumn, AggregateFunction.Count)
+          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy),
+          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.GroupBy),
+          New Aggregate(MatrizCurricular.Fk_ComponenteFormacaoColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
