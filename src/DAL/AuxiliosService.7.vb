@@ -5,11 +5,6 @@ Imports GalmelioMais.Core
 Imports GalmelioMais.Core.Extensions
 Namespace DAL
 Partial Public Class AuxiliosService
-    ''' <summary>
-    ''' Connection for the student identity tables (I_IdentAluno).
-    ''' </summary>
-    Dim cnnIdent As String = SubSonic.DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString
-
 
     ''' <summary>
     ''' Lists non-zero grades not given by equivalence, dated within the range (dates only) and in

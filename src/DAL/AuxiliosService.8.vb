@@ -96,7 +96,7 @@ Partial Public Class AuxiliosService
                         PKTurmaNova = CInt(dtTurmaUpdate.Rows(0)(0))
 
                         'Crate turma da disciplina em falta ---------------------------------------------------
-                        strSql = "SELECT PK_OfertaCurricular, FK_DistribuicaoCurricular, Ordem, FK_MatrizCurricular "
+                        strSql = "SELECT PK_OfertaCurricular, FK_DistribuicaoCurricular, M_OfertaCurricular.Ordem, FK_MatrizCurricular "
                         strSql &= "FROM M_OfertaCurricular INNER JOIN "
                         strSql &= "C_DistribuicaoCurricular ON M_OfertaCurricular.FK_DistribuicaoCurricular = C_DistribuicaoCurricular.PK_DistribuicaoCurricular "
                         strSql &= "WHERE (FK_Turma = @IDTurmaBase)"

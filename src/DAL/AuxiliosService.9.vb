@@ -57,7 +57,7 @@ Namespace DAL
 
             StrSql = "SELECT PK_UtilizadorNoPerfil "
             StrSql += "FROM Utilizador left JOIN UtilizadorNoPerfil ON Utilizador.PK_Utilizador = UtilizadorNoPerfil.FK_Utilizador left JOIN PerfilDaAplicacao ON UtilizadorNoPerfil.FK_PerfilDaAplicacao = PerfilDaAplicacao.PK_PerfilDaAplicacao left JOIN Aplicacao ON PerfilDaAplicacao.FK_Aplicacao = Aplicacao.PK_Aplicacao "
-            StrSql += "WHERE (Utilizador.Login = @Login) and  (perfildaaplicacao.nome = 'Pessoal Docente') AND (aplicacao.nome = 'GalmelioAlunos') "
+            StrSql += "WHERE (Utilizador.Login = @Login) and  (perfildaaplicacao.nome = 'Pessoal Docente') AND (aplicacao.nome = 'InovarAlunos') "
             StrSql += "ORDER BY PK_UtilizadorNoPerfil DESC "
             DT = SQL.Q(cnnU, StrSql, SQL.Parameter("Login", Login))
 
@@ -249,7 +249,7 @@ Namespace DAL
             StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Presidente = @IDProfessorFinal  WHERE (FK_Presidente = @IDProfessorOriginal); "
             StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Secretario = @IDProfessorFinal  WHERE (FK_Secretario = @IDProfessorOriginal); "
             StrSql += "UPDATE M_LinhaMatriculaRegistoAvaliacao SET FK_Professor = @IDProfessorFinal  WHERE (FK_Professor = @IDProfessorOriginal); "
-            StrSql += "UPDATE M_MatriculaAlunoFCT SET FK_ProfessorOrientador = @IDProfessorFinal  WHERE (FK_ProfessorOrientador = @IDProfessorOriginal); "
+            StrSql += "UPDATE M_MatriculaAlunoFCTEstagio SET FK_ProfessorOrientador = @IDProfessorFinal  WHERE (FK_ProfessorOrientador = @IDProfessorOriginal); "
             StrSql += "UPDATE M_MatriculaAlunoPAP SET FK_ProfessorOrientador = @IDProfessorFinal  WHERE (FK_ProfessorOrientador = @IDProfessorOriginal); "
             StrSql += "UPDATE M_MatriculaComportamentoAluno SET FK_Professor = @IDProfessorFinal  WHERE (FK_Professor = @IDProfessorOriginal); "
             ' Both M_ProfessorTurno columns are moved. This is the table the duplicate checks use

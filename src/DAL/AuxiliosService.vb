@@ -11,6 +11,10 @@ Partial Public Class AuxiliosService
     ''' Connection string used by every query in this class.
     ''' </summary>
     Private cnn As String = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+    ''' <summary>
+    ''' Connection for the student identity tables (I_IdentAluno).
+    ''' </summary>
+    Dim cnnIdent As String = SubSonic.DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString
 
 
 #Region "SIGE3"

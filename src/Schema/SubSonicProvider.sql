@@ -1376,3 +1376,10 @@ CREATE TABLE [dbo].[A_SumarioFaltaApoioIndividual] (
 )
 GO
 
+
+CREATE TABLE [dbo].[M_MatriculaComportamentoAluno] (
+    [PK_MatriculaComportamentoAluno] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_Professor] INT NULL,
+    [FK_Professor_Deleted] INT NULL
+)
+GO

@@ -338,3 +338,6 @@ CREATE TABLE [dbo].[E_EmailEnviado] (
 )
 GO
 
+
+CREATE TABLE [dbo].[P_NotificacaoProfessor] (PK_NotificacaoProfessor INT IDENTITY PRIMARY KEY, FK_ProfessorAlunos INT NULL, FK_ProfessorProfissional INT NULL, NIFProfessor VARCHAR(100) NULL, Data DATETIME NULL, Assunto VARCHAR(8000) NULL, Notificacao VARCHAR(8000) NULL, FK_ProfessorDestinatarioAlunos INT NULL, FK_ProfessorDestinatarioProfissional INT NULL, NIFProfessorDestinatario VARCHAR(100) NULL, Hora VARCHAR(50) NULL, Apagado BIT NULL, ApagadoDestinatario BIT NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(50) NULL, ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(50) NULL, FK_ProfessorProfissional_Deleted INT NULL, FK_ProfessorDestinatarioProfissional_Deleted INT NULL)
+GO

@@ -275,6 +275,11 @@ Friend Module TSqlTranslator
         If at(0) = "CREATE" AndAlso w.Take(4).Contains("INDEX") Then Return New List(Of String) From {CreateIndex(t)}
         If at(0) = "ALTER" AndAlso at(1) = "TABLE" Then Return AlterTable(t)
         If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
+        If at(0) = "SELECT" AndAlso TopLevel(t, 0, "INTO") < TopLevel(t, 0, "FROM") Then
+            Dim intoAt = TopLevel(t, 0, "INTO"), k = intoAt + 1
+            Dim nome = TableName(t, k)
+            Return New List(Of String) From {"CREATE TABLE [" & Bare(nome) & "] AS " & String.Concat(Expr(NestedJoins(t.GetRange(0, intoAt).Concat(t.Skip(k)).ToList())))}
+        End If
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
         If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
         Return New List(Of String) From {String.Concat(Expr(NestedJoins(t)))}
