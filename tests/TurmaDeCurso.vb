@@ -71,16 +71,13 @@ Public Class TurmaDeCurso
         Tempo.HoraInicio = "08:30"
         Tempo.HoraTermo = "09:20"
         Tempo.Save("teste")
-        ' The update steps add only the special situations (NF, MT, F): the lines get an ordinary one.
-        Dim situacao As New DAL.SituacaoMatricula() With {.Abreviatura = "M", .Descricao = "Matriculado"}
-        situacao.Save("teste")
         For Each nome In {"Ana", "Bruno"}
             Dim ident As New DALIDENT.IdentAluno() With {.Nome = nome, .Sexo = "F", .NumeroProcesso = 100 + Alunos.Count}
             ident.Save("teste")
             Alunos.Add(ident)
             Dim matricula As New Matricula() With {.Fk_Aluno = ident.Pk_IdentAluno, .NumeroOrdemTurma = Alunos.Count}
             matricula.Save("teste")
-            Dim linha As New LinhaMatricula() With {.Fk_Matricula = matricula.Pk_Matricula, .Fk_OfertaTurno = Turnos(0).Pk_OfertaTurno, .Fk_SituacaoMatricula = situacao.Pk_SituacaoMatricula, .DataSituacao = New Date(AnoLetivo, 9, 15)}
+            Dim linha As New LinhaMatricula() With {.Fk_Matricula = matricula.Pk_Matricula, .Fk_OfertaTurno = Turnos(0).Pk_OfertaTurno, .Fk_SituacaoMatricula = 1, .DataSituacao = New Date(AnoLetivo, 9, 15)}
             linha.Save("teste")
             Linhas.Add(linha)
         Next

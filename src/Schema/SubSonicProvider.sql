@@ -511,6 +511,11 @@ CREATE TABLE [dbo].[D_SituacaoMatricula] (
 )
 GO
 
+-- The enrolment situations that the code compares by key (1 a line in good standing, 2 AM, 3 TR, 4 EF, 5 NF);
+-- the update steps add 6 MT and F.
+INSERT INTO [dbo].[D_SituacaoMatricula] ([Abreviatura], [Descricao]) VALUES ('M', 'Matriculado'), ('AM', 'Anulou a Matrícula'), ('TR', 'Transferido'), ('EF', 'Excluído por Faltas'), ('NF', 'Não Frequenta')
+GO
+
 CREATE TABLE [dbo].[D_SituacaoMatriculaNivelEnsino] (
     [PK_SituacaoMatriculaNivelEnsino] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_SituacaoMatricula] INT NULL,
