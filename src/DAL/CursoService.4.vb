@@ -30,8 +30,8 @@ Partial Public Class CursoService
         End If
 
         myDS = DB.Select(
-          New Aggregate(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, "IDDistribuicaoModulo", AggregateFunction.Count),
-          New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.Count)
+          New Aggregate(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, "IDDistribuicaoModulo", AggregateFunction.GroupBy),
+          New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy)
         ).From(Turma.Schema) _
          .InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn) _
          .InnerJoin(DistribuicaoModulo.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn) _
@@ -50,10 +50,10 @@ Partial Public Class CursoService
         ' those rows carry DBNull in the missing columns. The inner join on OfertaCurricular means
         ' a turma with no oferta returns no row, so the loops below never touch it.
         myDS = DB.Select(
-                  New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.Count),
-                  New Aggregate(ProfessorTurno.Pk_ProfessorTurnoColumn, "IDProfessorTurno", AggregateFunction.Count),
-                  New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, "IDOfertaCurricular", AggregateFunction.Count),
-                  New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.Count)
+                  New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.GroupBy),
+                  New Aggregate(ProfessorTurno.Pk_ProfessorTurnoColumn, "IDProfessorTurno", AggregateFunction.GroupBy),
+                  New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, "IDOfertaCurricular", AggregateFunction.GroupBy),
+                  New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy)
                 ).From(Turma.Schema) _
                  .InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn) _
                  .LeftOuterJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn) _
@@ -289,8 +289,8 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, "IDDisciplina", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.Count)
+          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, "IDDisciplina", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
@@ -312,7 +312,7 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, "IDDisciplina", AggregateFunction.Count)
+          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, "IDDisciplina", AggregateFunction.GroupBy)
         ).From(OfertaTurno.Schema) _
          .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
@@ -383,9 +383,9 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, "IDOfertaCurricular", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.Count),
-          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.Count)
+          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, "IDOfertaCurricular", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy),
+          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
@@ -478,10 +478,10 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.Count),
-          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.Count),
-          New Aggregate(ProfessorTurno.Fk_ProfessorColumn, AggregateFunction.Count)
+          New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy),
+          New Aggregate(MatrizCurricular.Fk_DisciplinaColumn, AggregateFunction.GroupBy),
+          New Aggregate(ProfessorTurno.Fk_ProfessorColumn, AggregateFunction.GroupBy)
         ).From(ProfessorTurno.Schema) _
          .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, ProfessorTurno.Fk_OfertaTurnoColumn) _
          .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
