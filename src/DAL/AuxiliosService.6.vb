@@ -256,7 +256,7 @@ Partial Public Class AuxiliosService
         Dim _where As String = ""
         Dim _dt As New DataTable
         Dim _util As New UtilService
-        Dim _userLog As String = "AUXILIO GALMELIO CRIA DISCIPLINA"
+        Dim _userLog As String = "AUXILIO INOVAR CRIA DISCIPLINA"
 
 
         'Verifica se já existe disciplina com esse nome

@@ -156,7 +156,7 @@ Namespace DAL
         Public Function GetListaFaltasApagadas(ByVal DataInicio As Date, ByVal DataFim As Date, ByVal VerificarSeExisteFalta As Boolean) As List(Of DTOFaltasAlunoDisciplinaDiscriminado)
             Dim Util As New UtilService
             Dim SQL As String = ""
-            Dim NomeBDIdentificacao = ""
+            Dim NomeBDIdentificacao = UtilService.DaNomeBaseDados("SubSonicProviderIdentificacao")
             Dim ListaFaltas As New List(Of DTOFaltasAlunoDisciplinaDiscriminado)
 
             Dim Identificacao = Split(SubSonic.DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString, ";")
