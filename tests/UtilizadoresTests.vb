@@ -1,3 +1,4 @@
+Imports System.Web.Security
 Imports BriteRix.DAL
 
 ' Users' access records, notifications to teachers, logs and the web version record (issue 18),
@@ -141,6 +142,40 @@ Public Class UtilizadoresTests
             Assert.Equal(40, h.IDProfessorNovo)
             Assert.Equal("ana.sousa", h.LogInNovo)
             Assert.Equal("Ana Sousa", h.NomeProfessor)
+        End Using
+    End Sub
+
+    ' The site's sign-in service as a host registers it: it knows one login, "ana", whose key is 7.
+    Private Class SignInComUmUtilizador
+        Inherits SignIn.StandInMembershipProvider
+
+        Public Overrides Function GetUser(providerUserKey As Object, userIsOnline As Boolean) As MembershipUser
+            Return If(Equals(providerUserKey, 7), New Login(), Nothing)
+        End Function
+    End Class
+
+    Private Class Login
+        Inherits MembershipUser
+
+        Public Overrides ReadOnly Property UserName As String = "ana"
+    End Class
+
+    <Fact>
+    Public Sub AnAccessOfALoginThatIsNoTeacherIsListedUnderTheNameThatItsKeyHasInTheSignInService()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim campo = GetType(Membership).GetField("provider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Dim anterior = campo.GetValue(Nothing)
+            campo.SetValue(Nothing, New SignInComUmUtilizador())
+            Try
+                Dim s As New UtilizadoresService()
+                s.GravaRegistoEntradaUtilizador(7, "Aluno", "10.0.0.5")
+
+                Dim acesso = s.DaListaAcessosUtilizador(7, System.Configuration.ConfigurationManager.AppSettings("ConexaoUtilizadores")).Single()
+
+                Assert.Equal("ana", acesso.Nome_Utilizador)
+            Finally
+                campo.SetValue(Nothing, anterior)
+            End Try
         End Using
     End Sub
 

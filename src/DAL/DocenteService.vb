@@ -50,6 +50,11 @@ Public NotInheritable Class GalmelioMembership
         Return Membership.GetUser(Login)
     End Function
 
+    ''' <summary>The login whose key (ProviderUserKey: the users' ID, D_LigacaoUtilizadorProfessor.FK_Utilizador) is given.</summary>
+    Public Shared Function GetUser(ProviderUserKey As Object) As MembershipUser
+        Return Membership.GetUser(ProviderUserKey)
+    End Function
+
     Public Shared Function CreateUser(Login As String, Password As String, Email As String) As MembershipUser
         Return Membership.CreateUser(Login, Password, Email)
     End Function
