@@ -91,6 +91,13 @@ CREATE TABLE [dbo].[C_Disciplina] (
 )
 GO
 
+-- The subjects at the keys that the code names (the Disciplina enum of KeysAPI.vb), which the update steps' course plans use;
+-- the subjects that the steps create follow them.
+SET IDENTITY_INSERT [dbo].[C_Disciplina] ON;
+INSERT INTO [dbo].[C_Disciplina] ([PK_Disciplina], [NomeExtenso]) VALUES (578, 'Português'), (399, 'Inglês (Continuação)'), (331, 'Francês (Continuação)'), (274, 'Espanhol (Continuação)'), (17, 'Alemão (Continuação)'), (401, 'Inglês (Iniciação)'), (333, 'Francês (Iniciação)'), (275, 'Espanhol (Iniciação)'), (20, 'Alemão (Iniciação)'), (63, 'Área de Integração'), (241, 'Educação Física'), (810, 'TIC'), (461, 'Matemática'), (316, 'Física e Química'), (870, 'Estudo do Movimento'), (631, 'Psicologia'), (376, 'História da Cultura e das Artes'), (354, 'Geometria Descritiva'), (81, 'Biologia'), (641, 'Química'), (345, 'Geografia'), (693, 'Sociologia'), (314, 'Física'), (234, 'Economia'), (634, 'Psicologia e Sociologia'), (83, 'Biologia e Geologia'), (219, 'Direito'), (876, 'Teoria e Análise Musical'), (877, 'Física do Som'), (228, 'Dramaturgia'), (323, 'Formação em Contexto de Trabalho');
+SET IDENTITY_INSERT [dbo].[C_Disciplina] OFF;
+GO
+
 CREATE TABLE [dbo].[C_DisciplinaDordaZo] (
     [PK_DisciplinaDordaZo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [FK_Disciplina] INT NOT NULL,
@@ -210,6 +217,12 @@ CREATE TABLE [dbo].[C_SistemaEnsino] (
     [PK_SistemaEnsino] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Designacao] VARCHAR(100) NOT NULL
 )
+GO
+
+-- The professional system, at the key that the professional course lists and the update steps' courses use.
+SET IDENTITY_INSERT [dbo].[C_SistemaEnsino] ON;
+INSERT INTO [dbo].[C_SistemaEnsino] ([PK_SistemaEnsino], [Designacao]) VALUES (2, 'Profissional');
+SET IDENTITY_INSERT [dbo].[C_SistemaEnsino] OFF;
 GO
 
 CREATE TABLE [dbo].[C_TipoAvaliacao] (
@@ -462,6 +475,12 @@ CREATE TABLE [dbo].[D_NomeAnoEscolar] (
 )
 GO
 
+-- The school years at the keys the code compares by: key k is year k - 4 (14, 15 and 16 are 10, 11 and 12).
+SET IDENTITY_INSERT [dbo].[D_NomeAnoEscolar] ON;
+INSERT INTO [dbo].[D_NomeAnoEscolar] ([PK_NomeAnoEscolar], [Designacao]) VALUES (5, '1'), (6, '2'), (7, '3'), (8, '4'), (9, '5'), (10, '6'), (11, '7'), (12, '8'), (13, '9'), (14, '10'), (15, '11'), (16, '12');
+SET IDENTITY_INSERT [dbo].[D_NomeAnoEscolar] OFF;
+GO
+
 CREATE TABLE [dbo].[D_ParentescoMISI] (
     [ID] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [CodPar] INT NULL,
@@ -536,6 +555,11 @@ CREATE TABLE [dbo].[D_TipoFalta] (
     [Letra] VARCHAR(50) NULL,
     [Descricao] VARCHAR(255) NULL
 )
+GO
+
+-- The kinds of absence at the keys the code compares by, each key its TipoFalta code (1 I, 2 M, 3 D, 4 J);
+-- the update steps add 5 P.
+INSERT INTO [dbo].[D_TipoFalta] ([TipoFalta], [Letra], [Descricao]) VALUES (1, 'I', 'Injustificada'), (2, 'M', 'Material'), (3, 'D', 'Disciplinar'), (4, 'J', 'Justificada')
 GO
 
 CREATE TABLE [dbo].[D_TipoTransporte] (
