@@ -554,10 +554,12 @@ Partial Public Class Actualizacoes_Funcoes
 #End Region
 
 #Region "Tabelas de referência"
-    ''' <summary>Adds the enrolment situation unless one has the abbreviation.</summary>
+    ''' <summary>Adds the enrolment situation unless one has the abbreviation, and links it to level 2 as CriaNovaSituacaoMatricula does.</summary>
     Public Shared Sub InsereSituacaoMatricula(ByVal Abreviatura As String, ByVal Descricao As String)
         SQL.X(BdItem.SubSonicProvider, "INSERT INTO D_SituacaoMatricula (Abreviatura, Descricao) SELECT @Abreviatura, @Descricao WHERE NOT EXISTS (SELECT 1 FROM D_SituacaoMatricula WHERE Abreviatura = @Abreviatura)",
               SQL.Parameter("Abreviatura", Abreviatura), SQL.Parameter("Descricao", Descricao))
+        SQL.X(BdItem.SubSonicProvider, "INSERT INTO D_SituacaoMatriculaNivelEnsino (FK_SituacaoMatricula, FK_NivelEnsino) SELECT PK_SituacaoMatricula, 2 FROM D_SituacaoMatricula WHERE Abreviatura = @Abreviatura AND NOT EXISTS (SELECT 1 FROM D_SituacaoMatriculaNivelEnsino WHERE FK_SituacaoMatricula = D_SituacaoMatricula.PK_SituacaoMatricula AND FK_NivelEnsino = 2)",
+              SQL.Parameter("Abreviatura", Abreviatura))
     End Sub
 
     ''' <summary>Adds the profile unless the key or the name is there (RM_Perfil's keys follow its rows' order).</summary>

@@ -48,6 +48,20 @@ Public Class MatriculaTests
     End Function
 
     <Fact>
+    Public Sub AStudentWhoseLineIsInTheDeceasedSituationIsListedAsDeceased()
+        Using bd = BasesDeDados.Actualizadas()
+            CriaTurma()
+            Dim m = Matricular("Ana", 501, 1)
+            Matricular("Bruno", 502, 2)
+            Dim linha As New LinhaMatricula(LinhaMatricula.Columns.Fk_Matricula, m.Pk_Matricula)
+            linha.Fk_SituacaoMatricula = New DAL.SituacaoMatricula(DAL.SituacaoMatricula.Columns.Abreviatura, "F").Pk_SituacaoMatricula
+            linha.Save("teste")
+
+            Assert.Equal({m.Fk_Aluno}, S.GetAlunosFalecidos({Turma.Pk_Turma}.ToList()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TwoStudentsEnrolledAppearInTheClassGradeSheet()
         Using bd = BasesDeDados.Actualizadas()
             CriaTurma()

@@ -128,6 +128,13 @@ Public Class UtilizadoresTests
     End Sub
 
     <Fact>
+    Public Sub TheUsersDatabaseThatTheSettingNamesIsFound()
+        Using bd = BasesDeDados.Actualizadas()
+            Assert.True(New UtilizadoresService().CheckTemBaseDadosUsers())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheSerializedModelReturnsTheMigrationHistoryItHolds()
         Using bd = BasesDeDados.Actualizadas()
             Assert.Null(New BriteRix.Utilizadores().GetSerializedModel())

@@ -11,3 +11,7 @@ CREATE TABLE [dbo].[UtilizadorNoPerfil] (PK_UtilizadorNoPerfil INT IDENTITY PRIM
 GO
 CREATE TABLE [dbo].[NomesUtilizadores] (PK_NomeUtilizador INT IDENTITY PRIMARY KEY, FK_Utilizador INT NULL, Nome VARCHAR(255) NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(50), ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(50) NULL)
 GO
+
+-- Read by CheckTemBaseDadosUsers and ImpProfessoresProfissional to tell a current users' database (no job names its columns).
+CREATE TABLE [dbo].[Versao] (PK_Versao INT IDENTITY PRIMARY KEY)
+GO
