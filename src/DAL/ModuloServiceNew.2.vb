@@ -365,9 +365,9 @@ Namespace DAL
 
             _linhamatriculaModulo.NotaProvisoria = NotaP
             If DataNota = "" Then
-                _linhamatriculaModulo.DataNotaHasValue = False
+                _linhamatriculaModulo.DataNotaProvisoriaHasValue = False
             Else
-                _linhamatriculaModulo.DataNota = UtilService.CDateMinha(DataNota)
+                _linhamatriculaModulo.DataNotaProvisoria = UtilService.CDateMinha(DataNota)
             End If
             If NotaCriterios.HasValue Then
                 _linhamatriculaModulo.NotaCriterios = NotaCriterios.Value

@@ -479,6 +479,8 @@ GO
 SET IDENTITY_INSERT [dbo].[D_NomeAnoEscolar] ON;
 INSERT INTO [dbo].[D_NomeAnoEscolar] ([PK_NomeAnoEscolar], [Designacao]) VALUES (5, '1'), (6, '2'), (7, '3'), (8, '4'), (9, '5'), (10, '6'), (11, '7'), (12, '8'), (13, '9'), (14, '10'), (15, '11'), (16, '12');
 SET IDENTITY_INSERT [dbo].[D_NomeAnoEscolar] OFF;
+-- The course lists read the professional years' order in their level (10, 11, 12).
+UPDATE [dbo].[D_NomeAnoEscolar] SET [OrdemNoNivel] = [PK_NomeAnoEscolar] - 4 WHERE [PK_NomeAnoEscolar] IN (14, 15, 16);
 GO
 
 CREATE TABLE [dbo].[D_ParentescoMISI] (
