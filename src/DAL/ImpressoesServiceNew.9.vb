@@ -68,7 +68,7 @@ Namespace DAL
             Dim t1 As New Turma(ListaTurmasCurso(0))
             AnoLectivoInicial = t1.AnoLectivo
             Dim t2 As New Turma(ListaTurmasCurso(2))
-            AnoLectivoFinal = t2.AnoLectivo
+            AnoLectivoFinal = If(t2.IsNew, oTurma.AnoLectivo, t2.AnoLectivo)
 
             ' DS covers every class of the course and gives the lines, offer shifts and school
             ' year per student and subject. DSAlunos covers only the report class and decides
