@@ -113,7 +113,7 @@ Partial Public Class FaltasService
             ' Course mode follows the class's current students into the other classes of the
             ' course. It has no start date, only DataFim.
             Dim idsAlunos As List(Of Integer) = (New TurmaWebService).GetPKsAlunosDaTurma(idTurma)
-            strQueryFaltas = strQueryFaltas & "WHERE (" & Matricula.Columns.Fk_Aluno & " IN (" & UtilService.BuildIN(idsAlunos, "") & ")) AND (" & OfertaCurricular.Columns.Fk_Turma & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(LinhaMatriculaFaltum.DataFaltaColumn.QualifiedName, DataFim.Date) & ") "
+            strQueryFaltas = strQueryFaltas & "WHERE (" & Matricula.Columns.Fk_Aluno & " IN " & UtilService.BuildIN(idsAlunos, "") & ") AND (" & OfertaCurricular.Columns.Fk_Turma & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(LinhaMatriculaFaltum.DataFaltaColumn.QualifiedName, DataFim.Date) & ") "
 
             strQuerySumarios = strQuerySumarios & "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(ProfessorSumario.DataSumarioColumn.QualifiedName, DataFim.Date) & ") "
 
@@ -134,7 +134,7 @@ Partial Public Class FaltasService
 
         Dim querySQL As String = strQuerySumarios & " UNION " & strQuerySumariosMistos
 
-        dsModulos = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strQuerySumarios, SQL.EmptyParam)
+        dsModulos = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, querySQL, SQL.EmptyParam)
 
         ' The CAST column only reserves a slot that is filled here, so it must be writable first.
         dsModulos.Columns.Item("DataNumerico").ReadOnly = False

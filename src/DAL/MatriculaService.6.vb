@@ -395,7 +395,7 @@ Namespace DAL
                 .InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn) _
                 .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
                 .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
-                .Where(Matricula.Columns.Pk_Matricula).In(LFksAlunos) _
+                .Where(Matricula.Columns.Fk_Aluno).In(LFksAlunos) _
                 .And(OfertaCurricular.Columns.Fk_Turma).In(LFKSTurmas) _
                 .ExecuteDataSet()
 
