@@ -46,7 +46,7 @@ Partial Public Class HorariosService
             Dim idHorarioGalmelio As Integer = item.Key
             ' Teacher id 0 and duplicate ids are dropped, so each pair is inserted at most once.
             Dim idsProfessores As List(Of Integer) = item.Value.Where(Function(x) x <> 0).Distinct.ToList
-            Dim ColHorariosProfessores = currentHorarioProfessores.Where(HorarioProfessore.Columns.Fk_HorarioDatas, idHorarioGalmelio)
+            Dim ColHorariosProfessores = currentHorarioProfessores.Where(Function(h) h.Fk_HorarioDatas = idHorarioGalmelio) ' this slot's rows (the list's Where(column, value) adds a load condition and filters nothing)
             If idsProfessores.Count > 0 Then
                 For Each HorarioProfessor As HorarioProfessore In ColHorariosProfessores
                     'Não é seleccionado, apagar deste

@@ -135,6 +135,7 @@ Partial Public Class HorariosService
         Dim sq = "SELECT " & HorarioData.Pk_HorarioDatasColumn.QualifiedName & ", " & HorarioData.DataColumn.QualifiedName & ", " & HorarioData.TempoLectivoColumn.QualifiedName & ", " &
                  HorarioData.HoraInicioColumn.QualifiedName & ", " & HorarioData.HoraTermoColumn.QualifiedName & ", " & HorarioData.Fk_OfertaTurnoColumn.QualifiedName & ", " &
                  HorarioData.Fk_SalaColumn.QualifiedName & ", " & HorarioData.Fk_TurmaColumn.QualifiedName & ", " & HorarioData.Fk_OfertaCurricularColumn.QualifiedName & ", " &
+                 OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & ", " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & ", " &
                  If(ComProfessores, "ISNULL(" & HorarioProfessore.Fk_ProfessorColumn.QualifiedName & ", " & ProfessorTurno.Fk_ProfessorColumn.QualifiedName & ")", "0") & " AS FK_Professor, " &
                  "ISNULL(" & OfertaTurno.NumeroColumn.QualifiedName & ", 0) AS Numero, " & Disciplina.Pk_DisciplinaColumn.QualifiedName & ", " & Disciplina.SiglaColumn.QualifiedName & ", " & Disciplina.NomeExtensoColumn.QualifiedName & ", " &
                  Turma.Fk_AnoColumn.QualifiedName & ", " & Turma.DesignacaoColumn.QualifiedName & ", " & Turma.AnoLectivoColumn.QualifiedName & ", " & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & ", " & Sala.Schema.QualifiedName & ".[" & Sala.Columns.Abreviatura & "]" & ", " &

@@ -457,6 +457,9 @@ Public Class UtilService
         For Each s As Sala In DB.Select().From(Sala.Schema).Where(Sala.Columns.Pk_Sala).In(l).ExecuteTypedList(Of Sala)()
             res(s.Pk_Sala) = s
         Next
+        For Each id In l.Where(Function(x) Not res.ContainsKey(x)) ' a lesson without a room (0) reads an empty abbreviation
+            res(id) = New Sala() With {.Abreviatura = ""}
+        Next
         Return res
     End Function
 

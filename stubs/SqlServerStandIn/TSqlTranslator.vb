@@ -806,7 +806,7 @@ Friend Module TSqlTranslator
                     ' for a datetime column; a bare 'yyyyMMdd' only where it is compared or assigned.
                     Dim prev = Up(If(LastSig(o, 1), ""))
                     If Comparisons.Contains(prev) AndAlso prev <> "BETWEEN" AndAlso LastSig(o, 2) IsNot Nothing Then compared = LastSig(o, 2)
-                    If tok.StartsWith("'", StringComparison.Ordinal) AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse
+                    If tok.StartsWith("'", StringComparison.Ordinal) AndAlso (Not Regex.IsMatch(tok, "^'\d{8}'$") OrElse nu = "BETWEEN" OrElse
                             (Comparisons.Contains(prev) OrElse prev = "AND" AndAlso between) AndAlso
                             (_isDateColumn Is Nothing OrElse _isDateColumn(Bare(If(compared, ""))))) Then
                         tok = DateLiteral(tok)
