@@ -112,14 +112,16 @@ Public Class StandInCommand
     Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
         Dim all = Steps()
         Dim sql = "SELECT 0 WHERE 0"
+        Dim types As List(Of Type()) = Nothing
         If all.All(Function(s) s.Condition Is Nothing) Then
             ' One SQLite command: each SELECT in it gives a result set, as in a T-SQL batch.
             If all.Count > 0 Then sql = String.Join(";" & vbLf, all.Select(Function(s) s.Sql))
+            types = TSqlTranslator.SelectTypes
         Else
             Run(all)
         End If
         Dim c = Inner(sql)
-        Return New StandInDataReader(c.ExecuteReader(behavior And CommandBehavior.CloseConnection), c)
+        Return New StandInDataReader(c.ExecuteReader(behavior And CommandBehavior.CloseConnection), c, types)
     End Function
 
     Protected Overrides Sub Dispose(disposing As Boolean)

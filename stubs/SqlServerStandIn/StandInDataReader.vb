@@ -1,7 +1,8 @@
 ' SQL Server stand-in over SQLite: a reader over Mono.Data.Sqlite's that gives values the types SQL
 ' Server gives: Int32 for int (SQLite's INTEGER keys and counts come as Int64), DateTime for date
-' expressions such as GETDATE() or MAX(Data) (SQLite returns them as text). It reads the first row
-' ahead, so that the column types are known before Read.
+' expressions such as GETDATE() or MAX(Data) (SQLite returns them as text), and for an expression
+' column the type that its T-SQL text gives it (TSqlTranslator.SelectTypes), with rows or without.
+' It reads the first row ahead, so that the column types are known before Read.
 Public Class StandInDataReader
     Inherits DbDataReader
 
@@ -10,10 +11,13 @@ Public Class StandInDataReader
     Private _ahead As Boolean
     Private _hasRow As Boolean
     Private _types As Type()
+    Private ReadOnly _selectTypes As List(Of Type())
+    Private _result As Integer
 
-    Friend Sub New(inner As SqliteDataReader, command As SqliteCommand)
+    Friend Sub New(inner As SqliteDataReader, command As SqliteCommand, selectTypes As List(Of Type()))
         _inner = inner
         _command = command
+        _selectTypes = selectTypes
         ReadAhead()
     End Sub
 
@@ -31,10 +35,14 @@ Public Class StandInDataReader
     Public Overrides Function GetFieldType(ordinal As Integer) As Type
         If _types Is Nothing Then
             _types = New Type(_inner.FieldCount - 1) {}
+            Dim known = If(_selectTypes IsNot Nothing AndAlso _result < _selectTypes.Count, _selectTypes(_result), Nothing)
+            If known IsNot Nothing AndAlso known.Length <> _types.Length Then known = Nothing
             For i = 0 To _types.Length - 1
                 Dim t = _inner.GetFieldType(i)
                 Dim declared = _inner.GetDataTypeName(i).ToUpperInvariant()
-                If t Is GetType(Long) AndAlso declared <> "BIGINT" Then
+                If declared = "" AndAlso known IsNot Nothing AndAlso known(i) IsNot Nothing Then
+                    t = known(i)
+                ElseIf t Is GetType(Long) AndAlso declared <> "BIGINT" Then
                     t = GetType(Integer)
                 ElseIf declared = "" AndAlso _hasRow AndAlso IsDateText(_inner.GetValue(i)) Then
                     t = GetType(DateTime)
@@ -51,6 +59,7 @@ Public Class StandInDataReader
         If v Is DBNull.Value OrElse v.GetType() Is t Then Return v
         If t Is GetType(Integer) AndAlso TypeOf v Is Long AndAlso CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue Then Return CInt(v)
         If t Is GetType(DateTime) AndAlso IsDateText(v) Then Return DateTime.Parse(CStr(v), Globalization.CultureInfo.InvariantCulture)
+        If t IsNot GetType(DateTime) AndAlso (TypeOf v Is Double OrElse TypeOf v Is Long AndAlso t IsNot GetType(Integer)) Then Return Convert.ChangeType(v, t, Globalization.CultureInfo.InvariantCulture)
         Return v
     End Function
 
@@ -64,6 +73,7 @@ Public Class StandInDataReader
 
     Public Overrides Function NextResult() As Boolean
         If Not _inner.NextResult() Then Return False
+        _result += 1
         ReadAhead()
         Return True
     End Function

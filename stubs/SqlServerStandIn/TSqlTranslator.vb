@@ -35,6 +35,10 @@ Friend Module TSqlTranslator
     ''' <summary>The other databases that the last translated text names, as in [Ident].[dbo].[T].</summary>
     <ThreadStatic> Friend Databases As HashSet(Of String)
 
+    ''' <summary>For each SELECT of the last translated text, in order, the type that SQL Server gives
+    ''' each of its columns where the expression's text fixes it (Nothing where a table's column does).</summary>
+    <ThreadStatic> Friend SelectTypes As List(Of Type())
+
     ''' <summary>The steps that run a T-SQL command text on SQLite. isDateColumn tells whether a column
     ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it; ownDb is the connection's own
     ''' database, whose name before .dbo. is dropped.</summary>
@@ -42,6 +46,7 @@ Friend Module TSqlTranslator
         _isDateColumn = isDateColumn
         _ownDb = ownDb
         Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        SelectTypes = New List(Of Type())
         Dim steps As New List(Of TSqlStep)
         For Each batch In If(tsql.IndexOf("GO", StringComparison.OrdinalIgnoreCase) < 0, {tsql},
                              Regex.Split(tsql, "^\s*GO\s*;?\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
@@ -282,6 +287,7 @@ Friend Module TSqlTranslator
         End If
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
         If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
+        If at(0) = "SELECT" Then SelectTypes.Add(ColumnTypes(t.Where(Function(x) Not IsWs(x)).ToList()))
         Return New List(Of String) From {String.Concat(Expr(NestedJoins(t)))}
     End Function
 
@@ -588,6 +594,90 @@ Friend Module TSqlTranslator
         Return o
     End Function
 
+    ' ---- the types of a SELECT's columns ----
+
+    ''' <summary>SQL Server's precedence of types, lowest first: an operator gives the higher of its two.</summary>
+    Private ReadOnly Precedence As Type() = {GetType(String), GetType(Boolean), GetType(Byte), GetType(Short), GetType(Integer),
+                                             GetType(Long), GetType(Decimal), GetType(Single), GetType(Double), GetType(DateTime)}
+
+    Private Function Higher(a As Type, b As Type) As Type
+        If a Is Nothing OrElse b Is Nothing Then Return Nothing
+        Return If(Array.IndexOf(Precedence, b) > Array.IndexOf(Precedence, a), b, a)
+    End Function
+
+    Private Function TypeOfName(name As String) As Type
+        Dim u = Up(Bare(name))
+        If CharTypes.Contains(u) Then Return GetType(String)
+        Select Case u
+            Case "INT" : Return GetType(Integer)
+            Case "BIGINT" : Return GetType(Long)
+            Case "SMALLINT" : Return GetType(Short)
+            Case "TINYINT" : Return GetType(Byte)
+            Case "BIT" : Return GetType(Boolean)
+            Case "DECIMAL", "NUMERIC", "MONEY", "SMALLMONEY" : Return GetType(Decimal)
+            Case "FLOAT" : Return GetType(Double)
+            Case "REAL" : Return GetType(Single)
+            Case "DATETIME", "SMALLDATETIME", "DATETIME2", "DATE" : Return GetType(DateTime)
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>The types of the columns of the SELECT in t (tokens without white space); a UNION's
+    ''' column has the highest type of its SELECTs'.</summary>
+    Private Function ColumnTypes(t As List(Of String)) As Type()
+        Dim i = 1
+        If {"DISTINCT", "ALL"}.Contains(UpAt(t, i)) Then i += 1
+        If UpAt(t, i) = "TOP" Then i = If(UpAt(t, i + 1) = "(", Closing(t, i + 1), i + 1) + 1
+        If UpAt(t, i) = "PERCENT" Then i += 1
+        Dim types = SplitCommas(t, i, TopLevel(t, i, "FROM", "WHERE", "GROUP", "ORDER", "UNION", "EXCEPT", "INTERSECT")).Select(
+            Function(c)
+                Dim k = 0
+                Return TypeOfExpr(c, k)
+            End Function).ToArray()
+        Dim u = TopLevel(t, i, "UNION", "EXCEPT", "INTERSECT") + 1
+        If UpAt(t, u) = "ALL" Then u += 1
+        If UpAt(t, u) <> "SELECT" Then Return types
+        Dim others = ColumnTypes(t.GetRange(u, t.Count - u))
+        Return If(others.Length = types.Length, types.Zip(others, AddressOf Higher).ToArray(), types)
+    End Function
+
+    ''' <summary>The type of the expression from i in t, as SQL Server gives it: literals, CAST and
+    ''' CONVERT, functions of one type, aggregates and arithmetic of those; Nothing where a column, a
+    ''' variable or anything else decides. Leaves i after it (an alias may follow).</summary>
+    Private Function TypeOfExpr(t As List(Of String), ByRef i As Integer) As Type
+        Dim result = TypeOfTerm(t, i)
+        While result IsNot Nothing AndAlso {"+", "-", "*", "/", "%"}.Contains(UpAt(t, i))
+            i += 1
+            result = Higher(result, TypeOfTerm(t, i))
+        End While
+        Return result
+    End Function
+
+    Private Function TypeOfTerm(t As List(Of String), ByRef i As Integer) As Type
+        If i >= t.Count Then Return Nothing
+        Dim u = Up(t(i))
+        i += 1
+        If u = "-" OrElse u = "+" Then Return TypeOfTerm(t, i)
+        If u.StartsWith("'", StringComparison.Ordinal) Then Return GetType(String)
+        If Char.IsDigit(u(0)) Then Return If(u.Contains("."), GetType(Decimal), GetType(Integer))
+        If u <> "(" AndAlso UpAt(t, i) <> "(" Then Return Nothing
+        Dim open = If(u = "(", i - 1, i), close = Closing(t, open)
+        Dim args = SplitCommas(t, open + 1, close)
+        Dim k = 0
+        Dim first = If(UpAt(t, open + 1) = "SELECT", Nothing, TypeOfExpr(args(0), k))
+        If k < args(0).Count Then first = Nothing
+        i = close + 1
+        Select Case u
+            Case "(", "SUM", "MIN", "MAX", "AVG", "ABS", "ROUND", "FLOOR", "CEILING", "ISNULL" : Return first
+            Case "CAST" : Return TypeOfName(t(t.FindLastIndex(close, close - open, Function(x) Up(x) = "AS") + 1))
+            Case "CONVERT" : Return TypeOfName(args(0)(0))
+            Case "COUNT", "DATEDIFF", "DATEPART", "YEAR", "MONTH", "DAY", "LEN", "CHARINDEX", "ISNUMERIC" : Return GetType(Integer)
+            Case "GETDATE", "GETUTCDATE", "DATEADD" : Return GetType(DateTime)
+            Case "LEFT", "RIGHT", "SUBSTRING", "UPPER", "LOWER", "LTRIM", "RTRIM", "REPLACE" : Return GetType(String)
+        End Select
+        Return Nothing
+    End Function
+
     ' ---- nested joins ----
 
     Private ReadOnly ClauseEnds As String() = {"ON", "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "EXCEPT", "INTERSECT", "OPTION", ",", ")", ";"}
@@ -743,6 +833,13 @@ Friend Module TSqlTranslator
                     o.Add(tok)
                 Case "}"
                     If escapes > 0 Then escapes -= 1 Else o.Add(tok)
+                Case "COLLATE"
+                    ' SQL Server's database_default is the collation that the columns have here already.
+                    If nu = "DATABASE_DEFAULT" Then
+                        i = nx + 1
+                        Continue While
+                    End If
+                    o.Add(tok)
                 Case "UCASE"
                     o.Add(If(call_, "UPPER", tok))
                 Case "ISNULL"
