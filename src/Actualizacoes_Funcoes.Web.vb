@@ -572,15 +572,17 @@ Partial Public Class Actualizacoes_Funcoes
         SQL.X(Cnn(NomeProvider), "UPDATE D_OrgaoGestao SET Descricao = @Descricao WHERE (PK_OrgaoGestao = @IDOrgao)", SQL.Parameter("Descricao", Descricao), SQL.Parameter("IDOrgao", IDOrgao))
     End Sub
 
-    ''' <summary>Adds the management body unless the key or the name is there.</summary>
+    ''' <summary>Adds the management body at its key unless the key or the name is there.</summary>
     Public Shared Sub CriaNovoOrgaoGestao(ByVal NomeProvider As String, ByVal IDOrgao As String, ByVal Descricao As String)
-        SQL.X(Cnn(NomeProvider), "INSERT INTO D_OrgaoGestao (Descricao) SELECT @Descricao WHERE NOT EXISTS (SELECT 1 FROM D_OrgaoGestao WHERE PK_OrgaoGestao = @IDOrgao OR Descricao = @Descricao)",
+        SQL.X(Cnn(NomeProvider), "IF NOT EXISTS (SELECT 1 FROM D_OrgaoGestao WHERE PK_OrgaoGestao = @IDOrgao OR Descricao = @Descricao) BEGIN SET IDENTITY_INSERT D_OrgaoGestao ON; " &
+              "INSERT INTO D_OrgaoGestao (PK_OrgaoGestao, Descricao) VALUES (@IDOrgao, @Descricao); SET IDENTITY_INSERT D_OrgaoGestao OFF; END",
               SQL.Parameter("Descricao", Descricao), SQL.Parameter("IDOrgao", CInt(IDOrgao)))
     End Sub
 
-    ''' <summary>Adds the school administration service unless the key or the name is there.</summary>
+    ''' <summary>Adds the school administration service at its key unless the key or the name is there.</summary>
     Public Shared Sub CriaNovaDescricaoSAE(ByVal NomeProvider As String, ByVal IDSAE As Integer, ByVal Descricao As String)
-        SQL.X(Cnn(NomeProvider), "INSERT INTO D_SAE (Descricao) SELECT @Descricao WHERE NOT EXISTS (SELECT 1 FROM D_SAE WHERE PK_SAE = @IDSAE OR Descricao = @Descricao)",
+        SQL.X(Cnn(NomeProvider), "IF NOT EXISTS (SELECT 1 FROM D_SAE WHERE PK_SAE = @IDSAE OR Descricao = @Descricao) BEGIN SET IDENTITY_INSERT D_SAE ON; " &
+              "INSERT INTO D_SAE (PK_SAE, Descricao) VALUES (@IDSAE, @Descricao); SET IDENTITY_INSERT D_SAE OFF; END",
               SQL.Parameter("Descricao", Descricao), SQL.Parameter("IDSAE", IDSAE))
     End Sub
 

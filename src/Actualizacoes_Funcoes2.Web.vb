@@ -52,25 +52,13 @@ Partial Public Class Actualizacoes_Funcoes2
 #Region "Sumários e provas"
     ''' <summary>
     ''' Fills the start (Inicio True) or end time of the summaries that have none, from the times of
-    ''' the summary's lesson slot (FK_TempoLectivo) in the school year that holds its date.
+    ''' the summary's lesson slot: FK_TempoLectivo is the slot row's key (D_AnoLectivoTempoLectivo,
+    ''' the table that 2012.561 renames D_AnoLectivoTempoLectivoTurma, where the readers join it).
     ''' </summary>
     Public Shared Sub ColocaHorasNosSumarios(ByVal Inicio As Boolean)
-        Dim cnnP As String = Cnn("SubSonicProvider")
         Dim campo As String = If(Inicio, "HoraInicio", "HoraFim")
-        Dim anos As DataTable = SQL.Q(cnnP, "SELECT PK_AnoLectivo, P1DataInicio, P3DataFim FROM D_AnoLectivo", SQL.EmptyParam)
-        Dim tempos As DataTable = SQL.Q(cnnP, "SELECT FK_AnoLectivo, Tempo, HoraInicio, HoraTermo FROM D_AnoLectivoTempoLectivo", SQL.EmptyParam)
-        Dim sumarios As DataTable = SQL.Q(cnnP, "SELECT PK_ProfessorSumario, DataSumario, FK_TempoLectivo FROM P_ProfessorSumario WHERE (ISNULL(" & campo & ", '') = '') AND (DataSumario IS NOT NULL)", SQL.EmptyParam)
-        For Each s As DataRow In sumarios.Rows
-            Dim data As Date = CDate(s("DataSumario"))
-            For Each a As DataRow In anos.Rows
-                If IsDBNull(a("P1DataInicio")) OrElse IsDBNull(a("P3DataFim")) OrElse data < CDate(a("P1DataInicio")).Date OrElse data > CDate(a("P3DataFim")) Then Continue For
-                For Each t As DataRow In tempos.Select("FK_AnoLectivo = " & CInt(a("PK_AnoLectivo")) & " AND Tempo = " & CInt(s("FK_TempoLectivo")))
-                    SQL.X(cnnP, "UPDATE P_ProfessorSumario SET " & campo & " = @Hora WHERE (PK_ProfessorSumario = @PK)",
-                          SQL.Parameter("Hora", t(If(Inicio, "HoraInicio", "HoraTermo"))), SQL.Parameter("PK", s("PK_ProfessorSumario")))
-                Next
-                Exit For
-            Next
-        Next
+        SQL.X(Cnn("SubSonicProvider"), "UPDATE P_ProfessorSumario SET " & campo & " = (SELECT T." & If(Inicio, "HoraInicio", "HoraTermo") & " FROM D_AnoLectivoTempoLectivo T WHERE T.PK_AnoLectivoTempoLectivo = P_ProfessorSumario.FK_TempoLectivo) " &
+              "WHERE (ISNULL(" & campo & ", '') = '') AND EXISTS (SELECT 1 FROM D_AnoLectivoTempoLectivo T WHERE T.PK_AnoLectivoTempoLectivo = P_ProfessorSumario.FK_TempoLectivo)", SQL.EmptyParam)
     End Sub
 
     ''' <summary>

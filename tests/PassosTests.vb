@@ -1,0 +1,36 @@
+Imports GalmelioMais.Core
+
+Public Class PassosTests
+
+    Private Shared Function Linhas(sql As String) As String()
+        Dim dt = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sql)
+        Return dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) CStr(v)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TheManagementBodiesAndServicesThatTheStepsAddStandAtTheKeysTheStepsName()
+        Using bd = BasesDeDados.Actualizadas()
+            ' 2012.034, 2012.079 and 2012.251 add the bodies 12, 13 and 14; 2009.017 the service 4.
+            Assert.Equal({"12 Presidente da Comissão Administrativa Provisória", "13 Presidente da CAP", "14 Subdiretor(a)"},
+                         Linhas("SELECT PK_OrgaoGestao, Descricao FROM D_OrgaoGestao ORDER BY PK_OrgaoGestao"))
+            Assert.Equal({"4 Coordenador(a) Técnico(a)"}, Linhas("SELECT PK_SAE, Descricao FROM D_SAE"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheNewStartTimeOfTheSummariesIsTakenFromTheLessonSlotThatTheirKeyNames()
+        Using bd As New BasesDeDados()
+            Dim cnn = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+            SQL.X(cnn, "INSERT INTO D_AnoLectivo (Ano, P1DataInicio, P3DataFim) VALUES (2026, @Inicio, @Fim)", SQL.Parameter("Inicio", New Date(2026, 9, 1)), SQL.Parameter("Fim", New Date(2027, 6, 30)))
+            ' The slot keys do not follow the slot numbers: key 1 is the second slot, key 2 the first.
+            SQL.X(cnn, "INSERT INTO D_AnoLectivoTempoLectivo (FK_AnoLectivo, Tempo, HoraInicio, HoraTermo) VALUES (1, 2, '09:00', '09:50')")
+            SQL.X(cnn, "INSERT INTO D_AnoLectivoTempoLectivo (FK_AnoLectivo, Tempo, HoraInicio, HoraTermo) VALUES (1, 1, '08:00', '08:50')")
+            SQL.X(cnn, "INSERT INTO P_ProfessorSumario (DataSumario, FK_TempoLectivo) VALUES (@Data, 2)", SQL.Parameter("Data", New Date(2026, 10, 5)))
+            SQL.X(cnn, "ALTER TABLE P_ProfessorSumario DROP COLUMN HoraInicio")
+
+            BriteRix.Actualizacoes_Funcoes.CriaCampo("HoraInicio", "P_ProfessorSumario", "VARCHAR(50) NULL", "SubSonicProvider")
+            Assert.Equal({"08:00"}, Linhas("SELECT HoraInicio FROM P_ProfessorSumario"))
+        End Using
+    End Sub
+
+End Class
