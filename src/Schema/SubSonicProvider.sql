@@ -45,7 +45,7 @@ CREATE TABLE [dbo].[C_ComponenteFormacaoDordaZo] (
 GO
 
 CREATE TABLE [dbo].[C_Curso] (
-    [PK_Curso] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [PK_Curso] INT IDENTITY(5359,1) NOT NULL PRIMARY KEY,
     [Nome] VARCHAR(200) NOT NULL,
     [Abreviatura] VARCHAR(50) NULL,
     [AnoInicial] INT NOT NULL DEFAULT ((1)),
@@ -78,7 +78,7 @@ CREATE TABLE [dbo].[C_CursoDordaZo] (
 GO
 
 CREATE TABLE [dbo].[C_Disciplina] (
-    [PK_Disciplina] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [PK_Disciplina] INT IDENTITY(912,1) NOT NULL PRIMARY KEY,
     [NomeExtenso] VARCHAR(255) NOT NULL,
     [NomeReduzido] VARCHAR(50) NULL,
     [Sigla] VARCHAR(50) NULL,
@@ -136,7 +136,7 @@ CREATE TABLE [dbo].[C_GrupoOpcaoDisciplinarDordaZo] (
 GO
 
 CREATE TABLE [dbo].[C_MatrizCurricular] (
-    [PK_MatrizCurricular] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [PK_MatrizCurricular] INT IDENTITY(2408,1) NOT NULL PRIMARY KEY,
     [FK_Curso] INT NOT NULL,
     [Ordem] INT NOT NULL,
     [CargaHorariaTotal] FLOAT NULL,

@@ -276,7 +276,7 @@ Friend Module TSqlTranslator
         Dim at = Function(k As Integer) If(k < w.Count, w(k), "")
         If at(0) = "SET" AndAlso at(1) <> "" AndAlso Not at(1).StartsWith("@", StringComparison.Ordinal) Then Return none
         If {"BEGIN", "COMMIT", "ROLLBACK"}.Contains(at(0)) AndAlso {"TRAN", "TRANSACTION", ""}.Contains(at(1)) Then Return none
-        If at(0) = "CREATE" AndAlso at(1) = "TABLE" Then Return New List(Of String) From {CreateTable(t)}
+        If at(0) = "CREATE" AndAlso at(1) = "TABLE" Then Return New List(Of String) From {CreateTable(t)}.Concat(IdentitySeed(t)).ToList()
         If at(0) = "CREATE" AndAlso w.Take(4).Contains("INDEX") Then Return New List(Of String) From {CreateIndex(t)}
         If at(0) = "ALTER" AndAlso at(1) = "TABLE" Then Return AlterTable(t)
         If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
@@ -327,6 +327,17 @@ Friend Module TSqlTranslator
         Dim kept = items.Where(Function(x) Not x.StartsWith("#", StringComparison.Ordinal) OrElse identity Is Nothing OrElse
                                     Not Regex.IsMatch(x, "PRIMARY\s+KEY\s*\(\s*[\[""]?" & Regex.Escape(identity) & "[\]""]?\s*(ASC|DESC)?\s*\)", RegexOptions.IgnoreCase))
         Return "CREATE TABLE " & name & " (" & String.Join(", ", kept.Select(Function(x) x.TrimStart("#"c).Trim())) & ")"
+    End Function
+
+    ''' <summary>IDENTITY(seed, ...) with a seed above 1: the table's AUTOINCREMENT counter starts just below the seed.</summary>
+    Private Function IdentitySeed(t As List(Of String)) As List(Of String)
+        Dim i = NextTok(t, NextTok(t, NextTok(t, -1)))
+        Dim name = Bare(TableName(t, i))
+        Dim w = t.Where(Function(x) Not IsWs(x)).ToList()
+        Dim k = w.FindIndex(Function(x) Up(x) = "IDENTITY")
+        Dim seed As Long
+        If k < 0 OrElse k + 2 >= w.Count OrElse w(k + 1) <> "(" OrElse Not Long.TryParse(w(k + 2), seed) OrElse seed <= 1 Then Return New List(Of String)
+        Return New List(Of String) From {"INSERT INTO sqlite_sequence (name, seq) VALUES (" & Quote(name) & ", " & (seed - 1) & ")"}
     End Function
 
     ''' <summary>Drops what SQLite has no use for: CLUSTERED, WITH (...) options, ON [PRIMARY], (MAX).</summary>
