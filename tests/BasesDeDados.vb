@@ -34,7 +34,33 @@ Public Class BasesDeDados
         ' Nor does it see a site's web.config, where the web host registers its sign-in service: the test
         ' host hands System.Web.Security.Membership the stand-in (stubs/SignIn) in its place.
         Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(System.Web.Security.Membership).TypeHandle)
-        GetType(System.Web.Security.Membership).GetField("provider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SignIn.StandInMembershipProvider())
+        TrocaSignIn(New SignIn.StandInMembershipProvider())
+    End Sub
+
+    ' Hands System.Web.Security.Membership the sign-in service, as a web host registers it; returns the one it had.
+    Public Shared Function TrocaSignIn(servico As System.Web.Security.MembershipProvider) As System.Web.Security.MembershipProvider
+        Dim campo = GetType(System.Web.Security.Membership).GetField("provider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim anterior = CType(campo.GetValue(Nothing), System.Web.Security.MembershipProvider)
+        campo.SetValue(Nothing, servico)
+        Return anterior
+    End Function
+
+    ' As in the school's web application, dates are written and read in Portuguese (dd-MM-yyyy).
+    Public Shared Function EmPortugues(Of T)(acao As Func(Of T)) As T
+        Dim antes = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+        Try
+            Return acao()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = antes
+        End Try
+    End Function
+
+    Public Shared Sub EmPortugues(acao As Action)
+        EmPortugues(Function()
+                        acao()
+                        Return True
+                    End Function)
     End Sub
 
     Public Shared Function Actualizadas() As BasesDeDados

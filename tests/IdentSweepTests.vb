@@ -11,17 +11,6 @@ Public Class IdentSweepTests
         End Get
     End Property
 
-    ' As in the school's web application, dates are written and read in Portuguese (dd-MM-yyyy).
-    Private Shared Function EmPortugues(Of T)(acao As Func(Of T)) As T
-        Dim antes = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
-        Try
-            Return acao()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = antes
-        End Try
-    End Function
-
     <Fact>
     Public Sub TheUsersOfTheProgramAndTheDaysAccessesAreNamedFromTheUsersDatabase()
         Using bd = BasesDeDados.Actualizadas()
@@ -96,7 +85,7 @@ Public Class IdentSweepTests
                 falta.Save("teste")
                 Call New TempoTipoFaltum() With {.Fk_LinhaMatriculaFalta = falta.Pk_LinhaMatriculaFalta, .Fk_TipoFalta = 1, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")
             Next
-            Dim eventos = Function(porAno As Boolean) EmPortugues(Function() New EventosService().DaEventos(1, t.Turma.Pk_Turma, 0, 2026, UtilService.ClassesEventos.Falta, New Date(2026, 10, 1), New Date(2026, 10, 31), 0, 0, porAno, 0, UtilService.TipoConfigMXPortaria235.FaltasPorCurso))
+            Dim eventos = Function(porAno As Boolean) BasesDeDados.EmPortugues(Function() New EventosService().DaEventos(1, t.Turma.Pk_Turma, 0, 2026, UtilService.ClassesEventos.Falta, New Date(2026, 10, 1), New Date(2026, 10, 31), 0, 0, porAno, 0, UtilService.TipoConfigMXPortaria235.FaltasPorCurso))
 
             Dim ev = eventos(True)
             Assert.Equal({New Date(2026, 10, 5), New Date(2026, 10, 6)}, ev.Select(Function(e) e.Data))
@@ -114,7 +103,7 @@ Public Class IdentSweepTests
                     .AplicacaoOrigem = CInt(GalmelioMais.Core.[Shared].AppItem.Ocorrencias), .Data = New Date(2026, 10, 7, 14, 30, 0), .Grau = 2, .Comportamento = "Conversa"}.Save("teste")
             Next
 
-            Dim ev = EmPortugues(Function() New EventosService().DaEventos(1, t.Turma.Pk_Turma, 0, 2026, UtilService.ClassesEventos.Comportamento, New Date(2026, 10, 1), New Date(2026, 10, 31), 0, t.Ofertas(0).Pk_OfertaCurricular, True, 0, UtilService.TipoConfigMXPortaria235.FaltasPorCurso))
+            Dim ev = BasesDeDados.EmPortugues(Function() New EventosService().DaEventos(1, t.Turma.Pk_Turma, 0, 2026, UtilService.ClassesEventos.Comportamento, New Date(2026, 10, 1), New Date(2026, 10, 31), 0, t.Ofertas(0).Pk_OfertaCurricular, True, 0, UtilService.TipoConfigMXPortaria235.FaltasPorCurso))
 
             Dim e = Assert.Single(ev)
             Assert.Equal((New Date(2026, 10, 7, 14, 30, 0), "Conversa"), (e.Data, e.TextoAdicional))
@@ -134,9 +123,9 @@ Public Class IdentSweepTests
             Dim m = New LinhaMatriculaModuloCollection().Where(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, t.Linhas(0).Pk_LinhaMatricula).Load()(0)
             Dim s As New LogService()
 
-            EmPortugues(Function() Guarda(s, m, 17, "20/12/2026"))
+            BasesDeDados.EmPortugues(Function() Guarda(s, m, 17, "20/12/2026"))
             ' The grade and date it already has: no change, no entry.
-            EmPortugues(Function() Guarda(s, m, 11, "15/12/2026"))
+            BasesDeDados.EmPortugues(Function() Guarda(s, m, 11, "15/12/2026"))
 
             Dim h = s.GetDataTableLOGNotasAlteradas_InovarAlunos(t.Alunos(0).Pk_IdentAluno, False).Rows.Cast(Of DataRow).Single()
             Assert.Equal(("M1", "1(10)", "prof (10.0.0.5)"), (CStr(h("modulo")), CStr(h("ano")), CStr(h("ModifiedBy"))))
@@ -171,8 +160,8 @@ Public Class IdentSweepTests
             s.GravaVersaoWeb(1, "2099.001")
             Call New Versao() With {.Fk_Escola = 1, .VersaoX = "2099001"}.Save("teste")
 
-            Assert.Contains(EmPortugues(Function() s.DaListaVersoesWeb(1)), Function(v) v.Versao_Numero = 2099001)
-            Assert.Contains(EmPortugues(Function() s.DaListaVersoes(1)), Function(v) v.Versao_Numero = 2099001)
+            Assert.Contains(BasesDeDados.EmPortugues(Function() s.DaListaVersoesWeb(1)), Function(v) v.Versao_Numero = 2099001)
+            Assert.Contains(BasesDeDados.EmPortugues(Function() s.DaListaVersoes(1)), Function(v) v.Versao_Numero = 2099001)
             Assert.Equal(("", 2099001), (s.DaVersaoBaseDadosWebTexto(7), s.DaVersaoBaseDados(1)))
             Assert.Equal({False, True}, {s.PrecisaActualizar(2099001, 1), s.PrecisaActualizar(2099002, 1)})
         End Using

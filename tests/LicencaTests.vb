@@ -36,17 +36,6 @@ Public Class LicencaTests
         Return New LicenseWebService
     End Function
 
-    ' As in the school's web application, dates are written and read in Portuguese (dd-MM-yyyy).
-    Private Shared Sub EmPortugues(acao As Action)
-        Dim antes = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
-        Try
-            acao()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = antes
-        End Try
-    End Sub
-
     <Fact>
     Public Sub GravaLicencaELeLicencaDaBaseDadosDaoOMesmoTextoNosDoisServicos()
         Using bd = BasesDeDados.Actualizadas()
@@ -82,7 +71,7 @@ Public Class LicencaTests
     <Fact>
     Public Sub DaDataServidorDevolveODiaDeHoje()
         Using bd As New BasesDeDados()
-            EmPortugues(Sub() Assert.Equal(Date.Today, New LicenseService().DaDataServidor().Date))
+            BasesDeDados.EmPortugues(Sub() Assert.Equal(Date.Today, New LicenseService().DaDataServidor().Date))
         End Using
     End Sub
 
@@ -91,7 +80,7 @@ Public Class LicencaTests
         Using bd = BasesDeDados.Actualizadas()
             Dim web = ServicoWeb()
             web.GravaLicenca("texto", 1, "3")
-            EmPortugues(Sub()
+            BasesDeDados.EmPortugues(Sub()
                             Assert.Equal(Tuple.Create(True, Date.Today), web.GetDataLicencaAbandonou())
                             Assert.Equal(Tuple.Create(True, Date.Today), web.GetDataLicencaAbandonou())
                         End Sub)

@@ -68,16 +68,8 @@ Public Class MapasSweepTests
             Dim t As New TurmaDeCurso()
             Aulas(t)
             AnulaBruno(t)
-            ' As in the school's web application, dates are written and read in Portuguese.
-            Dim antes = Threading.Thread.CurrentThread.CurrentCulture
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
-            Dim mapa As DataTable
-            Try
-                mapa = New ImpressoesServiceNew().ImprimirHorasAlunosDiario_V2(t.Turma.Pk_Turma, 10, 2026, Enumerable.Range(1, 23).Select(Function(d) d.ToString()).ToList(),
-                    2, 1, False, 0, False, False, False, New List(Of Integer))
-            Finally
-                Threading.Thread.CurrentThread.CurrentCulture = antes
-            End Try
+            Dim mapa = BasesDeDados.EmPortugues(Function() New ImpressoesServiceNew().ImprimirHorasAlunosDiario_V2(t.Turma.Pk_Turma, 10, 2026, Enumerable.Range(1, 23).Select(Function(d) d.ToString()).ToList(),
+                    2, 1, False, 0, False, False, False, New List(Of Integer)))
 
             Dim ana = mapa.Rows(0), bruno = mapa.Rows(1)
             Assert.Equal({1.0, 2.0, 3.0}, {CDbl(ana("QuintoDia")), CDbl(ana("SextoDia")), CDbl(ana("Total"))})

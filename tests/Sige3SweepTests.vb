@@ -99,14 +99,7 @@ Public Class Sige3SweepTests
             Dim t As New TurmaDeQuatro()
             Dim segunda As New Date(2026, 10, 5)
             Dim prof As New DALIDENT.Professor With {.Nome = "Sem Nif", .Fk_Escola = 1}
-            prof.Save("teste")
-            Call New ProfessorTurno With {.Fk_OfertaTurno = t.OfertaTurno.Pk_OfertaTurno, .Fk_Professor = prof.Pk_Professor, .Inicio = New Date(2026, 9, 1), .Fim = New Date(2027, 6, 30)}.Save("teste")
-            Dim ano As New AnoLectivo With {.Ano = TurmaDeQuatro.AnoLetivo, .Fk_Escola = 1}
-            ano.Save("teste")
-            Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Fk_TurmaSeAplicavel = t.Turma.Pk_Turma, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")
-            Dim celula As New HorarioData With {.Data = segunda, .TempoLectivo = 1, .Fk_Turma = t.Turma.Pk_Turma, .Fk_OfertaCurricular = t.OfertaCurricular.Pk_OfertaCurricular,
-                                                .Fk_OfertaTurno = t.OfertaTurno.Pk_OfertaTurno, .HoraInicio = "08:30", .HoraTermo = "09:20"}
-            celula.Save("teste") ' with no teacher of its own: the shift's teachers give it
+            t.Aula(segunda, prof, False) ' with no teacher of its own: the shift's teachers give it
             LicencaTests.ComServidor("Sige3Server.exe",
                 Sub(url)
                     Dim ws = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(url)
@@ -135,16 +128,7 @@ Public Class Sige3SweepTests
         Using bd = BasesDeDados.Actualizadas()
             Dim t As New TurmaDeQuatro()
             Dim segunda As New Date(2026, 10, 5)
-            Dim prof As New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Fk_Escola = 1}
-            prof.Save("teste")
-            Call New ProfessorTurno With {.Fk_OfertaTurno = t.OfertaTurno.Pk_OfertaTurno, .Fk_Professor = prof.Pk_Professor, .Inicio = New Date(2026, 9, 1), .Fim = New Date(2027, 6, 30)}.Save("teste")
-            Dim ano As New AnoLectivo With {.Ano = TurmaDeQuatro.AnoLetivo, .Fk_Escola = 1}
-            ano.Save("teste")
-            Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Fk_TurmaSeAplicavel = t.Turma.Pk_Turma, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")
-            Dim celula As New HorarioData With {.Data = segunda.AddDays(1), .TempoLectivo = 1, .Fk_Turma = t.Turma.Pk_Turma, .Fk_OfertaCurricular = t.OfertaCurricular.Pk_OfertaCurricular,
-                                                .Fk_OfertaTurno = t.OfertaTurno.Pk_OfertaTurno, .HoraInicio = "08:30", .HoraTermo = "09:20"}
-            celula.Save("teste")
-            Call New HorarioProfessore With {.Fk_HorarioDatas = celula.Pk_HorarioDatas, .Fk_Professor = prof.Pk_Professor}.Save("teste")
+            t.Aula(segunda.AddDays(1), New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Fk_Escola = 1}, True)
             ' Bruno annulled (AM) on 1 October, Carla transferred (TR) on 20 October.
             For Each saida In {(1, 2, New Date(2026, 10, 1)), (2, 3, New Date(2026, 10, 20))}
                 t.Linhas(saida.Item1).Fk_SituacaoMatricula = saida.Item2

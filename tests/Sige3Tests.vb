@@ -77,16 +77,7 @@ Public Class Sige3Tests
         Using bd = BasesDeDados.Actualizadas()
             Dim turma As New TurmaDeQuatro()
             Dim segunda As New Date(2026, 10, 5)
-            Dim prof As New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Fk_Escola = 1}
-            prof.Save("teste")
-            Call New ProfessorTurno With {.Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno, .Fk_Professor = prof.Pk_Professor, .Inicio = New Date(2026, 9, 1), .Fim = New Date(2027, 6, 30)}.Save("teste")
-            Dim ano As New AnoLectivo With {.Ano = TurmaDeQuatro.AnoLetivo, .Fk_Escola = 1}
-            ano.Save("teste")
-            Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Fk_TurmaSeAplicavel = turma.Turma.Pk_Turma, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")
-            Dim celula As New HorarioData With {.Data = segunda, .TempoLectivo = 1, .Fk_Turma = turma.Turma.Pk_Turma, .Fk_OfertaCurricular = turma.OfertaCurricular.Pk_OfertaCurricular,
-                                                .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno, .HoraInicio = "08:30", .HoraTermo = "09:20"}
-            celula.Save("teste")
-            Call New HorarioProfessore With {.Fk_HorarioDatas = celula.Pk_HorarioDatas, .Fk_Professor = prof.Pk_Professor}.Save("teste")
+            turma.Aula(segunda, New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Fk_Escola = 1}, True)
             LicencaTests.ComServidor("Sige3Server.exe",
                 Sub(url)
                     Dim ws = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(url)

@@ -58,4 +58,19 @@ Public Class TurmaDeQuatro
         Next
     End Sub
 
+    ' One 08:30-09:20 lesson of the class on the day, with the teacher in its shift for the school year: the
+    ' teacher gives the lesson itself when DaAula, otherwise through the shift.
+    Public Function Aula(dia As Date, professor As DALIDENT.Professor, daAula As Boolean) As HorarioData
+        professor.Save("teste")
+        Call New ProfessorTurno With {.Fk_OfertaTurno = OfertaTurno.Pk_OfertaTurno, .Fk_Professor = professor.Pk_Professor, .Inicio = New Date(2026, 9, 1), .Fim = New Date(2027, 6, 30)}.Save("teste")
+        Dim ano As New AnoLectivo With {.Ano = AnoLetivo, .Fk_Escola = 1}
+        ano.Save("teste")
+        Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Fk_TurmaSeAplicavel = Turma.Pk_Turma, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")
+        Dim celula As New HorarioData With {.Data = dia, .TempoLectivo = 1, .Fk_Turma = Turma.Pk_Turma, .Fk_OfertaCurricular = OfertaCurricular.Pk_OfertaCurricular,
+                                            .Fk_OfertaTurno = OfertaTurno.Pk_OfertaTurno, .HoraInicio = "08:30", .HoraTermo = "09:20"}
+        celula.Save("teste")
+        If daAula Then Call New HorarioProfessore With {.Fk_HorarioDatas = celula.Pk_HorarioDatas, .Fk_Professor = professor.Pk_Professor}.Save("teste")
+        Return celula
+    End Function
+
 End Class

@@ -170,9 +170,7 @@ Public Class UtilizadoresTests
     <Fact>
     Public Sub AnAccessOfALoginThatIsNoTeacherIsListedUnderTheNameThatItsKeyHasInTheSignInService()
         Using bd = BasesDeDados.Actualizadas()
-            Dim campo = GetType(Membership).GetField("provider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-            Dim anterior = campo.GetValue(Nothing)
-            campo.SetValue(Nothing, New SignInComUmUtilizador())
+            Dim anterior = BasesDeDados.TrocaSignIn(New SignInComUmUtilizador())
             Try
                 Dim s As New UtilizadoresService()
                 s.GravaRegistoEntradaUtilizador(7, "Aluno", "10.0.0.5")
@@ -181,7 +179,7 @@ Public Class UtilizadoresTests
 
                 Assert.Equal("ana", acesso.Nome_Utilizador)
             Finally
-                campo.SetValue(Nothing, anterior)
+                BasesDeDados.TrocaSignIn(anterior)
             End Try
         End Using
     End Sub
