@@ -333,11 +333,7 @@ Public Class HorariosSweepTests
             doTurno2.Save("teste")
             LicencaTests.ComServidor("Sige3Server.exe",
                 Sub(url)
-                    Dim ws = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(url)
-                    ws.SalvarGrupo(New Sige3ws36.WSUtilizadorGrupo With {.Nome = "Docentes", .Tipo = Sige3ws36.UtilizadorGrupoTipos.professor, .ExternalID = ""}, True)
-                    For Each aluno In t.Alunos
-                        ws.SalvarUtilzador2(New Sige3ws36.WSUtilizador With {.ExternalID = CStr(aluno.Pk_IdentAluno), .Nome = aluno.Nome})
-                    Next
+                    Dim ws = t.ServidorSige3(url)
                     Assert.Equal("", New ExportacaoHorariosSige().ExportarHorarios_V2({t.Turma.Pk_Turma}.ToList(), TurmaDeQuatro.AnoLetivo, New Date(2026, 9, 14), New Date(2027, 6, 30), Segunda, False, False, "teste", "127.0.0.1", Nothing, ws))
                     Dim horarios = ws.GetAllHorario()
                     Dim deAna = CStr(t.Alunos(0).Pk_IdentAluno)

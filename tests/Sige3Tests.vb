@@ -80,11 +80,7 @@ Public Class Sige3Tests
             turma.Aula(segunda, New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Fk_Escola = 1}, True)
             LicencaTests.ComServidor("Sige3Server.exe",
                 Sub(url)
-                    Dim ws = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(url)
-                    ws.SalvarGrupo(New Sige3ws36.WSUtilizadorGrupo With {.Nome = "Docentes", .Tipo = Sige3ws36.UtilizadorGrupoTipos.professor, .ExternalID = ""}, True)
-                    For Each aluno In turma.Alunos
-                        ws.SalvarUtilzador2(New Sige3ws36.WSUtilizador With {.ExternalID = CStr(aluno.Pk_IdentAluno), .Nome = aluno.Nome})
-                    Next
+                    Dim ws = turma.ServidorSige3(url)
 
                     Dim erros = New ExportacaoHorariosSige().ExportarHorarios_V2({turma.Turma.Pk_Turma}.ToList(), TurmaDeQuatro.AnoLetivo, New Date(2026, 9, 14), New Date(2027, 6, 30), segunda, False, False, "teste", "127.0.0.1", Nothing, ws)
 

@@ -73,4 +73,14 @@ Public Class TurmaDeQuatro
         Return celula
     End Function
 
+    ' The SIGE3 server at url as the lessons' export finds it: its teachers' group and this class's students.
+    Public Function ServidorSige3(url As String) As Sige3ws36.SIGE3WebServiceSoapClient
+        Dim ws = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(url)
+        ws.SalvarGrupo(New Sige3ws36.WSUtilizadorGrupo With {.Nome = "Docentes", .Tipo = Sige3ws36.UtilizadorGrupoTipos.professor, .ExternalID = ""}, True)
+        For Each aluno In Alunos
+            ws.SalvarUtilzador2(New Sige3ws36.WSUtilizador With {.ExternalID = CStr(aluno.Pk_IdentAluno), .Nome = aluno.Nome})
+        Next
+        Return ws
+    End Function
+
 End Class
