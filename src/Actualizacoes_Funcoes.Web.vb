@@ -13,10 +13,6 @@ Partial Public Class Actualizacoes_Funcoes
 
     Private Const LogVersaoWeb As String = "INOVAR +AZ - ATUALIZAÇÃO"
 
-    Private Shared Function Cnn(ByVal NomeProvider As String) As String
-        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
-    End Function
-
 #Region "Estrutura"
     ''' <summary>Changes the type of a column that the table has.</summary>
     Public Shared Sub AlteraEstruturaCampo(ByVal Campo As String, ByVal Tabela As String, ByVal Tipo As String, ByVal NomeProvider As String)

@@ -10,10 +10,6 @@ Partial Public Class Actualizacoes_Funcoes2
 
     Private Const LogVersaoWeb As String = "INOVAR +AZ - ATUALIZAÇÃO"
 
-    Private Shared Function Cnn(ByVal NomeProvider As String) As String
-        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
-    End Function
-
 #Region "Módulos e disciplinas"
     ''' <summary>6-argument form: the module is found, or created, by its designation and code.</summary>
     Public Shared Sub InsereModuloComMatriz(ByVal IDMatriz As Integer, ByVal Numero As Integer, ByVal Codigo As String, ByVal Designacao As String, ByVal CargaHoraria As Double, ByVal NaoEditavel As Integer)

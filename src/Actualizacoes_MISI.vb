@@ -8,10 +8,6 @@ Imports SubSonic
 ''' </summary>
 Public Class Actualizacoes_MISI
 
-    Private Shared Function Cnn(ByVal NomeProvider As String) As String
-        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
-    End Function
-
     ''' <summary>
     ''' Each subject whose full name is the name of exactly one MISI subject gets that subject's
     ''' code (C_Disciplina.Cod_MISI); the others keep 0.

@@ -36,10 +36,6 @@ Public MustInherit Class AtualizacaoHelper
     End Function
 
 #Region "Schema"
-    Private Shared Function Cnn(ByVal NomeProvider As String) As String
-        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
-    End Function
-
     Public Shared Function VerificaExisteTabela(ByVal NomeProvider As String, ByVal Tabela As String) As Boolean
         Dim s As String = "SELECT TABLE_NAME FROM INFORMATION_SCHEMA.TABLES WHERE (TABLE_NAME = @Tabela)"
         Return SQL.Q(Cnn(NomeProvider), s, SQL.Parameter("Tabela", Tabela)).Rows.Count <> 0
@@ -138,3 +134,10 @@ Public MustInherit Class AtualizacaoHelper
 #End Region
 
 End Class
+
+''' <summary>The connection string of the SubSonic provider of that name, for the update helpers.</summary>
+Friend Module Conexoes
+    Friend Function Cnn(ByVal NomeProvider As String) As String
+        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
+    End Function
+End Module

@@ -1,5 +1,4 @@
 Imports GalmelioMais.Core
-Imports SubSonic
 
 ''' <summary>
 ''' Moves the schools' IP ranges from the main database's D_GamaIPs to the identification
@@ -32,12 +31,12 @@ Public Class Migra_GamaIPs
         End If
         If Not AtualizacaoHelper.VerificaExisteTabela(_PROVIDER_PROF, origem) Then Exit Sub
 
-        Dim gamas As DataTable = SQL.Q(DataService.GetInstance(_PROVIDER_PROF).DefaultConnectionString,
+        Dim gamas As DataTable = SQL.Q(Cnn(_PROVIDER_PROF),
                                        "SELECT FK_Escola, IPParte_I_II_III, IPParte_IV_Inicio, IPParte_IV_Fim, IPFixo, CreatedOn, CreatedBy FROM [dbo].[" & origem & "] ORDER BY PK_GamaIP")
         Dim insere As String = "INSERT INTO [dbo].[" & DALIDENT.Tables.GamaIP & "] (FK_Escola, IPParte_I_II_III, IPParte_IV_Inicio, IPParte_IV_Fim, IPFixo, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
                                "VALUES (@FK_Escola, @IPParte_I_II_III, @IPParte_IV_Inicio, @IPParte_IV_Fim, @IPFixo, @CreatedOn, @CreatedBy, GETDATE(), @ModifiedBy)"
         For Each r As DataRow In gamas.Rows
-            SQL.X(DataService.GetInstance(_PROVIDER_IDENT).DefaultConnectionString, insere,
+            SQL.X(Cnn(_PROVIDER_IDENT), insere,
                   SQL.Parameter("FK_Escola", r("FK_Escola")), SQL.Parameter("IPParte_I_II_III", r("IPParte_I_II_III")),
                   SQL.Parameter("IPParte_IV_Inicio", r("IPParte_IV_Inicio")), SQL.Parameter("IPParte_IV_Fim", r("IPParte_IV_Fim")),
                   SQL.Parameter("IPFixo", r("IPFixo")), SQL.Parameter("CreatedOn", r("CreatedOn")), SQL.Parameter("CreatedBy", r("CreatedBy")),

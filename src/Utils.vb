@@ -30,10 +30,6 @@ Public Class Utils
         "241#11#140##13:113-124,126-128,125,c6405-6408",
         "810#12#100##13:c2929-2934,c6437-6444"}
 
-    Private Shared Function Cnn(ByVal NomeProvider As String) As String
-        Return DataService.GetInstance(NomeProvider).DefaultConnectionString
-    End Function
-
     Private Shared Function Modulos(ByVal Lista As String) As List(Of Integer)
         Dim r As New List(Of Integer)
         For Each parte In Lista.Split(","c)
