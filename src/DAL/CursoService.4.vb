@@ -334,8 +334,8 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.Count)
+          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
@@ -358,8 +358,8 @@ Partial Public Class CursoService
         Dim myDS As New DataSet
 
         myDS = DB.Select(
-          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.Count),
-          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.Count)
+          New Aggregate(MatrizCurricular.Pk_MatrizCurricularColumn, "IDMatriz", AggregateFunction.GroupBy),
+          New Aggregate(OfertaCurricular.Pk_OfertaCurricularColumn, AggregateFunction.GroupBy)
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _

@@ -8,7 +8,7 @@ Imports BriteRix.DALDTOs
 Namespace DAL
 Partial Public Class FaltasService
 
-    Private ServicoMatricula As MatriculaService
+    Private ServicoMatricula As New MatriculaService
 
     ''' <summary>
     ''' Total justified absences made up through recovery tests plus corrective measures, across the

@@ -11,4 +11,14 @@ Public Enum TipoFaltaEnum As Integer
     Justificada = 4
     Pontualidade = 5
 End Enum
+
+''' <summary>
+''' The same keys under the names FaltasService.7 counts by, as .8 counts 1, 3 and 4: the
+''' unjustified (1), the disciplinary (3) and the justified that a recovery makes up (4).
+''' </summary>
+Public Enum EnumTipoFalta As Integer
+    Faltas = TipoFaltaEnum.Injustificada
+    FaltasJustificadas = TipoFaltaEnum.Disciplinar
+    FaltasRecupera = TipoFaltaEnum.Justificada
+End Enum
 End Namespace

@@ -30,6 +30,22 @@ Namespace DALDTOs
         ''' </summary>
         Property FK_MotivoJustificacaoFalta As Integer?
         Property FK_ProfessorSumario As Integer
+        ' The names that FaltasService.7 and .8 read: the student and the lesson's module.
+        ReadOnly Property FK_Aluno As Integer
+            Get
+                Return PK_Aluno
+            End Get
+        End Property
+        ReadOnly Property PK_ModuloCurricular As Integer
+            Get
+                Return PK_Modulo
+            End Get
+        End Property
+        ReadOnly Property FK_ModuloCurricularAtraso As Integer
+            Get
+                Return PK_Modulo
+            End Get
+        End Property
 
         ''' <summary>
         ''' This works like the full constructor but without an enrolment id. It passes 0, so

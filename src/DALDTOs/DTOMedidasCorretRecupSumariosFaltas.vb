@@ -27,6 +27,59 @@ Public Class DTOMedidasCorretRecupSumariosFaltas
     ''' </summary>
     Public Property _DataSumarioDate As Date
     Public Property _Turno As Integer
+
+    ' The names that FaltasService.7 and .8 read, over the values the constructor keeps (the
+    ' second argument is the student in EstatutoAlunoService.6); 0 stands for no line or shift.
+    Public ReadOnly Property FK_Aluno As Integer
+        Get
+            Return FK_MedidaCorretivaRecuperacao
+        End Get
+    End Property
+    Public ReadOnly Property FK_ModuloCurricular As Integer?
+        Get
+            Return PK_Modulo
+        End Get
+    End Property
+    Public ReadOnly Property Fk_DisciplinaFalta As Integer
+        Get
+            Return PK_Modulo
+        End Get
+    End Property
+    Public ReadOnly Property pkLinhafaltaRecuperou As Integer?
+        Get
+            Return If(FK_LinhaMatriculaFalta = 0, Nothing, CType(FK_LinhaMatriculaFalta, Integer?))
+        End Get
+    End Property
+    Public ReadOnly Property FK_OfertaTurno As Integer?
+        Get
+            Return If(_Turno = 0, Nothing, CType(_Turno, Integer?))
+        End Get
+    End Property
+    Public ReadOnly Property FK_TipoFalta As Integer
+        Get
+            Return FK_Falta
+        End Get
+    End Property
+    Public ReadOnly Property Tempo_Lectivo As String
+        Get
+            Return Tipo_Falta
+        End Get
+    End Property
+    Public ReadOnly Property HoraInicioFalta As String
+        Get
+            Return _DataInicioSumario
+        End Get
+    End Property
+    Public ReadOnly Property HoraFimFalta As String
+        Get
+            Return _DataFimSumario
+        End Get
+    End Property
+    Public ReadOnly Property DataInicioSumarioFaltaRecup As String
+        Get
+            Return _DataInicioSumario
+        End Get
+    End Property
 #End Region
 
 #Region "Construtores..."
