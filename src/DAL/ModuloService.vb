@@ -270,8 +270,8 @@ Public Class ModuloService
 
     ''' <summary>
     ''' The load of the curricular module in the class's course (the classes sharing its
-    ''' NumeroOfertaCurso), for the subject and training component: {lesson periods
-    ''' (CargaHorariaTempos), hours (CargaHoraria)}, summed over its distributions.
+    ''' NumeroOfertaCurso), for the subject and training component: {hours (CargaHoraria), lesson
+    ''' periods (CargaHorariaTempos)}, summed over its distributions, as FaltasService.8 reads it.
     ''' </summary>
     Public Function GetCargaHorariaModulo(ByVal IDTurma As Integer, ByVal IDModuloCurricular As Integer, ByVal IDDisciplina As Integer, ByVal IDComponenteFormacao As Integer) As List(Of Double)
         Dim turmas As List(Of Integer) = (New TurmaService).DaLista3TurmasCurso(IDTurma, 0).Where(Function(t) t <> 0).ToList()
@@ -286,12 +286,13 @@ Public Class ModuloService
             .And(MatrizCurricular.Fk_ComponenteFormacaoColumn).IsEqualTo(IDComponenteFormacao).ExecuteDataSet().Tables(0)
         Dim tempos As Double = dt.Rows.Cast(Of DataRow)().Sum(Function(r) If(IsDBNull(r(0)), 0, CDbl(r(0))))
         Dim horas As Double = dt.Rows.Cast(Of DataRow)().Sum(Function(r) If(IsDBNull(r(1)), 0, CDbl(r(1))))
-        Return New List(Of Double) From {Math.Round(tempos, 2), Math.Round(horas, 2)}
+        Return New List(Of Double) From {Math.Round(horas, 2), Math.Round(tempos, 2)}
     End Function
 
     ''' <summary>
     ''' The load of each curricular module of the curricular matrix in the course's classes
-    ''' (NumeroOfertaCurso), by FK_ModuloCurricular: {lesson periods, hours}.
+    ''' (NumeroOfertaCurso), by FK_ModuloCurricular: {hours, lesson periods}, the order of
+    ''' ModuloServiceNew.GetCargaHorariaModuloTotal_Portaria235.
     ''' </summary>
     Public Function GetCargaHorariaModuloTotal(ByVal NumeroOfertaCurso As Integer, ByVal IDMatrizCurricular As Integer) As Dictionary(Of Integer, List(Of Double))
         Dim dt As DataTable = DB.Select(DistribuicaoModulo.Fk_ModuloCurricularColumn.QualifiedName, DistribuicaoModulo.CargaHorariaTemposColumn.QualifiedName, DistribuicaoModulo.CargaHorariaColumn.QualifiedName).From(DistribuicaoModulo.Schema) _
@@ -304,8 +305,8 @@ Public Class ModuloService
         For Each r As DataRow In dt.Rows
             Dim m As Integer = CInt(r(0))
             If Not res.ContainsKey(m) Then res.Add(m, New List(Of Double) From {0, 0})
-            res(m)(0) += If(IsDBNull(r(1)), 0, CDbl(r(1)))
-            res(m)(1) += If(IsDBNull(r(2)), 0, CDbl(r(2)))
+            res(m)(0) += If(IsDBNull(r(2)), 0, CDbl(r(2)))
+            res(m)(1) += If(IsDBNull(r(1)), 0, CDbl(r(1)))
         Next
         Return res
     End Function
