@@ -22,6 +22,8 @@ Public Class DocenteService
         Docente.ProfessorExternoEscola = OProfessor.Professor_Externo
         If Docente.IsNew Then Docente.Apagado = False
         Docente.Save(Utilizador & EnderecoIP)
+        ' The main database's lists read P_Professor: its copy is kept under the same key, as the MISI support tool makes it.
+        Call New AuxiliosService().UpdateDocentesEscolasExportamMISI_Dordazo()
         Return Docente.Pk_Professor
     End Function
 

@@ -1,0 +1,39 @@
+Imports BriteRix.DAL
+Imports BriteRix.DALDTOs
+Imports GalmelioMais.Core
+
+' The teachers (issue 30): saved through ProfessorService, they show in the main database's lists; a
+' login linked to an identification teacher, and the web service's teachers, give that teacher's name.
+Public Class DocentesTests
+
+    Private Shared ReadOnly Property Utilizadores As String
+        Get
+            Return System.Configuration.ConfigurationManager.AppSettings("ConexaoUtilizadores")
+        End Get
+    End Property
+
+    ' A teacher of the identification database alone, as the other application keeps it.
+    Private Shared Function Docente(nome As String) As DALIDENT.Professor
+        Dim d As New DALIDENT.Professor(0) With {.Nome = nome, .NumeroContribuinte = "123", .Fk_Escola = 1, .Apagado = False}
+        d.Save("teste")
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub SavedTeachersAreListedAndNamedUnderTheKeysThatTheSaveGave()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim lista As New List(Of DTOProfessores)
+            For Each nome In {"Ana Lopes", "Rui Sousa"}
+                lista.Add(New DTOProfessores(nome, "", "111", "", 1, 0, "", "", "", "", False))
+            Next
+
+            ' The login is the identification number, blank here: no account is made.
+            Assert.Empty(New ProfessorService().GravaProfessor(lista, "", "", True, False, "admin", "10.0.0.5"))
+
+            Dim chaves = lista.Select(Function(p) p.PK_Professor).ToList()
+            Assert.Equal(lista.Select(Function(p) (p.PK_Professor, p.Nome)), New ProfessorService().DaListaProfessores(1).Select(Function(p) (p.PK_Professor, p.Nome)).OrderBy(Function(p) p.Nome))
+            Assert.Equal("Rui Sousa", UtilService.HashNomesProfessores(chaves)(chaves(1)))
+        End Using
+    End Sub
+
+End Class
