@@ -36,4 +36,18 @@ Public Class DocentesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ALoginLinkedToATeacherIsNamedAfterTheTeacherInTheUsersAndTheDaysAccesses()
+        Using bd = BasesDeDados.Actualizadas()
+            SQL.X(Utilizadores, "INSERT INTO Utilizador (Login) VALUES ('joao.dias')", SQL.EmptyParam)
+            Dim joao = Docente("João Dias")
+            Call New DALIDENT.LigacaoUtilizadorProfessor() With {.Fk_Utilizador = 1, .Fk_Professor = joao.Pk_Professor}.Save("teste")
+            Dim s As New UtilizadoresService()
+            s.GravaRegistoEntradaUtilizador(1, "Professor", "10.0.0.5")
+
+            Assert.Equal("João Dias", s.DaListaUtilizadoresUsaramPrograma(Utilizadores)(1))
+            Assert.Equal("João Dias", s.DaListaAcessosUtilizador(Date.Today, Utilizadores).Single().Nome_Utilizador)
+        End Using
+    End Sub
+
 End Class

@@ -9,7 +9,7 @@ Public Class UtilizadoresTests
     <Fact>
     Public Sub AUsersEntryAndExitAreListedUnderTheTeachersName()
         Using bd = BasesDeDados.Actualizadas()
-            Dim prof As New Professor(0) With {.Nome = "Ana Lopes"}
+            Dim prof As New DALIDENT.Professor(0) With {.Nome = "Ana Lopes"}
             prof.Save("teste")
             Dim lig As New DALIDENT.LigacaoUtilizadorProfessor() With {.Fk_Utilizador = 7, .Fk_Professor = prof.Pk_Professor}
             lig.Save("teste")

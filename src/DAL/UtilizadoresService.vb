@@ -68,9 +68,9 @@ Public Class UtilizadoresService
         ColProfessores.Load()
         Dim lp As List(Of LigacaoUtilizadorProfessor) = ColProfessores.GetList
 
-        Dim ColNomesProf As New ProfessorCollection
+        Dim ColNomesProf As New DALIDENT.ProfessorCollection
         ColNomesProf.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, (From x In lp Select x.Fk_Professor).Distinct).Load()
-        Dim lprof As List(Of Professor) = ColNomesProf.GetList
+        Dim lprof As List(Of DALIDENT.Professor) = ColNomesProf.GetList
 
         Dim lig As LigacaoUtilizadorProfessor
         For Each row In lprof
@@ -122,7 +122,7 @@ Public Class UtilizadoresService
 
         Else
             If (IDUtilizador <> Nothing And IDUtilizador <> 0) Then
-                Dim Prof As New Professor(Lig.Fk_Professor)
+                Dim Prof As New DALIDENT.Professor(Lig.Fk_Professor)
                 NomeUtilizador = Prof.Nome
             End If
         End If
@@ -182,9 +182,9 @@ Public Class UtilizadoresService
         End If
 
         ' obter os nomes
-        Dim ColEscola As New ProfessorCollection
+        Dim ColEscola As New DALIDENT.ProfessorCollection
         ColEscola.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, keysLUP).Load()
-        Dim SC As List(Of Professor) = ColEscola.GetList
+        Dim SC As List(Of DALIDENT.Professor) = ColEscola.GetList
 
         ' ir buscar os nomes e criar objetos
         Dim dtn As DataTable = SQL.Q(cnnStrUtilizadores, "SELECT * FROM NomesUtilizadores WHERE FK_Utilizador IN " & UtilService.BuildIN(Keys, ""), SQL.EmptyParam)
