@@ -50,4 +50,16 @@ Public Class DocentesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheWebServiceGivesTheIdentificationTeachersOfTheKeys()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim ana = Docente("Ana Lopes")
+            Docente("Rui Sousa")
+
+            Dim dados = New ProfessorWebServise().GetDadosDocentes(New List(Of Integer) From {ana.Pk_Professor}).Single()
+
+            Assert.Equal((ana.Pk_Professor, "Ana Lopes", "Ana Lopes"), (dados.PK_Professor, dados.Nome, dados.NomeReduzido))
+        End Using
+    End Sub
+
 End Class

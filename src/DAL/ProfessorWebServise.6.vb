@@ -161,7 +161,7 @@ Namespace DAL
             ' Teachers are read through the SubSonicProviderIdentificacao provider and its
             ' connection, not the default provider used elsewhere in this class. The IDs are
             ' written into the SQL text rather than passed as parameters.
-            Dim query As String = BriteRix.DALIDENT.DB.Select().From(Professor.Schema).BuildSqlStatement
+            Dim query As String = BriteRix.DALIDENT.DB.Select().From(DALIDENT.Professor.Schema).BuildSqlStatement
 
             query &= "WHERE (" & Professor.Columns.Pk_Professor & " IN " & UtilService.BuildIN(LPksDocentes, "") & ") "
             query &= "ORDER BY " & Professor.Columns.Nome
