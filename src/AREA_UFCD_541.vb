@@ -122,6 +122,22 @@ Public Class AREA_UFCD_541
             ' again.
             SQL = New StringBuilder
             SQL.Clear()
+            SQL.Append(DaInsercoesReferencia541354(VersaoAtualizacao))
+
+            ' All 99 rows for reference '541354' go out in this single call, on the same
+            ' provider's connection used for the guard query and the first batch.
+            Actualizacoes_Funcoes.ExecuteSQL(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL.ToString(), 6000)
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The INSERTs of reference '541354', one batch. VersaoAtualizacao comes with its single quotes
+    ''' already doubled. CriaAreaUFCD_541 and AREA_UFCD_541_V1 send it.
+    ''' </summary>
+    Friend Shared Function DaInsercoesReferencia541354(ByVal VersaoAtualizacao As String) As String
+        Dim SQL As New StringBuilder
 
             ' Second qualification, reference '541354'. It has 99 units (11 here and 88 from the
             ' next group), with codes in ascending order but not consecutive. Thirty-four units
@@ -244,13 +260,7 @@ Public Class AREA_UFCD_541
             SQL.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) VALUES ('9552', 'Controlo da qualidade da manteiga', '25', '541354', '541', 'Indústrias Alimentares', 'Técnico/a de Indústrias Alimentares', 'Nível 4', 'Nivel 4', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
             SQL.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) VALUES ('9553', 'Controlo da qualidade de farinhas e produtos de panificação', '25', '541354', '541', 'Indústrias Alimentares', 'Técnico/a de Indústrias Alimentares', 'Nível 4', 'Nivel 4', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
             SQL.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) VALUES ('9554', 'Indústria e produtos alimentares', '25', '541354', '541', 'Indústrias Alimentares', 'Técnico/a de Indústrias Alimentares', 'Nível 4', 'Nivel 4', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
-
-            ' All 99 rows for reference '541354' go out in this single call, on the same
-            ' provider's connection used for the guard query and the first batch.
-            Actualizacoes_Funcoes.ExecuteSQL(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL.ToString(), 6000)
-
-        End If
-
-    End Sub
+        Return SQL.ToString()
+    End Function
 
 End Class

@@ -12,6 +12,19 @@ Public Class AREA_UFCD_761
         Dim dt_Check As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, Sql_Check)
         If dt_Check.Rows.Count = 0 Then
             VersaoAtualizacao = If(VersaoAtualizacao, "").Replace("'", "''")
+            Dim SqlInsert As StringBuilder = DaInsercoesArea761(VersaoAtualizacao)
+
+
+            Actualizacoes_Funcoes.ExecuteSQL(DataService.GetInstance(NomeProvider).DefaultConnectionString, SqlInsert.ToString(), 6000)
+
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The INSERTs of the area's three references, one batch. VersaoAtualizacao comes with its single
+    ''' quotes already doubled. CriaAreaUFCD_761 sends them all, AREA_UFCD_761_V2 those of 761175.
+    ''' </summary>
+    Friend Shared Function DaInsercoesArea761(ByVal VersaoAtualizacao As String) As StringBuilder
             Dim SqlInsert As New StringBuilder
 
             SqlInsert.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) " & _
@@ -337,11 +350,7 @@ Public Class AREA_UFCD_761
 
             SqlInsert.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) " & _
             "VALUES ('9186', 'Modelos familiares e formas de parentalidade', '25', '761174', '761', 'Serviços de Apoio a Crianças e Jovens', 'Acompanhante de Crianças', 'Nível 2', 'Nível 2', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
-
-
-            Actualizacoes_Funcoes.ExecuteSQL(DataService.GetInstance(NomeProvider).DefaultConnectionString, SqlInsert.ToString(), 6000)
-
-        End If
-    End Sub
+        Return SqlInsert
+    End Function
 
 End Class

@@ -1,0 +1,50 @@
+Imports BriteRix.DAL
+Imports GalmelioMais.Core
+
+Public Class PassosCatalogoTests
+
+    Private Shared Function Cnn() As String
+        Return SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+    End Function
+
+    Private Shared Function Unidades(referencia As String) As Integer
+        Return SQL.Q(Cnn(), "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE CodigoReferencia = @Referencia", SQL.Parameter("Referencia", referencia)).Rows.Count
+    End Function
+
+    <Fact>
+    Public Sub TheStepsBroughtInRunOnceOnFreshDatabasesAndMakeTheirCourses()
+        Using bd = BasesDeDados.Actualizadas()
+            Assert.Empty(BasesDeDados.ErrosActualizacao)
+            For Each versao In {"2012.379", "2012.395", "2012.541", "2012.543"}
+                Assert.Single(SQL.Q(Cnn(), "SELECT PK_VersaoWeb FROM D_VersaoWeb WHERE Versao = @Versao", SQL.Parameter("Versao", versao)).Rows)
+            Next
+            ' 2012.379, 2012.395 and 2012.543 each make one course of their reference, with its subjects.
+            Dim cursos = SQL.Q(Cnn(), "SELECT c.CodigoReferenciaUFCD, COUNT(m.PK_MatrizCurricular) FROM C_Curso c INNER JOIN C_MatrizCurricular m ON m.FK_Curso = c.PK_Curso WHERE c.CodigoInternoCurso IN (@A, @B, @C) GROUP BY c.CodigoReferenciaUFCD ORDER BY c.CodigoReferenciaUFCD",
+                               SQL.Parameter("A", 90081), SQL.Parameter("B", 90092), SQL.Parameter("C", 90122))
+            Assert.Equal({"481040 19", "541354 20", "761175 20"}, cursos.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1)))
+            ' Their catalogues add to an area that has rows only: fresh databases have none of 541 or 761.
+            Assert.Equal(0, Unidades("541354") + Unidades("761175"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WhereTheAreaHasRowsTheCatalogueStepsAddTheUnitsOfTheCoursesReferenceOnce()
+        Using bd = BasesDeDados.Actualizadas()
+            ' A school whose catalogue already holds units of areas 541 and 761, of other references.
+            For Each area In {"541", "761"}
+                SQL.X(Cnn(), "INSERT INTO C_Cursos_UFCD_Profissional (CodigoUFCD, CodigoReferencia, CodigoArea) VALUES (@UFCD, @Referencia, @Area)",
+                      SQL.Parameter("UFCD", "0349"), SQL.Parameter("Referencia", area & "097"), SQL.Parameter("Area", area))
+            Next
+            SQL.X(Cnn(), "DELETE FROM D_VersaoWeb WHERE Versao IN (@A, @B)", SQL.Parameter("A", "2012.395"), SQL.Parameter("B", "2012.543"))
+
+            Assert.Empty(New ActualizacaoService().FazActualizacoesWeb(1, BasesDeDados.Versao, ""))
+            Assert.Equal({99, 28}, {Unidades("541354"), Unidades("761175")})
+
+            ' Once the reference has units, the catalogue adds none again.
+            AREA_UFCD_541_V1.CriaAreaUFCD_541_V1("SubSonicProvider", "teste")
+            AREA_UFCD_761_V2.CriaAreaUFCD_761_V2("SubSonicProvider", "teste")
+            Assert.Equal({99, 28}, {Unidades("541354"), Unidades("761175")})
+        End Using
+    End Sub
+
+End Class
