@@ -173,9 +173,10 @@ Namespace Global.SubSonic
 
 #Region "Building"
 
+        ''' <summary>The query runs on the provider of its first table, whichever one it was started on.</summary>
         Public Function From(tbl As TableSchema.Table) As SqlQuery
+            If FromTables.Count = 0 AndAlso tbl.Provider IsNot Nothing OrElse Provider Is Nothing Then Provider = tbl.Provider
             FromTables.Add(tbl)
-            If Provider Is Nothing Then Provider = tbl.Provider
             Return Me
         End Function
 
