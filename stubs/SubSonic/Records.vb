@@ -215,14 +215,14 @@ Namespace Global.SubSonic
 
         ''' <summary>
         ''' A new record is inserted (its identity read back), a changed old one updated by key.
-        ''' userName fills CreatedBy and ModifiedBy, and the clock CreatedOn and ModifiedOn, only
-        ''' where the record holds no value of its own.
+        ''' An insert sets CreatedBy and ModifiedBy to userName and CreatedOn and ModifiedOn to the
+        ''' clock; an update sets ModifiedBy and ModifiedOn.
         ''' </summary>
         Public Overridable Sub Save(userName As String)
             If Not IsNew AndAlso Not IsDirty Then Return
             Dim schema = BaseSchema
             Dim stamp = Sub(col As String, v As Object)
-                            If schema.Columns.Contains(col) AndAlso GetColumnValue(col) Is Nothing Then SetColumnValue(col, v)
+                            If schema.Columns.Contains(col) Then SetColumnValue(col, v)
                         End Sub
             If IsNew Then
                 stamp("CreatedOn", DateTime.Now)
