@@ -53,7 +53,7 @@ Public Class StandInCommand
             Throw New NotSupportedException("SQL Server stand-in: stored procedures don't run on SQLite (" & CommandText & ")")
         End If
         Dim result = TSqlTranslator.Translate(CommandText, AddressOf _connection.IsDateColumn,
-                                               IO.Path.GetFileNameWithoutExtension(StandInConnection.FileOf(_connection.ConnectionString)))
+                                               IO.Path.GetFileNameWithoutExtension(StandInConnection.FileOf(_connection.ConnectionString)), _connection)
         For Each name In TSqlTranslator.Databases
             _connection.Attach(name)
         Next

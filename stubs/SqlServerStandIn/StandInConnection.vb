@@ -114,6 +114,24 @@ Public Class StandInConnection
         Return _dateColumns.Contains(name)
     End Function
 
+    ''' <summary>The type that table declares for column (INTEGER as INT) or, where no table of that name
+    ''' has the column (table is an alias, or Nothing), the one type that every table with it declares.</summary>
+    Friend Function ColumnType(table As String, column As String) As String
+        Dim types As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "SELECT m.name, replace(upper(p.type), 'INTEGER', 'INT') FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
+                            "WHERE m.type = 'table' AND p.name = @column COLLATE NOCASE AND p.type <> ''"
+            c.Parameters.Add(New SqliteParameter("@column", column))
+            Using r = c.ExecuteReader()
+                While r.Read()
+                    types(r.GetString(0)) = r.GetString(1)
+                End While
+            End Using
+        End Using
+        If table IsNot Nothing AndAlso types.ContainsKey(table) Then Return types(table)
+        Return If(types.Values.Distinct().Count() = 1, types.Values.First(), Nothing)
+    End Function
+
     Public Overrides Sub Close()
         Inner.Close()
     End Sub

@@ -31,6 +31,7 @@ Friend Module TSqlTranslator
 
     <ThreadStatic> Private _isDateColumn As Func(Of String, Boolean)
     <ThreadStatic> Private _ownDb As String
+    <ThreadStatic> Private _connection As StandInConnection
 
     ''' <summary>The other databases that the last translated text names, as in [Ident].[dbo].[T].</summary>
     <ThreadStatic> Friend Databases As HashSet(Of String)
@@ -41,10 +42,12 @@ Friend Module TSqlTranslator
 
     ''' <summary>The steps that run a T-SQL command text on SQLite. isDateColumn tells whether a column
     ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it; ownDb is the connection's own
-    ''' database, whose name before .dbo. is dropped.</summary>
-    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing, Optional ownDb As String = Nothing) As List(Of TSqlStep)
+    ''' database, whose name before .dbo. is dropped; connection tells the declared types of its tables.</summary>
+    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing, Optional ownDb As String = Nothing,
+                              Optional connection As StandInConnection = Nothing) As List(Of TSqlStep)
         _isDateColumn = isDateColumn
         _ownDb = ownDb
+        _connection = connection
         Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         SelectTypes = New List(Of Type())
         Dim steps As New List(Of TSqlStep)
@@ -776,6 +779,19 @@ Friend Module TSqlTranslator
             If(m.Groups(5).Success, m.Groups(5).Value, " 00:00") & If(m.Groups(6).Success, m.Groups(6).Value, ":00") & m.Groups(7).Value & "'"
     End Function
 
+    ''' <summary>The declared type of the column that the first of the two arguments of the call whose "(" is
+    ''' at open names ([db.][dbo.][table.]column, in this database), or Nothing.</summary>
+    Private Function DeclaredType(t As List(Of String), open As Integer) As String
+        Dim args = SplitCommas(t, open + 1, Closing(t, open))
+        If _connection Is Nothing OrElse args.Count <> 2 Then Return Nothing
+        Dim names = args(0).Where(Function(x) Not IsWs(x)).ToList()
+        If names.Count Mod 2 = 0 OrElse names.Count > 5 AndAlso Not Bare(names(0)).Equals(_ownDb, StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        For k = 0 To names.Count - 1
+            If If(k Mod 2 = 1, names(k) <> ".", Not Regex.IsMatch(Bare(names(k)), "^[A-Za-z_]")) Then Return Nothing
+        Next
+        Return _connection.ColumnType(If(names.Count > 1, Bare(names(names.Count - 3)), Nothing), Bare(names.Last()))
+    End Function
+
     Private Function Expr(t As List(Of String)) As List(Of String)
         Dim o As New List(Of String)
         Dim limits As New Dictionary(Of Integer, String)
@@ -854,7 +870,21 @@ Friend Module TSqlTranslator
                 Case "UCASE"
                     o.Add(If(call_, "UPPER", tok))
                 Case "ISNULL"
-                    o.Add(If(call_, "IFNULL", tok))
+                    ' ISNULL(a, b) has a's type: where a is a column, b is converted to its declared type.
+                    Dim declared = If(call_, DeclaredType(t, nx), Nothing)
+                    If declared Is Nothing Then
+                        o.Add(If(call_, "IFNULL", tok))
+                    Else
+                        Dim c = Closing(t, nx)
+                        Dim args = SplitCommas(t, nx + 1, c)
+                        o.Add("IFNULL(")
+                        o.AddRange(Expr(args(0)))
+                        o.Add(", TSQL('CONVERT', " & Quote(declared) & ", ")
+                        o.AddRange(Expr(args(1)))
+                        o.Add("))")
+                        i = c + 1
+                        Continue While
+                    End If
                 Case "LEFT", "RIGHT", "LEN", "YEAR", "MONTH", "DAY", "CHARINDEX", "ISNUMERIC"
                     ' T-SQL's functions run as TSQL('NAME', args) (TSqlFunctions).
                     If Not call_ Then
