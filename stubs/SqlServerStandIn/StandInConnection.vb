@@ -132,6 +132,21 @@ Public Class StandInConnection
         Return If(types.Values.Distinct().Count() = 1, types.Values.First(), Nothing)
     End Function
 
+    ''' <summary>The CREATE TABLE statement of table, then those of its indexes; empty where there is no such table.</summary>
+    Friend Function TableSql(table As String) As List(Of String)
+        Dim result As New List(Of String)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "SELECT sql FROM sqlite_master WHERE tbl_name = @table COLLATE NOCASE AND type IN ('table', 'index') AND sql IS NOT NULL ORDER BY type = 'table' DESC"
+            c.Parameters.Add(New SqliteParameter("@table", table))
+            Using r = c.ExecuteReader()
+                While r.Read()
+                    result.Add(r.GetString(0))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
     Public Overrides Sub Close()
         Inner.Close()
     End Sub

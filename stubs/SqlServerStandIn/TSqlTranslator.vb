@@ -411,8 +411,46 @@ Friend Module TSqlTranslator
                 For Each part In SplitCommas(t, NextTok(t, what), t.Count)
                     result.Add("ALTER TABLE " & name & " DROP COLUMN " & String.Concat(part).Trim())
                 Next
+            Case "ALTER"
+                If UpAt(t, what) = "COLUMN" Then what = NextTok(t, what)
+                Return AlterColumn(Bare(name), t.GetRange(what, t.Count - what))
         End Select
-        ' ALTER COLUMN changes a declared type only: SQLite keeps any value in any column.
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' ALTER COLUMN c type: SQLite can't change a declared type, so the table is made anew with the
+    ''' column's new definition (its default kept), its rows copied in (converted to the new type),
+    ''' and its indexes and identity counter kept.
+    ''' </summary>
+    Private Function AlterColumn(table As String, def As List(Of String)) As List(Of String)
+        Dim result As New List(Of String)
+        Dim objects = If(_connection Is Nothing, New List(Of String), _connection.TableSql(table))
+        If objects.Count = 0 Then Return result
+        Dim t = Tokenize(objects(0))
+        Dim i = NextTok(t, NextTok(t, NextTok(t, -1)))
+        Dim real = Bare(TableName(t, i))
+        Dim work = real & "__altered"
+        Dim open = Skip(t, i)
+        Dim column = Bare(def.First(Function(x) Not IsWs(x)))
+        Dim id As String = Nothing
+        Dim parts = SplitCommas(t, open + 1, Closing(t, open)).Select(
+            Function(p)
+                If Not Bare(p.First(Function(x) Not IsWs(x))).Equals(column, StringComparison.OrdinalIgnoreCase) Then Return String.Concat(p)
+                Dim d = p.FindIndex(Function(x) Up(x) = "DEFAULT"), v = NextTok(p, d)
+                Dim kept = If(d < 0, "", " DEFAULT " & String.Concat(p.GetRange(v, If(p(v) = "(", Closing(p, v), v) - v + 1)))
+                Return " " & ColumnDef(def, id) & kept
+            End Function)
+        result.Add("CREATE TABLE [" & work & "] (" & String.Join(",", parts) & ")")
+        result.Add("INSERT INTO [" & work & "] SELECT * FROM [" & real & "]")
+        If objects(0).ToUpperInvariant().Contains("AUTOINCREMENT") Then
+            ' The counter moves to the new table, which takes the name with it.
+            result.Add("DELETE FROM sqlite_sequence WHERE name = " & Quote(work))
+            result.Add("UPDATE sqlite_sequence SET name = " & Quote(work) & " WHERE name = " & Quote(real))
+        End If
+        result.Add("DROP TABLE [" & real & "]")
+        result.Add("ALTER TABLE [" & work & "] RENAME TO [" & real & "]")
+        result.AddRange(objects.Skip(1))
         Return result
     End Function
 
