@@ -1163,6 +1163,26 @@ CREATE TABLE [dbo].[M_HabilitacaoDisciplina] (
 )
 GO
 
+-- Also in full: M_HabilitacaoModulo, as CriaTabelasHabilitacao makes it, then DAL.HabilitacaoModulo's DeletedOn and DeletedBy.
+CREATE TABLE [dbo].[M_HabilitacaoModulo] (
+    [PK_HabilitacaoModulo] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FK_HabilitacaoDisciplina] INT NULL,
+    [FK_ModuloCurricular] INT NULL,
+    [NomeModulo] VARCHAR(255) NULL,
+    [NotaModulo] VARCHAR(255) NULL,
+    [DataNotaModulo] DATETIME NULL,
+    [RegistoManual] BIT NULL,
+    [FK_Ano] INT NULL,
+    [Ano] VARCHAR(255) NULL,
+    [CreatedOn] DATETIME NULL,
+    [CreatedBy] VARCHAR(255) NULL,
+    [ModifiedOn] DATETIME NULL,
+    [ModifiedBy] VARCHAR(255) NULL,
+    [DeletedOn] DATETIME NULL,
+    [DeletedBy] VARCHAR(250) NULL
+)
+GO
+
 CREATE TABLE [dbo].[H_HorarioDatas] (
     [PK_HorarioDatas] INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Data] DATETIME NULL,
