@@ -152,6 +152,19 @@ Namespace DAL
         End Function
 
         ''' <summary>
+        ''' A student's card, read by external ID (Nothing when there is none) and saved: the
+        ''' operations whose record differs on 3.36 servers, where Sige3Service_36 sends them
+        ''' through the Sige3ws36 contract.
+        ''' </summary>
+        Protected Overridable Function DaUtilizadorSige(ws As SIGE3WebService, ExternalID As String) As Object
+            Return ws.GetUtilizadorByExternalID(ExternalID)
+        End Function
+
+        Protected Overridable Function GravaUtilizadorSige(ws As SIGE3WebService, Utilizador As WSUtilizador, MT As Matricula) As ResultOfInt64
+            Return ws.SalvarUtilzador2(Utilizador)
+        End Function
+
+        ''' <summary>
         ''' Syncs every student who has an identity record, class by class. Item1 counts the
         ''' students sent; Item2 is always "".
         ''' </summary>
@@ -167,7 +180,7 @@ Namespace DAL
             ' the server level is never read for any student.
             Dim Utilizadar1Existe As Boolean = False
             Try
-                Dim Existe1 As WSUtilizador = webService.GetUtilizadorByExternalID(1)
+                Dim Existe1 As Object = DaUtilizadorSige(webService, 1)
                 Utilizadar1Existe = True
             Catch ex As Exception
 
@@ -280,12 +293,12 @@ Namespace DAL
                             ' keeps it. This only runs if the external-ID probe at the start
                             ' succeeded.
                             If (Not ExportarEscaloesSase And Utilizadar1Existe) Then
-                                Dim AlunoSige3 As WSUtilizador = webService.GetUtilizadorByExternalID(ExternalID)
+                                Dim AlunoSige3 As Object = DaUtilizadorSige(webService, ExternalID)
                                 If (AlunoSige3 IsNot Nothing) Then IDEscalaoSige = AlunoSige3.Escalao.ID
                             End If
 
                             ' Entrada no SIGE3 WSUtilizador
-                            Dim ResultadoID As ResultOfInt64 = webService.SalvarUtilzador2(Alunosige)
+                            Dim ResultadoID As ResultOfInt64 = GravaUtilizadorSige(webService, Alunosige, MT)
 
                             ' The Async proxy call returns without waiting for the server, so a
                             ' failure here does not stop the loop.
@@ -434,7 +447,7 @@ Namespace DAL
 
 
                     ' Entrada no SIGE3 WSUtilizador
-                    Dim ResultadoID As ResultOfInt64 = webService.SalvarUtilzador2(Alunosige)
+                    Dim ResultadoID As ResultOfInt64 = GravaUtilizadorSige(webService, Alunosige, MT)
                     webService.AddGroupToUserAsync(ResultadoID.Value, 1, New Object)
 
 
