@@ -48,7 +48,7 @@ Public Class Sige3SweepTests
                     Dim ana = ComEscalao(url).Single()
                     Assert.Equal((CLng(t.Alunos(0).Pk_IdentAluno), especial), (CLng(ana.ExternalID), ana.Escalao.ID))
                     Assert.Equal("A", ana.Turma.Nome)
-                End Sub)
+                End Sub, versao:="3.35.2") ' a 3.35 server: the students are read here through its client
         End Using
     End Sub
 
@@ -71,7 +71,7 @@ Public Class Sige3SweepTests
                     ' At the year's end every student leaves his class on the server.
                     Assert.True(s.ColocaAlunosSemTurma(url, TurmaDeQuatro.AnoLetivo, "teste", "127.0.0.1"))
                     Assert.All(ws.GetAllUtilizador(), Sub(u) Assert.Null(u.Turma))
-                End Sub)
+                End Sub, versao:="3.35.2") ' likewise
         End Using
     End Sub
 

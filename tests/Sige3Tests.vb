@@ -48,7 +48,7 @@ Public Class Sige3Tests
                     Assert.All(alunos, Sub(u) Assert.Equal("10", u.Turma.Ano.Nome))
                     Assert.Equal({a, b, normal, normal}, alunos.Select(Function(u) CLng(u.Escalao.ID)))
                     Assert.Single(ws.GetAllTurma())
-                End Sub)
+                End Sub, versao:="3.35.2") ' a 3.35 server: the students are read here through its client
         End Using
     End Sub
 
