@@ -82,6 +82,7 @@ Public Class GraficoDistribuicaoGeneroProfissional
         If grafico Is Nothing Then
             grafico = New GraficoDistribuicaoGeneroProfissional(anoLetivo)
             grafico.Refresh()
+            grafico = ModelPersister.GetModels(Of GraficoDistribuicaoGeneroProfissional)(GenerateKey(anoLetivo)).FirstOrDefault.Value
         End If
         Return grafico
     End Function

@@ -54,6 +54,7 @@ Public Class MapaGestaoTurmaProfissional
         If ret Is Nothing Then
             ret = New MapaGestaoTurmaProfissional(anoLetivo)
             ret.Refresh()
+            ret = ModelPersister.GetModels(Of MapaGestaoTurmaProfissional)(GenerateKey(anoLetivo)).FirstOrDefault.Value
         End If
 
         Return ret

@@ -108,7 +108,7 @@ Namespace DAL
                 ' Each lesson is packed as "text####room####teacherId" and joined with "*****",
                 ' then split back below. Subject or room text containing either separator would
                 ' shift the fields.
-                Dim Lemp As String = String.Join(Sep, kvp.Value.Select(Function(x) If(IncluirNomeReduzidoDocente AndAlso DictNomesReduzidosProfessores.ContainsKey(x.FK_Professor), String.Format("{0}" & vbCrLf & "{1}", x.Disciplina & " ", DictNomesReduzidosProfessores(x.FK_Professor)), x.Disciplina & " ") & "####" & x.Sala & "####" & x.FK_Professor))
+                Dim Lemp As String = String.Join(Sep, kvp.Value.Select(Function(x) x.Disciplina & " " & "####" & x.Sala & "####" & x.FK_Professor))
                 Dim Lsep As String() = Split(Lemp, Sep)
                 ' Column names come from the DayOfWeek number plus one. Monday (1) gives
                 ' "Disciplina_2Feira" and Friday (5) gives "Disciplina_6Feira". Saturday (6) would
@@ -296,7 +296,7 @@ Namespace DAL
 
                 For Each kvp In DictDisciplinasDataTime
                     Dim Sep As String = "*****"
-                    Dim Lemp As String = String.Join(Sep, kvp.Value.Select(Function(x) If(IncluirNomeReduzidoDocente AndAlso DictNomesReduzidosProfessores.ContainsKey(x.FK_Professor), String.Format("{0}" & vbCrLf & "{1}", x.Disciplina & " ", DictNomesReduzidosProfessores(x.FK_Professor)), x.Disciplina & " ") & "####" & x.Sala & "####" & x.FK_Professor))
+                    Dim Lemp As String = String.Join(Sep, kvp.Value.Select(Function(x) x.Disciplina & " " & "####" & x.Sala & "####" & x.FK_Professor))
                     Dim Lsep As String() = Split(Lemp, Sep)
                     Dim NomeCelula As String = "Disciplina_" & (kvp.Key.Item1 + 1) & "Feira"
                     Dim Sala As String = "Sala_" & (kvp.Key.Item1 + 1) & "Feira"
