@@ -533,8 +533,11 @@ CREATE TABLE [dbo].[D_SituacaoMatricula] (
 GO
 
 -- The enrolment situations that the code compares by key (1 a line in good standing, 2 AM, 3 TR, 4 EF, 5 NF);
--- the update steps add 6 MT and F.
+-- then 6 MT and 7 F, which the update steps add when missing, and 8 AB, which FCTService and the print modules look up
+-- by its abbreviation and no step adds. All are of the professional level (2), as the steps link theirs.
 INSERT INTO [dbo].[D_SituacaoMatricula] ([Abreviatura], [Descricao]) VALUES ('M', 'Matriculado'), ('AM', 'Anulou a Matrícula'), ('TR', 'Transferido'), ('EF', 'Excluído por Faltas'), ('NF', 'Não Frequenta')
+GO
+INSERT INTO [dbo].[D_SituacaoMatricula] ([Abreviatura], [Descricao]) VALUES ('MT', 'Mudou de Turma'), ('F', 'Falecido'), ('AB', 'Abandono')
 GO
 
 CREATE TABLE [dbo].[D_SituacaoMatriculaNivelEnsino] (
@@ -542,6 +545,8 @@ CREATE TABLE [dbo].[D_SituacaoMatriculaNivelEnsino] (
     [FK_SituacaoMatricula] INT NULL,
     [FK_NivelEnsino] INT NULL
 )
+GO
+INSERT INTO [dbo].[D_SituacaoMatriculaNivelEnsino] ([FK_SituacaoMatricula], [FK_NivelEnsino]) VALUES (1, 2), (2, 2), (3, 2), (4, 2), (5, 2), (6, 2), (7, 2), (8, 2)
 GO
 
 CREATE TABLE [dbo].[D_TipoAbonoFamilia] (
