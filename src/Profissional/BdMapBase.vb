@@ -87,14 +87,7 @@ Public MustInherit Class BdMapBase
     End Sub
 
     Private Shared Sub Upsert(item As String, valor As String)
-        Using conn As New SqlConnection(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString)
-            Using cmd As New SqlCommand(String.Format(qUpsert, table_name), conn)
-                cmd.Parameters.AddWithValue("@Item", item)
-                cmd.Parameters.AddWithValue("@Valor", valor)
-                conn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qUpsert, table_name), SQL.Parameter("Item", item), SQL.Parameter("Valor", valor))
     End Sub
 
     Protected Sub TakeSnapshot(data As String)

@@ -10,7 +10,7 @@ Public Class TempoLectivo
 
     Const qOferta As String = "select distinct Tempo, PK_AnoLectivoTempoLectivo " &
                     "from D_AnoLectivo " &
-                    "join D_AnoLectivoTempoLectivo on  PK_AnoLectivo = FK_AnoLectivo " &
+                    "join D_AnoLectivoTempoLectivoTurma on  PK_AnoLectivo = FK_AnoLectivo " &
                     "where Ano = @anoLectivo"
 
 

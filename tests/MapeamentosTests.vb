@@ -1,0 +1,36 @@
+Imports BriteRix.DAL
+Imports GalmelioMais.Core
+
+' The import maps of Profissional.Map: codes of an imported timetable mapped to the school's keys.
+Public Class MapeamentosTests
+
+    <Fact>
+    Public Sub AMappingSavedForATeacherAClassAndARoomIsReadBackByANewMap()
+        Using bd = BasesDeDados.Actualizadas()
+            ' Each map's row is there already, as on a site that has imported before: the saves update it.
+            Dim professores As New Profissional.Map.Professor()
+            For Each item In {"Professores", "Turmas2026", "Salas2026"}
+                SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "INSERT INTO H_CorrespondenciasHorariosProfissional (Item, Valor) VALUES (@Item, '')", SQL.Parameter("Item", item))
+            Next
+            professores.SetCorrespondencia("PF", 7)
+            Call New Profissional.Map.Turma(2026).SetCorrespondencia("10A", 3)
+            Call New Profissional.Map.Sala(2026).SetCorrespondencia("S12", 5)
+            Assert.Equal(7, New Profissional.Map.Professor().GetFor("PF"))
+            Assert.Equal(3, New Profissional.Map.Turma(2026).GetFor("10A"))
+            Assert.Equal(5, New Profissional.Map.Sala(2026).GetFor("S12"))
+            Assert.Equal(0, New Profissional.Map.Sala(2027).GetFor("S12"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APeriodOfTheSchoolYearGivesItsKey()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim ano As New AnoLectivo With {.Ano = 2026, .Fk_Escola = 1}
+            ano.Save("teste")
+            Dim tempo As New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Tempo = 2, .HoraInicio = "09:20", .HoraTermo = "10:10"}
+            tempo.Save("teste")
+            Assert.Equal(tempo.Pk_AnoLectivoTempoLectivo, New Profissional.Map.TempoLectivo(2026).GetPkFor(2))
+        End Using
+    End Sub
+
+End Class
