@@ -1,5 +1,4 @@
 Imports BriteRix.DAL
-Imports GalmelioMais.Core
 
 ' The import maps of Profissional.Map: codes of an imported timetable mapped to the school's keys.
 Public Class MapeamentosTests
@@ -7,12 +6,11 @@ Public Class MapeamentosTests
     <Fact>
     Public Sub AMappingSavedForATeacherAClassAndARoomIsReadBackByANewMap()
         Using bd = BasesDeDados.Actualizadas()
-            ' Each map's row is there already, as on a site that has imported before: the saves update it.
-            Dim professores As New Profissional.Map.Professor()
-            For Each item In {"Professores", "Turmas2026", "Salas2026"}
-                SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "INSERT INTO H_CorrespondenciasHorariosProfissional (Item, Valor) VALUES (@Item, '')", SQL.Parameter("Item", item))
-            Next
-            professores.SetCorrespondencia("PF", 7)
+            ' A new site: the first save of each map inserts its row; a teacher's NIF is looked up and saved.
+            Dim ana As New DALIDENT.Professor With {.Nome = "Ana Sousa", .NumeroContribuinte = "123456789", .Apagado = False, .Fk_Escola = 1}
+            ana.Save("teste")
+            Assert.Equal(ana.Pk_Professor, New Profissional.Map.Professor().GetFor("123456789"))
+            Call New Profissional.Map.Professor().SetCorrespondencia("PF", 7)
             Call New Profissional.Map.Turma(2026).SetCorrespondencia("10A", 3)
             Call New Profissional.Map.Sala(2026).SetCorrespondencia("S12", 5)
             Assert.Equal(7, New Profissional.Map.Professor().GetFor("PF"))

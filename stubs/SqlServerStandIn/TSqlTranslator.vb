@@ -288,6 +288,7 @@ Friend Module TSqlTranslator
             Dim nome = TableName(t, k)
             Return New List(Of String) From {"CREATE TABLE [" & Bare(nome) & "] AS " & String.Concat(Expr(NestedJoins(t.GetRange(0, intoAt).Concat(t.Skip(k)).ToList())))}
         End If
+        If at(0) = "INSERT" Then t = InsertColumns(t)
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
         If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
         If at(0) = "SELECT" Then SelectTypes.Add(ColumnTypes(t.Where(Function(x) Not IsWs(x)).ToList()))
@@ -461,6 +462,22 @@ Friend Module TSqlTranslator
             Return "ALTER TABLE [" & args(0).Substring(0, dot) & "] RENAME COLUMN [" & args(0).Substring(dot + 1) & "] TO [" & args(1) & "]"
         End If
         Return "ALTER TABLE [" & args(0) & "] RENAME TO [" & args(1) & "]"
+    End Function
+
+    ''' <summary>
+    ''' INSERT [INTO] T VALUES (...) or INSERT [INTO] T SELECT ... without a column list: SQL Server fills
+    ''' T's IDENTITY column itself and gives the values to the other columns in order, so they are named.
+    ''' </summary>
+    Private Function InsertColumns(t As List(Of String)) As List(Of String)
+        Dim i = NextTok(t, NextTok(t, -1))
+        If UpAt(t, i) = "INTO" Then i = NextTok(t, i)
+        Dim name = TableName(t, i)
+        If _connection Is Nothing OrElse {"(", ".", "DEFAULT"}.Contains(UpAt(t, Skip(t, i))) Then Return t
+        Dim columns = _connection.ColumnsBesideIdentity(Bare(name))
+        If columns.Count = 0 Then Return t
+        Dim o As New List(Of String)(t)
+        o.Insert(i, " (" & String.Join(", ", columns.Select(Function(c) "[" & c & "]")) & ")")
+        Return o
     End Function
 
     ' ---- UPDATE ... FROM and DELETE alias FROM ----
