@@ -31,6 +31,7 @@ Friend Module TSqlTranslator
 
     <ThreadStatic> Private _isDateColumn As Func(Of String, Boolean)
     <ThreadStatic> Private _ownDb As String
+    <ThreadStatic> Private _connection As StandInConnection
 
     ''' <summary>The other databases that the last translated text names, as in [Ident].[dbo].[T].</summary>
     <ThreadStatic> Friend Databases As HashSet(Of String)
@@ -41,10 +42,12 @@ Friend Module TSqlTranslator
 
     ''' <summary>The steps that run a T-SQL command text on SQLite. isDateColumn tells whether a column
     ''' name is a datetime one, for a bare 'yyyyMMdd' compared with it; ownDb is the connection's own
-    ''' database, whose name before .dbo. is dropped.</summary>
-    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing, Optional ownDb As String = Nothing) As List(Of TSqlStep)
+    ''' database, whose name before .dbo. is dropped; connection tells the declared types of its tables.</summary>
+    Friend Function Translate(tsql As String, Optional isDateColumn As Func(Of String, Boolean) = Nothing, Optional ownDb As String = Nothing,
+                              Optional connection As StandInConnection = Nothing) As List(Of TSqlStep)
         _isDateColumn = isDateColumn
         _ownDb = ownDb
+        _connection = connection
         Databases = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         SelectTypes = New List(Of Type())
         Dim steps As New List(Of TSqlStep)
@@ -285,6 +288,7 @@ Friend Module TSqlTranslator
             Dim nome = TableName(t, k)
             Return New List(Of String) From {"CREATE TABLE [" & Bare(nome) & "] AS " & String.Concat(Expr(NestedJoins(t.GetRange(0, intoAt).Concat(t.Skip(k)).ToList())))}
         End If
+        If at(0) = "INSERT" Then t = InsertColumns(t)
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
         If at(0) = "DELETE" AndAlso at(1) <> "FROM" Then t = DeleteFrom(NoDbo(t))
         If at(0) = "SELECT" Then SelectTypes.Add(ColumnTypes(t.Where(Function(x) Not IsWs(x)).ToList()))
@@ -408,8 +412,46 @@ Friend Module TSqlTranslator
                 For Each part In SplitCommas(t, NextTok(t, what), t.Count)
                     result.Add("ALTER TABLE " & name & " DROP COLUMN " & String.Concat(part).Trim())
                 Next
+            Case "ALTER"
+                If UpAt(t, what) = "COLUMN" Then what = NextTok(t, what)
+                Return AlterColumn(Bare(name), t.GetRange(what, t.Count - what))
         End Select
-        ' ALTER COLUMN changes a declared type only: SQLite keeps any value in any column.
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' ALTER COLUMN c type: SQLite can't change a declared type, so the table is made anew with the
+    ''' column's new definition (its default kept), its rows copied in (converted to the new type),
+    ''' and its indexes and identity counter kept.
+    ''' </summary>
+    Private Function AlterColumn(table As String, def As List(Of String)) As List(Of String)
+        Dim result As New List(Of String)
+        Dim objects = If(_connection Is Nothing, New List(Of String), _connection.TableSql(table))
+        If objects.Count = 0 Then Return result
+        Dim t = Tokenize(objects(0))
+        Dim i = NextTok(t, NextTok(t, NextTok(t, -1)))
+        Dim real = Bare(TableName(t, i))
+        Dim work = real & "__altered"
+        Dim open = Skip(t, i)
+        Dim column = Bare(def.First(Function(x) Not IsWs(x)))
+        Dim id As String = Nothing
+        Dim parts = SplitCommas(t, open + 1, Closing(t, open)).Select(
+            Function(p)
+                If Not Bare(p.First(Function(x) Not IsWs(x))).Equals(column, StringComparison.OrdinalIgnoreCase) Then Return String.Concat(p)
+                Dim d = p.FindIndex(Function(x) Up(x) = "DEFAULT"), v = NextTok(p, d)
+                Dim kept = If(d < 0, "", " DEFAULT " & String.Concat(p.GetRange(v, If(p(v) = "(", Closing(p, v), v) - v + 1)))
+                Return " " & ColumnDef(def, id) & kept
+            End Function)
+        result.Add("CREATE TABLE [" & work & "] (" & String.Join(",", parts) & ")")
+        result.Add("INSERT INTO [" & work & "] SELECT * FROM [" & real & "]")
+        If objects(0).ToUpperInvariant().Contains("AUTOINCREMENT") Then
+            ' The counter moves to the new table, which takes the name with it.
+            result.Add("DELETE FROM sqlite_sequence WHERE name = " & Quote(work))
+            result.Add("UPDATE sqlite_sequence SET name = " & Quote(work) & " WHERE name = " & Quote(real))
+        End If
+        result.Add("DROP TABLE [" & real & "]")
+        result.Add("ALTER TABLE [" & work & "] RENAME TO [" & real & "]")
+        result.AddRange(objects.Skip(1))
         Return result
     End Function
 
@@ -420,6 +462,22 @@ Friend Module TSqlTranslator
             Return "ALTER TABLE [" & args(0).Substring(0, dot) & "] RENAME COLUMN [" & args(0).Substring(dot + 1) & "] TO [" & args(1) & "]"
         End If
         Return "ALTER TABLE [" & args(0) & "] RENAME TO [" & args(1) & "]"
+    End Function
+
+    ''' <summary>
+    ''' INSERT [INTO] T VALUES (...) or INSERT [INTO] T SELECT ... without a column list: SQL Server fills
+    ''' T's IDENTITY column itself and gives the values to the other columns in order, so they are named.
+    ''' </summary>
+    Private Function InsertColumns(t As List(Of String)) As List(Of String)
+        Dim i = NextTok(t, NextTok(t, -1))
+        If UpAt(t, i) = "INTO" Then i = NextTok(t, i)
+        Dim name = TableName(t, i)
+        If _connection Is Nothing OrElse {"(", ".", "DEFAULT"}.Contains(UpAt(t, Skip(t, i))) Then Return t
+        Dim columns = _connection.ColumnsBesideIdentity(Bare(name))
+        If columns.Count = 0 Then Return t
+        Dim o As New List(Of String)(t)
+        o.Insert(i, " (" & String.Join(", ", columns.Select(Function(c) "[" & c & "]")) & ")")
+        Return o
     End Function
 
     ' ---- UPDATE ... FROM and DELETE alias FROM ----
@@ -776,6 +834,19 @@ Friend Module TSqlTranslator
             If(m.Groups(5).Success, m.Groups(5).Value, " 00:00") & If(m.Groups(6).Success, m.Groups(6).Value, ":00") & m.Groups(7).Value & "'"
     End Function
 
+    ''' <summary>The declared type of the column that the first of the two arguments of the call whose "(" is
+    ''' at open names ([db.][dbo.][table.]column, in this database), or Nothing.</summary>
+    Private Function DeclaredType(t As List(Of String), open As Integer) As String
+        Dim args = SplitCommas(t, open + 1, Closing(t, open))
+        If _connection Is Nothing OrElse args.Count <> 2 Then Return Nothing
+        Dim names = args(0).Where(Function(x) Not IsWs(x)).ToList()
+        If names.Count Mod 2 = 0 OrElse names.Count > 5 AndAlso Not Bare(names(0)).Equals(_ownDb, StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        For k = 0 To names.Count - 1
+            If If(k Mod 2 = 1, names(k) <> ".", Not Regex.IsMatch(Bare(names(k)), "^[A-Za-z_]")) Then Return Nothing
+        Next
+        Return _connection.ColumnType(If(names.Count > 1, Bare(names(names.Count - 3)), Nothing), Bare(names.Last()))
+    End Function
+
     Private Function Expr(t As List(Of String)) As List(Of String)
         Dim o As New List(Of String)
         Dim limits As New Dictionary(Of Integer, String)
@@ -854,7 +925,21 @@ Friend Module TSqlTranslator
                 Case "UCASE"
                     o.Add(If(call_, "UPPER", tok))
                 Case "ISNULL"
-                    o.Add(If(call_, "IFNULL", tok))
+                    ' ISNULL(a, b) has a's type: where a is a column, b is converted to its declared type.
+                    Dim declared = If(call_, DeclaredType(t, nx), Nothing)
+                    If declared Is Nothing Then
+                        o.Add(If(call_, "IFNULL", tok))
+                    Else
+                        Dim c = Closing(t, nx)
+                        Dim args = SplitCommas(t, nx + 1, c)
+                        o.Add("IFNULL(")
+                        o.AddRange(Expr(args(0)))
+                        o.Add(", TSQL('CONVERT', " & Quote(declared) & ", ")
+                        o.AddRange(Expr(args(1)))
+                        o.Add("))")
+                        i = c + 1
+                        Continue While
+                    End If
                 Case "LEFT", "RIGHT", "LEN", "YEAR", "MONTH", "DAY", "CHARINDEX", "ISNUMERIC"
                     ' T-SQL's functions run as TSQL('NAME', args) (TSqlFunctions).
                     If Not call_ Then
