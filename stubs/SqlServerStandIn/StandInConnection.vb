@@ -114,6 +114,57 @@ Public Class StandInConnection
         Return _dateColumns.Contains(name)
     End Function
 
+    ''' <summary>The type that table declares for column (INTEGER as INT) or, where no table of that name
+    ''' has the column (table is an alias, or Nothing), the one type that every table with it declares.</summary>
+    Friend Function ColumnType(table As String, column As String) As String
+        Dim types As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "SELECT m.name, replace(upper(p.type), 'INTEGER', 'INT') FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
+                            "WHERE m.type = 'table' AND p.name = @column COLLATE NOCASE AND p.type <> ''"
+            c.Parameters.Add(New SqliteParameter("@column", column))
+            Using r = c.ExecuteReader()
+                While r.Read()
+                    types(r.GetString(0)) = r.GetString(1)
+                End While
+            End Using
+        End Using
+        If table IsNot Nothing AndAlso types.ContainsKey(table) Then Return types(table)
+        Return If(types.Values.Distinct().Count() = 1, types.Values.First(), Nothing)
+    End Function
+
+    ''' <summary>The columns of table, in order, beside its IDENTITY column (an INTEGER PRIMARY KEY
+    ''' AUTOINCREMENT here); none where it has no IDENTITY column.</summary>
+    Friend Function ColumnsBesideIdentity(table As String) As List(Of String)
+        Dim result As New List(Of String)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "SELECT p.name FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
+                            "WHERE m.type = 'table' AND m.name = @table COLLATE NOCASE AND upper(m.sql) LIKE '%AUTOINCREMENT%' " &
+                            "AND NOT (p.pk = 1 AND upper(p.type) = 'INTEGER') ORDER BY p.cid"
+            c.Parameters.Add(New SqliteParameter("@table", table))
+            Using r = c.ExecuteReader()
+                While r.Read()
+                    result.Add(r.GetString(0))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
+    ''' <summary>The CREATE TABLE statement of table, then those of its indexes; empty where there is no such table.</summary>
+    Friend Function TableSql(table As String) As List(Of String)
+        Dim result As New List(Of String)
+        Using c = Inner.CreateCommand()
+            c.CommandText = "SELECT sql FROM sqlite_master WHERE tbl_name = @table COLLATE NOCASE AND type IN ('table', 'index') AND sql IS NOT NULL ORDER BY type = 'table' DESC"
+            c.Parameters.Add(New SqliteParameter("@table", table))
+            Using r = c.ExecuteReader()
+                While r.Read()
+                    result.Add(r.GetString(0))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
     Public Overrides Sub Close()
         Inner.Close()
     End Sub
