@@ -89,12 +89,12 @@ Namespace Extensions.Data
         End Function
 
         ''' <summary>
-        ''' A view of dt ordered by column, descending when descending is True.
+        ''' A view of dt ordered by column, ascending unless ascending is False.
         ''' </summary>
         <Extension()>
-        Public Function Sort(dt As DataTable, column As String, Optional descending As Boolean = False) As DataView
+        Public Function Sort(dt As DataTable, column As String, Optional ascending As Boolean = True) As DataView
             Dim view As New DataView(dt)
-            view.Sort = "[" & column & "]" & If(descending, " DESC", " ASC")
+            view.Sort = "[" & column & "]" & If(ascending, " ASC", " DESC")
             Return view
         End Function
 
