@@ -8,7 +8,7 @@ Imports BriteRix.DAL
 ' the lesson of the 13th with no absence line; Carla misses nothing.
 Public Class AssiduidadeModulosTests
 
-    Private Class Turma
+    Friend Class Turma
         Public ReadOnly Curso As New TurmaDeCurso()
         Public ReadOnly Linhas As New List(Of List(Of Integer)) From {New List(Of Integer), New List(Of Integer)}
 
