@@ -15,7 +15,7 @@ Public Class ActualizacaoTests
             Assert.True(Conta("C_Cursos_UFCD_Profissional") > 0)
             Dim contagens = {Conta("C_Curso"), Conta("C_MatrizCurricular"), Conta("C_ModuloCurricular"), Conta("C_Cursos_UFCD_Profissional")}
             Assert.True(contagens(0) > 0 AndAlso contagens(1) > 0 AndAlso contagens(2) > 0)
-            ' The enrolment situations stand at the keys that the code compares by: 5 NF, and 6 MT that a step adds.
+            ' The enrolment situations stand at the keys that the code compares by: 5 NF, 6 MT.
             Dim situacoes = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "SELECT Abreviatura FROM D_SituacaoMatricula WHERE PK_SituacaoMatricula IN (5, 6) ORDER BY PK_SituacaoMatricula")
             Assert.Equal({"NF", "MT"}, situacoes.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
 

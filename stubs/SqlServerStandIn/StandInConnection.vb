@@ -135,26 +135,21 @@ Public Class StandInConnection
     ''' <summary>The columns of table, in order, beside its IDENTITY column (an INTEGER PRIMARY KEY
     ''' AUTOINCREMENT here); none where it has no IDENTITY column.</summary>
     Friend Function ColumnsBesideIdentity(table As String) As List(Of String)
-        Dim result As New List(Of String)
-        Using c = Inner.CreateCommand()
-            c.CommandText = "SELECT p.name FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
+        Return TextsOfTable("SELECT p.name FROM sqlite_master m JOIN pragma_table_info(m.name) p " &
                             "WHERE m.type = 'table' AND m.name = @table COLLATE NOCASE AND upper(m.sql) LIKE '%AUTOINCREMENT%' " &
-                            "AND NOT (p.pk = 1 AND upper(p.type) = 'INTEGER') ORDER BY p.cid"
-            c.Parameters.Add(New SqliteParameter("@table", table))
-            Using r = c.ExecuteReader()
-                While r.Read()
-                    result.Add(r.GetString(0))
-                End While
-            End Using
-        End Using
-        Return result
+                            "AND NOT (p.pk = 1 AND upper(p.type) = 'INTEGER') ORDER BY p.cid", table)
     End Function
 
     ''' <summary>The CREATE TABLE statement of table, then those of its indexes; empty where there is no such table.</summary>
     Friend Function TableSql(table As String) As List(Of String)
+        Return TextsOfTable("SELECT sql FROM sqlite_master WHERE tbl_name = @table COLLATE NOCASE AND type IN ('table', 'index') AND sql IS NOT NULL ORDER BY type = 'table' DESC", table)
+    End Function
+
+    ''' <summary>The first column of each row that query, given table as @table, returns.</summary>
+    Private Function TextsOfTable(query As String, table As String) As List(Of String)
         Dim result As New List(Of String)
         Using c = Inner.CreateCommand()
-            c.CommandText = "SELECT sql FROM sqlite_master WHERE tbl_name = @table COLLATE NOCASE AND type IN ('table', 'index') AND sql IS NOT NULL ORDER BY type = 'table' DESC"
+            c.CommandText = query
             c.Parameters.Add(New SqliteParameter("@table", table))
             Using r = c.ExecuteReader()
                 While r.Read()
