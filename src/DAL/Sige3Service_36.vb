@@ -9,8 +9,20 @@ Namespace DAL
     Public Class Sige3Service_36
         Inherits Sige3Service
 
+        Private _cliente As Sige3ws36.SIGE3WebServiceSoapClient
+        Private _clienteUrl As String
+
+        ' One 3.36 client per server address, for all the cards of an export.
+        Private Function Cliente(ws As Sige3ws.SIGE3WebService) As Sige3ws36.SIGE3WebServiceSoapClient
+            If _cliente Is Nothing OrElse _clienteUrl <> ws.Url Then
+                _cliente = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(ws.Url)
+                _clienteUrl = ws.Url
+            End If
+            Return _cliente
+        End Function
+
         Protected Overrides Function DaUtilizadorSige(ws As Sige3ws.SIGE3WebService, ExternalID As String) As Object
-            Return New SIGE3WebServiceConn.Sige3Connection().OpenConnection(ws.Url).GetUtilizadorByExternalID(ExternalID)
+            Return Cliente(ws).GetUtilizadorByExternalID(ExternalID)
         End Function
 
         ' The card as the steps filled it; a flag that the enrolment does not set stays nil, the 3.36 card's default.
@@ -21,7 +33,7 @@ Namespace DAL
                 .SaidaLivre = If(MT.AutorizaSairLivreHasValue, A.SaidaLivre, New Boolean?), .SaidaUltimoTempo = A.SaidaUltimoTempo,
                 .AutorizaSaidaAlmocoSeg = Almoco, .AutorizaSaidaAlmocoTer = Almoco, .AutorizaSaidaAlmocoQua = Almoco, .AutorizaSaidaAlmocoQui = Almoco,
                 .AutorizaSaidaAlmocoSex = Almoco, .AutorizaSaidaAlmocoSab = Almoco, .AutorizaSaidaAlmocoDom = Almoco}
-            Return New Sige3ws.ResultOfInt64 With {.Value = New SIGE3WebServiceConn.Sige3Connection().OpenConnection(ws.Url).SalvarUtilzador2(Utilizador).Value}
+            Return New Sige3ws.ResultOfInt64 With {.Value = Cliente(ws).SalvarUtilzador2(Utilizador).Value}
         End Function
     End Class
 
