@@ -1,22 +1,39 @@
 ' STAND-IN for the site's sign-in service (the membership provider that the web host registers in its
-' web.config). It is not a sign-in service: it knows no user, so GetUser answers Nothing, and it makes
-' no account. A host, such as the test host, hands it to System.Web.Security.Membership.
+' web.config). It is not a sign-in service: it keeps the logins made through it, in memory for the run,
+' and knows no other; it checks no password. A host, such as the test host, hands it to
+' System.Web.Security.Membership.
 Imports System.Web.Security
 
 Public Class StandInMembershipProvider
     Inherits MembershipProvider
 
+    ' The logins made through it, in order of creation: each one's key is its place (1, 2, ...).
+    Private ReadOnly Logins As New List(Of MembershipUser)
+
     Public Overrides Function GetUser(username As String, userIsOnline As Boolean) As MembershipUser
-        Return Nothing
+        SyncLock Logins
+            Return Logins.Find(Function(l) String.Equals(l.UserName, username, StringComparison.OrdinalIgnoreCase))
+        End SyncLock
     End Function
 
     Public Overrides Function GetUser(providerUserKey As Object, userIsOnline As Boolean) As MembershipUser
-        Return Nothing
+        SyncLock Logins
+            Return Logins.Find(Function(l) Equals(l.ProviderUserKey, providerUserKey))
+        End SyncLock
     End Function
 
     Public Overrides Function CreateUser(username As String, password As String, email As String, passwordQuestion As String, passwordAnswer As String, isApproved As Boolean, providerUserKey As Object, ByRef status As MembershipCreateStatus) As MembershipUser
-        status = MembershipCreateStatus.ProviderError
-        Return Nothing
+        SyncLock Logins
+            If GetUser(username, False) IsNot Nothing Then
+                status = MembershipCreateStatus.DuplicateUserName
+                Return Nothing
+            End If
+            Dim agora = Date.Now
+            Dim login As New MembershipUser(Name, username, Logins.Count + 1, email, passwordQuestion, Nothing, isApproved, False, agora, agora, agora, agora, Date.MinValue)
+            Logins.Add(login)
+            status = MembershipCreateStatus.Success
+            Return login
+        End SyncLock
     End Function
 
     ' Nothing in the library asks the sign-in service for more.
