@@ -35,6 +35,15 @@ Public Class BasesDeDados
         ' host hands System.Web.Security.Membership the stand-in (stubs/SignIn) in its place.
         Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(System.Web.Security.Membership).TypeHandle)
         TrocaSignIn(New SignIn.StandInMembershipProvider())
+        ' Likewise it hands System.Web.Security.Roles the role stand-in, as the default provider of an
+        ' enabled role manager: Roles reads both from its static fields config and providersCollection.
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(System.Web.Security.Roles).TypeHandle)
+        Dim papeis As New SignIn.StandInRoleProvider()
+        papeis.Initialize("SignIn", Nothing)
+        Dim servicos As New System.Web.Security.RoleProviderCollection() From {papeis}
+        Dim estatico = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        GetType(System.Web.Security.Roles).GetField("config", estatico).SetValue(Nothing, New System.Web.Configuration.RoleManagerSection() With {.Enabled = True, .DefaultProvider = "SignIn"})
+        GetType(System.Web.Security.Roles).GetField("providersCollection", estatico).SetValue(Nothing, servicos)
     End Sub
 
     ' Hands System.Web.Security.Membership the sign-in service, as a web host registers it; returns the one it had.
