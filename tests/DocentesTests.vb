@@ -67,30 +67,36 @@ Public Class DocentesTests
     <Fact>
     Public Sub NewTeachersGetEachALoginWithTheTeachersRoleAndLinkAndATakenLoginIsLeftAlone()
         Using bd = BasesDeDados.Actualizadas()
-            ' The sign-in stand-in keeps its logins for the whole run: tax numbers that no other test uses.
-            Dim lista As New List(Of DTOProfessores)
-            For Each nome In {"Ana Lopes", "Rui Sousa"}
-                lista.Add(New DTOProfessores(nome, "", Guid.NewGuid().ToString("N"), "", 1, 0, "", "", "", "", False))
-            Next
-            Dim docentes As New DocenteService()
+            ' The sign-in stand-in keeps its logins for the run: this test hands in its own, so that other tests
+            ' see none of them, and the role stand-in's roles go to logins that no other test uses.
+            Dim anterior = BasesDeDados.TrocaSignIn(New SignIn.StandInMembershipProvider())
+            Try
+                Dim lista As New List(Of DTOProfessores)
+                For Each nome In {"Ana Lopes", "Rui Sousa"}
+                    lista.Add(New DTOProfessores(nome, "", Guid.NewGuid().ToString("N"), "", 1, 0, "", "", "", "", False))
+                Next
+                Dim docentes As New DocenteService()
 
-            ' The login and the password are the tax number.
-            Dim contas = New ProfessorService().GravaProfessor(lista, "", "", False, False, "admin", "10.0.0.5")
+                ' The login and the password are the tax number.
+                Dim contas = New ProfessorService().GravaProfessor(lista, "", "", False, False, "admin", "10.0.0.5")
 
-            Dim chaves = lista.Select(Function(p) CInt(Membership.GetUser(p.NumeroContribuinte).ProviderUserKey)).ToList()
-            Assert.Equal(chaves.Zip(lista, Function(c, p) (c, p.Nome)), contas.Select(Function(c) (c.Key, c.Value)))
-            Assert.All(lista, Sub(p) Assert.True(docentes.VerificaSeDocenteTemUtilizador(p.PK_Professor)))
-            Assert.All(lista, Sub(p) Assert.True(Roles.IsUserInRole(p.NumeroContribuinte, "Pessoal Docente")))
+                Dim chaves = lista.Select(Function(p) CInt(Membership.GetUser(p.NumeroContribuinte).ProviderUserKey)).ToList()
+                Assert.Equal(chaves.Zip(lista, Function(c, p) (c, p.Nome)), contas.Select(Function(c) (c.Key, c.Value)))
+                Assert.All(lista, Sub(p) Assert.True(docentes.VerificaSeDocenteTemUtilizador(p.PK_Professor)))
+                Assert.All(lista, Sub(p) Assert.True(Roles.IsUserInRole(p.NumeroContribuinte, "Pessoal Docente")))
 
-            ' A login that is taken gets no account and no link to the new teacher.
-            Dim terceiro As New DTOProfessores("Eva Reis", "", Guid.NewGuid().ToString("N"), "", 1, 0, "", "", "", "", False)
-            Assert.Empty(New ProfessorService().GravaProfessor(New List(Of DTOProfessores) From {terceiro}, lista(0).NumeroContribuinte, "", False, False, "admin", "10.0.0.5"))
-            Assert.False(docentes.VerificaSeDocenteTemUtilizador(terceiro.PK_Professor))
+                ' A login that is taken gets no account and no link to the new teacher.
+                Dim terceiro As New DTOProfessores("Eva Reis", "", Guid.NewGuid().ToString("N"), "", 1, 0, "", "", "", "", False)
+                Assert.Empty(New ProfessorService().GravaProfessor(New List(Of DTOProfessores) From {terceiro}, lista(0).NumeroContribuinte, "", False, False, "admin", "10.0.0.5"))
+                Assert.False(docentes.VerificaSeDocenteTemUtilizador(terceiro.PK_Professor))
 
-            ' An access of a login made this way is listed under its teacher's name.
-            Dim s As New UtilizadoresService()
-            s.GravaRegistoEntradaUtilizador(chaves(1), "Professor", "10.0.0.5")
-            Assert.Equal("Rui Sousa", s.DaListaAcessosUtilizador(chaves(1), Utilizadores).Single().Nome_Utilizador)
+                ' An access of a login made this way is listed under its teacher's name.
+                Dim s As New UtilizadoresService()
+                s.GravaRegistoEntradaUtilizador(chaves(1), "Professor", "10.0.0.5")
+                Assert.Equal("Rui Sousa", s.DaListaAcessosUtilizador(chaves(1), Utilizadores).Single().Nome_Utilizador)
+            Finally
+                BasesDeDados.TrocaSignIn(anterior)
+            End Try
         End Using
     End Sub
 
