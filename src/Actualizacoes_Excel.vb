@@ -862,6 +862,7 @@ Partial Public Class Actualizacoes_Excel
                 Else
                     MsgBox(ex.ToString)
                 End If
+                Exit Sub
 
             Finally
 
@@ -931,7 +932,7 @@ Partial Public Class Actualizacoes_Excel
 
         End If
 
-        ' This block runs even when the Excel read above failed and was only reported. The merge,
+        ' The method returns before this block when the Excel read above failed. The merge,
         ' including the delete, then works from whatever rows reached the staging table.
         Try
 
@@ -1042,6 +1043,7 @@ Partial Public Class Actualizacoes_Excel
                 Else
                     MsgBox(ex.ToString)
                 End If
+                Exit Sub
 
             Finally
 
