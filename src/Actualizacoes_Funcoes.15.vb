@@ -138,7 +138,7 @@ Partial Public Class Actualizacoes_Funcoes
             ' Each branch below must therefore re-create the full module list for its matrix,
             ' including modules that were already right.
             sSQL = "DELETE FROM C_ModuloDisciplina WHERE (FK_MatrizCurricular = " & IDMatriz & ")"
-            GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
             ' The distribution modules are read into dtCM before any of them is deleted, so the
             ' loop works from a fixed list of keys. This query does not join enrollment lines, so
@@ -159,13 +159,13 @@ Partial Public Class Actualizacoes_Funcoes
                 ' would leave lines pointing at a deleted row, or be refused wherever a foreign
                 ' key constraint enforces that link.
                 sSQL = "DELETE FROM M_LinhaMatriculaModulo WHERE (FK_DistribuicaoModulo = " & CInt(drCM("PK_DistribuicaoModulo")) & ")"
-                GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
                 ' Each distribution module is deleted by its own key, costing two statements per
                 ' row. A matrix with 3 distribution modules issues 6 delete statements in this
                 ' loop.
                 sSQL = "DELETE FROM M_DistribuicaoModulo WHERE (PK_DistribuicaoModulo = " & CInt(drCM("PK_DistribuicaoModulo")) & ")"
-                GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
             Next
 
