@@ -383,17 +383,16 @@ Partial Public Class Actualizacoes_Funcoes
                                     If CBool(dr.Item("EscolaPrivada")) Then
                                         'ir buscar o codigo para escolas privadas
                                         Dim EscolaMISI As New EscolasPrivadoMISI(CInt(dr.Item("FK_EscolaMISI")))
-                                        ' Has no WHERE, so every D_Escola row gets this code. If
-                                        ' the query returned several pairs, the last one processed
-                                        ' decides the value for all schools.
-                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Codigo & " "
+                                        ' Only the D_Escola rows with this FK_EscolaMISI and
+                                        ' EscolaPrivada pair get this code.
+                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Codigo & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 1) "
                                         GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
                                     Else
                                         'ir buscar o codigo para escolas do MISI
                                         Dim EscolaMISI As New EscolasMISI(CInt(dr.Item("FK_EscolaMISI")))
-                                        ' Same rule for non-private schools: every row is
-                                        ' overwritten, and the last row processed wins.
-                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Cod_Escola & " "
+                                        ' Same rule for non-private schools: only the rows with
+                                        ' this pair are updated.
+                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Cod_Escola & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 0) "
                                         GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
                                     End If
                                 End If

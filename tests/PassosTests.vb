@@ -33,4 +33,19 @@ Public Class PassosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheNewSchoolCodeOfEachSchoolIsTakenFromItsOwnMisiSchool()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim cnn = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+            Dim misi = CInt(SQL.Q(cnn, "INSERT INTO D_EscolasMISI (Cod_Escola, Nome) VALUES (401234, 'Escola A'); SELECT SCOPE_IDENTITY()").Rows(0)(0))
+            Dim privada = CInt(SQL.Q(cnn, "INSERT INTO D_EscolasPrivadoMISI (Codigo, Designacao) VALUES ('409876', 'Colégio B'); SELECT SCOPE_IDENTITY()").Rows(0)(0))
+            SQL.X(cnn, "INSERT INTO D_Escola (FK_EscolaMISI, EscolaPrivada) VALUES (@Misi, 0)", SQL.Parameter("Misi", misi))
+            SQL.X(cnn, "INSERT INTO D_Escola (FK_EscolaMISI, EscolaPrivada) VALUES (@Privada, 1)", SQL.Parameter("Privada", privada))
+            SQL.X(cnn, "ALTER TABLE D_Escola DROP COLUMN CodigoEscola")
+
+            BriteRix.Actualizacoes_Funcoes.CriaCampo("CodigoEscola", "D_Escola", "INT NULL", "SubSonicProvider")
+            Assert.Equal({"401234", "409876"}, Linhas("SELECT CodigoEscola FROM D_Escola ORDER BY PK_Escola"))
+        End Using
+    End Sub
+
 End Class
