@@ -1221,7 +1221,7 @@ Partial Public Class Actualizacoes_Funcoes
                                                "ModifiedBy VARCHAR(50) NULL)"
                     SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, iSQLInsere, SQL.EmptyParam)
                     iSQLInsere = "INSERT INTO D_GamaIPs (FK_Escola, IPParte_I_II_III, IPParte_IV_Inicio, IPParte_IV_Fim, IPFixo, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) VALUES " & _
-                                 "(1, '127.0.0', 0, 255, 1, CONVERT(DATETIME,'" & DateTime.Now & "',105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & DateTime.Now & "',105), 'INOVAR-MIRETEC')"
+                                 "(1, '127.0.0', 0, 255, 1, GETDATE(), 'INOVAR-MIRETEC', GETDATE(), 'INOVAR-MIRETEC')"
                     SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, iSQLInsere, SQL.EmptyParam)
                 Case "H_HorarioDatas"
                     ' Four columns are NOT NULL DEFAULT 0. An insert that leaves one of them out
