@@ -18,7 +18,7 @@ Partial Public Class Actualizacoes_Funcoes2
         Dim vQuery As String = "Select * from M_MatriculaComportamentoAluno"
         ' CInt on a null FK_Matricula or FK_Professor throws, which ends the loop for all
         ' remaining rows.
-        Dim dtMatriculaComportamentoAluno As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, vQuery, SQL.EmptyParam)
+        Dim dtMatriculaComportamentoAluno As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, vQuery, SQL.EmptyParam)
         Dim dsQueryDisciplina As DataSet
         For Each vRow As DataRow In dtMatriculaComportamentoAluno.Rows
 
@@ -109,7 +109,7 @@ Partial Public Class Actualizacoes_Funcoes2
 
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
         Else
@@ -148,7 +148,7 @@ Partial Public Class Actualizacoes_Funcoes2
             tQueryModulo = "SELECT  PK_ModuloCurricular FROM C_ModuloCurricular WHERE (Designacao LIKE @Designacao) AND (Codigo LIKE @Codigo) GROUP BY PK_ModuloCurricular "
 
             Try
-                If SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.Parameter(Of String)("Designacao", Designacao), SQL.Parameter(Of String)("Codigo", Codigo)).Rows.Count = 0 Then
+                If SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.Parameter(Of String)("Designacao", If(Designacao, "")), SQL.Parameter(Of String)("Codigo", If(Codigo, ""))).Rows.Count = 0 Then
 
                     Dim vIDModulo As Integer = 0
 
@@ -156,12 +156,12 @@ Partial Public Class Actualizacoes_Funcoes2
                     tQueryString += "VALUES (" & Numero & ", @Codigo, @Designacao, @CargaHoraria, " & NaoEditavel & ", NULL, GETDATE(), @LogVersao, GETDATE(), @LogVersao) "
                     SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryString, SQL.Parameter(Of String)("Codigo", If(Codigo, "")), SQL.Parameter(Of String)("Designacao", If(Designacao, "")), SQL.Parameter(Of Double)("CargaHoraria", CargaHoraria), SQL.Parameter(Of String)("LogVersao", LogVersao))
 
-                    vIDModulo = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.Parameter(Of String)("Designacao", Designacao), SQL.Parameter(Of String)("Codigo", Codigo)).Rows(0).Item(0)
+                    vIDModulo = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, tQueryModulo, SQL.Parameter(Of String)("Designacao", If(Designacao, "")), SQL.Parameter(Of String)("Codigo", If(Codigo, ""))).Rows(0).Item(0)
                     InsereModuloNasOfertas(vIDModulo, IDMatriz, Numero, CargaHoraria, False, LogVersao, IDModuloPrecedencia)
 
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
         Else
