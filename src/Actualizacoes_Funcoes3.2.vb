@@ -357,10 +357,10 @@ Partial Public Class Actualizacoes_Funcoes3
         ' neither.
         If ExisteSituacao.Rows.Count = 0 Then
             'Cria
-            SQL_Update = "INSERT INTO D_SituacaoMatricula (Abreviatura, Descricao) VALUES (@Sigla, @Descricao)"
+            SQL_Update = "SET IDENTITY_INSERT D_SituacaoMatricula ON; INSERT INTO D_SituacaoMatricula (PK_SituacaoMatricula, Abreviatura, Descricao) VALUES (@ID, @Sigla, @Descricao); SET IDENTITY_INSERT D_SituacaoMatricula OFF"
             ' The situation row is inserted first and the level link second. These are two
             ' separate calls, so the link is written only after the first insert has run.
-            SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL_Update, SQL.Parameter(Of String)("Sigla", Sigla), SQL.Parameter(Of String)("Descricao", Descricao))
+            SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL_Update, SQL.Parameter("ID", IDSituacao), SQL.Parameter(Of String)("Sigla", Sigla), SQL.Parameter(Of String)("Descricao", Descricao))
             ' The level link uses IDSituacao as passed in, with FK_NivelEnsino fixed at 2.
             SQL_Update = "INSERT INTO D_SituacaoMatriculaNivelEnsino ( FK_SituacaoMatricula, FK_NivelEnsino) VALUES (" & IDSituacao & ", 2)"
             SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL_Update, SQL.EmptyParam)

@@ -14,6 +14,10 @@ Public Class PassosTests
             Assert.Equal({"12 Presidente da Comissão Administrativa Provisória", "13 Presidente da CAP", "14 Subdiretor(a)"},
                          Linhas("SELECT PK_OrgaoGestao, Descricao FROM D_OrgaoGestao ORDER BY PK_OrgaoGestao"))
             Assert.Equal({"4 Coordenador(a) Técnico(a)"}, Linhas("SELECT PK_SAE, Descricao FROM D_SAE"))
+            ' 2012.039 makes the enrolment situation MT at key 6 where a school lacks it.
+            SQL.X(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "DELETE FROM D_SituacaoMatricula WHERE PK_SituacaoMatricula = 6")
+            BriteRix.Actualizacoes_Funcoes3.CriaNovaSituacaoMatricula("SubSonicProvider", 6, "MT", "Mudou de Turma")
+            Assert.Equal({"6 MT"}, Linhas("SELECT PK_SituacaoMatricula, Abreviatura FROM D_SituacaoMatricula WHERE Abreviatura = 'MT'"))
         End Using
     End Sub
 
