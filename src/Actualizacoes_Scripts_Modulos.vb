@@ -12,7 +12,7 @@ Partial Public Class Actualizacoes_Scripts_Modulos
 
         ' A null or missing CodigoInterno counts as 0. Any other value means the migration already
         ' ran, so nothing is rebuilt.
-        If db.Rows(0).Try("CodigoInterno", 0) <> 0 Then Return
+        If db.Rows.Count > 0 AndAlso db.Rows(0).Try("CodigoInterno", 0) <> 0 Then Return
 
         ' Any leftover table is dropped before it is regenerated.
         If Actualizacoes_Funcoes.VerificaExisteTabela("TMP_ModuloCurricular", NomeProvider) = True Then
