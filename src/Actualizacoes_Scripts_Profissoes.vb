@@ -163,6 +163,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
                 SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, vSql, _
                       SQL.Parameter("CodProfNovo", CStr(vDR_CNP("CodProfNovo"))), _
                       SQL.Parameter("NomeProfNovo", CStr(vDR_CNP("NomeProfNovo"))))
+                vDR("CodProf") = CStr(vDR_CNP("CodProfNovo"))
             Next
         Next
 
@@ -170,8 +171,8 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         ' Insere novos códigos de profissão
         '
         For Each vDR_TMP As DataRow In vDTProfissoesNovas.Rows
-            ' This lookup uses the codes as read before the recoding loop above, so codes written
-            ' by that loop are not counted as existing here.
+            ' This lookup uses the codes as updated by the recoding loop above, so codes written
+            ' by that loop are counted as existing here.
             If vDTProfissoesAntigas.Select("CodProf = '" & CStr(vDR_TMP("CodProf")) & "'").Length = 0 Then
                 '   Não existe
                 vSql = "INSERT INTO D_ProfissaoMISI (CodProf, Profissao, Classe_id, IDDordazoN, IDDordazoT) "
