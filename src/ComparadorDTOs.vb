@@ -113,16 +113,16 @@ Public Class ComparadorDTODisciplinasTurmaMenuSumario
         ' On a tie in Ordem_Disciplina, FK_OfertaTurno decides: the side whose value is 0 goes
         ' last, and x is checked first.
         If x.Ordem_Disciplina = y.Ordem_Disciplina Then
-            If x.FK_OfertaTurno = 0 Then
+            If x.FK_OfertaTurno = 0 AndAlso y.FK_OfertaTurno <> 0 Then
                 Return 1
-            ElseIf y.FK_OfertaTurno = 0 Then
+            ElseIf y.FK_OfertaTurno = 0 AndAlso x.FK_OfertaTurno <> 0 Then
                 Return -1
             End If
         End If
         ' An Ordem_Disciplina of 0 goes ahead of any set order.
-        If x.Ordem_Disciplina = 0 Then
+        If x.Ordem_Disciplina = 0 AndAlso y.Ordem_Disciplina <> 0 Then
             Return -1
-        ElseIf y.Ordem_Disciplina = 0 Then
+        ElseIf y.Ordem_Disciplina = 0 AndAlso x.Ordem_Disciplina <> 0 Then
             Return 1
         ElseIf x.Ordem_Disciplina > y.Ordem_Disciplina Then
             Return 1

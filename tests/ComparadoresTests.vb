@@ -42,6 +42,9 @@ Public Class ComparadoresTests
         Dim disciplinas = {(2, 5), (1, 0), (1, 7), (0, 3)}.Select(Function(d) New DTODisciplinasProfessorMenuSumariosWeb(0, "", d.Item2, "", 0, d.Item1))
 
         Assert.Equal({(0, 3), (1, 7), (1, 0), (2, 5)}, Ordena(disciplinas, New ComparadorDTODisciplinasTurmaMenuSumario(), Function(d) (d.Ordem_Disciplina, d.FK_OfertaTurno)))
+        ' A class's seventeen subjects with no order set sort without error.
+        Dim semOrdem = Enumerable.Range(1, 17).Select(Function(i) New DTODisciplinasProfessorMenuSumariosWeb(i, "", i, "", 0, 0))
+        Assert.Equal(17, Ordena(semOrdem, New ComparadorDTODisciplinasTurmaMenuSumario(), Function(d) d.FK_OfertaTurno).Distinct().Count())
     End Sub
 
     <Fact>
