@@ -36,7 +36,7 @@ Partial Public Class AccoesFormacaoMISICollection
                             ' Compares against the property value, so NULL columns compare as 0,
                             ' 1900-01-01 or False. The boxed types must also match: an Integer 5
                             ' does not equal a Long 5.
-                            If Not testValue.Equals(whereTest.ParameterValue) Then
+                            If Not Object.Equals(testValue, whereTest.ParameterValue) Then
                                 shouldDelete = True
                             End If
                     End Select
