@@ -26,8 +26,8 @@ Namespace DAL
                     Dim removeItem As Boolean = False
 
                     ' The clause's column name is looked up among the record's public property
-                    ' names, case-sensitively, not among the database column names.
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                    ' names, ignoring case, not among the database column names.
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim value As Object = pi.GetValue(item, Nothing)
                         Select Case whereClause.Comparison
@@ -36,7 +36,7 @@ Namespace DAL
                                 ' property holding 5 does not equal a Long 5. A NULL
                                 ' FK_ActaDireccaoCurso reads as 0 here, so it matches a parameter
                                 ' of 0.
-                                If Not value.Equals(whereClause.ParameterValue) Then
+                                If Not Object.Equals(value, whereClause.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
