@@ -29,7 +29,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Boxed Equals also compares the type, so the parameter must have
                                 ' the property's exact type to match.
-                                If Not value.Equals(whereClause.ParameterValue) Then
+                                If Not Object.Equals(value, whereClause.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
