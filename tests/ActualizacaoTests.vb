@@ -18,6 +18,8 @@ Public Class ActualizacaoTests
             ' The enrolment situations stand at the keys that the code compares by: 5 NF, 6 MT.
             Dim situacoes = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "SELECT Abreviatura FROM D_SituacaoMatricula WHERE PK_SituacaoMatricula IN (5, 6) ORDER BY PK_SituacaoMatricula")
             Assert.Equal({"NF", "MT"}, situacoes.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+            ' Every version block records its version, so none runs again at the next start-up.
+            Assert.Equal(2, SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, "SELECT Versao FROM D_VersaoWeb WHERE Versao IN ('2012.026', '2012.121')").Rows.Count)
 
             Assert.Empty(New ActualizacaoService().FazActualizacoesWeb(1, BasesDeDados.Versao, ""))
             Assert.Equal(contagens, {Conta("C_Curso"), Conta("C_MatrizCurricular"), Conta("C_ModuloCurricular"), Conta("C_Cursos_UFCD_Profissional")})

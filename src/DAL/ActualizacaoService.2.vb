@@ -653,12 +653,12 @@ Namespace DAL
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5250, 1464, DaIDModuloPeloCodigoInterno(5125), "Técnico de Manutenção Industrial - Mecatrónica", "Tecnologia e Processos", VersaoWeb)
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5198, 911, DaIDModuloPeloCodigoInterno(5127), "Técnico de Energias Renováveis - Sistemas Eólicos", "Tecnologia e Processos", VersaoWeb)
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5199, 930, DaIDModuloPeloCodigoInterno(5127), "Técnico de Energias Renováveis - Sistemas de Bioenergia", "Tecnologia e Processos", VersaoWeb)
-                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5206, 816, 4331, "Técnico de Cerâmica Artística", "Francês (iniciação)", VersaoWeb)
-                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5206, 815, 4325, "Técnico de Cerâmica Artística", "Inglês (iniciação)", VersaoWeb)
-                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5181, 471, 4331, "Técnico de Electricidade Naval", "Francês (iniciação)", VersaoWeb)
-                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5181, 470, 4325, "Técnico de Electricidade Naval", "Inglês (iniciação)", VersaoWeb)
+                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5206, 816, DaIDModuloPeloCodigoInterno(4331), "Técnico de Cerâmica Artística", "Francês (iniciação)", VersaoWeb)
+                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5206, 815, DaIDModuloPeloCodigoInterno(4325), "Técnico de Cerâmica Artística", "Inglês (iniciação)", VersaoWeb)
+                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5181, 471, DaIDModuloPeloCodigoInterno(4331), "Técnico de Electricidade Naval", "Francês (iniciação)", VersaoWeb)
+                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5181, 470, DaIDModuloPeloCodigoInterno(4325), "Técnico de Electricidade Naval", "Inglês (iniciação)", VersaoWeb)
                 '20070712
-                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5184, 528, 4331, "Técnico de Electrónica, Automação e Computadores", "Francês (iniciação)", VersaoWeb)
+                EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5184, 528, DaIDModuloPeloCodigoInterno(4331), "Técnico de Electrónica, Automação e Computadores", "Francês (iniciação)", VersaoWeb)
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5184, 527, DaIDModuloPeloCodigoInterno(4325), "Técnico de Electrónica, Automação e Computadores", "Inglês (Iniciação)", VersaoWeb)
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5185, 546, DaIDModuloPeloCodigoInterno(4325), "Técnico de Electrónica, Automação e Instrumentação", "Inglês (Iniciação)", VersaoWeb)
                 EliminaModulosErradosDisciplina_InsereCorrectos("SubSonicProvider", 5185, 547, DaIDModuloPeloCodigoInterno(4331), "Técnico de Electrónica, Automação e Instrumentação", "Francês (Iniciação)", VersaoWeb)
@@ -1085,7 +1085,7 @@ Namespace DAL
                     ColocaDisciplinaNoCurso("SubSonicProvider", 5263, 118, 90, 20, -1, 14, Nothing)
                     ColocaDisciplinaNoCurso("SubSonicProvider", 5263, 120, 90, 21, -1, 14, Nothing)
                     ColocaDisciplinaNoCurso("SubSonicProvider", 5264, 118, 90, 20, -1, 14, Nothing)
-                    ColocaDisciplinaNoCurso("SubSonicProvider", 5264, 120, 90, 20, -1, 14, Nothing)
+                    ColocaDisciplinaNoCurso("SubSonicProvider", 5264, 120, 90, 21, -1, 14, Nothing)
 
                     '==========================================================================================
 
@@ -1392,6 +1392,7 @@ Namespace DAL
                 If CheckVersaoBDJaExiste(1, "2012.026") = False Then
                     RectificaCodigoOrdemModulo("SubSonicProvider", 2692, "5", 5)
                     RectificaCodigoOrdemModulo("SubSonicProvider", 2693, "4", 4)
+                    GravaVersaoWeb(IDEscola, "2012.026")
                 End If
 
                 If CheckVersaoBDJaExiste(1, "2012.027") = False Then
@@ -1751,6 +1752,8 @@ Namespace DAL
 
                     'criar novo curso - Técnico de Design Gráfico (A Partir De 2012/2013)
                     CriaNovoCursoTecnicoDesignGrafico_Zaltarix("SubSonicProvider")
+
+                    GravaVersaoWeb(IDEscola, "2012.121")
                 End If
 
                 If CheckVersaoBDJaExiste(1, "2012.131") = False Then
