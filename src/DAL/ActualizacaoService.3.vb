@@ -284,6 +284,8 @@ Namespace DAL
                 ' The False result is ignored by EscreveLogErro, so a failed write to the event
                 ' log is silent.
                 Return False
+            Finally
+                objEventLog.Dispose()
             End Try
         End Function
     End Class
