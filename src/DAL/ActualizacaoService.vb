@@ -4,8 +4,10 @@ Namespace DAL
 Partial Public Class ActualizacaoService
 
     Private Shared ListaErrosActualizacaoWeb As New List(Of String)
+    Private Shared ReadOnly LockActualizacaoWeb As New Object()
 
     Public Function FazActualizacoesWeb(ByVal IDEscola As Integer, ByVal Versao As String, ByVal CaminhoSite As String) As List(Of String)
+        SyncLock LockActualizacaoWeb
         ' Replaced on each call so an earlier run's errors are not returned again.
         ListaErrosActualizacaoWeb = New List(Of String)
 
@@ -22,6 +24,7 @@ Partial Public Class ActualizacaoService
         End If
 
         Return ListaErrosActualizacaoWeb
+        End SyncLock
     End Function
 
 End Class
