@@ -34,8 +34,8 @@ Namespace DAL
                 For Each Where As Where In wheres
                     Dim remove As Boolean = False
                     ' Where.ColumnName is looked up as a property name, so it must match a public
-                    ' property of the item exactly, including case.
-                    Dim p As PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                    ' property of the item, ignoring case.
+                    Dim p As PropertyInfo = item.GetType().GetProperty(Where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     
                     If p.CanRead Then
                         Dim val As Object = p.GetValue(item, Nothing)
@@ -45,7 +45,7 @@ Namespace DAL
                                 ' Integer property never equals a Long parameter of the same
                                 ' value. A null Cod_Agrupamento reads as 0, so filtering on
                                 ' Cod_Agrupamento = 0 keeps rows where the column is null.
-                                If (Not val.Equals(Where.ParameterValue)) Then
+                                If (Not Object.Equals(val, Where.ParameterValue)) Then
                                     remove = True
                                 End If
                             Case Else
