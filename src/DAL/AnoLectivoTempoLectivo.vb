@@ -30,7 +30,7 @@ Public Class AnoLectivoTempoLectivoCollection
                 Dim compareFailed As Boolean = False
                 ' The property is found by reflection using the clause's column name, so that name
                 ' has to match a public property name on the record.
-                Dim foundMember As PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                Dim foundMember As PropertyInfo = item.GetType().GetProperty(wh.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
                 If foundMember.CanRead Then
                     Dim propValue As Object = foundMember.GetValue(item, Nothing)
                     Select Case wh.Comparison
@@ -38,7 +38,7 @@ Public Class AnoLectivoTempoLectivoCollection
                             ' Object.Equals on boxed values also compares types, so the parameter
                             ' value must have the property's type: for example an Integer 5 does
                             ' not equal a Long 5.
-                            If Not propValue.Equals(wh.ParameterValue) Then
+                            If Not Object.Equals(propValue, wh.ParameterValue) Then
                                 compareFailed = True
                             End If
                     End Select
