@@ -38,7 +38,7 @@ Public Class AnoLectivoTempoLectivoTurmaCollection
 				        Case SubSonic.Comparison.Equals
 							' Only Equals criteria are tested. Items that differ from any of them
 							' are dropped, so the collection keeps only full matches.
-							If Not val.Equals(test.ParameterValue) Then
+							If Not Object.Equals(val, test.ParameterValue) Then
 								isMatch = True
 							End If
                     End Select
