@@ -38,7 +38,7 @@ Public Class ApagouFaltaAlunoCollection
 				        Case SubSonic.Comparison.Equals
 							' Only Equals criteria act here. An item whose value differs from any
 							' one criterion is removed, so the items left match all of them.
-							If Not val.Equals(test.ParameterValue) Then
+							If Not Object.Equals(val, test.ParameterValue) Then
 								isMatch = True
 							End If
                     End Select
