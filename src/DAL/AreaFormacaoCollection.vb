@@ -24,9 +24,9 @@ Public Partial Class AreaFormacaoCollection
             Dim item As AreaFormacao = Me(i)
             For Each condition As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                ' GetProperty is case-sensitive, so ColumnName must match the property name, such
-                ' as Pk_AreaFormacao, not the database column name.
-                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName)
+                ' GetProperty ignores case here, so ColumnName may be the property name, such as
+                ' Pk_AreaFormacao, or a database column name that differs from it only in case.
+                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
 
 
                 If propertyInfo.CanRead Then
