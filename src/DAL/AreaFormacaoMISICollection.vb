@@ -24,9 +24,9 @@ Public Partial Class AreaFormacaoMISICollection
             Dim item As AreaFormacaoMISI = Me(i)
             For Each condition As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                ' GetProperty is case-sensitive, so ColumnName must match the property name, such
-                ' as Pk_AreaFormacaoMISI, not the database column name.
-                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName)
+                ' The lookup ignores case, so ColumnName may be the property name, such as
+                ' Pk_AreaFormacaoMISI, or a column name that differs from it only in case.
+                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
 
                 If propertyInfo.CanRead Then
@@ -36,7 +36,7 @@ Public Partial Class AreaFormacaoMISICollection
                         Case Comparison.Equals
                             ' Boxed Equals also compares types, so an Integer 5 does not equal a
                             ' Long 5.
-                            If Not val.Equals(condition.ParameterValue) Then
+                            If Not Object.Equals(val, condition.ParameterValue) Then
                                 shouldRemove = True
                             End If
                     End Select
