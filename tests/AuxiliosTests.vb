@@ -19,4 +19,45 @@ Public Class AuxiliosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AGradeOnAnotherYearsModuleMovesWholeToTheStudentsLineInThatYear()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim turma As New TurmaDeQuatro()
+            turma.Modulo.CodigoInterno = -1
+            turma.Modulo.Save("teste")
+            ' The course's second-year class, with the same module, where Ana and Bruno are enrolled ungraded.
+            Dim segunda As New Turma() With {.Fk_Ano = 15, .AnoLectivo = 2027, .Designacao = "A", .NumeroOfertaCurso = 1}
+            segunda.Save("teste")
+            Dim oferta As New OfertaCurricular() With {.Fk_DistribuicaoCurricular = turma.OfertaCurricular.Fk_DistribuicaoCurricular, .Fk_Turma = segunda.Pk_Turma, .Fk_Escola = 1}
+            oferta.Save("teste")
+            Dim turno As New OfertaTurno() With {.Fk_OfertaCurricular = oferta.Pk_OfertaCurricular, .Numero = 0}
+            turno.Save("teste")
+            Dim dm As New DistribuicaoModulo() With {.Fk_OfertaCurricular = oferta.Pk_OfertaCurricular, .Fk_ModuloCurricular = turma.Modulo.Pk_ModuloCurricular, .Ordem = 1, .Numero = 1, .CargaHoraria = 30}
+            dm.Save("teste")
+            Dim certas As New List(Of LinhaMatriculaModulo)
+            For a = 0 To 1
+                Dim matricula As New Matricula() With {.Fk_Aluno = turma.Alunos(a).Pk_IdentAluno}
+                matricula.Save("teste")
+                Dim linha As New LinhaMatricula() With {.Fk_Matricula = matricula.Pk_Matricula, .Fk_OfertaTurno = turno.Pk_OfertaTurno}
+                linha.Save("teste")
+                certas.Add(New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = linha.Pk_LinhaMatricula, .Fk_DistribuicaoModulo = dm.Pk_DistribuicaoModulo, .Nota = 0})
+                certas(a).Save("teste")
+            Next
+            ' Ana's 14.5, with no date, went onto her first-year line under the second year's module.
+            Dim errada As New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = turma.Linhas(0).Pk_LinhaMatricula, .Fk_DistribuicaoModulo = dm.Pk_DistribuicaoModulo, .Nota = 14.5}
+            errada.Save("teste")
+            Dim s As New AuxiliosService()
+
+            s.CorrigeNotasModulosAnosLetivosErrados(1, {turma.Turma.Pk_Turma}.ToList(), "10.0.0.5", "admin")
+
+            Dim movida As New LinhaMatriculaModulo(certas(0).Pk_LinhaMatriculaModulo)
+            Assert.Equal((14.5, False), (movida.Nota, movida.DataNotaHasValue))
+            Assert.True(New LinhaMatriculaModulo(errada.Pk_LinhaMatriculaModulo).IsNew)
+            ' A second run, for Bruno's misplaced grade, keeps the copies' table that the first one made.
+            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = turma.Linhas(1).Pk_LinhaMatricula, .Fk_DistribuicaoModulo = dm.Pk_DistribuicaoModulo, .Nota = 12, .DataNota = New Date(2027, 1, 20)}.Save("teste")
+            s.CorrigeNotasModulosAnosLetivosErrados(1, {turma.Turma.Pk_Turma}.ToList(), "10.0.0.5", "admin")
+            Assert.Equal(New Date(2027, 1, 20), New LinhaMatriculaModulo(certas(1).Pk_LinhaMatriculaModulo).DataNota)
+        End Using
+    End Sub
+
 End Class

@@ -68,6 +68,9 @@ Namespace DAL
                 For Each PKMatriz In LMatrizCurricular
 
                     Dim TabelaTemporaria = "Tmp_AuxModulosAnosErrados_" & ConcatenaQueryTurma & "_M" & PKMatriz
+                    LQuerys.Clear()
+                    LQuerysCopia.Clear()
+                    LQuerysEliminar.Clear()
 
                     '-------------------------------
                     'Passa a tabela para temporaria
@@ -118,7 +121,7 @@ Namespace DAL
 
                             LQuerysEliminar.Add(CInt(dr("IDLinhaMatriculaModulo")))
 
-                            LQuerys.Add("UPDATE M_LinhaMatriculaModulo SET Nota = " & CInt(dr("Nota")) & ", DataNota = '" & Dates.ToSqlDate(dr.Try("DataNota", #1/1/1900#)) & "', ModifiedOn = GETDATE(), ModifiedBy = @ModifiedBy  WHERE (PK_LinhaMatriculaModulo = " & IDLinhaMatriculaModuloCorreto & ")")
+                            LQuerys.Add("UPDATE D SET D.Nota = O.Nota, D.DataNota = O.DataNota, D.ModifiedOn = GETDATE(), D.ModifiedBy = @ModifiedBy FROM M_LinhaMatriculaModulo D INNER JOIN M_LinhaMatriculaModulo O ON (O.PK_LinhaMatriculaModulo = " & CInt(dr("IDLinhaMatriculaModulo")) & ") WHERE (D.PK_LinhaMatriculaModulo = " & IDLinhaMatriculaModuloCorreto & ")")
                         End If
 
                     Next
@@ -130,7 +133,7 @@ Namespace DAL
                     If LQuerysCopia.Count > 0 Then
 
 
-                        SQLSTR = "CREATE TABLE [dbo].[" & TabelaTemporaria & "] (PK INT IDENTITY PRIMARY KEY, PK_LinhaMatriculaModulo INT NULL, FK_LinhaMatricula INT NULL, FK_DistribuicaoModulo INT NULL, Nota FLOAT NULL, DataNota DATETIME NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(100) NULL, ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(100) NULL, "
+                        SQLSTR = "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = '" & TabelaTemporaria & "') CREATE TABLE [dbo].[" & TabelaTemporaria & "] (PK INT IDENTITY PRIMARY KEY, PK_LinhaMatriculaModulo INT NULL, FK_LinhaMatricula INT NULL, FK_DistribuicaoModulo INT NULL, Nota FLOAT NULL, DataNota DATETIME NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(100) NULL, ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(100) NULL, "
                         SQLSTR &= "ProvaRecuperacao BIT NULL, NotaPorEquivalencia BIT NULL, FK_SituacaoModulo INT NULL, DataSituacaoModulo DATETIME NULL, NotaCriterios FLOAT NULL, FK_LinhaMatriculaModulo_Afetado INT NULL)"
 
                         SQL.Q(cnn, SQLSTR, SQL.EmptyParam)
