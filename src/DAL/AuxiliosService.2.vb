@@ -60,9 +60,9 @@ Partial Public Class AuxiliosService
                If DTLMDM.Rows.Count = 0 Then
                   'a matricula nao tem esta dm entao i insert
                   SQL = "INSERT INTO M_LinhaMatriculaModulo (FK_LinhaMatricula, FK_DistribuicaoModulo, Nota, DataNota, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, ProvaRecuperacao, NotaPorEquivalencia) "
-                  ' Style 105 reads the text as dd-mm-yyyy, so the current culture must format
-                  ' Date.Now in that order.
-                  SQL += "VALUES (" & CInt(DRLM("PK_LinhaMatricula")) & ", " & LDM.Item(IndexDM) & ", 0, NULL, CONVERT(DATETIME,'" & Date.Now & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', CONVERT(DATETIME,'" & Date.Now & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', 0, 0)"
+                  ' Style 105 reads the text as dd-mm-yyyy, so Date.Now is formatted
+                  ' explicitly in that order.
+                  SQL += "VALUES (" & CInt(DRLM("PK_LinhaMatricula")) & ", " & LDM.Item(IndexDM) & ", 0, NULL, CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', 0, 0)"
                   X(Me.cnn, SQL, EmptyParam)
                End If
             Next
@@ -104,8 +104,10 @@ Partial Public Class AuxiliosService
          Else
             CodModulosString = "('E3.F1')"
          End If
-      Else
+      ElseIf ModEF4 Then
          CodModulosString = "('E.F4')"
+      Else
+         Exit Sub
       End If
 
       'Ciclo das DM para apagar
@@ -261,7 +263,7 @@ Partial Public Class AuxiliosService
          PSNovo.HoraInicio = HoraInicio
          PSNovo.HoraFim = horaFim
          PSNovo.SumarioAulasConjuntas = AulasConjuntas
-         PSNovo.TipoSumario = CInt(TipoSumario)
+         If TipoSumario <> "" Then PSNovo.TipoSumario = CInt(TipoSumario)
 
          ' Save must come before the absence loop, because the new summary's key is written into
          ' each moved absence time.
