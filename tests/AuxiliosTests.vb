@@ -20,6 +20,24 @@ Public Class AuxiliosTests
     End Sub
 
     <Fact>
+    Public Sub ADuplicateEnrolmentLineGoesWhenTheGradeKeptHasNoDate()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim turma As New TurmaDeQuatro()
+            Dim nota = New LinhaMatriculaModuloCollection().Where(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, turma.Linhas(0).Pk_LinhaMatricula).Load().Single()
+            nota.DataNotaHasValue = False
+            nota.Save("teste")
+            Dim duplicada As New LinhaMatricula() With {.Fk_Matricula = turma.Matriculas(0).Pk_Matricula, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno, .Fk_SituacaoMatricula = 1, .DataSituacao = New Date(2026, 9, 15)}
+            duplicada.Save("teste")
+            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = duplicada.Pk_LinhaMatricula, .Fk_DistribuicaoModulo = turma.DistribuicaoModulo.Pk_DistribuicaoModulo, .Nota = 0}.Save("teste")
+
+            Call New AuxiliosService().DeleteLinhasMatriculasDuplicadas({turma.Turma.Pk_Turma}.ToList())
+
+            Assert.True(New LinhaMatricula(duplicada.Pk_LinhaMatricula).IsNew)
+            Assert.Equal(11.0, New LinhaMatriculaModulo(nota.Pk_LinhaMatriculaModulo).Nota)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AGradeOnAnotherYearsModuleMovesWholeToTheStudentsLineInThatYear()
         Using bd = BasesDeDados.Actualizadas()
             Dim turma As New TurmaDeQuatro()

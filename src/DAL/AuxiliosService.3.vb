@@ -137,7 +137,7 @@ Partial Public Class AuxiliosService
             Dim DRNota As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0", "Nota Desc")
             For Each Dr As DataRow In DRNota
                 NotaTrue = Dr("Nota")
-                DataNota = Dr("DataNota")
+                If Not IsDBNull(Dr("DataNota")) Then DataNota = Dr("DataNota")
                 Exit For
             Next
             Dim DRZero As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota = 0")
@@ -148,7 +148,7 @@ Partial Public Class AuxiliosService
                 ' the date parameter as dd-mm-yyyy.
                 Dim SQL As String = "UPDATE M_LinhaMatriculaModulo SET " &
                     "Nota = " & Replace(NotaTrue, ",", ".") & ", " &
-                    "DataNota = CONVERT(DATETIME,@DataNota,105) " &
+                    "DataNota = CONVERT(DATETIME,NULLIF(@DataNota,''),105) " &
                     "WHERE (PK_LinhaMatriculaModulo = " & IDLinhaMatriculaModulo & ")"
                 X(cnn, SQL, Parameter("DataNota", DataNota))
                 ' The row in DS is updated too, so the later "Nota <> 0" selects in
@@ -259,8 +259,9 @@ Partial Public Class AuxiliosService
                             .And(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).IsEqualTo(FK_ProfessorOrient) _
                             .And(MatriculaAlunoPAP.Columns.Fk_Aluno).IsEqualTo(FK_Aluno) _
                             .And(MatriculaAlunoPAP.Columns.Projecto).IsEqualTo(Projeto) _
+                            .And(MatriculaAlunoPAP.Columns.Pk_MatriculaAlunoPAP).IsNotEqualTo(LPKs(i)) _
                         .ExecuteDataSet().Tables(0).FirstCell(Of Integer)(0)
-                ' NovoPk_MatriculaAlunoPAP is the first record found with the same class, advisor,
+                ' NovoPk_MatriculaAlunoPAP is the first other record found with the same class, advisor,
                 ' student and project. A result of 0 leaves the summaries where they are.
                 If NovoPk_MatriculaAlunoPAP <> 0 Then
                     'alterar os sumarios para o outro Pk_MatriculaAlunoPAP
