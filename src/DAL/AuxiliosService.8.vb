@@ -302,8 +302,8 @@ Partial Public Class AuxiliosService
     End Function
     ''' <summary>
     ''' Returns one row per suspect login: exact duplicates with their count, then logins matched by
-    ''' trimming spaces, added with Repeticoes -1 and the other login in LoginsComEspacos. On any
-    ''' exception the rows gathered so far are returned.
+    ''' trimming spaces, added with Repeticoes -1 and the other login in LoginsComEspacos. Any
+    ''' exception is passed on to the caller.
     ''' </summary>
     Public Function GetUtilizadoresDuplicados() As DataTable
 
@@ -362,7 +362,7 @@ Partial Public Class AuxiliosService
 
             Return lista
         Catch ex As Exception
-            Return lista
+            Throw
         End Try
     End Function
     ''' <summary>
