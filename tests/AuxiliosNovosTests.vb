@@ -156,6 +156,22 @@ Public Class AuxiliosNovosTests
     End Sub
 
     <Fact>
+    Public Sub DeletingDuplicateUsersKeepsTheOldestAccountWithAllItsProfiles()
+        Using bd = BasesDeDados.Actualizadas()
+            ' Eva's older account has two profiles and no teacher; her newer one has none.
+            Dim antiga = Utilizador("eva", True)
+            SQL.X(Utilizadores(), "INSERT INTO PerfilDaAplicacao (Nome, FK_Aplicacao) VALUES ('Secretaria', 1)")
+            SQL.X(Utilizadores(), "INSERT INTO UtilizadorNoPerfil (FK_Utilizador, FK_PerfilDaAplicacao) VALUES (@U, 2)", SQL.Parameter("U", antiga))
+            Utilizador("eva", False)
+
+            Call New AuxiliosService().DeleteUtilizadoresDuplicados({"eva"}.ToList(), Date.Today.AddDays(-1))
+
+            Assert.Equal(antiga, CInt(SQL.Q(Utilizadores(), "SELECT PK_Utilizador FROM Utilizador").Rows.Cast(Of DataRow)().Single()(0)))
+            Assert.Equal(2, SQL.Q(Utilizadores(), "SELECT * FROM UtilizadorNoPerfil WHERE FK_Utilizador = @U", SQL.Parameter("U", antiga)).Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TeachersMissingFromTheSchoolsListAreCopiedWithTheirKeys()
         Using bd = BasesDeDados.Actualizadas()
             Dim ja = Docente("Ana Lopes", "111")

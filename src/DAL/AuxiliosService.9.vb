@@ -33,9 +33,9 @@ Namespace DAL
             Dim SubUtilizador As Integer = 1
             Dim VerificaOutros As Boolean = False
             For Each DR As DataRow In DT.Rows
-                ' The last row (lowest PK) is only processed when a teacher check has reported
-                ' other service. Otherwise that row is the account that stays.
-                If SubUtilizador = DT.Rows.Count AndAlso VerificaOutros = False Then Exit For
+                ' The rows of the last account (lowest PK) are only processed when a teacher check
+                ' has reported other service. Otherwise that account is the one that stays.
+                If CInt(DR("PK_Utilizador")) = CInt(DT.Rows(DT.Rows.Count - 1)("PK_Utilizador")) AndAlso VerificaOutros = False Then Exit For
                 Dim PKUtilizador, PKUtilizadorPerfil As Integer
                 PKUtilizador = DR("PK_Utilizador")
                 PKUtilizadorPerfil = 0
@@ -94,7 +94,6 @@ Namespace DAL
             For Each DR As DataRow In DS.Rows
                 If SubProfessor = DS.Rows.Count Then
                     If SubProfessor = 1 Then Return True
-                Else
                     Return TemOutros
                 End If
                 Dim PKUtilizador As Integer = DR("FK_Utilizador")
