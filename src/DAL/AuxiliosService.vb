@@ -259,9 +259,9 @@ Partial Public Class AuxiliosService
             Dim DescricaoAnoC As String = UtilService.GetDescricaoAnoCurricular(FKAno, AnoCurricular123)
 
             ' The course name is the text before the first "(". For example, "Técnico de
-            ' Informática (Nível 4)" gives "Técnico de Informática". Without a "(", InStr returns
-            ' 0 and Mid gets a length of -1, which raises an ArgumentException.
-            Dim NomeCurso As String = Trim(Mid(Nome, 1, InStr(Nome, "(", CompareMethod.Text) - 1))
+            ' Informática (Nível 4)" gives "Técnico de Informática". Without a "(", the whole
+            ' name is used.
+            Dim NomeCurso As String = Trim(Mid(Nome, 1, If(InStr(Nome, "(", CompareMethod.Text) > 0, InStr(Nome, "(", CompareMethod.Text) - 1, Len(Nome))))
 
             LstRet.Add(New DTOTurmas(PKTurma, DescricaoAnoC, Designacao, NomeCurso, 0, 0, 0, DataRows.Try(rowdt, "NumeroOfertaCurso", 0), AnoLetivo, PKMatricula, 0, 0))
 
@@ -297,9 +297,8 @@ Partial Public Class AuxiliosService
 
             Dim DescricaoAnoC As String = UtilService.GetDescricaoAnoCurricular(FKAno, AnoCurricular123)
 
-            ' Same rule as GetListaTurmasAluno: the course name needs a "(" or Mid raises an
-            ' ArgumentException.
-            Dim NomeCurso As String = Trim(Mid(Nome, 1, InStr(Nome, "(", CompareMethod.Text) - 1))
+            ' Same rule as GetListaTurmasAluno: without a "(", the whole name is used.
+            Dim NomeCurso As String = Trim(Mid(Nome, 1, If(InStr(Nome, "(", CompareMethod.Text) > 0, InStr(Nome, "(", CompareMethod.Text) - 1, Len(Nome))))
 
             LstRet.Add(New DTOTurmas(PKTurma, DescricaoAnoC, Designacao, NomeCurso, 0, 0, 0, 0, AnoLetivo, 0, 0, 0))
 
