@@ -78,4 +78,27 @@ Public Class AuxiliosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ARepeatedModuleDistributionIsMergedIntoTheOneWithTheHighestGradeKeepingEveryGrade()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim turma As New TurmaDeQuatro()
+            turma.DistribuicaoModulo.CargaHorariaTempos = 30
+            turma.DistribuicaoModulo.Save("teste")
+            Dim repetida As New DistribuicaoModulo() With {.Fk_OfertaCurricular = turma.OfertaCurricular.Pk_OfertaCurricular, .Fk_ModuloCurricular = turma.Modulo.Pk_ModuloCurricular, .Ordem = 1, .Numero = 1, .CargaHoraria = 30, .CargaHorariaTempos = 30}
+            repetida.Save("teste")
+            ' Duarte's 12 was given under the repeated distribution only.
+            Dim duarte = New LinhaMatriculaModuloCollection().Where(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, turma.Linhas(3).Pk_LinhaMatricula).Load().Single()
+            duarte.Fk_DistribuicaoModulo = repetida.Pk_DistribuicaoModulo
+            duarte.Nota = 12
+            duarte.Save("teste")
+
+            Call New AuxiliosServiceNew().StartCorrecaoUFCDsDuplicadasDistribuicao("10.0.0.5", "admin")
+
+            Assert.True(New DistribuicaoModulo(repetida.Pk_DistribuicaoModulo).IsNew)
+            Dim notas = New LinhaMatriculaModuloCollection().Load()
+            Assert.True(notas.All(Function(n) n.Fk_DistribuicaoModulo = turma.DistribuicaoModulo.Pk_DistribuicaoModulo))
+            Assert.Equal({11.0, 12, 12, 13}, notas.Select(Function(n) n.Nota).OrderBy(Function(x) x))
+        End Using
+    End Sub
+
 End Class

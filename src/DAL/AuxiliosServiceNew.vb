@@ -55,11 +55,11 @@ Public Class AuxiliosServiceNew
             Dim Sql2 As String = "SELECT M_DistribuicaoModulo.PK_DistribuicaoModulo, MAX(M_LinhaMatriculaModulo.Nota) AS NotaMax "
             Sql2 += "FROM M_DistribuicaoModulo INNER JOIN "
             Sql2 += "M_LinhaMatriculaModulo ON M_DistribuicaoModulo.PK_DistribuicaoModulo = M_LinhaMatriculaModulo.FK_DistribuicaoModulo "
-            Sql2 += "WHERE (M_DistribuicaoModulo.FK_OfertaCurricular=@FKOferta) and (M_DistribuicaoModulo.FK_ModuloCurricular=@FKModulo) "
+            Sql2 += "WHERE (M_DistribuicaoModulo.FK_OfertaCurricular=@FKOferta) and (M_DistribuicaoModulo.FK_ModuloCurricular=@FKModulo) and (M_DistribuicaoModulo.Numero=@Numero) "
             Sql2 += "GROUP BY M_DistribuicaoModulo.PK_DistribuicaoModulo, M_DistribuicaoModulo.ModifiedOn "
             Sql2 += "ORDER BY NotaMax DESC, M_DistribuicaoModulo.ModifiedOn ASC"
 
-            Dim DT2 As DataTable = SQL.Q(BdItem.Principal, Sql2, SQL.Parameter("FKOferta", FKOfertaCurricular), SQL.Parameter("FKModulo", FKModuloCurricular))
+            Dim DT2 As DataTable = SQL.Q(BdItem.Principal, Sql2, SQL.Parameter("FKOferta", FKOfertaCurricular), SQL.Parameter("FKModulo", FKModuloCurricular), SQL.Parameter("Numero", r.Try("Numero", 0)))
 
             ' After an earlier pass has deleted one of the pair, the same offer and module can
             ' come back from DT with fewer than two rows here.
@@ -112,9 +112,14 @@ Public Class AuxiliosServiceNew
 
         For Each F3_Row As DataRow In DT_LinhaDistribuicao1.Select("Nota <> 0")
 
-            ' If an enrolment has no zero-grade line under the correct distribution, its grade is
-            ' not copied. ApagaRegistoDistribuicaoModulo later deletes that line with the rest.
+            ' If an enrolment has no line at all under the correct distribution, its graded line is
+            ' moved there. If its line there already has a grade, nothing is copied and
+            ' ApagaRegistoDistribuicaoModulo later deletes that line with the rest.
             If DT_LinhaDistribuicao2.Select("FK_LinhaMatricula = " & F3_Row.Try("FK_LinhaMatricula", 0) & " AND Nota = 0 ").Length = 0 Then
+                If DT_LinhaDistribuicao2.Select("FK_LinhaMatricula = " & F3_Row.Try("FK_LinhaMatricula", 0)).Length = 0 Then
+                    StrSQL = "UPDATE M_LinhaMatriculaModulo SET FK_DistribuicaoModulo = @PKDistribuicaoCorreta WHERE (Pk_LinhaMatriculaModulo = @PKLinha)"
+                    SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoCorreta", PKDistribuicaoCorreta), SQL.Parameter("PKLinha", F3_Row.Try("Pk_LinhaMatriculaModulo", 0)))
+                End If
                 Continue For
             End If
 
@@ -463,7 +468,6 @@ Public Class AuxiliosServiceNew
                                                                  configSu.PermitirRealizacaoSumarioPontualidadeForaDoAlcance = False
                                                                  configSu.PermitirSumariosSemNumeracao = False
                                                                  configSu.RecuperacaoFaltasContaParaLimites = False
-                                                                 configSu.SumarioNaoLectivoRestritoAoHorario = False
                                                                  dic.Item(chaveSumarios) = configSu.ToJson()
 
                                                                  If udp Then
