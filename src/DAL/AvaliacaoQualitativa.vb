@@ -29,8 +29,8 @@ Public Class AvaliacaoQualitativaCollection
             For Each colFilter As Where In wheres
                 Dim remove As Boolean = False
                 ' ColumnName is looked up as a property name of AvaliacaoQualitativa, not as a
-                ' database column name, and GetProperty matches case-sensitively.
-                Dim pi As PropertyInfo = item.GetType.GetProperty(colFilter.ColumnName)
+                ' database column name, and GetProperty matches ignoring case.
+                Dim pi As PropertyInfo = item.GetType.GetProperty(colFilter.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only Comparison.Equals is handled; any other comparison never removes an
