@@ -24,15 +24,15 @@ Public Class AverbamentoCollection
             For Each Where As Where In Me.wheres
                 Dim remove As Boolean = False
                 ' The condition's column name is resolved as a public property name of the item
-                ' type, matched with exact case.
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                ' type, matched without regard to case, with the Averbamento column mapped to AverbamentoX.
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(PropertyNameFor(Where.ColumnName), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case Where.Comparison
                         Case SubSonic.Comparison.Equals
                             ' Equals also compares types: an Integer 5 does not match a Long 5 or
                             ' the string "5", so the parameter must have the property's type.
-                            If Not val.Equals(Where.ParameterValue) Then
+                            If Not Object.Equals(val, Where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
@@ -46,6 +46,13 @@ Public Class AverbamentoCollection
             Next
         Next
         Return Me
+    End Function
+
+    Private Shared Function PropertyNameFor(ByVal columnName As String) As String
+        If String.Equals(columnName, Averbamento.Columns.AverbamentoX, StringComparison.OrdinalIgnoreCase) Then
+            Return "AverbamentoX"
+        End If
+        Return columnName
     End Function
 
 End Class
