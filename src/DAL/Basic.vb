@@ -28,7 +28,7 @@ Public Class ConfiguracaoImpressaoRelatorioCollection
                 Dim remove As Boolean = False
                 'Now build the filter based on the typical SubSonic Where
                 'parameters
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
                 ' Only Equals comparisons remove anything. A Where with any other comparison
                 ' leaves every item in place.
                 If prop.CanRead Then
@@ -39,7 +39,7 @@ Public Class ConfiguracaoImpressaoRelatorioCollection
                             ' the parameter must have the same runtime type as the property. For
                             ' example, an Integer 5 property does not equal a Long 5 parameter,
                             ' and the item is removed.
-                            If (Not val.Equals(where.ParameterValue)) Then remove = True
+                            If (Not Object.Equals(val, where.ParameterValue)) Then remove = True
                     End Select
                 End If
                 If remove Then
