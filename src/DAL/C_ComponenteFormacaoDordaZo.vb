@@ -28,7 +28,7 @@ Public Class ComponenteFormacaoDordaZoCollection
                 Dim removeItem As Boolean = False
                 ' The where's column name is resolved by reflection as a property name of the
                 ' record.
-                Dim pi As System.Reflection.PropertyInfo = record.[GetType]().GetProperty(w.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = record.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If pi.CanRead Then
                     Dim propValue As Object = pi.GetValue(record, Nothing)
                     ' Only Equals is evaluated; a where with any other comparison keeps the
