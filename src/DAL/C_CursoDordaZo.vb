@@ -28,7 +28,7 @@ Namespace DAL
                 For Each w As Where In Me.Wheres
                     Dim remove__1 As Boolean = False
                     ' ColumnName is looked up as a property name on the record.
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case w.Comparison
