@@ -20,15 +20,15 @@ Public Class CaeCollection
             Dim item As Cae = Me(i)
             For Each Where As Where In Me.wheres
                 Dim remove As Boolean = False
-                ' The column name is resolved as a property name of Cae, matched with exact case.
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                ' The column name is resolved as a property name of Cae, matched ignoring case.
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case Where.Comparison
                         Case SubSonic.Comparison.Equals
                             ' Equals is type-sensitive: an Integer property never matches a Long
                             ' or String parameter.
-                            If Not val.Equals(Where.ParameterValue) Then
+                            If Not Object.Equals(val, Where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
