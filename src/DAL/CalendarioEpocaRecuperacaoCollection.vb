@@ -24,7 +24,7 @@ Public Class CalendarioEpocaRecuperacaoCollection
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case Where.Comparison
                         Case SubSonic.Comparison.Equals
-                            If Not val.Equals(Where.ParameterValue) Then
+                            If Not Object.Equals(val, Where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
