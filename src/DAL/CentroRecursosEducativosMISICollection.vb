@@ -34,7 +34,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Object.Equals also compares the type: a boxed Integer 5 does not
                                 ' equal a boxed Long 5, so that item is removed.
-                                If Not val.Equals(whereItem.ParameterValue) Then
+                                If Not System.Object.Equals(val, whereItem.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
