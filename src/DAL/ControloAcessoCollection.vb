@@ -27,7 +27,7 @@ Namespace DAL
             Select Case Where.Comparison
               Case Comparison.Equals
                 ' Boxed Equals also compares types, so Integer 5 never equals Long 5.
-                If Not propertyValue.Equals(Where.ParameterValue) Then
+                If Not Object.Equals(propertyValue, Where.ParameterValue) Then
                   remove = True
                 End If
               ' Other comparisons never remove an item.
