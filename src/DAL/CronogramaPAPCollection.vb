@@ -28,7 +28,7 @@ Public Function Filter() As CronogramaPAPCollection
                 Dim val As Object = pInfo.GetValue(item, Nothing)
                 Select Case where.Comparison
                     Case SubSonic.Comparison.Equals
-                        If Not val.Equals(where.ParameterValue) Then
+                        If Not Object.Equals(val, where.ParameterValue) Then
                             comparand = True
                         End If
                         Exit Select
