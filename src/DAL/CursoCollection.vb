@@ -28,7 +28,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Equals on boxed values also compares types, so an Integer
                                 ' property never equals a Long parameter holding the same number.
-                                If Not propValue.Equals(_Where.ParameterValue) Then
+                                If Not Object.Equals(propValue, _Where.ParameterValue) Then
                                     matched = True
                                 End If
                         End Select
