@@ -73,9 +73,8 @@ Namespace DAL
                 NomeCurso = row.Item("NomeCurso") : PK_Curso = row.Item("PK_Curso")
                 Dim NumeroOfertaCurso = row.Try("Oferta", 0)
                 ' The display name is the trimmed text before the first "(", e.g. "Informática
-                ' (Nível 4)" gives "Informática". Names must contain "(": without it InStr returns
-                ' 0, the length becomes -1 and Mid throws an ArgumentException.
-                Dim NomeCursoLimpo As String = Trim(Mid(NomeCurso, 1, InStr(NomeCurso, "(", CompareMethod.Text) - 1))
+                ' (Nível 4)" gives "Informática". A name without "(" is kept whole.
+                Dim NomeCursoLimpo As String = Trim(Split(NomeCurso, "(")(0))
 
                 Dim DesignacaoTurma As String = ""
                 Dim Ano1Texto As String = ""
@@ -159,9 +158,9 @@ Namespace DAL
                 Dim PK_Turma1 As Integer = 0, PK_Turma2 As Integer = 0, PK_Turma3 As Integer = 0
 
                 NomeCurso = row.Item("NomeCurso") : PK_Curso = row.Item("PK_Curso")
-                ' This is the same cut as in the school overload, so course names here must also
-                ' contain "(" or Mid receives a length of -1.
-                Dim NomeCursoLimpo As String = Trim(Mid(NomeCurso, 1, InStr(NomeCurso, "(", CompareMethod.Text) - 1))
+                ' This is the same cut as in the school overload, so a name without "(" is kept
+                ' whole here too.
+                Dim NomeCursoLimpo As String = Trim(Split(NomeCurso, "(")(0))
 
                 Dim DesignacaoTurma As String = ""
                 Dim Ano1Texto As String = ""
