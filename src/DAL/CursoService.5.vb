@@ -409,10 +409,14 @@ Partial Public Class CursoService
                             .OrderAsc(NomeAnoEscolar.Columns.OrdemNoNivel) _
                             .ExecuteDataSet
 
+            IDTurma1 = 0
+            IDTurma2 = 0
+            IDTurma3 = 0
+
             For Each rowTurma As DataRow In qrTurmas.Tables(0).Rows
                 ' Grade levels 10, 11 and 12 fill slots 1, 2 and 3, and other levels are ignored.
                 ' If an offer has two classes at the same level, the last one read wins. A level
-                ' that is not found leaves its slot with its current value.
+                ' that is not found leaves its slot at 0.
                 Select Case CInt(rowTurma(NomeAnoEscolar.Columns.OrdemNoNivel))
                     Case 10
                         IDTurma1 = CInt(rowTurma(Turma.Columns.Pk_Turma))
