@@ -378,7 +378,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas1Ano2P <> 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas1Ano2P <> 0 AndAlso k._Ordem1Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem1Ano = OrdemModulo
@@ -386,7 +386,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas1Ano3P <> 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas1Ano3P <> 0 AndAlso k._Ordem1Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem1Ano = OrdemModulo
@@ -402,7 +402,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas2Ano2P <> 0 AndAlso k._Ordem1Ano = 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas2Ano2P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem2Ano = OrdemModulo
@@ -410,7 +410,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas2Ano3P <> 0 AndAlso k._Ordem1Ano = 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas2Ano3P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem2Ano = OrdemModulo
@@ -426,7 +426,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas3Ano2P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas3Ano2P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0 AndAlso k._Ordem3Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem3Ano = OrdemModulo
@@ -434,7 +434,7 @@ Public Class CursoServiceNew
                 Next objmod
             End If
             '*** Se ainda assim não tiver ordem
-            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas3Ano3P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0
+            l = From k As DTOModuloDisciplinaConfigAnoPeriodo In lres Where k._Horas3Ano3P <> 0 AndAlso k._Ordem1Ano = 0 AndAlso k._Ordem2Ano = 0 AndAlso k._Ordem3Ano = 0
             If l IsNot Nothing AndAlso l.Count > 0 Then
                 For Each objmod As DTOModuloDisciplinaConfigAnoPeriodo In From x As DTOModuloDisciplinaConfigAnoPeriodo In l Order By x._NumeroModulo
                     objmod._Ordem3Ano = OrdemModulo
@@ -842,7 +842,7 @@ Public Class CursoServiceNew
                         PKDistrCurricular = IDDistribuicaoAno3
                 End Select
 
-                If PKDistrCurricular = 0 Then Return
+                If PKDistrCurricular = 0 Then Continue For
 
                 Dim IDTurmaNovoAno As Integer = dr_FutureYear.Try("PK_Turma", 0)
 
