@@ -24,8 +24,8 @@ Public Class CursosCEF_Efa_Prof_MemisiCollection
             For Each wh As Where In wheres
                 Dim removeEntry As Boolean = False
                 ' Criteria must use property names. The column "FK_CursoCEF" is exposed as
-                ' FK_CursoCef, and this case-sensitive lookup does not match the column spelling.
-                Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(wh.ColumnName)
+                ' FK_CursoCef, and this lookup ignores case so the column spelling still matches.
+                Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(wh.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim colvalue As Object = pi.GetValue(entry, Nothing)
                     Select Case wh.Comparison
