@@ -31,8 +31,8 @@ Namespace DAL
         Dim item As CursosENE = Me(i)
         For Each where As SubSonic.Where In wheres
           Dim remove As Boolean = False
-          ' where.ColumnName is looked up as a property name of CursosENE.
-          Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+          ' where.ColumnName is looked up, ignoring case, as a property name of CursosENE.
+          Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
           If prop.CanRead Then
             Dim val As Object = prop.GetValue(item, Nothing)
             Select Case where.Comparison
