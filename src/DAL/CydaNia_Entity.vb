@@ -31,13 +31,13 @@ Public Class GamaIPCollection
 
                 ' The where's ColumnName is looked up as a public property name of GamaIP, not as
                 ' a database column name.
-                Dim comparisonProp As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+                Dim comparisonProp As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If comparisonProp.CanRead Then
                     Dim val As [Object] = comparisonProp.GetValue(item, Nothing)
 
                     Select Case w.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(w.ParameterValue) Then
+                            If Not [Object].Equals(val, w.ParameterValue) Then
                                 shouldDelete = True
                             End If
                         Case Else
