@@ -48,7 +48,7 @@ Namespace DAL
                                 ' Object.Equals compares boxed values by type as well as value, so
                                 ' an Integer property holding 2 does not match a Long 2. The
                                 ' parameter must have the property's own type.
-                                If Not val.Equals(test.ParameterValue) Then
+                                If Not Object.Equals(val, test.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
