@@ -25,12 +25,12 @@ Public Class ConcelhosMISICollection
                 Dim match As Boolean = False
 
                 ' The condition's column name is looked up as a property name on the item.
-                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(wa.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(wa.ColumnName, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case wa.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(wa.ParameterValue) Then
+                            If Not Object.Equals(val, wa.ParameterValue) Then
                                 match = True
                             End If
                     End Select
