@@ -27,16 +27,16 @@ Namespace DAL
                 Dim item As Dre = Me(i)
                 For Each where As Where In Me.wheres
                     Dim bRemove As Boolean = False
-                    ' GetProperty is case-sensitive by default, so ColumnName has to be spelled
-                    ' like the property (Pk_Dre), not like the column (PK_DRE).
-                    Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName)
+                    ' GetProperty ignores case here, so ColumnName may be spelled like the
+                    ' property (Pk_Dre) or like the column (PK_DRE).
+                    Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim value As Object = pi.GetValue(item, Nothing)
                         Select Case where.Comparison
                             Case Comparison.Equals
                                 ' Equality needs the same boxed type as well as the same value. An
                                 ' Integer 1 does not equal a Long 1.
-                                If Not value.Equals(where.ParameterValue) Then
+                                If Not Object.Equals(value, where.ParameterValue) Then
                                     bRemove = True
                                 End If
                         End Select
