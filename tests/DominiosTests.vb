@@ -41,6 +41,20 @@ Public Class DominiosTests
     End Sub
 
     <Fact>
+    Public Sub FilteringLoadedDomainsKeepsTheMatchesAndPassesOverOnesWithoutAnAbbreviation()
+        Using bd = BasesDeDados.Actualizadas()
+            NovoDominio(1, "Testes", 1, Nothing)
+            NovoDominio(1, "Trabalhos", 2, "TR")
+            NovoDominio(2, "Projecto", 1, "TR")
+            Dim dominios = New DominioCollection().Where(Dominio.Columns.Fk_Disciplina, 1).Load()
+
+            dominios.Where(Dominio.Columns.Abreviatura, "TR").Filter()
+
+            Assert.Equal({"Trabalhos"}, dominios.Select(Function(d) d.Designacao))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EachDomainGetsItsStoredCriterionOrANewOne()
         Using bd = BasesDeDados.Actualizadas()
             Dim testes = NovoDominio(1, "Testes", 1)

@@ -31,10 +31,9 @@ Namespace DAL
                     ' this list.
                     If where.TableName.Equals(Dominio.Schema.TableName) Then
                         Dim bRemove As Boolean = False
-                        ' GetProperty is case-sensitive by default, so ColumnName has to be
-                        ' spelled like the property (Pk_Dominios), not like the database column
-                        ' (PK_Dominios).
-                        Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName)
+                        ' The lookup ignores case, so ColumnName may be spelled like the property
+                        ' (Pk_Dominios) or like the database column (PK_Dominios).
+                        Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
                         If pi.CanRead Then
                             Dim value As Object = pi.GetValue(item, Nothing)
                             Select Case where.Comparison
@@ -44,7 +43,7 @@ Namespace DAL
                                     ' Long 5. The nullable Integer getters return 0 for a null
                                     ' column, so a condition on 0 also keeps rows whose column is
                                     ' null.
-                                    If Not value.Equals(where.ParameterValue) Then
+                                    If Not Object.Equals(value, where.ParameterValue) Then
                                         bRemove = True
                                     End If
                             End Select
