@@ -23,14 +23,14 @@ Namespace DAL
                 Dim item As Disciplina = Me(i)
                 For Each w As Where In Me.Wheres
                     Dim remove__1 As Boolean = False
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case SubSonic.Comparison.Equals
                                 ' Object.Equals compares types too, so Integer 5 does not match
                                 ' Long 5.
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     remove__1 = True
                                 End If
                         End Select
