@@ -30,7 +30,7 @@ Public Class DisciplinaTurmaMISIAlunoCollection
                         Case Comparison.Equals
                             ' A mismatch flags the item for removal. The item is dropped after the
                             ' first failing condition.
-                            If Not colvalue.Equals(wh.ParameterValue) Then
+                            If Not Object.Equals(colvalue, wh.ParameterValue) Then
                                 match = True
                             End If
                     End Select
