@@ -28,9 +28,9 @@ Namespace DAL
                 Dim item As GrupoOpcaoDisciplinar = Me(i)
                 For Each test As SubSonic.Where In wheres
                     Dim removeItem As Boolean = False
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
-                    ' GetProperty is case-sensitive, so test.ColumnName must match a public
-                    ' property name of GrupoOpcaoDisciplinar exactly.
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
+                    ' GetProperty ignores case here, so test.ColumnName must match a public
+                    ' property name of GrupoOpcaoDisciplinar apart from letter case.
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         ' Only Equals conditions are evaluated; other comparisons keep the item.
