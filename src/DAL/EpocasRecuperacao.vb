@@ -36,7 +36,7 @@ Public Class EpocasRecuperacaoCollection
                         Case Comparison.Equals
                             ' Boxed values compare type as well as value, so ParameterValue must
                             ' have the property's type: an Integer 5 does not equal a Long 5.
-                            If Not value.Equals(clause.ParameterValue) Then
+                            If Not Object.Equals(value, clause.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
