@@ -36,7 +36,7 @@ Public Class EquipaPedagSinteseIntercalarCollection
                         Case Comparison.Equals
                             ' Object.Equals on boxed values also compares types, so an Integer
                             ' property never matches a Long parameter holding the same number.
-                            If Not itemValue.Equals(whereClause.ParameterValue) Then
+                            If Not Object.Equals(itemValue, whereClause.ParameterValue) Then
                                 iValue = True
                             End If
                     End Select
