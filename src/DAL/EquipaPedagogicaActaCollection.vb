@@ -30,7 +30,7 @@ Public Class EquipaPedagogicaActaCollection
                         Case Comparison.Equals
                             ' Only Equals clauses can remove an item, and ParameterValue must have
                             ' the property's type.
-                            If Not value.Equals(clause.ParameterValue) Then
+                            If Not Object.Equals(value, clause.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
