@@ -33,7 +33,7 @@ Public Class EquipaPedagogicaActasOutrosElementoCollection
                         Case Comparison.Equals
                             ' Only Equals conditions remove items; the match is type-sensitive
                             ' Object.Equals on the boxed value.
-                            If Not value.Equals(where.ParameterValue) Then
+                            If Not Object.Equals(value, where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
