@@ -31,7 +31,7 @@ Namespace DAL
 						Dim propValue = prop.GetValue(item, Nothing)
 						Select Case w.Comparison
 							Case Comparison.Equals
-								If Not propValue.Equals(w.ParameterValue) Then
+								If Not Object.Equals(propValue, w.ParameterValue) Then
 									isMatch = True
 								End If
 						End Select
