@@ -27,7 +27,7 @@ Public Class EscolaAutonomiaMISICollection
             ' condition in wheres.
             For Each col As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(col.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(col.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If (pi.CanRead) Then
                     Dim colvalue As Object = pi.GetValue(item, Nothing)
                     ' Only Equals comparisons are evaluated. A condition with any other comparison
@@ -39,7 +39,7 @@ Public Class EscolaAutonomiaMISICollection
                             ' does not equal a Long 5, and that item is removed. Values are read
                             ' through the properties, so a null FK_Escola compares as 0 and a null
                             ' DataAutonomia as 1 Jan 1900.
-                            If (Not colvalue.Equals(col.ParameterValue)) Then remove = True
+                            If (Not Object.Equals(colvalue, col.ParameterValue)) Then remove = True
                     End Select
                 End If
                 If (remove) Then
