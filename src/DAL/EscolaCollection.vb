@@ -25,7 +25,7 @@ Namespace DAL
 							Case Comparison.Equals
 								' Object.Equals also compares types, so a boxed Integer never
 								' equals a Long holding the same number.
-								If Not objValue.Equals(whereClause.ParameterValue) Then
+								If Not Object.Equals(objValue, whereClause.ParameterValue) Then
 									remove = True
 								End If
 							Case Else
