@@ -24,7 +24,7 @@ Namespace DAL
 						Dim val As Object = p.GetValue(item, Nothing)
 						Select Case where.Comparison
 							Case Comparison.Equals
-								If Not val.Equals(where.ParameterValue) Then
+								If Not Object.Equals(val, where.ParameterValue) Then
 									remove = True
 								End If
 						End Select
