@@ -25,10 +25,10 @@ Public Class EscolaEntidadeElementosMISICollection
             Dim o As EscolaEntidadeElementosMISI = Me(i)
             For Each w As SubSonic.Where In Me.wheres
                 Dim removeItem As Boolean = False
-                ' The property is looked up by the condition's column name, case-sensitively. That
-                ' name must therefore match a property of this class, such as Fk_Escola, and not
-                ' the database column name FK_Escola.
-                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName)
+                ' The property is looked up by the condition's column name, ignoring case. Either
+                ' the property name, such as Fk_Escola, or the database column name FK_Escola
+                ' therefore matches.
+                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(o, Nothing)
                     Select Case w.Comparison
@@ -36,7 +36,7 @@ Public Class EscolaEntidadeElementosMISICollection
                             ' Object.Equals on boxed values also compares types. Fk_Escola 5
                             ' against a parameter of 5L (Long) is not equal, so the item is
                             ' removed. Parameter types must match the property types.
-                            If Not val.Equals(w.ParameterValue) Then
+                            If Not Object.Equals(val, w.ParameterValue) Then
                                 removeItem = True
                             End If
                     End Select
