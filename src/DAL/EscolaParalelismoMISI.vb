@@ -36,7 +36,7 @@ Public Class EscolaParalelismoMISICollection
                 Dim toRemove As Boolean = False
                 ' The criterion's column name is looked up as a public property name of the item,
                 ' not as a database column name.
-                Dim pi As PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                Dim pi As PropertyInfo = item.GetType().GetProperty(test.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
@@ -44,7 +44,7 @@ Public Class EscolaParalelismoMISICollection
                         Case SubSonic.Comparison.Equals
                             ' This uses Object.Equals on the boxed value, so the types must match
                             ' as well as the values: a boxed Integer 5 is not equal to a Long 5.
-                            If Not val.Equals(test.ParameterValue) Then
+                            If Not Object.Equals(val, test.ParameterValue) Then
                                 toRemove = True
                             End If
                     End Select
