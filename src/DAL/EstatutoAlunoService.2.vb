@@ -109,6 +109,8 @@ Namespace DAL
             ' When every key has been removed, the time query is skipped and the time returned is
             ' zero.
             If PKsMedidas.Any OrElse PKsProvas.Any Then
+                If Not PKsMedidas.Any Then PKsMedidas.Add(-99)
+                If Not PKsProvas.Any Then PKsProvas.Add(-99)
                 'verificamos na tabela de sumário, se há medidas que geraram tempo de tipofaltas
                 Dim dt As DataTable = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao, TempoTipoFaltum.Columns.Fk_TipoFalta, TempoTipoFaltum.Columns.HoraInicio, TempoTipoFaltum.Columns.HoraTermo) _
                     .From(EstatutoAlunoSumarioRecupera.Schema).InnerJoin(TempoTipoFaltum.Pk_TempoTipoFaltaColumn, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn) _
