@@ -310,11 +310,11 @@ Namespace DAL
                     ' the row; no link keeps it unchecked.
                     Dim drE() As DataRow = dtRecuperacao.Select("FK_Sumario = " & FK_ProfessorSumario & " AND FK_LinhaMatriculaFalta = " & CInt(dr.Item("Pk_LinhaMatriculaFalta")) & "")
                     For Each dr_ As DataRow In drE
-                        If CInt(dr_.Item("Fk_MediaCorretiva")) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva Then
+                        If Data.DataRows.Try(dr_, "Fk_MediaCorretiva", 0) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva Then
                             tConjunta = True
                             ListaOfertasConjuntas.Add(FK_ProfessorSumario)
                             Exit For
-                        ElseIf CInt(dr_.Item("Fk_MedidaRecuperacao")) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva = False Then
+                        ElseIf Data.DataRows.Try(dr_, "Fk_MedidaRecuperacao", 0) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva = False Then
                             tConjunta = True
                             ListaOfertasConjuntas.Add(FK_ProfessorSumario)
                             Exit For
@@ -365,11 +365,11 @@ Namespace DAL
                 Else
                     Dim drE() As DataRow = dtRecuperacao.Select("FK_Sumario = " & FK_ProfessorSumario & " AND FK_LinhaMatriculaFalta = -1")
                     For Each dr_ As DataRow In drE
-                        If CInt(dr_.Item("Fk_MediaCorretiva")) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva Then
+                        If Data.DataRows.Try(dr_, "Fk_MediaCorretiva", 0) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva Then
                             tMarcarSumario = True
                             ListaOfertasConjuntas.Add(FK_ProfessorSumario)
                             Exit For
-                        ElseIf CInt(dr_.Item("Fk_MedidaRecuperacao")) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva = False Then
+                        ElseIf Data.DataRows.Try(dr_, "Fk_MedidaRecuperacao", 0) = dtoMedida.PK_MedidasCorrectivaRecuperacao And dtoMedida.Medida_Corretiva = False Then
                             tMarcarSumario = True
                             ListaOfertasConjuntas.Add(FK_ProfessorSumario)
                             Exit For
