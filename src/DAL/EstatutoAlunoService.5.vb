@@ -113,7 +113,7 @@ Partial Public Class EstatutoAlunoService
                            EstatutoAlunoSumarioRecupera.Columns.Fk_Sumario,
                            EstatutoAlunoSumarioRecupera.Columns.Fk_LinhaMatriculaFalta,
                            ProfessorSumario.Columns.DataSumario,
-                           "-1 AS Fk_TipoFalta ",
+                           "0 AS Fk_TipoFalta ",
                            EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn.QualifiedName & " AS Pk_TempoTipoFalta ",
                            "0 AS Tempo ",
                            ProfessorSumario.Columns.Fk_DistribuicaoModulo,
