@@ -34,7 +34,7 @@ Public Class EstatutoAlunoSumarioRecuperaCollection
                     ' One failed condition is enough to drop it.
                     Select Case whereItem.Comparison
                         Case Comparison.Equals
-                            If Not value.Equals(whereItem.ParameterValue) Then
+                            If Not Object.Equals(value, whereItem.ParameterValue) Then
                                 _remove = True
                             End If
                         Case Else
