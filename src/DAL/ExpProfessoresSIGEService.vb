@@ -10,6 +10,7 @@ Public Class ExpProfessoresSIGEService
         '''''''''''''''''''''''' LIGAÇÃO SIGE '''''''''''''''''''''''''''''
         Dim SIGEWS As Sige3ws36.SIGE3WebServiceSoapClient
         SIGEWS = (New SIGE3WebServiceConn.Sige3Connection).OpenConnection(url)
+        Try
         Dim horaIni As Date = Now
         ' Progress runs from 1 to Count + 3: step 2 is reported once the groups load, and people
         ' are reported from step 3 onward.
@@ -103,6 +104,7 @@ Public Class ExpProfessoresSIGEService
                     End If
                 Catch exx As Exception
                     erros.Add("Docente '" & Docente.Nome & "' - " & exx.ToString)
+                    Continue For
                 End Try
             End Try
 
@@ -117,7 +119,19 @@ Public Class ExpProfessoresSIGEService
 
         ' An empty list means every person was sent without error.
         Return erros
+        Finally
+            FecharLigacao(SIGEWS)
+        End Try
 
     End Function
+
+    Private Sub FecharLigacao(ByVal cliente As Sige3ws36.SIGE3WebServiceSoapClient)
+        If cliente Is Nothing Then Return
+        Try
+            cliente.Close()
+        Catch
+            cliente.Abort()
+        End Try
+    End Sub
 End Class
 End Namespace
