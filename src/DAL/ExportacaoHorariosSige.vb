@@ -753,10 +753,11 @@ Namespace DAL
             End If
             Dim chaveHorarioAGravar As String = ""
             If FKProfessor <> 0 Then
-                ' FKProfessor must be one of profsIdent, the teachers linked to the shifts of the
-                ' exported classes, because the NumeroContribuinte is read straight from the
-                ' FirstOrDefault result.
-                Dim USRProf As String = profsIdent.Where(Function(x) x.Pk_Professor = FKProfessor).FirstOrDefault.NumeroContribuinte
+                ' FKProfessor is looked up in profsIdent, the teachers linked to the shifts of the
+                ' exported classes. A teacher not found there is left out and nothing is queued.
+                Dim ProfIdent As DALIDENT.Professor = profsIdent.Where(Function(x) x.Pk_Professor = FKProfessor).FirstOrDefault
+                If ProfIdent Is Nothing Then Exit Sub
+                Dim USRProf As String = ProfIdent.NumeroContribuinte
 
                 ' Students whose details give the same subject, times, day, room and teacher share
                 ' one entry. Example: subject 12, room 5, Tuesday gives a key like
