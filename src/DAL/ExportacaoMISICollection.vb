@@ -31,7 +31,7 @@ Namespace DAL
                             ' Only Equals criteria are evaluated. An item is removed as soon as
                             ' one of them differs from its property value.
                             Case Comparison.Equals
-                                If Not colValue.Equals(wh.ParameterValue) Then
+                                If Not Object.Equals(colValue, wh.ParameterValue) Then
                                     isMatch = True
                                 End If
                         End Select
