@@ -1883,7 +1883,7 @@ Public Class FCTService
                 VarMediaFCT = UtilService.Arredonda(VarMediaFCT / VarTotalHorasFCTComUFCD, 1)
             End If
             If VarNumUFCDs > 0 Then
-                VarsomaHorasUFCDs = UtilService.Arredonda(VarsomaHorasUFCDs / VarNumUFCDs, 1)
+                VarsomaHorasUFCDs = UtilService.Arredonda(CDec(LModCurr.Values.Sum) / VarNumUFCDs, 1)
             End If
 
             '2 - Percentagens 
@@ -1984,7 +1984,7 @@ Public Class FCTService
             VarNumUFCDs = LModCurr.Distinct.Count
             VarMediaFCT = ((Nota1FCT * Peso1FCT) + (Nota2FCT * Peso2FCT) + (Nota3FCT * Peso3FCT))
             If VarNumUFCDs > 0 Then
-                VarsomaNotasUFCDs = UtilService.Arredonda(VarsomaNotasUFCDs / VarNumUFCDs, 1)
+                VarsomaNotasUFCDs = UtilService.Arredonda(CDec(LModCurr.Values.Sum) / VarNumUFCDs, 1)
             End If
 
 
