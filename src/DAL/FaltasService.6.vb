@@ -119,7 +119,7 @@ Namespace DAL
                 End If
 
                 Dim LimiteFaltasNaoInjustificadasMinusMeia As Double = 0
-                Dim LimiteFaltasNaoInjustificadasMaisMeia As Integer = 0
+                Dim LimiteFaltasNaoInjustificadasMaisMeia As Double = 0
 
                 Dim LimiteFaltasInjustificadasMinusMeia As Double = 0
                 Dim LimiteFaltasInjustificadasMaisMeia As Integer = 0
@@ -149,7 +149,7 @@ Namespace DAL
 
                 If Not MaximoFaltasTurmaCursoList Is Nothing AndAlso MaximoFaltasTurmaCursoList.Count <> 0 Then
                     ' Se TRUE, substitui MaximoFaltasTurma pelo encontrado nas regras de MX
-                    LimiteFaltasNaoInjustificadasMaisMeia = CInt(MaximoFaltasTurmaCursoList(0).Maximo_Faltas / 2)
+                    LimiteFaltasNaoInjustificadasMaisMeia = MaximoFaltasTurmaCursoList(0).Maximo_Faltas / 2
                     LimiteFaltasInjustificadasMaisMeia = MaximoFaltasTurmaCursoList(0).Maximo_Faltas
                 End If
 
@@ -368,11 +368,11 @@ Namespace DAL
                 ' counts, depending on SumariosPorHoraInicioFim.
                 For Each KeyValue As Integer In DictFaltasDaME_DictAlunoTotalFaltas.Keys
                     Dim IDAluno As Integer = KeyValue
-                    ' Rounds half to even, as above. The value is the same for every student.
-                    Dim LimiteFalt As Integer = CInt(MaximoFaltasTurmaCurso.Maximo_Faltas / 2)
+                    ' The exact half, as for a subject's MX rule above. The same for every student.
+                    Dim LimiteFalt As Double = MaximoFaltasTurmaCurso.Maximo_Faltas / 2
 
                     ' A half limit of 0 flags nobody, but key -1 is still added below, with an
-                    ' empty list. A full limit of 25 gives CInt(12.5) = 12.
+                    ' empty list. A full limit of 25 gives 12.5.
                     If LimiteFalt = 0 OrElse Not DictFaltasDaME_DictAlunoTotalFaltas(IDAluno) >= LimiteFalt Then
                         ' Não atingou metade do limite ME, sair
                         Continue For
