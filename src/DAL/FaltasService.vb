@@ -257,6 +257,9 @@ Partial Public Class FaltasService
         If JuntarFaltasFJAsterisco Then
             Dim objMatrizCur As New MatrizCurricular(FKMatrizCurricular)
             Dim objTurma As New Turma(IDTurma)
+            If NumeroOfertaCurso = 0 Then
+                NumeroOfertaCurso = objTurma.NumeroOfertaCurso
+            End If
             Dim objAnoLectivo As New AnoLectivo(AnoLectivo.Columns.Ano, objTurma.AnoLectivo)
 
             ' Without a first-period start date, the range begins today. It is then empty unless
@@ -329,7 +332,7 @@ Partial Public Class FaltasService
                     ' says.
                     ListaFaltasGlobal.Add(New DTOFaltasAlunoDisciplinaDiscriminado(argIDAluno, -999, dr.Try("DataSumario", New Date(1900, 1, 1)).Date, 4, "J*", 0, "0", IDDisciplina, disc.NomeExtenso,
                                                                                dr.Try("Pk_ModuloCurricular", 0), dr.Try("Codigo", ""), dr.Try("Designacao", ""), dr.Try("HoraInicio", ""), dr.Try("HoraFim", ""), "",
-                                                                               Nothing, dr.Try("Pk_ProfessorSumario", 0)))
+                                                                               Nothing, numMatricula, dr.Try("Pk_ProfessorSumario", 0)))
 
                 Next
 
