@@ -21,7 +21,7 @@ Public Class FreguesiasMISICollection
                     Dim y As Object = p.GetValue(item, Nothing)
                     Select Case w.Comparison
                         Case Comparison.Equals
-                            If Not y.Equals(w.ParameterValue) Then isMatch = True
+                            If Not Object.Equals(y, w.ParameterValue) Then isMatch = True
                     End Select
                 End If
                 If isMatch Then
