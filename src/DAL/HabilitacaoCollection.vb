@@ -32,7 +32,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Object.Equals also compares types, so a Long 5 never equals an
                                 ' Integer 5.
-                                If Not val.Equals(where.ParameterValue) Then
+                                If Not Object.Equals(val, where.ParameterValue) Then
                                     delete = True
                                 End If
                             Case Else
