@@ -24,8 +24,8 @@ Public Class HabilitacaoModuloCollection
             For Each wt As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
                 ' The criterion's column name is looked up by reflection as a public property name
-                ' of the record, so it has to name a property of HabilitacaoModulo exactly.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(wt.ColumnName)
+                ' of the record, so it has to name a property of HabilitacaoModulo, ignoring case.
+                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(wt.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim propValue As Object = pi.GetValue(item, Nothing)
                     ' Only equality is evaluated here. A criterion with any other comparison never
