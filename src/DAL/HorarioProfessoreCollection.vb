@@ -38,7 +38,7 @@ Namespace DAL
                         Dim val As Object = property1.GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case Comparison.Equals
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
