@@ -163,7 +163,11 @@ Namespace DAL
           ' In this mode a cell matches when its start and end times equal those of tempo tmp and
           ' its TempoLectivo is 1. In the other mode TempoLectivo holds the tempo number itself.
           ' tempoL is Nothing when no tempo tmp is defined.
-          If SumariosPorHoraInicioFim Then
+          If SumariosPorHoraInicioFim AndAlso tempoL Is Nothing Then
+
+            selecionado = New DataRow() {}
+
+          ElseIf SumariosPorHoraInicioFim Then
 
             ' DataTable filter expressions take date literals between # in month/day/year order
             ' regardless of the current culture, hence the explicit Month, Day, Year build.
