@@ -35,10 +35,10 @@ Partial Public Class HorariosService
 
         Public ReadOnly Property DataInicio As DateTime
             Get
-                ' Date and time are joined as text and parsed with the current thread culture, so
-                ' the result depends on that culture. A HoraInicio it cannot read throws
-                ' FormatException on every read.
-                Return DateTime.Parse(Dia.To_ddmmyyyy_ZeroPadded() & " " & HoraInicio)
+                ' The time is parsed with the invariant culture and added to the date of Dia, so
+                ' the result does not depend on the thread culture. A HoraInicio it cannot read
+                ' throws FormatException on every read.
+                Return Dia.Date.Add(DateTime.Parse(HoraInicio, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
             End Get
         End Property
 
@@ -46,7 +46,7 @@ Partial Public Class HorariosService
             Get
                 ' Same parse as DataInicio, on the same Dia. Nothing rolls the day over, so an
                 ' HoraTermo earlier than HoraInicio yields a DataTermo before DataInicio.
-                Return DateTime.Parse(Dia.To_ddmmyyyy_ZeroPadded() & " " & HoraTermo)
+                Return Dia.Date.Add(DateTime.Parse(HoraTermo, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
             End Get
         End Property
     End Class
