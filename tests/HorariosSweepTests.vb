@@ -50,6 +50,8 @@ Public Class HorariosSweepTests
             Celula(t, Segunda, 1, "08:30", "09:20")
             Assert.Equal({""}, HorariosService.DaHorarioDia(t.Turma.Pk_Turma, Segunda, TurmaDeQuatro.AnoLetivo, False).Select(Function(h) h.Sala))
             Assert.False(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda, "09:00", "09:50"))
+            ' A request that covers the whole lesson is not free either.
+            Assert.False(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda, "08:00", "10:00"))
             ' Touching edges and another day are free.
             Assert.True(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda, "09:20", "10:10"))
             Assert.True(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda.AddDays(1), "08:30", "09:20"))

@@ -56,10 +56,10 @@ Partial Public Class HorariosService
             Dim hoini As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & inAno.HoraInicio)
             Dim hofim As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & inAno.HoraTermo)
 
-            ' A slot conflicts when its start falls in [hoini, hofim) or its end falls in (hoini,
-            ' hofim]. With a lesson at 09:00–09:50, a request for 09:50–10:40 is free because
-            ' touching edges do not count.
-            If (h_inicio >= hoini AndAlso h_inicio < hofim) OrElse (h_fim > hoini AndAlso h_fim <= hofim) Then
+            ' A slot conflicts when its start falls in [hoini, hofim), its end falls in (hoini,
+            ' hofim], or it covers the whole lesson. With a lesson at 09:00–09:50, a request for
+            ' 09:50–10:40 is free because touching edges do not count.
+            If (h_inicio >= hoini AndAlso h_inicio < hofim) OrElse (h_fim > hoini AndAlso h_fim <= hofim) OrElse (h_inicio <= hoini AndAlso h_fim >= hofim) Then
                 Return False
             End If
             ok = True
