@@ -29,7 +29,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Object.Equals needs the same runtime type, so an Integer 5 does
                                 ' not equal a Long 5 and that item is removed.
-                                If Not propVal.Equals(colvalue.ParameterValue) Then
+                                If Not Object.Equals(propVal, colvalue.ParameterValue) Then
                                     remove = True
                                 End If
                                 Exit Select
