@@ -27,7 +27,7 @@ Public Class ImportacaoPropostumCollection
                     Dim val As Object = propInfo.GetValue(item, Nothing)
                     Select Case wItem.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(wItem.ParameterValue) Then
+                            If Not Object.Equals(val, wItem.ParameterValue) Then
                                 removeItem = True
                             End If
                     End Select
