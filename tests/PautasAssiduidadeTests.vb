@@ -38,6 +38,14 @@ Public Class PautasAssiduidadeTests
                                                                                              UtilService.TipoConfigMXPortaria235.FaltasPorModulo, False)
 
             Assert.Equal({"100 Ana -- 20", "101 Bruno 40 20", "102 Carla -- 40"}, LinhasDaFolha(folha))
+
+            ' Once every student has a grade in M2, M2 has no rows to filter and no column.
+            For Each lmm In t.Linhas(1)
+                Call New LinhaMatriculaModulo(lmm) With {.Nota = 12}.Save("teste")
+            Next
+            folha = New ImpressoesServiceNew().ImprimirPautaAssiduidadePeriodicaComFiltro(Disciplinas(t), Colunas(t), New List(Of Integer) From {t.Curso.Turma.Pk_Turma}, True, 1, True, True, 50, True, False,
+                                                                                        UtilService.TipoConfigMXPortaria235.FaltasPorModulo, False)
+            Assert.Equal({"100 Ana --", "101 Bruno 40", "102 Carla --"}, LinhasDaFolha(folha))
         End Using
     End Sub
 

@@ -193,6 +193,10 @@ Partial Public Class ImpressoesServiceNew
         For i = 0 To ListaNotasEliminadas.Count - 1
             ListaNotas.Remove(ListaNotasEliminadas(i))
         Next
+        ListaNotas.RemoveAll(Function(n)
+                                 Dim p() As String = Split(n, "#")
+                                 Return Not DTOAssLsit.ContainsKey(CInt(p(0)) & "#" & CInt(p(5)) & "#" & CInt(p(2)))
+                             End Function)
 
         Dim maximo As Integer = 0
 
