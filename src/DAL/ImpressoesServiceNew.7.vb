@@ -401,7 +401,7 @@ Partial Public Class ImpressoesServiceNew
                             If CInt(falta("Fk_SituacaoMatricula")) <> 1 AndAlso Not falta("DataSituacao") Is DBNull.Value Then
                                 If dia < falta.Try(Of Date)("DataSituacao", New Date(1900, 1, 1)).Date Then
                                     FaltasContarParaDireito += 1
-                                    FaltasContarParaDireitoTimeSpan += FaltasContarParaDireitoTimeSpan
+                                    FaltasContarParaDireitoTimeSpan += FaltasPossiveisTimeSpan
                                 End If
                             Else
                                 FaltasContarParaDireito += 1
