@@ -75,11 +75,15 @@ Public Class PautasAssiduidadeTests
         dt.Rows.Add("Matemática", "T1", 25, 30, 24, 3, "", 7)
         dt.Rows.Add("Matemática", "T2", 25, 30, 2, 0, "", 7)
         dt.Rows.Add("Inglês", "", 20, 24, 20, 0, "", 8)
+        ' The absence on the second shift still reaches the summary row.
+        dt.Rows.Add("Física", "T1", 20, 24, 10, 0, "", 9)
+        dt.Rows.Add("Física", "T2", 20, 24, 10, 1, "", 9)
 
         Dim folha = New ImpressoesServiceNew().ImpressaoP098_TrataTemposFaltamTurnos_UnificarLinhas(dt)
 
         ' 30 periods less the 26 given: 4 still missing.
-        Assert.Equal({"Matemática  25 30 26 4  -7 1", " T1 0 0 24 0  7 2", " T2 0 0 2 0  7 3", "Inglês  20 24 20 0  8 30"}, LinhasDaFolha(folha))
+        Assert.Equal({"Matemática  25 30 26 4  -7 1", " T1 0 0 24 0  7 2", " T2 0 0 2 0  7 3", "Inglês  20 24 20 0  8 30",
+                      "Física  20 24 20 4  -9 31", " T1 0 0 10 0  9 32", " T2 0 0 10 0  9 33"}, LinhasDaFolha(folha))
     End Sub
 
 End Class

@@ -345,7 +345,7 @@ Namespace DAL
                         Dim NumHorasAnoLectivo As Double = 0
                         Dim TemposLeccionados As Double = 0
                         Dim TemposEmFalta As Double = 0
-                        Dim lDTRowsDisciplina As DataRow() = DT.Select("IDOfertaCurr = " & IDOferta & " AND Disciplina = '" & Disciplina & "'")
+                        Dim lDTRowsDisciplina As DataRow() = DT.Select("IDOfertaCurr = " & IDOferta & " AND Disciplina = '" & Disciplina.Replace("'", "''") & "'")
                         For Each DR As Data.DataRow In lDTRowsDisciplina
                             ' Assigned, not summed: this holds the value from the last row, on the
                             ' assumption that all rows of a subject share the yearly total.
@@ -362,7 +362,7 @@ Namespace DAL
                             Dim DiferençaTempos As Double = UtilService.Arredonda(NumHorasAnoLectivo - TemposLeccionados, 2)
                             If DiferençaTempos < 0 Then Continue For
 
-                            Dim lDTRowsFalta As DataRow() = DT.Select("IDOfertaCurr = " & IDOferta & " AND Disciplina = '" & Disciplina & "' AND TemposEmFalta > 0")
+                            Dim lDTRowsFalta As DataRow() = DT.Select("IDOfertaCurr = " & IDOferta & " AND Disciplina = '" & Disciplina.Replace("'", "''") & "' AND TemposEmFalta > 0")
 
                             For Each DR As Data.DataRow In lDTRowsFalta
                                 DR("TemposEmFalta") = DiferençaTempos
@@ -412,16 +412,18 @@ Namespace DAL
                     Dim IDOfert As Integer = infox(0)
                     Dim NomeDis As String = infox(1)
 
-                    Dim RowsOfertas As DataRow() = DT.Select("IDOfertaCurr = " & IDOfert & " AND Disciplina = '" & NomeDis & "'")
+                    Dim RowsOfertas As DataRow() = DT.Select("IDOfertaCurr = " & IDOfert & " AND Disciplina = '" & NomeDis.Replace("'", "''") & "'")
 
 
                     ' A single row needs no summary row.
                     If RowsOfertas.Count > 1 Then 'Se forem todas ao aluno, não há repetição de linhas!
 
                         Dim TemposLeccionadosX As Double = 0
+                        Dim TemposEmFaltaX As Double = 0
 
                         For Each drx As DataRow In RowsOfertas
                             TemposLeccionadosX += drx.Try(Of Double)("TemposLeccionados", 0)
+                            TemposEmFaltaX = Math.Max(TemposEmFaltaX, drx.Try(Of Double)("TemposEmFalta", 0))
                         Next
 
                         ' Ordem steps by 10, so Ordem - 9 puts the summary row just before the
@@ -433,7 +435,7 @@ Namespace DAL
                         ' columns in this order, with Ordem last. The offer id is negated, so for
                         ' a nonzero id the IDOfertaCurr filters for this offer do not pick up the
                         ' summary row.
-                        DT.Rows.Add(RowsOfertas(0).Try(Of String)("Disciplina", ""), "", RowsOfertas(0).Try(Of Double)("NumHorasAnoLectivo", 0), RowsOfertas(0).Try(Of Double)("TemposAnoLectivo", 0), UtilService.Arredonda(TemposLeccionadosX, 2), RowsOfertas(0).Try(Of Double)("TemposEmFalta", 0), RowsOfertas(0).Try(Of String)("DataPrevistaConclusao", ""), (-1 * IDOfert), OrdemX)
+                        DT.Rows.Add(RowsOfertas(0).Try(Of String)("Disciplina", ""), "", RowsOfertas(0).Try(Of Double)("NumHorasAnoLectivo", 0), RowsOfertas(0).Try(Of Double)("TemposAnoLectivo", 0), UtilService.Arredonda(TemposLeccionadosX, 2), TemposEmFaltaX, RowsOfertas(0).Try(Of String)("DataPrevistaConclusao", ""), (-1 * IDOfert), OrdemX)
 
                         ' Detail rows keep only their own TemposLeccionados. The yearly, absence
                         ' and name values move to the summary row, so they are shown once per
