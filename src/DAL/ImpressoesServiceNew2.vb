@@ -1599,6 +1599,7 @@ Public Class ImpressoesServiceNew2
             For Each registo In RegistosFaltas.Where(Function(x) x.PK_Matricula = IDMatricula AndAlso x.Data_Falta.To_ddmmyyyy_ZeroPadded = DataOutput AndAlso x.HoraInicio = HoraInicio AndAlso x.HoraFim = HoraFim)
 
                 If Not ListaFaltas.Contains(registo.FK_TipoFalta) Then Continue For
+                ModuloCurricularTXT = ""
 
                 ' Module codes are cached by module ID, so each ModuloCurricular is loaded only
                 ' once.
