@@ -27,9 +27,9 @@ Namespace DAL
 
                 For Each whereClause As SubSonic.Where In wheres
                     Dim shouldRemove As Boolean = False
-                    ' Each where column name must be the name of a readable property of
-                    ' InteracaoSIGELOG. Otherwise propInfo is Nothing.
-                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType.GetProperty(whereClause.ColumnName)
+                    ' Each where column name must match, ignoring case, the name of a readable
+                    ' public property of InteracaoSIGELOG. Otherwise propInfo is Nothing.
+                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType.GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                     If (propInfo.CanRead) Then
                         Dim propertyValue As Object = propInfo.GetValue(item, Nothing)
