@@ -26,12 +26,12 @@ Public Class LicencaWebCollection
 			Dim item As LicencaWeb = Me(i)
 			For Each where As SubSonic.Where In wheres
 				Dim comparison As Boolean = False
-				Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+				Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
 				If prop.CanRead Then
 					Dim compare As Object = prop.GetValue(item, Nothing)
 					Select Case where.Comparison
 						Case SubSonic.Comparison.Equals
-							If Not compare.Equals(where.ParameterValue) Then
+							If Not Object.Equals(compare, where.ParameterValue) Then
 								comparison = True
 							End If
 					End Select
