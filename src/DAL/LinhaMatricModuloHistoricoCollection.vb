@@ -44,7 +44,7 @@ Public Class LinhaMatricModuloHistoricoCollection
                     select case whereClause.Comparison
                         Case Comparison.Equals
                             ' if they're not the same, remove the item
-                            if not columnValue.Equals(whereClause.ParameterValue) Then
+                            if not Object.Equals(columnValue, whereClause.ParameterValue) Then
                                 removeItem = True
                             End If
                     End Select
