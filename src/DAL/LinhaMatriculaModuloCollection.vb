@@ -13,14 +13,14 @@ Namespace DAL
 				Dim item As LinhaMatriculaModulo = Me(i)
 				For Each whereItem As Where In wheres
 					Dim remove As Boolean = False
-					Dim pi As PropertyInfo = item.[GetType]().GetProperty(whereItem.ColumnName)
+					Dim pi As PropertyInfo = item.[GetType]().GetProperty(whereItem.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
 					If pi.CanRead Then
 						Dim value As Object = pi.GetValue(item, Nothing)
 						Select Case whereItem.Comparison
 							Case Comparison.Equals
 								' Object.Equals needs matching types, so Integer 5 never equals
 								' Long 5.
-								If Not value.Equals(whereItem.ParameterValue) Then
+								If Not [Object].Equals(value, whereItem.ParameterValue) Then
 									remove = True
 								End If
 								Exit Select
