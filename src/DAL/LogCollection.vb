@@ -27,7 +27,7 @@ Namespace DAL
 
                         Select Case whereItem.Comparison
                             Case Comparison.Equals
-                                If Not compareTo.Equals(whereItem.ParameterValue) Then
+                                If Not Object.Equals(compareTo, whereItem.ParameterValue) Then
                                     removeItem = True
                                 End If
                             Case Else
