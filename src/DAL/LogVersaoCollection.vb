@@ -27,7 +27,7 @@ Public Class LogVersaoCollection
                     ' Only Equals clauses can remove items; other comparisons keep them.
                     Select Case whereClause.Comparison
                         Case Comparison.Equals
-                            If Not currentValue.Equals(whereClause.ParameterValue) Then
+                            If Not Object.Equals(currentValue, whereClause.ParameterValue) Then
                                 removeItem = True
                             End If
                     End Select
