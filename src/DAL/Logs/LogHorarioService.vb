@@ -111,8 +111,14 @@ Namespace DAL.Logs
                 ' The table is written as text and read back, so the stored bytes are that text's
                 ' encoded form. Any failure here saves the entry without a file.
                 Dim tempFile As String = My.Computer.FileSystem.GetTempFileName
-                System.IO.File.WriteAllText(tempFile, data)
-                SetLog(task, descr, AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication, System.IO.File.ReadAllBytes(tempFile), "{0}.xml".FormatWith(task))
+                Dim bytes As Byte()
+                Try
+                    System.IO.File.WriteAllText(tempFile, data)
+                    bytes = System.IO.File.ReadAllBytes(tempFile)
+                Finally
+                    System.IO.File.Delete(tempFile)
+                End Try
+                SetLog(task, descr, AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication, bytes, "{0}.xml".FormatWith(task))
             Catch ex As Exception
                 SetLog(task, descr, AnoTurma, Turma, Disciplina, Professor, DataInicio, DataTermo, Aplication)
             End Try
@@ -211,7 +217,9 @@ Namespace DAL.Logs
                         ' Skip
                     Case LogType.Archived
                         For Each ID As Integer In log.Item2
-                            ds.Tables.Add(GetLogAsDataTableFromArchive(ID))
+                            Dim tab As DataTable = GetLogAsDataTableFromArchive(ID)
+                            If ds.Tables.Contains(tab.TableName) Then tab.TableName = ""
+                            ds.Tables.Add(tab)
                         Next
                 End Select
             Next
@@ -304,14 +312,14 @@ Namespace DAL.Logs
 
         Private Function GetLogAsString(ByVal [file] As Byte(), ByVal description As String) As String
 
-            ' A file that isn't gzip is decoded with the system default code page instead. A
+            ' A file that isn't gzip is decoded as UTF-8 text instead. A
             ' missing file falls through to the description.
             If [file] IsNot Nothing Then
                 Try
                     Return DescomprimeLog([file])
                 Catch ex As Exception
                     Try
-                        Return System.Text.Encoding.Default.GetString([file])
+                        Return System.Text.Encoding.UTF8.GetString([file])
                     Catch
                         ' Skip
                     End Try
