@@ -29,9 +29,9 @@ Public Class MatriculaAlunoAssiduidadeFCTCollection
             Dim item As MatriculaAlunoAssiduidadeFCT = Me(i)
             For Each col As Where In wheres
                 Dim remove As Boolean = False
-                ' ColumnName is looked up as a property name by reflection, so it has to match a
-                ' public property of this class exactly.
-                Dim pInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName)
+                ' ColumnName is looked up as a property name by reflection, ignoring case, so it has
+                ' to match a public property of this class apart from letter case.
+                Dim pInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pInfo.CanRead Then
                     Dim val As Object = pInfo.GetValue(item, Nothing)
                     Select Case col.Comparison
