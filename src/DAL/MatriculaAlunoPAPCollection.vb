@@ -37,7 +37,7 @@ Namespace DAL
 
 							Case Comparison.Equals
 								' The types must match: a boxed Integer 5 does not equal a Long 5.
-								If Not _propertyValue.Equals(_Where.ParameterValue) Then
+								If Not Object.Equals(_propertyValue, _Where.ParameterValue) Then
 									remove = True
 								End If
 						End Select
