@@ -24,7 +24,7 @@ Namespace DAL
                         Dim val As Object = pi.GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case Comparison.Equals
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     bRemove = True
                                 End If
                         End Select
