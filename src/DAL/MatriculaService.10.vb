@@ -43,6 +43,10 @@ Partial Public Class MatriculaService
             End If
         End If
 
+        If (ListaDM.Count() = 0) Then
+            Return ListaLMM
+        End If
+
         ' In SQL, NULL <> 0 is not true, so module lines with a null Nota are excluded along with
         ' zero grades. No DISTINCT is applied, so a line can be returned once per matching module
         ' line.
