@@ -120,7 +120,7 @@ Partial Public Class MatriculaService
 
             ' Only the first row's grade decides the fallback. A non-zero grade there means no
             ' earlier year is consulted.
-            If CDbl(DSNota.Tables(0).Rows(0).Item("Nota")) = 0 Then
+            If DSNota.Tables(0).Rows(0).Item("Nota") Is DBNull.Value OrElse CDbl(DSNota.Tables(0).Rows(0).Item("Nota")) = 0 Then
                 'Nota =0
 
                 ' Proxima Nota é de zero procura na turma anterior Disciplinar dode que veio por recuperação a mesma
@@ -158,7 +158,7 @@ Partial Public Class MatriculaService
                         ' _IDLinhaMatricula switches to the earlier line only when that grade is
                         ' non-zero. If every earlier grade is also 0, the rows returned are those
                         ' of the requested line.
-                        If CDbl(DSAnterior.Tables(0).Rows(0).Item("Nota")) <> 0 Then
+                        If DSAnterior.Tables(0).Rows.Count <> 0 AndAlso DSAnterior.Tables(0).Rows(0).Try(Of Double)("Nota", 0) <> 0 Then
                             _IDLinhaMatricula = CInt(DSAnterior.Tables(0).Rows(0).Item("Pk_LinhaMatricula"))
                         Else
                             ' um ano mais tarde ???
@@ -175,7 +175,7 @@ Partial Public Class MatriculaService
                .And(Matricula.Columns.Fk_Aluno).IsEqualTo(lFK_Aluno) _
                .And(DistribuicaoModulo.Columns.Fk_ModuloCurricular).IsEqualTo(IDModulo) _
                .ExecuteDataSet
-                            If CDbl(DSAnterior.Tables(0).Rows(0).Item("Nota")) <> 0 Then
+                            If DSAnterior.Tables(0).Rows.Count <> 0 AndAlso DSAnterior.Tables(0).Rows(0).Try(Of Double)("Nota", 0) <> 0 Then
                                 _IDLinhaMatricula = CInt(DSAnterior.Tables(0).Rows(0).Item("Pk_LinhaMatricula"))
                             End If
 
@@ -196,7 +196,7 @@ Partial Public Class MatriculaService
                            .And(DistribuicaoModulo.Columns.Fk_ModuloCurricular).IsEqualTo(IDModulo) _
                            .ExecuteDataSet
 
-                        If CDbl(DSAnterior.Tables(0).Rows(0).Item("Nota")) <> 0 Then
+                        If DSAnterior.Tables(0).Rows.Count <> 0 AndAlso DSAnterior.Tables(0).Rows(0).Try(Of Double)("Nota", 0) <> 0 Then
                             _IDLinhaMatricula = CInt(DSAnterior.Tables(0).Rows(0).Item("Pk_LinhaMatricula"))
                         End If
 
