@@ -65,7 +65,7 @@ Public Class MatriculaTests
     Public Sub TwoStudentsEnrolledAppearInTheClassGradeSheet()
         Using bd = BasesDeDados.Actualizadas()
             CriaTurma()
-            Matricular("Ana Maria de Sousa", 501, 1)
+            Dim m = Matricular("Ana Maria de Sousa", 501, 1)
             Matricular("Bruno Dias", 502, 2)
 
             Dim pauta = S.GeraPautaDaTurma(Turma.Pk_Turma, S.DaListaValoresOfertaCurricular(Turma.Pk_Turma), New Date(Ano, 9, 15))
@@ -77,6 +77,12 @@ Public Class MatriculaTests
             Assert.Equal(1, ana.T1)
             Assert.StartsWith(Oferta.Pk_OfertaCurricular & "#", ana.OCLM1)
             Assert.Equal("0#0", ana.OCLM2)
+
+            ' A second line of Ana's in the same offer, as a shift change leaves, still lists her once.
+            Dim linha As New LinhaMatricula(LinhaMatricula.Columns.Fk_Matricula, m.Pk_Matricula)
+            Call New LinhaMatricula() With {.Fk_Matricula = linha.Fk_Matricula, .Fk_OfertaTurno = linha.Fk_OfertaTurno, .Fk_SituacaoMatricula = 1}.Save("teste")
+            pauta = S.GeraPautaDaTurma(Turma.Pk_Turma, S.DaListaValoresOfertaCurricular(Turma.Pk_Turma), New Date(Ano, 9, 15))
+            Assert.Equal({501, 502}, pauta.Select(Function(l) l.Processo).OrderBy(Function(p) p).ToArray())
         End Using
     End Sub
 

@@ -135,8 +135,12 @@ Partial Public Class MatriculaService
 
         'guardar os alunos
         Dim lAlunos As New List(Of Integer)
-        For Each row As DataRow In dsDados.Tables(0).Rows
-            lAlunos.Add(row("FK_Aluno"))
+        For Each row As DataRow In dsDados.Tables(0).Select()
+            If lAlunos.Contains(CInt(row("FK_Aluno"))) Then
+                row.Delete()
+            Else
+                lAlunos.Add(row("FK_Aluno"))
+            End If
         Next
 
         If (lAlunos.Count = 0) Then
@@ -161,6 +165,7 @@ Partial Public Class MatriculaService
             For Each row As DataRow In dsDadosFCT.Tables(0).Rows
                 ' Added before the next offer is queried, so its NotIn already excludes this
                 ' student.
+                If lAlunos.Contains(CInt(row("FK_Aluno"))) Then Continue For
                 lAlunos.Add(row("FK_Aluno"))
                 ' Values go in by position and must follow the five columns chosen in the first
                 ' query: line, status, student, enrolment, class number.
@@ -200,7 +205,7 @@ Partial Public Class MatriculaService
                     If UCase(arrSplit1(1)) <> "DE" And UCase(arrSplit1(1)) <> "DA" And UCase(arrSplit1(1)) <> "DO" Then
                         lNomeAbreviado = arrSplit1(0) & " " & arrSplit1(1) & " " & arrSplit1(UBound(arrSplit1, 1))
                     Else
-                        lNomeAbreviado = arrSplit1(0) & " " & arrSplit1(2) & " " & arrSplit1(UBound(arrSplit1, 1))
+                        lNomeAbreviado = arrSplit1(0) & " " & arrSplit1(2) & If(UBound(arrSplit1, 1) > 2, " " & arrSplit1(UBound(arrSplit1, 1)), "")
                     End If
             End Select
             ' Processo and age are turned back into integers with CInt after the split, so
