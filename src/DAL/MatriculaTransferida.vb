@@ -26,8 +26,8 @@ Public Class MatriculaTransferidaCollection
 			For Each test As [Where] In Me.wheres
 				Dim shouldRemove As Boolean = False
 				' ColumnName is used as a property name, so it must match a property declared on
-				' MatriculaTransferida exactly.
-				Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+				' MatriculaTransferida, ignoring case.
+				Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
 				If pi.CanRead Then
 					Dim val As Object = pi.GetValue(item, Nothing)
 					' Only Equals is evaluated; any other comparison never removes an item.
