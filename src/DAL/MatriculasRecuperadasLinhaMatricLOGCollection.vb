@@ -30,7 +30,7 @@ Public Class MatriculasRecuperadasLinhaMatricLOGCollection
                         ' Only Equals conditions can remove an item; other comparisons are ignored
                         ' here.
                         Case Comparison.Equals
-                            If Not propVal.Equals(avWhere.ParameterValue) Then
+                            If Not Object.Equals(propVal, avWhere.ParameterValue) Then
                                 'not a match, so remove it
                                 remove = True
                             End If
