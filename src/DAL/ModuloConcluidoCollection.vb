@@ -41,7 +41,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Boxed Equals also compares types, so an Integer 1 does not equal
                                 ' a Long 1.
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     shouldDelete = True
                                 End If
                         End Select
