@@ -23,7 +23,7 @@ Public Class ModuloCurricularExtensaoCollection
             ' Conditions are combined with AND: one failing condition is enough to drop the item.
             For Each where As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)
@@ -34,7 +34,7 @@ Public Class ModuloCurricularExtensaoCollection
                             ' Compares the boxed property value to the parameter with
                             ' Object.Equals, so the parameter must be of the property's type. For
                             ' example, Integer 5 does not equal Long 5.
-                            If Not value.Equals(where.ParameterValue) Then
+                            If Not Object.Equals(value, where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
