@@ -29,9 +29,9 @@ Public Function Filter() As ModuloDisciplinaCollection
 
         For Each w As SubSonic.Where in Me.wheres
             dim match as boolean = false
-            ' GetProperty is case-sensitive, so a where's ColumnName must spell the property name
-            ' exactly.
-            Dim property1 As System.Reflection.PropertyInfo = u.GetType().GetProperty(w.ColumnName)
+            ' The property is looked up ignoring case, so a where's ColumnName may differ from the
+            ' property name in casing only.
+            Dim property1 As System.Reflection.PropertyInfo = u.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
             If property1.CanRead Then
                 Dim value As Object = property1.GetValue(u, Nothing)
                 select case w.Comparison
@@ -39,7 +39,7 @@ Public Function Filter() As ModuloDisciplinaCollection
                     Case SubSonic.Comparison.Equals
                         ' Equals on a boxed value also compares types: an Integer property never
                         ' equals a Long parameter of the same number.
-                        If Not value.Equals(w.ParameterValue) Then match = true
+                        If Not Object.Equals(value, w.ParameterValue) Then match = true
                 
                 End Select
             End If
