@@ -108,6 +108,9 @@ Namespace DAL
       End If
       Dim tservice As New TurmaService()
       Dim ListaIdOfertaTurno As List(Of Integer) = tservice.DaListaOfertaTurnoDisciplinaTurma(idTurma, idDisciplina, idComponente)
+      If Not ListaIdOfertaTurno.Any Then
+        Return New List(Of Integer)
+      End If
 
 
       Dim dt = DB.Select(ProfessorTurno.Columns.Activo, ProfessorTurno.Columns.Inicio, ProfessorTurno.Columns.ModulosNaoLecionados).From(OfertaTurno.Schema) _
@@ -245,7 +248,7 @@ Namespace DAL
     ''' </summary>
     Public Function VerificaModuloNaoLecionadoProfessor(ListaidModuloCurricular As List(Of Integer), LidProfessor As List(Of Integer), idTurma As Integer, FKOfertaTurno As Integer) As Dictionary(Of Integer, List(Of Integer))
       Dim lista As New Dictionary(Of Integer, List(Of Integer))
-      If ListaidModuloCurricular.Count = 0 Then
+      If ListaidModuloCurricular.Count = 0 OrElse LidProfessor.Count = 0 Then
         Return lista
       End If
       Dim sql As String
