@@ -40,13 +40,14 @@ Partial Public Class ModuloServiceNew
             ' matrix. Grouping keeps one row per module and code.
             SQLStr &= "GROUP BY " & ModuloCurricular.Pk_ModuloCurricularColumn.QualifiedName & ", " & ModuloCurricular.CodigoColumn.QualifiedName & " "
             Dim TabelaModulos As DataTable = SQL.Q(BdItem.BDeAluno, SQLStr, SQL.Parameter("FKDisciplina", FKDisciplina))
+            Dim LGravados As New HashSet(Of Integer)
             For Each l As DALDTOs.DTOModuloExtensao In Ldto
                 Dim nmec As New ModuloCurricularExtensao(0)
                 nmec.Fk_Escola = FKEscola
                 nmec.Fk_Disciplina = FKDisciplina
                 nmec.Fk_Modulo = l._FKModuloCurricular
                 nmec.AnoLetivoInicial = AnoInicial
-                nmec.Save(UtilizadorLOG)
+                If LGravados.Add(CInt(l._FKModuloCurricular)) Then nmec.Save(UtilizadorLOG)
                 ' Each chosen module is also saved for every other module of this subject that has
                 ' the same code. For example, if code X exists as modules 10 and 12 and the DTO
                 ' holds 10, rows are saved for 10 and for 12. The "Codigo" and
@@ -58,7 +59,7 @@ Partial Public Class ModuloServiceNew
                     nme.Fk_Disciplina = FKDisciplina
                     nme.Fk_Modulo = DataRows.Try(r, ModuloCurricular.Columns.Pk_ModuloCurricular, 0)
                     nme.AnoLetivoInicial = AnoInicial
-                    nme.Save(UtilizadorLOG)
+                    If LGravados.Add(CInt(nme.Fk_Modulo)) Then nme.Save(UtilizadorLOG)
                 Next
             Next
         End If
