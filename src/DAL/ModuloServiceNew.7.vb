@@ -253,6 +253,7 @@ Namespace DAL
             strSql &= "FROM " & Tables.ModuloConcluido & " "
             strSql &= "WHERE (" & ModuloConcluido.Fk_TurmaColumn.QualifiedName & " IN (@FKTurma1, @FKTurma2, @FKTurma3)) AND ("
             strSql &= ModuloConcluido.Fk_DisciplinaColumn.QualifiedName & " = @FKDisciplina) AND (" & ModuloConcluido.Fk_ComponenteFormacaoColumn.QualifiedName & " = @FKComponenteFormacao) "
+            strSql &= " AND (" & ModuloConcluido.DeletedOnColumn.QualifiedName & " IS NULL) "
 
             Dim DT As DataTable = SQL.Q(BdItem.InovarDB, strSql,
                         SQL.Parameter("FKDisciplina", FKDisciplina),
