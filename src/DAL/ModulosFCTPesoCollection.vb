@@ -33,7 +33,7 @@ Public Function Filter() As ModulosFCTPesoCollection
                 select case w.Comparison
                 
                     Case SubSonic.Comparison.Equals
-                        If Not value.Equals(w.ParameterValue) Then match = true
+                        If Not Object.Equals(value, w.ParameterValue) Then match = true
                 
                 End Select
             End If
