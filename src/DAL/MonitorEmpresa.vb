@@ -22,7 +22,7 @@ Namespace DAL
 				For Each w As [Where] In wheres
 					Dim removeItem As Boolean = False
 
-					Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+					Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim val As Object = prop.GetValue(item, Nothing)
 						Select Case w.Comparison
@@ -30,7 +30,7 @@ Namespace DAL
 								' Compares the boxed values with Equals, so the types must match
 								' as well: an Integer 5 against a Long 5 counts as unequal and
 								' removes the item.
-								If Not val.Equals(w.ParameterValue) Then
+								If Not Object.Equals(val, w.ParameterValue) Then
 									removeItem = True
 								End If
 						End Select
