@@ -22,7 +22,7 @@ Namespace DAL
 						Dim val As Object = prop.GetValue(item, Nothing)
 						Select Case w.Comparison
 							Case Comparison.Equals
-								If Not val.Equals(w.ParameterValue) Then
+								If Not Object.Equals(val, w.ParameterValue) Then
 									removeItem = True
 								End If
 						End Select
