@@ -34,7 +34,7 @@ Namespace DAL
                     Dim del As Boolean = False
                     ' ColumnName is resolved as a property name through reflection, so it has to
                     ' name a readable public property of NivelEnsino.
-                    Dim prop As Reflection.PropertyInfo = oItem.GetType.GetProperty(iWhere.ColumnName)
+                    Dim prop As Reflection.PropertyInfo = oItem.GetType.GetProperty(iWhere.ColumnName, Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
 
                     If prop.CanRead Then
                         Dim value = prop.GetValue(oItem, Nothing)
@@ -44,7 +44,7 @@ Namespace DAL
                                 ' never equal to a Long parameter holding the same number, so such
                                 ' an item is removed. For example, the condition Ordem = 2 over
                                 ' items with Ordem 1, 2 and 3 leaves only the item with 2.
-                                If Not value.Equals(iWhere.ParameterValue) Then del = True
+                                If Not Object.Equals(value, iWhere.ParameterValue) Then del = True
                         End Select
                     End If
                     If del Then
