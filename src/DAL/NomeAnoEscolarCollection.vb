@@ -28,7 +28,7 @@ Namespace DAL
                 Dim oItem As NomeAnoEscolar = Me(iCount)
                 For Each iWhere As Where In wheres
                     Dim del As Boolean = False
-                    Dim prop As Reflection.PropertyInfo = oItem.GetType.GetProperty(iWhere.ColumnName)
+                    Dim prop As Reflection.PropertyInfo = oItem.GetType.GetProperty(iWhere.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase)
 
                     If prop.CanRead Then
                         Dim value = prop.GetValue(oItem, Nothing)
