@@ -32,10 +32,10 @@ Public Class NumeroInternoENECollection
             For Each [where] As Where In wheres
                 Dim remove As Boolean = False
 
-                ' ColumnName is looked up as a public property of the item. It must use the
-                ' property spelling, e.g. Fk_Aluno, rather than the database name FK_Aluno held in
-                ' Columns.
-                Dim prop As PropertyInfo = item.GetType().GetProperty([where].ColumnName)
+                ' ColumnName is looked up as a public property of the item, ignoring case, so the
+                ' property spelling, e.g. Fk_Aluno, and the database name FK_Aluno held in
+                ' Columns both match.
+                Dim prop As PropertyInfo = item.GetType().GetProperty([where].ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     ' Only Comparison.Equals is evaluated; any other comparison leaves the item in
@@ -46,7 +46,7 @@ Public Class NumeroInternoENECollection
                         ' such as AnoLectivo equals an Integer parameter 5, but never a Long 5 or
                         ' the String "5". Because null integer columns read as 0, a condition on 0
                         ' also keeps rows where the column is null.
-                        If Not val.Equals([where].ParameterValue) Then remove = True
+                        If Not Object.Equals(val, [where].ParameterValue) Then remove = True
                     End Select
                 End If
 
