@@ -21,7 +21,7 @@ Public Class OfertaCurricularDordaZoCollection
             Dim item As OfertaCurricularDordaZo = Me(i)
             For Each whereItem As Where In Me.wheres
                 Dim removeItem As Boolean = False
-                Dim pi = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim pi = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If (pi.CanRead) Then
                     Dim val = pi.GetValue(item, Nothing)
                     Select Case whereItem.Comparison
