@@ -29,12 +29,12 @@ Public Class OfertaTurnoCollection
             Dim item As OfertaTurno = Me(i)
             For Each [where] As Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim val = item.GetType().GetProperty([where].ColumnName)
+                Dim val = item.GetType().GetProperty([where].ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If (val.CanRead) Then
                     Dim origVal = val.GetValue(item, Nothing)
                     Select Case [where].Comparison
                         Case Comparison.Equals
-                            If (Not origVal.Equals([where].ParameterValue)) Then
+                            If (Not Object.Equals(origVal, [where].ParameterValue)) Then
                                 remove = True
                             End If
                     End Select
