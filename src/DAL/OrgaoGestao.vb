@@ -23,9 +23,9 @@ Namespace DAL
             For i As Integer = Me.Count - 1 To 0 Step -1
                 Dim item As OrgaoGestao = Me(i)
                 For Each wt As Where In Me.wheres
-                    ' This starts False, so an item passes a condition only through a matching
-                    ' Equals. Any other comparison, or a property that cannot be read, removes the
-                    ' item.
+                    ' This starts False, so an item passes an Equals condition only when it matches.
+                    ' Other comparisons are not applied here and pass every item. A property that
+                    ' cannot be read removes the item.
                     Dim compare As Boolean = False
                     Dim val As Object
                     ' ColumnName is matched to a property name exactly, including case. It must be
@@ -39,6 +39,8 @@ Namespace DAL
                                 ' The property value must not be Nothing. Boxed values also
                                 ' compare by type, so a CodigoDAPP of 5 does not equal a Long 5.
                                 compare = val.Equals(wt.ParameterValue)
+                            Case Else
+                                compare = True
                         End Select
                     End If
                     If Not compare Then
