@@ -1,6 +1,7 @@
 Imports System
 Imports System.Collections.Generic
 Imports System.Data
+Imports System.Reflection
 Imports System.Xml.Serialization
 Imports SubSonic
 Imports SubSonic.Utilities
@@ -24,16 +25,16 @@ Namespace DAL
                 For Each wt As Where In Me.wheres
                     Dim shouldRemove As Boolean = False
                     Dim val As Object
-                    ' ColumnName must match a property name exactly, including case (Pk_Perfil,
-                    ' not PK_Perfil).
-                    Dim pi = item.GetType().GetProperty(wt.ColumnName)
+                    ' ColumnName is matched to a property name ignoring case (PK_Perfil finds
+                    ' Pk_Perfil).
+                    Dim pi = item.GetType().GetProperty(wt.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         val = pi.GetValue(item, Nothing)
                         Select Case wt.Comparison
                             Case Comparison.Equals
-                                ' The value must not be Nothing, yet Designacao is nullable. Other
+                                ' The value may be Nothing, as Designacao is nullable. Other
                                 ' comparisons and unreadable properties keep the item.
-                                If Not val.Equals(wt.ParameterValue) Then shouldRemove = True
+                                If Not Object.Equals(val, wt.ParameterValue) Then shouldRemove = True
                         End Select
                     End If
                     If shouldRemove Then
