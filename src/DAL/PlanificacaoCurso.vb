@@ -26,9 +26,9 @@ Namespace DAL
                 Dim item As PlanificacaoCurso = Me(i)
                 For Each where As SubSonic.Where In wheres
                     Dim remove As Boolean = False
-                    ' The condition's ColumnName is matched against a property name by reflection,
-                    ' which is case-sensitive by default.
-                    Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                    ' The condition's ColumnName is matched against a public instance property name by
+                    ' reflection, ignoring case.
+                    Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         ' Only Equals conditions can remove an item; any other comparison type
