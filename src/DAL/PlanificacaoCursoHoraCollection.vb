@@ -21,14 +21,14 @@ Namespace DAL
                 Dim item As PlanificacaoCursoHora = Me(i)
                 For Each w As SubSonic.Where In wheres
                     Dim remove As Boolean = False
-                    ' w.ColumnName is matched against a property name of the item, not against a
-                    ' database column name.
-                    Dim p As Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
-                    If p.CanRead Then
+                    ' w.ColumnName is matched against a property name of the item, ignoring case, so
+                    ' a database column name that differs from it only in case matches too.
+                    Dim p As Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                    If p IsNot Nothing AndAlso p.CanRead Then
                         Dim value As Object = p.GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case SubSonic.Comparison.Equals
-                                If value.Equals(w.ParameterValue) = False Then
+                                If Object.Equals(value, w.ParameterValue) = False Then
                                     remove = True
                                 End If
                                 Exit Select
