@@ -40,12 +40,12 @@ Partial Public Class ProfessorService
 
         ' NotIn uses the list built so far, so this step must run after the turno step. The
         ' Contains check keeps the list free of duplicates either way.
-        Dim DtDiretorTurmas As DataTable = DB.Select(New Aggregate(Turma.Fk_ProfessorDirectorCursoColumn, "IDProfessor", AggregateFunction.GroupBy)).From(Turma.Schema).Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(Turma.Columns.Fk_ProfessorDirectorCurso).NotIn(ListaProfessores).ExecuteDataSet().Tables(0)
+        Dim DtDiretorTurmas As DataTable = DB.Select(New Aggregate(Turma.Fk_ProfessorDirectorCursoColumn, "IDProfessor", AggregateFunction.GroupBy)).From(Turma.Schema).Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(Turma.Columns.Fk_ProfessorDirectorCurso).NotIn(If(ListaProfessores.Count = 0, New List(Of Integer) From {0}, ListaProfessores)).ExecuteDataSet().Tables(0)
         For Each Linha As DataRow In DtDiretorTurmas.Rows
             If Not ListaProfessores.Contains(Linha.Item("IDProfessor")) Then ListaProfessores.Add(Linha.Item("IDProfessor"))
         Next
 
-        Dim DtDocenteApoiosEducaticvos As DataTable = DB.Select(New Aggregate(FichaAlunoApoio.Fk_ProfessorApoioColumn, "IDProfessor", AggregateFunction.GroupBy)).From(FichaAlunoApoio.Schema).Where(FichaAlunoApoio.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(FichaAlunoApoio.Columns.Fk_ProfessorApoio).NotIn(ListaProfessores).ExecuteDataSet().Tables(0)
+        Dim DtDocenteApoiosEducaticvos As DataTable = DB.Select(New Aggregate(FichaAlunoApoio.Fk_ProfessorApoioColumn, "IDProfessor", AggregateFunction.GroupBy)).From(FichaAlunoApoio.Schema).Where(FichaAlunoApoio.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(FichaAlunoApoio.Columns.Fk_ProfessorApoio).NotIn(If(ListaProfessores.Count = 0, New List(Of Integer) From {0}, ListaProfessores)).ExecuteDataSet().Tables(0)
         For Each Linha As DataRow In DtDocenteApoiosEducaticvos.Rows
             If Not ListaProfessores.Contains(Linha.Item("IDProfessor")) Then ListaProfessores.Add(Linha.Item("IDProfessor"))
         Next
