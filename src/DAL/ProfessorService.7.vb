@@ -52,6 +52,7 @@ Namespace DAL
             For Each Data As DataRow In Dtable.Rows
 
                 Dim IDProfessor As Int32 = DataRows.Try(Data, "IDProfessor", 0)
+                If Listaple.Contains(IDProfessor) Then Continue For
                 ' List.Find returns Nothing when no loaded teacher has this ID. The row is still
                 ' added, with an empty name.
                 Dim DadosProf As BriteRix.DALIDENT.Professor = listadeprofessores.Find(Function(ii) ii.Pk_Professor = IDProfessor)
@@ -82,6 +83,7 @@ Namespace DAL
             For Each Data As DataRow In Dtable.Rows
 
                 Dim IDProfessor As Int32 = DataRows.Try(Data, "IDProfessor", 0)
+                If Listaple.Contains(IDProfessor) Then Continue For
                 Dim DadosProf As BriteRix.DALIDENT.Professor = listadeprofessores.Find(Function(ii) ii.Pk_Professor = IDProfessor)
                 Dim nome As String = ""
                 If (DadosProf IsNot Nothing) Then nome = DadosProf.Nome
