@@ -39,6 +39,26 @@ Public Class ProfessorTests
     End Sub
 
     <Fact>
+    Public Sub TheTeachersGridSavesAChangedShiftAndKeepsTheSubstitute()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim c As New TurmaDeCurso()
+            Dim turno1 As New OfertaTurno() With {.Fk_OfertaCurricular = c.Ofertas(0).Pk_OfertaCurricular, .Numero = 1}
+            turno1.Save("teste")
+            c.ProfessoresTurno(0).Fk_ProfessorSubstitui = c.Professores(1).Pk_Professor
+            c.ProfessoresTurno(0).Save("teste")
+            Dim ps As New ProfessorService()
+            Dim grelha As New DataSet()
+            grelha.Tables.Add(ps.DaListaProfessoresTurmaDisciplinaDataTable(c.Ofertas(0).Pk_OfertaCurricular))
+            grelha.Tables(0).Select("FK_Professor = " & c.Professores(1).Pk_Professor)(0)("Turno") = 1
+
+            Assert.True(ps.GravaProfessorTurnoDataSet(grelha, c.Ofertas(0).Pk_OfertaCurricular, "teste"))
+            ' Teresa moves to shift 1, and Rui still substitutes her.
+            Assert.Equal(turno1.Pk_OfertaTurno, New ProfessorTurno(c.ProfessoresTurno(1).Pk_ProfessorTurno).Fk_OfertaTurno)
+            Assert.Equal(c.Professores(1).Pk_Professor, New ProfessorTurno(c.ProfessoresTurno(0).Pk_ProfessorTurno).Fk_ProfessorSubstitui)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ASummaryWithOneStudentAbsentIsListedForItsTeacherAndTheAbsenceCounts()
         Using bd = BasesDeDados.Actualizadas()
             Dim c As New TurmaDeCurso()

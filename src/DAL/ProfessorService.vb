@@ -257,7 +257,7 @@ Namespace DAL
                     If DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui) IsNot DBNull.Value Then MMMM = DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui)
                     ' Inicio and Fim go through strings and UtilService.CDateMinha rather than
                     ' being cast straight to dates.
-                    ListaDisc.Add(New DTOProfessoresDaDisciplina(CDbl(DRA.Item(ProfessorTurno.Columns.Pk_ProfessorTurno)), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_OfertaTurno)), 0, CDbl(DRA.Item(ProfessorTurno.Columns.Fk_Professor)), "", "", UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Inicio))), UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Fim))), CBool(DRA.Item(ProfessorTurno.Columns.Activo)), MMMM, Nothing, Nothing, Nothing))
+                    ListaDisc.Add(New DTOProfessoresDaDisciplina(CDbl(DRA.Item(ProfessorTurno.Columns.Pk_ProfessorTurno)), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_OfertaTurno)), CInt(DRA("Turno")), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_Professor)), "", "", UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Inicio))), UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Fim))), CBool(DRA.Item(ProfessorTurno.Columns.Activo)), MMMM, Nothing, Nothing, Nothing))
                 End If
             Next
             Return GravaProfessorTurno(ListaDisc, UtilizadorLOG)
@@ -301,7 +301,7 @@ Namespace DAL
 
                 ' Null dates become 1900-01-01 and a null Activo becomes False.
                 Lista.Add(New DTOProfessoresDaDisciplina(SomeRow.Try(Of Integer)("Pk_ProfessorTurno", 0), SomeRow.Try(Of Integer)("Fk_OfertaTurno", 0), SomeRow.Try(Of Integer)("Numero", 0), SomeRow.Try(Of Integer)("FK_Professor", 0),
-                                                         Nomeee, Nomee, SomeRow.Try(Of DateTime)("Inicio", New Date(1900, 1, 1)).Date, SomeRow.Try(Of DateTime)("Fim", New Date(1900, 1, 1)).Date, SomeRow.Try(Of Boolean)("Activo", False), CInt(SomeRow.Try(Of Boolean)("Fk_ProfessorSubstitui", False)) * -1,
+                                                         Nomeee, Nomee, SomeRow.Try(Of DateTime)("Inicio", New Date(1900, 1, 1)).Date, SomeRow.Try(Of DateTime)("Fim", New Date(1900, 1, 1)).Date, SomeRow.Try(Of Boolean)("Activo", False), SomeRow.Try(Of Integer)("Fk_ProfessorSubstitui", 0),
                                                          SomeRow.Try(Of Integer)("Fk_OfertaProfessorSubstituido", 0), SomeRow.Try(Of DateTime)("DataAtribuicao", Nothing), SomeRow.Try(Of Integer)("Fk_MotivoSubstituicao", 0)))
 
             Next
@@ -407,8 +407,8 @@ Namespace DAL
             ' Keeps only teachers with at least one shift in a class of the given school year.
             ' IDEscola is not used to filter.
             Dim DT As DataTable = DB.Select(New SubSonic.Aggregate(ProfessorTurno.Fk_ProfessorColumn, "IDProfessor", SubSonic.AggregateFunction.GroupBy)).From(ProfessorTurno.Schema).InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, ProfessorTurno.Fk_OfertaTurnoColumn).
-                                                          InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn).Where(ProfessorTurno.Columns.Fk_Professor).
-                                                          In(ListaProfessores.Distinct(Of Integer)(Professor.Columns.Pk_Professor)).And(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).ExecuteDataSet.Tables(0)
+                                                          InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn).
+                                                          Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).ExecuteDataSet.Tables(0)
             Dim ListaProfs As List(Of Integer) = DT.Distinct("IDProfessor").ToList
 
             Dim ListaFinal As List(Of Professor) = ListaProfessores.FindAll(Function(f) ListaProfs.Contains(f.Pk_Professor))
