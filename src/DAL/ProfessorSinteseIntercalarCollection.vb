@@ -33,7 +33,7 @@ Public Class ProfessorSinteseIntercalarCollection
                         Case Comparison.Equals
                             ' The parameter must have the property's type: an Integer 3 against a
                             ' Long 3 counts as unequal.
-                            If Not val.Equals(condition.ParameterValue) Then
+                            If Not Object.Equals(val, condition.ParameterValue) Then
                                 shouldRemove = True
                             End If
                     End Select
