@@ -26,7 +26,7 @@ Namespace DAL
                         ' Only Equals conditions can drop a record; other comparisons leave it in.
                         Select Case col.Comparison
                             Case Comparison.Equals
-                                If Not itemValue.Equals(col.ParameterValue) Then
+                                If Not Object.Equals(itemValue, col.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
