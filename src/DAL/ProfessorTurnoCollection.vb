@@ -22,7 +22,7 @@ Public Class ProfessorTurnoCollection
                     ' Only Equals conditions remove records; other comparisons keep them.
                     Select Case condition.Comparison
                         Case Comparison.Equals
-                            If Not value.Equals(val) Then
+                            If Not Object.Equals(value, val) Then
                                 shouldRemove = True
                             End If
                     End Select
