@@ -388,8 +388,10 @@ Partial Public Class ProfessorWebServise
                     TextoCodigoModulo = R("Codigo")
                 End If
             Else
-                Dim DM As New DistribuicaoModulo(CInt(R("Fk_DistribuicaoModulo")))
-                TextoCodigoModulo = DM.Ordem
+                If R("Fk_DistribuicaoModulo") IsNot DBNull.Value Then
+                    Dim DM As New DistribuicaoModulo(CInt(R("Fk_DistribuicaoModulo")))
+                    TextoCodigoModulo = DM.Ordem
+                End If
             End If
 
             Dim InicioSumario As String = ""
