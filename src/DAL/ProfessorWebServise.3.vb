@@ -148,6 +148,7 @@ Partial Public Class ProfessorWebServise
                 ListaDT.Add(CInt(Dr("Pk_Turma")))
             End If
         Next
+        If ListaDT.Count = 0 Then ListaDT.Add(-1)
 
         ds = New DataSet
         ds = DB.Select(New Aggregate(Curso.NomeColumn, "NomeCurso", AggregateFunction.GroupBy), New Aggregate(Curso.Pk_CursoColumn, "IDCurso", AggregateFunction.GroupBy),
