@@ -24,13 +24,13 @@ Public Class ProfissaoMISICollection
             For Each clause As SubSonic.Where In Me.wheres
                 Dim shouldRemove As Boolean = False
                 ' The clause's column name is looked up as a property name on the record.
-                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName)
+                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
 
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)
                     Select Case clause.Comparison
                         Case SubSonic.Comparison.Equals
-                            If Not value.Equals(clause.ParameterValue) Then
+                            If Not Object.Equals(value, clause.ParameterValue) Then
                                 shouldRemove = True
                             End If
 
