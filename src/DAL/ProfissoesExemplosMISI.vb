@@ -21,13 +21,13 @@ Public Class ProfissoesExemplosMISICollection
             Dim item As ProfissoesExemplosMISI = Me(i)
             For Each clause As SubSonic.Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName)
+                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)
                     Select Case clause.Comparison
                         Case SubSonic.Comparison.Equals
-                            If Not value.Equals(clause.ParameterValue) Then
+                            If Not Object.Equals(value, clause.ParameterValue) Then
                                 shouldRemove = True
                             End If
 
