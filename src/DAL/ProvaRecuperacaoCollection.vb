@@ -26,7 +26,7 @@ Namespace DAL
                             Select Case Where.Comparison
                                 Case SubSonic.Comparison.Equals
                                     Dim val As Object = Where.ParameterValue
-                                    If Not propValue.Equals(val) Then remove = True
+                                    If Not Object.Equals(propValue, val) Then remove = True
                                 Case Else
                             End Select
                             If remove Then
