@@ -26,10 +26,10 @@ Namespace DAL
                 ' An item is kept only if it passes every filter; each filter can remove it.
                 For Each where As Where In wheres
                     Dim remove As Boolean = False
-                    ' ColumnName is looked up as a property name, and GetProperty matches
-                    ' case-sensitively. The Columns values are database names, such as
+                    ' ColumnName is looked up as a property name, and the lookup ignores case.
+                    ' The Columns values are database names, such as
                     ' "PK_RegulamentoFCT" for the Pk_RegulamentoFCT property.
-                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If propInfo.CanRead Then
                         Dim val = propInfo.GetValue(item, Nothing)
                         ' Only Equals is evaluated. Any other comparison never removes an item.
@@ -37,8 +37,8 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' Compares boxed values, so ParameterValue must have the
                                 ' property's exact type: an Integer 5 does not equal a Long 5. A
-                                ' null property value cannot be compared this way.
-                                If Not val.Equals(where.ParameterValue) Then
+                                ' null property value equals only a null ParameterValue.
+                                If Not Object.Equals(val, where.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
