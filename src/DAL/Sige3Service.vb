@@ -590,7 +590,7 @@ Namespace DAL
 
                 For Each R1 As WSEscalao In EscaloesSige
                     RESNTEscalao = Trim(Replace(Replace(R1.Nome, "Escalão", ""), "Escalao", ""))
-                    If (UCase(RESNTEscalao) = Trim(Escalao)) Then
+                    If (UCase(RESNTEscalao) = NEscalao) Then
                         Return R1
                     End If
                 Next
@@ -598,8 +598,8 @@ Namespace DAL
             Else
                 For Each R1 As WSEscalao In EscaloesSige
                     RESTEscalao = Trim(Replace(Replace(R1.Nome, "Escalão", ""), "Escalao", ""))
-                    If (UCase(RESTEscalao) = "NORMAL" Or
-                        UCase(RESTEscalao) = "ORDINÁRIO" Or UCase(RESTEscalao) = "ORDINARIO" And R1.ID = IDEscalaoSigeNormal) Then
+                    If ((UCase(RESTEscalao) = "NORMAL" Or
+                        UCase(RESTEscalao) = "ORDINÁRIO" Or UCase(RESTEscalao) = "ORDINARIO") And R1.ID = IDEscalaoSigeNormal) Then
                         Return R1
                     End If
                 Next
