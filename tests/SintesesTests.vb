@@ -27,6 +27,10 @@ Public Class SintesesTests
             Assert.Equal(2.0, totais(linha)(0)._TotalDias)
             Assert.Equal(2.0, totais(linha)(0)._TotalHoras)
             Assert.True(totais(turma.Linhas(1).Pk_LinhaMatricula).All(Function(f) f._TotalDias = 0))
+            ' Hours are the time elapsed, not the hour marks crossed: 08:30 to 10:15 is 1.75.
+            Dim outra = turma.Linhas(2).Pk_LinhaMatricula
+            FaltaInjustificada(outra, New Date(2026, 10, 6), "08:30", "10:15")
+            Assert.Equal(1.75, srv.GenerateTotalFaltasIntercalares(New Date(2026, 9, 1), New Date(2026, 10, 31), New List(Of Integer) From {outra})(outra)(0)._TotalHoras)
 
             Dim faltas As New List(Of DTOSinteseIntercalarFalta) From {New DTOSinteseIntercalarFalta(0, tipo, "I", 2, 2)}
             srv.SaveSinteseIntercalar(New DTOSinteseIntercalar(0, linha, "Atenção", "Tutoria", "Progride", faltas, ""), linha, "PERI#1", False, "teste")

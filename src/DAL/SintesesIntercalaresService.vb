@@ -91,11 +91,11 @@ Namespace DAL
                 If currentOrg_Periodo1P IsNot Nothing Then currentOrg_Periodo1 = currentOrg_Periodo1P.Organizacao
                 Dim _ListaOrganizacoes As List(Of Organizacao) = PeriodosLetivosConfiguraveisService.GetByAnoLetivo(_Turma.AnoLectivo)
                 Dim currentOrg As OrganizacaoPeriodo = _ListaOrganizacoes.SelectMany(Function(x) x.Periodos).FirstOrDefault(Function(y) y.Organizacao = currentOrg_Periodo1 AndAlso y.Intercalar = False AndAlso y.Ativo)
-                ' An active, non-intercalar period of that organisation must exist in the class's
-                ' school year, because its Id is read directly. From here this variable holds a
+                ' When no active, non-intercalar period of that organisation exists in the class's
+                ' school year, no semester moments are added. From here this variable holds a
                 ' period Id, while MomentoBaseSemestre keeps -9999 for the base-moment check
                 ' below.
-                MomentoBaseCurrentSemestre = CType(currentOrg, OrmBase).Id
+                If currentOrg IsNot Nothing Then MomentoBaseCurrentSemestre = CType(currentOrg, OrmBase).Id
                 Dim firstOrg_Semestre As OrganizacaoPeriodo = CfgExtra_Semestres.Periodos.FirstOrDefault(Function(x) CType(x, OrmBase).Id = MomentoBaseCurrentSemestre AndAlso x.Intercalar = False)
                 If firstOrg_Semestre IsNot Nothing Then
                     currentOrg_Periodo1DataInicio = firstOrg_Semestre.Inicio.Date
@@ -116,9 +116,10 @@ Namespace DAL
                     End If
                     Dim NomeMomento As String = currentOrg_Periodo.Designacao & " - " & ii & ".ª Intercalar"
 
-                    ' The arguments do not depend on the loop, so each semester moment gets its
-                    ' own list with the same entries.
-                    currentItems = GetListaMomentosAval_MomentoSemestre(MomentoBaseCurrentSemestre, currentOrg_Periodo1DataInicio, CfgExtra_Semestres, _periodosConfiguraveis)
+                    ' Each semester moment gets its own list, cut after this moment so it holds
+                    ' only the moments up to it.
+                    Dim ordemMomentos As List(Of OrganizacaoPeriodo) = CfgExtra_Semestres.Periodos.FindAll(Function(x) x.IdOrganizacaoPeriodoBase <= MomentoBaseCurrentSemestre AndAlso x.Intercalar).OrderBy(Function(x) x.Inicio).ToList()
+                    currentItems = GetListaMomentosAval_MomentoSemestre(MomentoBaseCurrentSemestre, currentOrg_Periodo1DataInicio, CfgExtra_Semestres, _periodosConfiguraveis).Take(ordemMomentos.IndexOf(currentOrg_Periodo) + 1).ToList()
                     ' Semester moments have period 0 and take the period's own Ativo flag, while
                     ' period moments are always added as active.
                     result.Add(New DTOMomentoAvalIntercalar(String.Concat("SEME#", idMomento), 0, MomentoBaseCurrentSemestre, NomeMomento, currentOrg_Periodo.Inicio.Date, currentOrg_Periodo.Fim.Date, currentOrg_Periodo.Ativo, pubInfo, bloqInfo, False, False, currentItems))
@@ -330,14 +331,14 @@ Namespace DAL
             DeleteSinteseIntercalarFaltas(FKSinteseIntercalar, UtilizadorLOG)
         End Sub
         ''' <summary>
-        ''' Selects every child row of the summary, including rows already marked deleted, and
-        ''' stamps each with the current time and user.
+        ''' Selects the child rows of the summary not yet marked deleted, and stamps each with the
+        ''' current time and user.
         ''' </summary>
         Private Sub DeleteSinteseIntercalarFaltas(FKSinteseIntercalar As Integer, UtilizadorLOG As String)
             'Apagas os filhos
             Dim sqlDEL As String = "SELECT " & ProfessorSinteseFaltaIntercalar.Pk_ProfessorSinteseFaltaIntercalarColumn.QualifiedName & " "
             sqlDEL += "FROM " & Tables.ProfessorSinteseFaltaIntercalar & " "
-            sqlDEL += "WHERE (" & ProfessorSinteseFaltaIntercalar.Fk_ProfessorSinteseIntercalarColumn.QualifiedName & " = @FKSinteseIntercalar)"
+            sqlDEL += "WHERE (" & ProfessorSinteseFaltaIntercalar.Fk_ProfessorSinteseIntercalarColumn.QualifiedName & " = @FKSinteseIntercalar) AND (" & ProfessorSinteseFaltaIntercalar.DeletedOnColumn.QualifiedName & " IS NULL)"
             Dim dt As DataTable = Q(BdItem.Profissional, sqlDEL, Parameter("FKSinteseIntercalar", FKSinteseIntercalar))
 
             For Each row As DataRow In dt.Rows
@@ -359,10 +360,9 @@ Namespace DAL
             Dim dict As New Dictionary(Of Integer, List(Of DTOSinteseIntercalarFalta))
             Dim strSelect As String = "SELECT " & LinhaMatriculaFaltum.Fk_LinhaMatriculaColumn.QualifiedName & ", " & TipoFaltum.LetraColumn.QualifiedName & ", "
             strSelect += " COUNT(" & TempoTipoFaltum.Pk_TempoTipoFaltaColumn.QualifiedName & ") AS TotalFaltas, "
-            ' DATEDIFF(hh) counts hour boundaries crossed, not elapsed time. 08:30 to 10:15 gives
-            ' 2, and 08:50 to 09:10 gives 1. A start or end whose trimmed length is not 5 becomes
-            ' '00:00', so an 08:00 start with an unreadable end gives -8.
-            strSelect += "SUM(DATEDIFF(hh, case when (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraInicio & "))) <> 5) then '00:00' else " & TempoTipoFaltum.Columns.HoraInicio & " end, case when (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraTermo & "))) <> 5) then '00:00' else " & TempoTipoFaltum.Columns.HoraTermo & " end)) AS TotalFaltasHoras "
+            ' Elapsed minutes are summed and given in hours. 08:30 to 10:15 gives 1.75. A slot
+            ' whose start or end trimmed length is not 5 counts as zero.
+            strSelect += "CAST(SUM(case when (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraInicio & "))) <> 5) OR (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraTermo & "))) <> 5) then 0 else DATEDIFF(mi, " & TempoTipoFaltum.Columns.HoraInicio & ", " & TempoTipoFaltum.Columns.HoraTermo & ") end) AS float) / 60 AS TotalFaltasHoras "
             strSelect += "FROM " & Tables.LinhaMatriculaFaltum & " INNER JOIN "
             strSelect += Tables.TempoTipoFaltum & " ON " & LinhaMatriculaFaltum.Pk_LinhaMatriculaFaltaColumn.QualifiedName & " = " & TempoTipoFaltum.Fk_LinhaMatriculaFaltaColumn.QualifiedName & " INNER JOIN "
             strSelect += Tables.TipoFaltum & " ON " & TempoTipoFaltum.Fk_TipoFaltaColumn.QualifiedName & " = " & TipoFaltum.Pk_TipoFaltaColumn.QualifiedName & " "
@@ -383,16 +383,16 @@ Namespace DAL
                             ' fourth constructor argument, the position filled from TotalDias when
                             ' saved totals are read.
                             _I += rowFaltas.Try("TotalFaltas", 0)
-                            _TI += rowFaltas.Try("TotalFaltasHoras", 0)
+                            _TI += rowFaltas.Try("TotalFaltasHoras", 0.0)
                         Case "M"
                             _M += rowFaltas.Try("TotalFaltas", 0)
-                            _TM += rowFaltas.Try("TotalFaltasHoras", 0)
+                            _TM += rowFaltas.Try("TotalFaltasHoras", 0.0)
                         Case "D"
                             _D += rowFaltas.Try("TotalFaltas", 0)
-                            _TD += rowFaltas.Try("TotalFaltasHoras", 0)
+                            _TD += rowFaltas.Try("TotalFaltasHoras", 0.0)
                         Case "J"
                             _J += rowFaltas.Try("TotalFaltas", 0)
-                            _TJ += rowFaltas.Try("TotalFaltasHoras", 0)
+                            _TJ += rowFaltas.Try("TotalFaltasHoras", 0.0)
                     End Select
                 Next
                 Dim listFaltas As New List(Of DTOSinteseIntercalarFalta)
