@@ -17,14 +17,14 @@ Namespace DAL
         ''' <summary>
         ''' Filters loaded items in memory, walking backwards so removals do not skip items. An item
         ''' is dropped when any Equals test fails; other comparisons keep it. ColumnName must match
-        ''' a property name exactly, including case.
+        ''' a property name, ignoring case.
         ''' </summary>
         Public Function Filter() As SistemaEnsinoCollection
             For i As Integer = Me.Count - 1 To 0 Step -1
                 Dim item As SistemaEnsino = Me(i)
                 For Each whereTest As Where In wheres
                     Dim compare As Boolean = False
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
                         Dim val = prop.GetValue(item, Nothing)
 
