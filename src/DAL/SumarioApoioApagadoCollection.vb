@@ -29,7 +29,7 @@ Public Class SumarioApoioApagadoCollection
 					Dim val As Object = prop.GetValue(rec, Nothing)
 
 					If col.Comparison = SubSonic.Comparison.Equals Then
-						If Not val.Equals(col.ParameterValue) Then
+						If Not Object.Equals(val, col.ParameterValue) Then
 							removeRecord = True
 						End If
 					End If
