@@ -32,7 +32,7 @@ Public Class SumarioApoioIndividualCollection
                     ' Only equality criteria filter; any other comparison never removes an item.
                     Select Case e.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(e.ParameterValue) Then
+                            If Not Object.Equals(val, e.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
