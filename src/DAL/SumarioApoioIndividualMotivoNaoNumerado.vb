@@ -44,7 +44,7 @@ Namespace DAL
                     Case Comparison.Equals
                         ' Equals on a boxed value also compares types. For example, Fk_Sumario = 5
                         ' does not match a Long 5, so that record is removed.
-                        If Not val.Equals(test.ParameterValue) Then
+                        If Not Object.Equals(val, test.ParameterValue) Then
                             remove = True
                         End If
 Exit Select
