@@ -32,7 +32,7 @@ Namespace DAL
                         Case Comparison.Equals
                             ' Boxed Equals also compares types, so an Integer value does not match
                             ' a Long parameter.
-                            If Not val.Equals(test.ParameterValue) Then
+                            If Not Object.Equals(val, test.ParameterValue) Then
                                 remove = True
                             End If
                             Exit Select
