@@ -27,7 +27,7 @@ Namespace DAL
 						Dim testItem As Object = prop.GetValue(item, Nothing)
 						Select Case col.Comparison
 							Case Comparison.Equals
-								If Not testItem.Equals(col.ParameterValue) Then
+								If Not Object.Equals(testItem, col.ParameterValue) Then
 									remove = True
 								End If
 						End Select
