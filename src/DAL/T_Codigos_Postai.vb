@@ -36,7 +36,7 @@ Namespace DAL
                             Case SubSonic.Comparison.Equals
                                 ' Equals on boxed values also compares the type, so an Integer
                                 ' column never matches a Long parameter of the same number.
-                                If Not v.Equals([where].ParameterValue) Then
+                                If Not Object.Equals(v, [where].ParameterValue) Then
                                     remove = True
                                 End If
                                 Exit Select
