@@ -16,8 +16,8 @@ Public Class DominioCollection
 			Dim item As Dominio = Me(i)
 			For Each condition As Where In Me.wheres
 				Dim shouldRemove As Boolean = False
-				' The property must have the same name as the condition's column.
-				Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName)
+				' The property must have the same name as the condition's column, ignoring case.
+				Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
 				If pi.CanRead Then
 					Dim value As Object = pi.GetValue(item, Nothing)
 					Select Case condition.Comparison
@@ -25,7 +25,7 @@ Public Class DominioCollection
 						Case Comparison.Equals
 							' Boxed Equals also compares types, so Integer 5 does not equal Long
 							' 5.
-							If Not value.Equals(condition.ParameterValue) Then
+							If Not Object.Equals(value, condition.ParameterValue) Then
 								shouldRemove = True
 							End If
 					End Select
