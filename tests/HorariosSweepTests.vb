@@ -55,6 +55,9 @@ Public Class HorariosSweepTests
             ' Touching edges and another day are free.
             Assert.True(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda, "09:20", "10:10"))
             Assert.True(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda.AddDays(1), "08:30", "09:20"))
+            ' A day past the 12th is read as a day under any culture.
+            Celula(t, Segunda.AddDays(14), 1, "08:30", "09:20")
+            Assert.False(HorariosService.CheckDisponibilidadeTurma(t.Turma.Pk_Turma, Segunda.AddDays(14), "09:00", "09:50"))
         End Using
     End Sub
 

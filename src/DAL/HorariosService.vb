@@ -37,10 +37,10 @@ Partial Public Class HorariosService
                  And(AnoLectivoTempoLectivoTurma.Columns.Fk_TurmaSeAplicavel).IsEqualTo(idTurma) _
                                                                         .ExecuteAsCollection(Of AnoLectivoTempoLectivoTurmaCollection)()
 
-        ' Date.Parse uses the current culture, so the built day-and-hour text must be in a form
-        ' that culture reads.
-        Dim h_inicio As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & HoraInicio)
-        Dim h_fim As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & HoraFim)
+        ' Each hour is parsed with the invariant culture and added to the day, so the result does
+        ' not depend on the thread culture.
+        Dim h_inicio As Date = Dia.Date.Add(Date.Parse(HoraInicio, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
+        Dim h_fim As Date = Dia.Date.Add(Date.Parse(HoraFim, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
 
         ' Read each row from the data table.
         AnoLectivoService.CheckTurmaTemGrelhaTempos(aAno.First().Pk_AnoLectivo, idTurma, "CheckDisponibilidadeTurma")
@@ -53,8 +53,8 @@ Partial Public Class HorariosService
             If (inAno Is Nothing) Then Continue For
 
 
-            Dim hoini As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & inAno.HoraInicio)
-            Dim hofim As Date = Date.Parse(GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(Dia) & " " & inAno.HoraTermo)
+            Dim hoini As Date = Dia.Date.Add(Date.Parse(inAno.HoraInicio, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
+            Dim hofim As Date = Dia.Date.Add(Date.Parse(inAno.HoraTermo, Globalization.CultureInfo.InvariantCulture).TimeOfDay)
 
             ' A slot conflicts when its start falls in [hoini, hofim), its end falls in (hoini,
             ' hofim], or it covers the whole lesson. With a lesson at 09:00–09:50, a request for
