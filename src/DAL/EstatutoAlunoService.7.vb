@@ -157,8 +157,8 @@ Partial Public Class EstatutoAlunoService
                        " AND (" &
                        String.Join(" OR ",
                            New String() {
-                               EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName + " IN " + UtilService.BuildIN(listFaltasRecuperadasPREmFichaDisciplinaNAOAPAGAR, ""),
-                               EstatutoAlunoSumarioRecupera.Fk_MediaCorretivaColumn.QualifiedName + " IN " + UtilService.BuildIN(listFaltasRecuperadasMCEmFichaDisciplinaNAOAPAGAR, "")
+                               EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName + " IN " + UtilService.BuildIN(listFaltasRecuperadasPREmFichaDisciplinaNAOAPAGAR, "-1"),
+                               EstatutoAlunoSumarioRecupera.Fk_MediaCorretivaColumn.QualifiedName + " IN " + UtilService.BuildIN(listFaltasRecuperadasMCEmFichaDisciplinaNAOAPAGAR, "-1")
                            }
                        ) &
                        ")", EmptyParam)
