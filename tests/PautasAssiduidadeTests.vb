@@ -26,6 +26,15 @@ Public Class PautasAssiduidadeTests
                                                                                     UtilService.TipoConfigMXPortaria235.FaltasPorModulo, False)
 
             Assert.Equal({"100 Ana 60 20", "101 Bruno 40 20", "102 Carla 80 40"}, LinhasDaFolha(folha))
+
+            ' A module not started yet has no column, and its entry is left out.
+            Dim m3 As New ModuloCurricular() With {.Codigo = "M3"}
+            m3.Save("teste")
+            Dim comM3 = Colunas(t)
+            comM3.Add(t.Curso.Disciplinas(0).Pk_Disciplina & "#Mat#" & m3.Pk_ModuloCurricular & "#M3#Nt#1")
+            folha = New ImpressoesServiceNew().ImprimirPautaAssiduidadePeriodica(Disciplinas(t), comM3, New List(Of Integer) From {t.Curso.Turma.Pk_Turma}, True, 1, True, True, False, False,
+                                                                               UtilService.TipoConfigMXPortaria235.FaltasPorModulo, False)
+            Assert.Equal({"100 Ana 60 20", "101 Bruno 40 20", "102 Carla 80 40"}, LinhasDaFolha(folha))
         End Using
     End Sub
 

@@ -191,6 +191,11 @@ Partial Public Class ImpressoesServiceNew
             Next
 
         Next
+        ' A module with no rows in the module query has no column, so its entries are dropped.
+        ListaNotas.RemoveAll(Function(n)
+                                 Dim p() As String = Split(n, "#")
+                                 Return Not DictQuantidadeAulas.ContainsKey(CInt(p(0)) & "#" & CInt(p(5)) & "#" & CInt(p(2)))
+                             End Function)
 
         Dim CountColunaMaior As Integer = 0
 
