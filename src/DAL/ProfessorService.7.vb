@@ -77,7 +77,7 @@ Namespace DAL
                   .InnerJoin(SumarioDTurmaDCurso.Fk_ProfessorColumn, Turma.Fk_ProfessorDirectorCursoColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioDTurmaDCurso.Columns.TipoSumario).IsEqualTo("DC") _
-                  .And(Turma.Fk_ProfessorDirectorCursoColumn).NotIn(Listaple) _
+                  .And(Turma.Fk_ProfessorDirectorCursoColumn).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
@@ -106,7 +106,7 @@ Namespace DAL
                   .InnerJoin(MatriculaAlunoFCTEstagio.Fk_MatriculaAlunoFCTColumn, MatriculaAlunoFCT.Pk_MatriculaAlunoFCTColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioOrientadorAluno.Columns.TipoSumario).IsEqualTo("FCT") _
-                  .And(MatriculaAlunoFCTEstagio.Columns.Fk_ProfessorOrientador).NotIn(Listaple) _
+                  .And(MatriculaAlunoFCTEstagio.Columns.Fk_ProfessorOrientador).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
@@ -134,7 +134,7 @@ Namespace DAL
                   .InnerJoin(SumarioOrientadorAluno.Fk_MatriculaAlunoFCTColumn, MatriculaAlunoPAP.Pk_MatriculaAlunoPAPColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioOrientadorAluno.Columns.TipoSumario).IsEqualTo("PAP") _
-                  .And(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).NotIn(Listaple) _
+                  .And(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
