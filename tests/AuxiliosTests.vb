@@ -20,20 +20,31 @@ Public Class AuxiliosTests
     End Sub
 
     <Fact>
-    Public Sub ADuplicateEnrolmentLineGoesWhenTheGradeKeptHasNoDate()
+    Public Sub ADuplicateEnrolmentLineGivesTheKeptLineItsGradeWithItsDateOrNone()
         Using bd = BasesDeDados.Actualizadas()
             Dim turma As New TurmaDeQuatro()
-            Dim nota = New LinhaMatriculaModuloCollection().Where(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, turma.Linhas(0).Pk_LinhaMatricula).Load().Single()
-            nota.DataNotaHasValue = False
-            nota.Save("teste")
-            Dim duplicada As New LinhaMatricula() With {.Fk_Matricula = turma.Matriculas(0).Pk_Matricula, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno, .Fk_SituacaoMatricula = 1, .DataSituacao = New Date(2026, 9, 15)}
-            duplicada.Save("teste")
-            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = duplicada.Pk_LinhaMatricula, .Fk_DistribuicaoModulo = turma.DistribuicaoModulo.Pk_DistribuicaoModulo, .Nota = 0}.Save("teste")
+            Dim notas = Function(a As Integer) New LinhaMatriculaModuloCollection().Where(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, turma.Linhas(a).Pk_LinhaMatricula).Load().Single()
+            ' Ana's grade is on her duplicate line: 15 of 5 December. Bruno's 12 has no date, and his duplicate none.
+            Dim ana = notas(0), bruno = notas(1)
+            ana.Nota = 0
+            ana.DataNotaHasValue = False
+            ana.Save("teste")
+            bruno.DataNotaHasValue = False
+            bruno.Save("teste")
+            Dim duplicadas As New List(Of LinhaMatricula)
+            For a = 0 To 1
+                duplicadas.Add(New LinhaMatricula() With {.Fk_Matricula = turma.Matriculas(a).Pk_Matricula, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno, .Fk_SituacaoMatricula = 1, .DataSituacao = New Date(2026, 9, 15)})
+                duplicadas(a).Save("teste")
+            Next
+            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = duplicadas(0).Pk_LinhaMatricula, .Fk_DistribuicaoModulo = turma.DistribuicaoModulo.Pk_DistribuicaoModulo, .Nota = 15, .DataNota = New Date(2026, 12, 5)}.Save("teste")
+            Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = duplicadas(1).Pk_LinhaMatricula, .Fk_DistribuicaoModulo = turma.DistribuicaoModulo.Pk_DistribuicaoModulo, .Nota = 0}.Save("teste")
 
             Call New AuxiliosService().DeleteLinhasMatriculasDuplicadas({turma.Turma.Pk_Turma}.ToList())
 
-            Assert.True(New LinhaMatricula(duplicada.Pk_LinhaMatricula).IsNew)
-            Assert.Equal(11.0, New LinhaMatriculaModulo(nota.Pk_LinhaMatriculaModulo).Nota)
+            Assert.True(duplicadas.All(Function(l) New LinhaMatricula(l.Pk_LinhaMatricula).IsNew))
+            Dim lida As New LinhaMatriculaModulo(ana.Pk_LinhaMatriculaModulo)
+            Assert.Equal((15.0, New Date(2026, 12, 5)), (lida.Nota, lida.DataNota))
+            Assert.Equal(12.0, New LinhaMatriculaModulo(bruno.Pk_LinhaMatriculaModulo).Nota)
         End Using
     End Sub
 
