@@ -232,9 +232,8 @@ Partial Public Class AuxiliosService
         Dim util As New UtilService
 
         ERRO = "INSERT INTO P_Professor ( Nome, NomeReduzido, NumeroContribuinte, Email, Apagado, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, Telefone, NumeroIdentificacao, ProfessorExterno) "
-        ' CONVERT style 105 reads dd-mm-yyyy. The current culture must therefore render Date.Now
-        ' day first for these timestamps to parse.
-        ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & Date.Now & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & Date.Now & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
+        ' CONVERT style 105 reads dd-mm-yyyy, so Date.Now is formatted explicitly in that order.
+        ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
         GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Nome", Nome),
                               GalmelioMais.Core.SQL.Parameter("NomeR", NomeR),
                               GalmelioMais.Core.SQL.Parameter("NIF", NIF),
