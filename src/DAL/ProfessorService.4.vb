@@ -382,10 +382,12 @@ Partial Public Class ProfessorService
             If OrdemNaturalModulos = True Then
                 If IsDBNull(Dr("Codigo")) = False Then NumeroModulo = Dr("Codigo")
             Else
-                ' This branch loads one DistribuicaoModulo per row. It needs Fk_DistribuicaoModulo
-                ' on every row, because CInt throws on DBNull.
-                Dim DistMod As New DistribuicaoModulo(CInt(Dr("Fk_DistribuicaoModulo")))
-                NumeroModulo = DistMod.Ordem
+                ' This branch loads one DistribuicaoModulo per row. A summary with no module
+                ' distribution keeps an empty number.
+                If IsDBNull(Dr("Fk_DistribuicaoModulo")) = False Then
+                    Dim DistMod As New DistribuicaoModulo(CInt(Dr("Fk_DistribuicaoModulo")))
+                    NumeroModulo = DistMod.Ordem
+                End If
             End If
 
             Dim horaINI As String = ""
