@@ -269,19 +269,14 @@ Namespace DAL
             End If
             ' Skips the query when nothing is left, so no IN is built from two empty lists.
             If LPKsMedidas.Any() OrElse LPKsProvas.Any() Then
-                Q = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao,
+                If Not LPKsMedidas.Any Then LPKsMedidas.Add(-99)
+                If Not LPKsProvas.Any Then LPKsProvas.Add(-99)
+                Dim DT As DataTable = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao,
                                                 TempoTipoFaltum.Columns.Fk_TipoFalta, TempoTipoFaltum.Columns.HoraInicio, TempoTipoFaltum.Columns.HoraTermo).From(EstatutoAlunoSumarioRecupera.Schema).
                     InnerJoin(TempoTipoFaltum.Pk_TempoTipoFaltaColumn, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn).
-                    Where(TempoTipoFaltum.Columns.Fk_TipoFalta).IsEqualTo(tipoFal)
-                If LPKsMedidas.Any() AndAlso LPKsProvas.Any() Then
-                    Q = Q.AndExpression(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva).In(LPKsMedidas).
-                        Or(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(LPKsProvas).CloseExpression()
-                ElseIf LPKsMedidas.Any() Then
-                    Q = Q.And(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva).In(LPKsMedidas)
-                Else
-                    Q = Q.And(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(LPKsProvas)
-                End If
-                Dim DT As DataTable = Q.ExecuteDataSet().Tables(0)
+                    Where(TempoTipoFaltum.Columns.Fk_TipoFalta).IsEqualTo(tipoFal).
+                    AndExpression(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva).In(LPKsMedidas).
+                    Or(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(LPKsProvas).CloseExpression().ExecuteDataSet().Tables(0)
                 For Each R As DataRow In DT.Rows
                     ' Null start or end times fall back to "00:00" before the difference is taken.
                     totalHorasMedida += UtilService.CalculaDiferencaEntreHoras(R.Try(TempoTipoFaltum.Columns.HoraInicio, "00:00"), R.Try(TempoTipoFaltum.Columns.HoraTermo, "00:00"))

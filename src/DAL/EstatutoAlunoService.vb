@@ -72,25 +72,20 @@ Namespace DAL
                 Dim listaIDProvasRecup As List(Of Integer) = dtMedidasR.Distinct(EstatutoAlunoProvasRecuperacao.Columns.Pk_EstatutoAlunoProvasRecuperacao)
 
                 If listaIDMedCorretivas.Any OrElse listaIDProvasRecup.Any Then
-                    ' A single query fetches the time slots for both kinds, joined by an OR when
-                    ' both lists have IDs. Each
+                    If Not listaIDMedCorretivas.Any Then listaIDMedCorretivas.Add(-99)
+                    If Not listaIDProvasRecup.Any Then listaIDProvasRecup.Add(-99)
+                    ' A single query fetches the time slots for both kinds through the OR. Each
                     ' loop later keeps only its own rows, by Fk_MediaCorretiva for corrective
                     ' measures or by Fk_MedidaRecuperacao for recovery tests.
-                    Dim qSumario As SqlQuery = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao,
+                    dtEstatutoAlunoSumarioRecupera = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao,
                                                    TempoTipoFaltum.Columns.Fk_TipoFalta,
                                                    TempoTipoFaltum.Columns.HoraInicio,
                                                    TempoTipoFaltum.Columns.HoraTermo
                                                    ).From(EstatutoAlunoSumarioRecupera.Schema) _
-                                                           .InnerJoin(TempoTipoFaltum.Pk_TempoTipoFaltaColumn, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn)
-                    If listaIDMedCorretivas.Any Then qSumario = qSumario.Where(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva).In(listaIDMedCorretivas)
-                    If listaIDProvasRecup.Any Then
-                        If listaIDMedCorretivas.Any Then
-                            qSumario = qSumario.Or(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(listaIDProvasRecup)
-                        Else
-                            qSumario = qSumario.Where(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(listaIDProvasRecup)
-                        End If
-                    End If
-                    dtEstatutoAlunoSumarioRecupera = qSumario.ExecuteDataSet().Tables(0)
+                                                           .InnerJoin(TempoTipoFaltum.Pk_TempoTipoFaltaColumn, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn) _
+                                                           .Where(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva).In(listaIDMedCorretivas) _
+                                                           .Or(EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao).In(listaIDProvasRecup) _
+                                              .ExecuteDataSet().Tables(0)
                 End If
             End If
 
