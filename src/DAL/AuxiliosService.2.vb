@@ -62,7 +62,7 @@ Partial Public Class AuxiliosService
                   SQL = "INSERT INTO M_LinhaMatriculaModulo (FK_LinhaMatricula, FK_DistribuicaoModulo, Nota, DataNota, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, ProvaRecuperacao, NotaPorEquivalencia) "
                   ' Style 105 reads the text as dd-mm-yyyy, so Date.Now is formatted
                   ' explicitly in that order.
-                  SQL += "VALUES (" & CInt(DRLM("PK_LinhaMatricula")) & ", " & LDM.Item(IndexDM) & ", 0, NULL, CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', 0, 0)"
+                  SQL += "VALUES (" & CInt(DRLM("PK_LinhaMatricula")) & ", " & LDM.Item(IndexDM) & ", 0, NULL, CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "',105), 'AUXILIO ALUNOS SEM MODULOS (WEBSITE)', 0, 0)"
                   X(Me.cnn, SQL, EmptyParam)
                End If
             Next

@@ -137,7 +137,7 @@ Partial Public Class AuxiliosService
             Dim DRNota As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0", "Nota Desc")
             For Each Dr As DataRow In DRNota
                 NotaTrue = Dr("Nota")
-                If Not IsDBNull(Dr("DataNota")) Then DataNota = CDate(Dr("DataNota")).ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+                If Not IsDBNull(Dr("DataNota")) Then DataNota = GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(CDate(Dr("DataNota")))
                 Exit For
             Next
             Dim DRZero As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota = 0")

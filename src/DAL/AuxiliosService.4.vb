@@ -233,7 +233,7 @@ Partial Public Class AuxiliosService
 
         ERRO = "INSERT INTO P_Professor ( Nome, NomeReduzido, NumeroContribuinte, Email, Apagado, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, Telefone, NumeroIdentificacao, ProfessorExterno) "
         ' CONVERT style 105 reads dd-mm-yyyy, so Date.Now is formatted explicitly in that order.
-        ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
+        ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
         GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Nome", Nome),
                               GalmelioMais.Core.SQL.Parameter("NomeR", NomeR),
                               GalmelioMais.Core.SQL.Parameter("NIF", NIF),
