@@ -295,7 +295,7 @@ Partial Public Class AuxiliosService
                 ' The course name is cut before its first "(", so "Curso X (Nivel 4)" becomes
                 ' "Curso X". If there is no "(", the whole name is kept. An empty name from a
                 ' course with no rows stays empty.
-                retorno.Add(New DTOCursosOferecidos(Trim(Mid((displayCursoT1), 1, If(InStr(displayCursoT1, "(", CompareMethod.Text) > 0, InStr(displayCursoT1, "(", CompareMethod.Text) - 1, Len(displayCursoT1)))), AnoLectivo1.ToString, AnoLectivo2.ToString, AnoLectivo3.ToString, Fk_CursoT1, IDTurmaAno1, DescricaoDesignacaoTurmaAno1, IDTurmaAno2, DescricaoDesignacaoTurmaAno2, IDTurmaAno3, DescricaoDesignacaoTurmaAno3))
+                retorno.Add(New DTOCursosOferecidos(Trim(Split(displayCursoT1, "(")(0)), AnoLectivo1.ToString, AnoLectivo2.ToString, AnoLectivo3.ToString, Fk_CursoT1, IDTurmaAno1, DescricaoDesignacaoTurmaAno1, IDTurmaAno2, DescricaoDesignacaoTurmaAno2, IDTurmaAno3, DescricaoDesignacaoTurmaAno3))
             End If
         Next
 
@@ -407,7 +407,7 @@ Partial Public Class AuxiliosService
             ' IDTurmaAno1 of this other course. The returned students are used only for their
             ' count, so this course is listed when at least one student is found in both.
             If d.Count <> 0 Then
-                retorno.Add(New DTOCursosOferecidos(Trim(Mid((displayCursoT1), 1, If(InStr(displayCursoT1, "(", CompareMethod.Text) > 0, InStr(displayCursoT1, "(", CompareMethod.Text) - 1, Len(displayCursoT1)))), AnoLectivo1.ToString, AnoLectivo2.ToString, AnoLectivo3.ToString, Fk_CursoT1, IDTurmaAno1, DescricaoDesignacaoTurmaAno1, IDTurmaAno2, DescricaoDesignacaoTurmaAno2, IDTurmaAno3, DescricaoDesignacaoTurmaAno3))
+                retorno.Add(New DTOCursosOferecidos(Trim(Split(displayCursoT1, "(")(0)), AnoLectivo1.ToString, AnoLectivo2.ToString, AnoLectivo3.ToString, Fk_CursoT1, IDTurmaAno1, DescricaoDesignacaoTurmaAno1, IDTurmaAno2, DescricaoDesignacaoTurmaAno2, IDTurmaAno3, DescricaoDesignacaoTurmaAno3))
             End If
 
 

@@ -261,7 +261,7 @@ Partial Public Class AuxiliosService
             ' The course name is the text before the first "(". For example, "Técnico de
             ' Informática (Nível 4)" gives "Técnico de Informática". Without a "(", the whole
             ' name is used.
-            Dim NomeCurso As String = Trim(Mid(Nome, 1, If(InStr(Nome, "(", CompareMethod.Text) > 0, InStr(Nome, "(", CompareMethod.Text) - 1, Len(Nome))))
+            Dim NomeCurso As String = Trim(Split(Nome, "(")(0))
 
             LstRet.Add(New DTOTurmas(PKTurma, DescricaoAnoC, Designacao, NomeCurso, 0, 0, 0, DataRows.Try(rowdt, "NumeroOfertaCurso", 0), AnoLetivo, PKMatricula, 0, 0))
 
@@ -298,7 +298,7 @@ Partial Public Class AuxiliosService
             Dim DescricaoAnoC As String = UtilService.GetDescricaoAnoCurricular(FKAno, AnoCurricular123)
 
             ' Same rule as GetListaTurmasAluno: without a "(", the whole name is used.
-            Dim NomeCurso As String = Trim(Mid(Nome, 1, If(InStr(Nome, "(", CompareMethod.Text) > 0, InStr(Nome, "(", CompareMethod.Text) - 1, Len(Nome))))
+            Dim NomeCurso As String = Trim(Split(Nome, "(")(0))
 
             LstRet.Add(New DTOTurmas(PKTurma, DescricaoAnoC, Designacao, NomeCurso, 0, 0, 0, 0, AnoLetivo, 0, 0, 0))
 
