@@ -32,7 +32,7 @@ Namespace DAL
                             Case Comparison.Equals
                                 ' The comparison is typed: an Integer 5 does not equal a String
                                 ' "5".
-                                If Not propValue.Equals(whereItem.ParameterValue) Then
+                                If Not Object.Equals(propValue, whereItem.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
