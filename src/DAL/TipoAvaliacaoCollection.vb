@@ -28,8 +28,8 @@ Namespace DAL
                 For Each whereItem As Where In Me.wheres
                     Dim shouldDelete As Boolean = False
                     ' Each condition's ColumnName is resolved as a property name on the record, so
-                    ' it must match a property of TipoAvaliacao.
-                    Dim left As System.Reflection.PropertyInfo = rec.GetType().GetProperty(whereItem.ColumnName)
+                    ' it must match a property of TipoAvaliacao, ignoring case.
+                    Dim left As System.Reflection.PropertyInfo = rec.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If left.CanRead Then
                         Dim val As Object = left.GetValue(rec, Nothing)
                         Select Case whereItem.Comparison
