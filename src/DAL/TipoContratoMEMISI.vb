@@ -37,14 +37,14 @@ Namespace DAL
                     Dim remove As Boolean = False
                     ' The condition's column name is resolved as a public property name on the
                     ' item.
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case test.Comparison
                             Case SubSonic.Comparison.Equals
                                 ' Object.Equals requires matching types as well as values, so an
                                 ' Integer column compared with a Long parameter never matches.
-                                If Not val.Equals(test.ParameterValue) Then
+                                If Not Object.Equals(val, test.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
