@@ -28,7 +28,7 @@ Public Class TipoTransporteCollection
                         ' Other comparison kinds never remove an item.
                         Select Case col.Comparison
                             Case Comparison.Equals
-                                If Not colvalue.Equals(col.ParameterValue) Then
+                                If Not System.Object.Equals(colvalue, col.ParameterValue) Then
                                     remove=True
                                 End If
                               
