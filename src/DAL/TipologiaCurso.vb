@@ -26,7 +26,7 @@ Public Class TipologiaCursoCollection
             o = Me(i)
             For Each w As SubSonic.Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(o, Nothing)
                     Select Case w.Comparison
