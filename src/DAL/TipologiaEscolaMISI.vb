@@ -26,14 +26,14 @@ Public Class TipologiaEscolaMISICollection
             o = Me(i)
             For Each w As SubSonic.Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(o, Nothing)
                     Select Case w.Comparison
                         Case SubSonic.Comparison.Equals
                             ' Boxed Equals is type-sensitive, so a parameter of a different
                             ' numeric type never matches and the item is dropped.
-                            If Not val.Equals(w.ParameterValue) Then
+                            If Not Object.Equals(val, w.ParameterValue) Then
                                 shouldRemove = True
                             End If
                     End Select
