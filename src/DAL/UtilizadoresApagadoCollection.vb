@@ -34,7 +34,7 @@ Namespace DAL
 					' in the list.
 					Select Case w.Comparison
 						Case Comparison.Equals
-							If Not val.Equals(w.ParameterValue) Then
+							If Not Object.Equals(val, w.ParameterValue) Then
 								remove = True
 							End If
 					End Select
