@@ -69,7 +69,11 @@ Public Class UtilizadoresService
         Dim lp As List(Of LigacaoUtilizadorProfessor) = ColProfessores.GetList
 
         Dim ColNomesProf As New DALIDENT.ProfessorCollection
-        ColNomesProf.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, (From x In lp Select x.Fk_Professor).Distinct).Load()
+        Dim keysProf As List(Of Integer) = (From x In lp Select x.Fk_Professor).Distinct.ToList()
+        If keysProf.Count = 0 Then
+            keysProf.Add(-1)
+        End If
+        ColNomesProf.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, keysProf).Load()
         Dim lprof As List(Of DALIDENT.Professor) = ColNomesProf.GetList
 
         Dim lig As LigacaoUtilizadorProfessor
@@ -82,7 +86,7 @@ Public Class UtilizadoresService
             End If
         Next
 
-        Dim dtu As DataTable = SQL.Q(cnnStrUtilizadores, "select PK_Utilizador, Login from Utilizador where PK_Utilizador not in " & UtilService.BuildIN(LDict.Keys, "") & " and PK_Utilizador in " & UtilService.BuildIN(Keys, ""), SQL.EmptyParam)
+        Dim dtu As DataTable = SQL.Q(cnnStrUtilizadores, "select PK_Utilizador, Login from Utilizador where PK_Utilizador not in " & UtilService.BuildIN(LDict.Keys, "-1") & " and PK_Utilizador in " & UtilService.BuildIN(Keys, ""), SQL.EmptyParam)
 
         For Each row As DataRow In dtu.Rows
             LDict(row.Try("PK_Utilizador", 0)) = row.Try(Of String)("Login", "")
@@ -425,7 +429,7 @@ Public Class UtilizadoresService
         Ligacao.Fk_Utilizador = PKUtilizador
         Ligacao.Fk_Professor = PKDocente
         Ligacao.Save()
-        _LogService.SaveLog("ASSOCIOU DOCENTE AO UTILIZADOR", EnderecoIP, TextoLog, "", Nothing, LogUtilizadorIP, PKUtilizador)
+        _LogService.SaveLog("ASSOCIOU DOCENTE AO UTILIZADOR", EnderecoIP, TextoLog, "", Nothing, LogUtilizadorIP, Ligacao.Pk_LigacaoUtilizadorProfessor)
 
     End Sub
 
