@@ -29,8 +29,9 @@ Namespace DAL
                 ' AND.
                 For Each test As SubSonic.Where In wheres
                     Dim shouldDelete As Boolean = False
-                    ' The criterion's column name is looked up as a property name on VersaoWeb.
-                    Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(test.ColumnName)
+                    ' The criterion's column name is looked up as a property name on VersaoWeb,
+                    ' ignoring case.
+                    Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         ' Only Equals is tested. Any other comparison never removes an item.
@@ -39,7 +40,7 @@ Namespace DAL
                                 ' Object.Equals needs the parameter to have the property's runtime
                                 ' type. Integer 5 tested against a Long 5 is not equal, and the
                                 ' item is removed.
-                                If Not val.Equals(test.ParameterValue) Then
+                                If Not Object.Equals(val, test.ParameterValue) Then
                                     shouldDelete = True
                                 End If
                         End Select
