@@ -66,6 +66,7 @@ Namespace DALDTOs
                     _NumeroDocIdentComErros = True
                 Else
                     _NumeroDocIdent = value
+                    _NumeroDocIdentComErros = False
                 End If
             End Set
         End Property
