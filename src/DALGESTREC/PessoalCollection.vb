@@ -34,7 +34,7 @@ Public Class PessoalCollection
                         Case SubSonic.Comparison.Equals
                             ' An item is removed as soon as one Equals condition fails; later
                             ' conditions are not checked.
-                            If Not val.Equals(wt.ParameterValue) Then
+                            If Not Object.Equals(val, wt.ParameterValue) Then
                                 found = True
                             End If
                             Exit Select
