@@ -182,10 +182,10 @@ Public Class LigacaoUtilizadorProfessorCollection
             Dim item As LigacaoUtilizadorProfessor = Me(i)
             For Each whereClause As [Where] In wheres
                 Dim remove = False
-                ' The clause's ColumnName is looked up by reflection as a public property name, so
-                ' it must spell the property exactly, including case.
-                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
-                If p.CanRead Then
+                ' The clause's ColumnName is looked up by reflection as a public property name,
+                ' ignoring case. A clause that names no property has no effect here.
+                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                If p IsNot Nothing AndAlso p.CanRead Then
                     Dim val As Object = p.GetValue(item, Nothing)
                     ' Only Equals comparisons can remove an item, and a clause with any other
                     ' comparison has no effect here.
