@@ -27,10 +27,9 @@ Namespace DALIDENT
                 ' removed and the collection comes back unchanged.
                 For Each Where As Where In wheres
                     Dim remove As Boolean = False
-                    ' The column name is used as a property name, and GetProperty matches case by
-                    ' default. For example, "PK_Professor" from Columns does not find the property
-                    ' Pk_Professor.
-                    Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                    ' The column name is used as a property name, matched without regard to case.
+                    ' For example, "PK_Professor" from Columns finds the property Pk_Professor.
+                    Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         ' Only Comparison.Equals is evaluated. A condition with any other
@@ -40,7 +39,7 @@ Namespace DALIDENT
                                 ' This compares boxed values, so the types must match as well as
                                 ' the values. An Integer property of 5 is not equal to a Long
                                 ' parameter of 5, and that item would be removed.
-                                If Not val.Equals(Where.ParameterValue) Then
+                                If Not System.Object.Equals(val, Where.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
