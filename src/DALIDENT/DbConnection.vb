@@ -933,7 +933,7 @@ Public Class BoletimVacinaCollection
                             ' have the same runtime type as the property. For example, a boxed
                             ' Integer 5 does not equal a boxed Long 5, and that item would be
                             ' removed.
-                            If Not val.Equals(where.ParameterValue) Then
+                            If Not Object.Equals(val, where.ParameterValue) Then
                                 shouldRemove = True
                             End If
                     End Select
