@@ -34,7 +34,7 @@ Public Class EmailApagadoCollection
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case where.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(where.ParameterValue) Then remove = True
+                            If Not Object.Equals(val, where.ParameterValue) Then remove = True
                         ' Comparisons other than Equals never remove an item.
                         Case Else
 
