@@ -21,8 +21,8 @@ Public Class EquivEscalaoSIGE3Collection
             For Each col As SubSonic.Where In Me.wheres
                 Dim removeItem As Boolean = False
                 ' The clause's column name is looked up as a property name on the record, so it
-                ' has to match a property of this class as spelled there.
-                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName)
+                ' has to match a property of this class, ignoring case.
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case col.Comparison
