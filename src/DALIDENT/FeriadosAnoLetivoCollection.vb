@@ -23,15 +23,15 @@ Public Class FeriadosAnoLetivoCollection
             For Each Where As Where In Me.wheres
                 Dim remove As Boolean = False
 
-                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
-                If p.CanRead Then
+                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                If p IsNot Nothing AndAlso p.CanRead Then
 
                     Dim value As Object = p.GetValue(item, Nothing)
                     ' Only Equals comparisons can remove an item; a condition with any other
                     ' comparison keeps it.
                     Select Case Where.Comparison
                         Case Comparison.Equals
-                            If Not value.Equals(Where.ParameterValue) Then
+                            If Not Object.Equals(value, Where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
