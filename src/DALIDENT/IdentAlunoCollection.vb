@@ -33,7 +33,7 @@ Public Class IdentAlunoCollection
                     Dim value As Object = col.GetValue(item, Nothing)
 
                     If whereItem.Comparison = Comparison.Equals Then
-                        If Not value.Equals(whereItem.ParameterValue) Then
+                        If Not Object.Equals(value, whereItem.ParameterValue) Then
                             remove = True
                         End If
                     End If
