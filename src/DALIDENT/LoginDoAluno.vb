@@ -26,7 +26,7 @@ Namespace DALIDENT
                         Dim val = item.GetType().GetProperty(w.ColumnName).GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case Comparison.Equals
-                                If Not (val.Equals(w.ParameterValue)) Then
+                                If Not (Object.Equals(val, w.ParameterValue)) Then
                                     iz_debugado = True
                                 End If
                         End Select
