@@ -33,7 +33,7 @@ Namespace DALIDENT
                         ' Only Equals conditions can remove an item; other comparisons keep it.
                         Select Case w.Comparison
                             Case Comparison.Equals
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     shouldRemove = True
                                 End If
                         End Select
