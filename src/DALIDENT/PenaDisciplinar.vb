@@ -26,14 +26,14 @@ Public Class PenaDisciplinarCollection
                 Dim remove As Boolean = False
                 ' The condition's column name is looked up as a property name on the item's
                 ' runtime type.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(whereItem.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only Equals comparisons can remove an item. An item whose conditions are all
                     ' of other kinds is always kept.
                     Select Case whereItem.Comparison
                         Case Comparison.Equals
-                            If Not val.Equals(whereItem.ParameterValue) Then remove = True
+                            If Not Object.Equals(val, whereItem.ParameterValue) Then remove = True
                     End Select
                 End If
                 If remove Then
