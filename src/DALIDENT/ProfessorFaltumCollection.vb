@@ -27,7 +27,7 @@ Namespace DALIDENT
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case Where.Comparison
                             Case Comparison.Equals
-                                If Not val.Equals(Where.ParameterValue) Then
+                                If Not Object.Equals(val, Where.ParameterValue) Then
                                     remove = True
                                 End If
                         End Select
