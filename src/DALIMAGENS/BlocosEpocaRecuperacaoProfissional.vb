@@ -26,13 +26,13 @@ Namespace DALIMAGENS
 				Dim item as BlocosEpocaRecuperacaoProfissional = Me(i)
 				For Each Where As Where In wheres
 					Dim remove as Boolean = False
-					Dim p As PropertyInfo = item.GetType.GetProperty(where.ColumnName)
+					Dim p As PropertyInfo = item.GetType.GetProperty(where.ColumnName, BindingFlags.IgnoreCase Or BindingFlags.Public Or BindingFlags.Instance)
 
 					If p.CanRead Then						
 						Dim value As Object = p.GetValue(item, Nothing)
 						Select Case Where.Comparison
 							Case Comparison.Equals
-								If value.Equals(Where.ParameterValue) = False Then
+								If Object.Equals(value, Where.ParameterValue) = False Then
 									remove = True
 								End If					
 						End Select
