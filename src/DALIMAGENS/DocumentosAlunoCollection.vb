@@ -25,7 +25,7 @@ Namespace DALIMAGENS
 						Dim value As Object = p.GetValue(item, Nothing)
 						Select Case Where.Comparison
 							Case Comparison.Equals
-								If value.Equals(Where.ParameterValue) = False Then
+								If Object.Equals(value, Where.ParameterValue) = False Then
 									remove = True
 								End If					
 						End Select
