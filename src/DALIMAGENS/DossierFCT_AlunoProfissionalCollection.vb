@@ -29,7 +29,7 @@ Namespace DALIMAGENS
                                 ' Object.Equals on boxed values compares type as well as value.
                                 ' For example, Integer 5 and Long 5 are not equal, so that item is
                                 ' removed.
-                                If Not val.Equals(w.ParameterValue) Then
+                                If Not Object.Equals(val, w.ParameterValue) Then
                                     removeItem = True
                                 End If
                         End Select
