@@ -33,7 +33,7 @@ Public Class DossierPAP_AlunoProfissionalCollection
                     Select Case wh.Comparison
                     
                         Case Comparison.Equals
-                            If Not val.Equals(wh.ParameterValue) Then
+                            If Not Object.Equals(val, wh.ParameterValue) Then
                                 bRemove = True
                             End If
                     End Select
