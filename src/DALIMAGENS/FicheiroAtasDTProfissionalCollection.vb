@@ -25,9 +25,9 @@ Namespace DALIMAGENS
                     Dim remove As Boolean = False
                     Dim t As Type = obj.GetType
 
-                    ' ColumnName is looked up as a public property name of the record.
-                    Dim p As Reflection.PropertyInfo = t.GetProperty(Where.ColumnName)
-                    If p.CanRead Then
+                    ' ColumnName is looked up as a public property name of the record, ignoring case.
+                    Dim p As Reflection.PropertyInfo = t.GetProperty(Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                    If p IsNot Nothing AndAlso p.CanRead Then
                         Dim colvalue As Object = p.GetValue(obj, Nothing)
                         Select Case Where.Comparison
                             Case Comparison.Equals
