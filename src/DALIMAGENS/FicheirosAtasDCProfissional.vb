@@ -499,7 +499,7 @@ Public Class FicheiroAtasDCProfissionalCollection
                         Case SubSonic.Comparison.Equals
                             ' Uses the value's own Equals, so the types have to match as well: a
                             ' String "5" is not equal to an Integer 5.
-                            If Not value.Equals(Where.ParameterValue) Then
+                            If Not Object.Equals(value, Where.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
