@@ -25,9 +25,9 @@ Namespace DALIMAGENS
                 Dim o As Imagem = Me(i)
                 For Each w As SubSonic.Where In wheres
                     Dim remove As Boolean = False
-                    ' The condition's ColumnName is looked up as a property of Imagem, so it must
-                    ' match a property name exactly, including case.
-                    Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(w.ColumnName)
+                    ' The condition's ColumnName is looked up as a property of Imagem, ignoring
+                    ' case; the Imagem column maps to the ImagemX property.
+                    Dim pi As System.Reflection.PropertyInfo = o.GetType().GetProperty(If(w.ColumnName = Imagem.Columns.ImagemX, "ImagemX", w.ColumnName), System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim propValue As Object = pi.GetValue(o, Nothing)
                         Select Case w.Comparison
