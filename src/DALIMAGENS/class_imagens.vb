@@ -33,7 +33,7 @@ Namespace DALIMAGENS
 						Dim val As Object = pi.GetValue(item, Nothing)
 						Select Case w.Comparison
 							Case SubSonic.Comparison.Equals
-								If Not val.Equals(w.ParameterValue) Then
+								If Not Object.Equals(val, w.ParameterValue) Then
 									removeItem = True
 								End If
 						End Select
