@@ -166,7 +166,7 @@ Private Sub New()
 
                         Select Case column.Comparison
                             Case SubSonic.Comparison.Equals
-                                If Not val.Equals(column.ParameterValue) Then
+                                If Not [Object].Equals(val, column.ParameterValue) Then
                                     remove = True
                                 End If
 
