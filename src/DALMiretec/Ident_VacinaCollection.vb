@@ -35,7 +35,7 @@ Public Class Ident_VacinaCollection
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case condition.Comparison
                         Case SubSonic.Comparison.Equals
-							If Not val.Equals(condition.ParameterValue) Then
+							If Not System.Object.Equals(val, condition.ParameterValue) Then
 								found = True
 							End If
                     End Select
