@@ -301,6 +301,7 @@ Public Class Entidade
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Cedula & " LIKE @Pesquisa) " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Passaporte & " LIKE @Pesquisa) " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Nib & " LIKE @Pesquisa) " & _
+             "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.OutroDocIdent & " LIKE @Pesquisa) " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NArquivoMorto & " LIKE @Pesquisa)) " & _
              "GROUP BY [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " "
         Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.Ident, Q1,
