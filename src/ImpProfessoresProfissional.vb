@@ -176,11 +176,11 @@ Public Class ImpProfessoresProfissional
             End Try
 
 
-            SQL.X(cnnProf, "CREATE TABLE [dbo].[Aplicacao] (PK_Aplicacao INT IDENTITY PRIMARY KEY, Nome VARCHAR(50) NULL); " &
-                           "CREATE TABLE [dbo].[PerfilDaAplicacao] (PK_PerfilDaAplicacao INT IDENTITY PRIMARY KEY, Nome VARCHAR(50) NULL, FK_Aplicacao INT NULL); " &
-                           "CREATE TABLE [dbo].[Utilizador] (PK_Utilizador INT IDENTITY PRIMARY KEY, Login VARCHAR(50) NULL, Password VARCHAR(500) NULL, Email VARCHAR(100) NULL, EscolaSede INT NULL, PodeApagar BIT NULL); " &
-                           "CREATE TABLE [dbo].[UtilizadorNoPerfil] (PK_UtilizadorNoPerfil INT IDENTITY PRIMARY KEY, FK_Utilizador INT NULL, FK_PerfilDaAplicacao INT NULL, PodeApagar BIT NULL); " &
-                           "CREATE TABLE [dbo].[NomesUtilizadores] (PK_NomeUtilizador INT IDENTITY PRIMARY KEY, FK_Utilizador INT NULL, Nome VARCHAR(255) NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(50), ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(50) NULL);")
+            SQL.X(cnnProf, "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'Aplicacao') CREATE TABLE [dbo].[Aplicacao] (PK_Aplicacao INT IDENTITY PRIMARY KEY, Nome VARCHAR(50) NULL); " &
+                           "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'PerfilDaAplicacao') CREATE TABLE [dbo].[PerfilDaAplicacao] (PK_PerfilDaAplicacao INT IDENTITY PRIMARY KEY, Nome VARCHAR(50) NULL, FK_Aplicacao INT NULL); " &
+                           "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'Utilizador') CREATE TABLE [dbo].[Utilizador] (PK_Utilizador INT IDENTITY PRIMARY KEY, Login VARCHAR(50) NULL, Password VARCHAR(500) NULL, Email VARCHAR(100) NULL, EscolaSede INT NULL, PodeApagar BIT NULL); " &
+                           "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'UtilizadorNoPerfil') CREATE TABLE [dbo].[UtilizadorNoPerfil] (PK_UtilizadorNoPerfil INT IDENTITY PRIMARY KEY, FK_Utilizador INT NULL, FK_PerfilDaAplicacao INT NULL, PodeApagar BIT NULL); " &
+                           "IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'NomesUtilizadores') CREATE TABLE [dbo].[NomesUtilizadores] (PK_NomeUtilizador INT IDENTITY PRIMARY KEY, FK_Utilizador INT NULL, Nome VARCHAR(255) NULL, CreatedOn DATETIME NULL, CreatedBy VARCHAR(50), ModifiedOn DATETIME NULL, ModifiedBy VARCHAR(50) NULL);")
 
             SQL.X(cnnProf, "INSERT INTO Aplicacao (Nome) VALUES ('InovarAlunos');")
 
