@@ -154,6 +154,8 @@ Public Class MapaGestaoTurmaProfissional
                         Dim notaAluno = (From x In m.Notas Where x.Aluno = a).FirstOrDefault
                         If Not notaAluno Is Nothing Then
                             ln.Add(notaAluno.Nota)
+                        Else
+                            ln.Add("")
                         End If
 
                     Next
@@ -426,7 +428,7 @@ Public Class MapaGestaoTurmaProfissional
                     For Each row As DataRow In linhasDisc
 
                         'informacao
-                        disc.Componente = row("Componente")
+                        disc.Componente = row.Try("Componente", "")
 
                         'verifica a situacao modulo para aferir notas
                         Dim sitModulo = row("SituacaoDisciplina")
