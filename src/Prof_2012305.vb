@@ -33,7 +33,7 @@ Friend Class Prof_2012305
         Actualizacoes_Funcoes2.InsereModuloComMatriz(PKMatrizID, 10, "", "", 0, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6063), "")
 
         PKMatrizID = Actualizacoes_Funcoes3.DaIDMatrizPeloCursoDisciplina("SubSonicProvider", 5328, 876, 14) 'Ano 11
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(PKMatrizID, 9, "", "", 0, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6063), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(PKMatrizID, 9, "", "", 0, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6062), "")
 
     End Sub
 
