@@ -218,13 +218,11 @@ Friend Class Prof_2012316
         listaDisciplinas.Add(Disc_FormacaoemContexto & "#17#0##14")
         modulosdisciplinas.Add(Disc_FormacaoemContexto, New List(Of Integer))
 
-        ' This discipline also aborts on zero, so the course is never created without it.
-        If Disc_FormacaoComplementar = 0 Then
-            Exit Sub
+        ' This discipline is optional: zero means the school has none, and it is simply not added.
+        If Disc_FormacaoComplementar <> 0 Then
+            listaDisciplinas.Add(Disc_FormacaoComplementar & "#18#0##14")
+            modulosdisciplinas.Add(Disc_FormacaoComplementar, New List(Of Integer))
         End If
-
-        listaDisciplinas.Add(Disc_FormacaoComplementar & "#18#0##14")
-        modulosdisciplinas.Add(Disc_FormacaoComplementar, New List(Of Integer))
 
         If Disc_FormacaoSociocultural = 0 Then
             Exit Sub
