@@ -55,7 +55,7 @@ Friend Class Prof_2012317
         'pks das disciplinas e formações
         Dim Disc_AcompanhamentoProjecto As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999991)
         Dim Disc_FormacaoemContexto As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999992)
-        ' A zero result here later stops the method before the course is created.
+        ' A zero result here leaves the complementary-training discipline out of the course.
         Dim Disc_FormacaoComplementar As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999993) 'Se não precisar de disciplinas de formação complementar será 0
         Dim Disc_FormacaoSociocultural As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999994)
 
@@ -209,12 +209,10 @@ Friend Class Prof_2012317
         listaDisciplinas.Add(Disc_FormacaoemContexto & "#16#0##14")
         modulosdisciplinas.Add(Disc_FormacaoemContexto, New List(Of Integer))
 
-        If Disc_FormacaoComplementar = 0 Then
-            Exit Sub
+        If Disc_FormacaoComplementar <> 0 Then
+            listaDisciplinas.Add(Disc_FormacaoComplementar & "#17#0##14")
+            modulosdisciplinas.Add(Disc_FormacaoComplementar, New List(Of Integer))
         End If
-
-        listaDisciplinas.Add(Disc_FormacaoComplementar & "#17#0##14")
-        modulosdisciplinas.Add(Disc_FormacaoComplementar, New List(Of Integer))
 
         If Disc_FormacaoSociocultural = 0 Then
             Exit Sub
