@@ -317,23 +317,23 @@ Friend Class Prof_2012511
         ' check above lets a later run try again.
         If pkDisciplinaCienciasVidaTerra = 0 Then Exit Sub
         ' These subjects are added with an empty module list.
-        Ano1.Add(pkDisciplinaCienciasVidaTerra & "#15#0##14") ''Ciências da Vida e da Terra
+        Ano1.Add(pkDisciplinaCienciasVidaTerra & "#16#0##14") ''Ciências da Vida e da Terra
         ModulosAno.Add(pkDisciplinaCienciasVidaTerra, New List(Of Integer))
 
         If pkDisciplinaComunicacaoExpressaoLinguaPortuguesa = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa & "#16#0##14") ''Comunicação e Expressão em Língua Portuguesa
+        Ano1.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa & "#17#0##14") ''Comunicação e Expressão em Língua Portuguesa
         ModulosAno.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa, New List(Of Integer))
 
         If pkDisciplinaAreaVocacional = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaAreaVocacional & "#17#0##14") ''Área Vocacional
+        Ano1.Add(pkDisciplinaAreaVocacional & "#18#0##14") ''Área Vocacional
         ModulosAno.Add(pkDisciplinaAreaVocacional, New List(Of Integer))
 
         If pkDisciplinaPraticaSimuladaSimulativa = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaPraticaSimuladaSimulativa & "#18#0##14") ''Prática Simulada ou Simulativa
+        Ano1.Add(pkDisciplinaPraticaSimuladaSimulativa & "#19#0##14") ''Prática Simulada ou Simulativa
         ModulosAno.Add(pkDisciplinaPraticaSimuladaSimulativa, New List(Of Integer))
 
         ' The modules for this subject are the three looked up at the top of the method.
-        Ano1.Add("323#19#600##14")
+        Ano1.Add("323#20#600##14")
         With ModulosAno
             Modulos = New List(Of Integer)
 
