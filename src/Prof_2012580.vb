@@ -39,10 +39,10 @@ Class Prof_2012580
             End If
         End If
 
-        ' Single quotes are doubled to keep names with apostrophes inside the literal. There
-        ' is no WHERE, so every D_Escola row gets this school's value.
-        Dim sql As String = String.Format("UPDATE D_Escola SET LocalidadeImpressao = '{0}';", Replace(localidade, "'", "''"))
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
+        ' Single quotes are doubled to keep names with apostrophes inside the literal. The
+        ' UPDATE is restricted to this school's row by its primary key.
+        Dim sql As String = String.Format("UPDATE D_Escola SET LocalidadeImpressao = '{0}' WHERE {1} = @PkEscola;", Replace(localidade, "'", "''"), DAL.Escola.Columns.Pk_Escola)
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, sql, GalmelioMais.Core.SQL.Parameter("PkEscola", pkEscola))
     End Sub
 
 End Class
