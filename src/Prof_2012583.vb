@@ -541,9 +541,9 @@ Friend Class Prof_2012583
         listOfint = New List(Of Int32)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
-            .Add(DaIDModuloPeloCodigoInterno(FKAreaCurricularDisciplinaGeral)) 'Módulo de Projeto de Instrumento 
-            .Add(DaIDModuloPeloCodigoInterno(FKAreaCurricularFinsAoEstudo)) 'Módulo de Projeto de Classe de Conjunto até 2017
-            .Add(DaIDModuloPeloCodigoInterno(FKAreaCurricularDisciplinaSLE)) 'Módulo de Projeto de Classe de Conjunto a partir de 2018
+            .Add(FKAreaCurricularDisciplinaGeral) 'Módulo de Projeto de Instrumento 
+            .Add(FKAreaCurricularFinsAoEstudo) 'Módulo de Projeto de Classe de Conjunto até 2017
+            .Add(FKAreaCurricularDisciplinaSLE) 'Módulo de Projeto de Classe de Conjunto a partir de 2018
 
         End With
         _disciplinaIDs.Add(323, listOfint)
