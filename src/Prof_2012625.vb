@@ -76,10 +76,10 @@ Friend Class Prof_2012625
             sqlQuery &= "C_ModuloDisciplina ON C_MatrizCurricular.PK_MatrizCurricular = C_ModuloDisciplina.FK_MatrizCurricular INNER JOIN "
             sqlQuery &= "C_ModuloCurricular ON C_ModuloDisciplina.FK_ModuloCurricular = C_ModuloCurricular.PK_ModuloCurricular INNER JOIN "
             sqlQuery &= "C_Curso ON C_MatrizCurricular.FK_Curso = C_Curso.PK_Curso "
-            ' The skip test still looks for semester module 6937, not the new period modules. A
-            ' course that already got the semester modules therefore gets no period modules from
+            ' The skip test looks for period module 6943. A course that already got the period
+            ' modules therefore gets no more period modules from
             ' this loop.
-            sqlQuery &= "WHERE (C_Curso.CodigoInternoCurso = " & codCurso & ") AND (C_ModuloCurricular.codigoInterno = 6937) AND (C_MatrizCurricular.FK_Disciplina = " & pkdiscPortLNNM & ")"
+            sqlQuery &= "WHERE (C_Curso.CodigoInternoCurso = " & codCurso & ") AND (C_ModuloCurricular.codigoInterno = 6943) AND (C_MatrizCurricular.FK_Disciplina = " & pkdiscPortLNNM & ")"
             dt = SQL.Q(BdItem.Principal, sqlQuery, SQL.EmptyParam)
 
             If dt.Rows.Count > 0 Then
