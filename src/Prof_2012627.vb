@@ -59,28 +59,28 @@ Class Prof_2012627
         If _PK_Geografia > 0 Then
             _Lista.Add(_PK_Geografia, 1)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Historia > 0 Then
             _Lista.Add(_PK_Historia, 2)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Filosofia > 0 Then
             _Lista.Add(_PK_Filosofia, 3)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Biologia_Geologia > 0 Then
             _Lista.Add(_PK_Biologia_Geologia, 4)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Geologia > 0 Then
             _Lista.Add(_PK_Geologia, 5)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Matematica > 0 Then
             _Lista.Add(_PK_Matematica, 6)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Fisico_Quimica > 0 Then
             _Lista.Add(_PK_Fisico_Quimica, 7)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Biologia > 0 Then
             _Lista.Add(_PK_Biologia, 8)
         End If
-        If _PK_Geografia > 0 Then
+        If _PK_Fisica > 0 Then
             _Lista.Add(_PK_Fisica, 9)
         End If
 
