@@ -910,7 +910,7 @@ Class Prof_2012657
             '       Modulo1
             Dim pkModulo1PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Módulo 1", 0, 7244, 2023, _LogVersao)
             Dim pkModulo2PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(2, "2", "Módulo 2", 0, 7245, 2023, _LogVersao)
-            Dim pkModulo3PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(3, "3", "Módulo 3", 0, 7276, 2023, _LogVersao)
+            Dim pkModulo3PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(3, "3", "Módulo 3", 0, 7246, 2023, _LogVersao)
             Dim pkModulo4PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(4, "4", "Módulo 4", 0, 7247, 2023, _LogVersao)
             Dim pkModulo5PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(5, "5", "Módulo 5", 0, 7248, 2023, _LogVersao)
             Dim pkModulo6PIN2 = Actualizacoes_Funcoes.CriaNovoModuloCurricular(6, "6", "Módulo 6", 0, 7249, 2023, _LogVersao)
