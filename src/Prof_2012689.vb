@@ -35,7 +35,7 @@ Friend Class Prof_2012689
 
         ' Appended to every course name in this step, so all twelve names end with the same
         ' curriculum period.
-        Dim vigenciaCriricular As String = " (A Partir De 2025/2026)"
+        Dim vigenciaCriricular As String = "(A Partir De 2025/2026)"
 
         ' The same ordinance text is stored with each of the twelve courses.
         Dim portaria As String = "Portaria nº 235-A/2018 de 23 de Agosto"
