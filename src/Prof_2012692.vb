@@ -45,7 +45,7 @@ Class Prof_2012692
         '--------------------------------------------------------------------------------
         '   Cursos a criar (Junho/Julho 2025)
         '--------------------------------------------------------------------------------
-        descricaoCursoSuporte = " (A Partir De 2025/2026)"
+        descricaoCursoSuporte = "(A Partir De 2025/2026)"
         ' Both new courses share this portaria text and the suffix above.
         portaria = "Portaria nº 235-A/2018 de 23 de Agosto"
         ' Created after the repair pass. Its list does not include 215RA161 or 212RA178, so these
