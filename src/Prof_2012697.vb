@@ -75,7 +75,7 @@ Friend Class Prof_2012697
 
         Utils.CriaNewCursoBase(
             "SubSonicProvider",
-            $"{nomeCurso} {vigenciaCurricular}",
+            $"{nomeCurso}{vigenciaCurricular}",
             codigoInternoNovoCurso,
             areaFormacaoUFCD,
             codigoReferenciaUFCD,
