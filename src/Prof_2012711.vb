@@ -212,8 +212,9 @@ Friend Class Prof_2012711
             "LEFT JOIN M_DistribuicaoModulo dm ON dm.FK_OfertaCurricular = oc.PK_OfertaCurricular " & _
             "LEFT JOIN M_LinhaMatriculaModulo mlmm ON mlmm.FK_DistribuicaoModulo = dm.PK_DistribuicaoModulo AND mlmm.Nota <> 0 " & _
             "LEFT JOIN P_ProfessorSumario ps ON ps.FK_DistribuicaoModulo = dm.PK_DistribuicaoModulo " & _
+            "LEFT JOIN M_LinhaMatricula ml ON ml.FK_OfertaTurno = ot.PK_OfertaTurno " & _
             "WHERE dc.FK_MatrizCurricular = @pkMatriz AND (oc.CargaHoraria > 0 OR pt.PK_ProfessorTurno IS NOT NULL OR hd.PK_HorarioDatas IS NOT NULL " & _
-            "     OR mlmm.PK_LinhaMatriculaModulo IS NOT NULL OR ps.PK_ProfessorSumario IS NOT NULL)"
+            "     OR mlmm.PK_LinhaMatriculaModulo IS NOT NULL OR ps.PK_ProfessorSumario IS NOT NULL OR ml.PK_LinhaMatricula IS NOT NULL)"
 
         Return Not SQL.Q(connStr, sqlImpedimentos, SQL.Parameter("pkMatriz", pkMatriz)).Rows.Count = 0
     End Function
