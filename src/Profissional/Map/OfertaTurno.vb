@@ -60,7 +60,7 @@ Public Class OfertaTurno
 
             found.Add(ofertas(key))
         Else
-            Dim keyCalc = turmaOut.ToString() + "," + disciplinaOut.ToString() + "," + tipo.ToString()
+            Dim keyCalc = turmaOut.ToString() + "," + disciplinaOut.ToString() + "," + tipo.ToString() + ","
 
             For Each keyCandidate In ofertas.Keys
                 If keyCandidate.StartsWith(keyCalc) Then
