@@ -48,6 +48,9 @@ Public Class EntidadeTests
             Dim achados = Function(texto As String) e.DaDataSetListaPK_AlunosFiltroTexto(texto, 1).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("FK_Aluno"))).ToArray()
             Assert.Equal({ana.Pk_IdentAluno}, achados("ana sousa"))
             Assert.Empty(achados("sousa ana"))
+            ana.OutroDocIdent = "AB98765"
+            ana.Save("teste")
+            Assert.Equal({ana.Pk_IdentAluno}, achados("AB987"))
             Dim porNumero = e.DaDataSetListaPK_AlunosFiltroNumero(501, 1).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("FK_Aluno"))).ToArray()
             Assert.Equal({ana.Pk_IdentAluno}, porNumero)
         End Using

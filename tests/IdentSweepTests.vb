@@ -57,6 +57,11 @@ Public Class IdentSweepTests
             s.SetDocenteToLogin(rui.Pk_Professor, 1, "Rui", "ana", "10.0.0.5", "admin")
             Assert.Equal(rui.Pk_Professor, New DALIDENT.LigacaoUtilizadorProfessorCollection().Load().Single().Fk_Professor)
             Assert.Equal({"Ana Lopes"}, s.DaListaProfessoresNovoUtilizador(1).Select(Function(p) p.Nome))
+
+            ' A new link is logged under the link's own key.
+            s.SetDocenteToLogin(ana.Pk_Professor, 5, "Ana Lopes", "eva", "10.0.0.5", "admin")
+            Dim nova = New DALIDENT.LigacaoUtilizadorProfessor(DALIDENT.LigacaoUtilizadorProfessor.Columns.Fk_Utilizador, 5).Pk_LigacaoUtilizadorProfessor
+            Assert.False(New Log(Log.Columns.Fk_RegistoTabelaOrigem, nova).IsNew)
         End Using
     End Sub
 

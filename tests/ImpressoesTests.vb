@@ -39,6 +39,19 @@ Public Class ImpressoesTests
             Assert.Equal("M1", modulo.Modulo)
             Assert.Equal({"Ana", "Bruno", "Carla", "Duarte"}, modulo.Notas.OrderBy(Function(n) n.Aluno).Select(Function(n) n.Aluno))
             Assert.Equal("100.00", linha.Disciplinas(0).PercentagemAprovados().Replace(",", "."))
+
+            ' A later module that Ana has no grade in stays empty in her report row, and a subject
+            ' without a training component is still mapped.
+            Dim m2 As New ModuloCurricular() With {.Numero = 2, .Codigo = "M2", .Designacao = "Estruturas", .CargaHoraria = 30, .Fk_Escola = 1}
+            m2.Save("teste")
+            Dim dm2 As New DistribuicaoModulo() With {.Fk_OfertaCurricular = turma.OfertaCurricular.Pk_OfertaCurricular, .Fk_ModuloCurricular = m2.Pk_ModuloCurricular, .Ordem = 2, .Numero = 2, .CargaHoraria = 30}
+            dm2.Save("teste")
+            For Each l In turma.Linhas.Skip(1)
+                Call New LinhaMatriculaModulo() With {.Fk_LinhaMatricula = l.Pk_LinhaMatricula, .Fk_DistribuicaoModulo = dm2.Pk_DistribuicaoModulo, .Nota = 15, .Fk_SituacaoModulo = 1}.Save("teste")
+            Next
+            ComponenteFormacao.Destroy(turma.Componente.Pk_ComponenteFormacao)
+            Dim ana = BriteRix.MapaGestaoTurmaProfissional.GetDados(TurmaDeQuatro.AnoLetivo).ToReportPorTurma()("(10) A").Select("Nome = 'Ana'").Single()
+            Assert.Equal({"11", ""}, {ana("M1-PSI"), ana("M2-PSI")})
         End Using
     End Sub
 

@@ -21,6 +21,23 @@ Public Class MapeamentosTests
     End Sub
 
     <Fact>
+    Public Sub TheShiftsOfAComponentLeaveOutThoseOfAComponentWhoseKeyBeginsWithItsDigits()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim turma As New TurmaDeQuatro()
+            Dim c = turma.Componente.Pk_ComponenteFormacao
+            Dim matriz As New MatrizCurricular() With {.Fk_Disciplina = turma.Disciplina.Pk_Disciplina, .Fk_ComponenteFormacao = c * 10 + 1, .Ordem = 2}
+            matriz.Save("teste")
+            Dim distribuicao As New DistribuicaoCurricular() With {.Fk_MatrizCurricular = matriz.Pk_MatrizCurricular, .Ano = 10, .Fk_Escola = 1}
+            distribuicao.Save("teste")
+            Dim oferta As New OfertaCurricular() With {.Fk_DistribuicaoCurricular = distribuicao.Pk_DistribuicaoCurricular, .Fk_Turma = turma.Turma.Pk_Turma, .Fk_Escola = 1}
+            oferta.Save("teste")
+            Call New OfertaTurno() With {.Fk_OfertaCurricular = oferta.Pk_OfertaCurricular, .Numero = 0}.Save("teste")
+            Dim mapa As New Profissional.Map.OfertaTurno(TurmaDeQuatro.AnoLetivo)
+            Assert.Equal({turma.OfertaTurno.Pk_OfertaTurno}, mapa.GetFor(turma.Turma.Pk_Turma, turma.Disciplina.Pk_Disciplina, 0, 0, c))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub APeriodOfTheSchoolYearGivesItsKey()
         Using bd = BasesDeDados.Actualizadas()
             Dim ano As New AnoLectivo With {.Ano = 2026, .Fk_Escola = 1}

@@ -150,6 +150,9 @@ Public Class ProfessorTests
         Using bd = BasesDeDados.Actualizadas()
             Dim imp As New ImpProfessoresProfissional()
             Dim ilegivel = ConfigurationManager.ConnectionStrings("SubSonicProviderImagens").ConnectionString
+            ' Users' tables that are there but empty get the default application and profiles.
+            Assert.False(imp.VerificaCnnUtilizadores(ilegivel, Utilizadores()))
+            Assert.Equal(1, SQL.Q(Utilizadores(), "SELECT * FROM Aplicacao").Rows.Count)
             Assert.False(imp.VerificaCnnUtilizadores(ilegivel, UtilizadoresPorFazer()))
             Dim perfis = SQL.Q(Utilizadores(), "SELECT PerfilDaAplicacao.Nome FROM PerfilDaAplicacao INNER JOIN Aplicacao ON PerfilDaAplicacao.FK_Aplicacao = Aplicacao.PK_Aplicacao WHERE Aplicacao.Nome = 'InovarAlunos'")
             Assert.Contains("Pessoal Docente", perfis.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
