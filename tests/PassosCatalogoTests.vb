@@ -24,6 +24,9 @@ Public Class PassosCatalogoTests
             Assert.Equal({"481040 19", "541354 20", "761175 20"}, cursos.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1)))
             ' Their catalogues add to an area that has rows only: fresh databases have none of 541 or 761.
             Assert.Equal(0, Unidades("541354") + Unidades("761175"))
+            ' 2012.511 gives each subject of its course a position of its own.
+            Assert.Empty(SQL.Q(Cnn(), "SELECT m.Ordem FROM C_MatrizCurricular m INNER JOIN C_Curso c ON c.PK_Curso = m.FK_Curso WHERE c.CodigoInternoCurso = @Codigo GROUP BY m.Ordem HAVING COUNT(*) > 1",
+                               SQL.Parameter("Codigo", 90104)).Rows)
         End Using
     End Sub
 
@@ -44,6 +47,38 @@ Public Class PassosCatalogoTests
             AREA_UFCD_541_V1.CriaAreaUFCD_541_V1("SubSonicProvider", "teste")
             AREA_UFCD_761_V2.CriaAreaUFCD_761_V2("SubSonicProvider", "teste")
             Assert.Equal({99, 28}, {Unidades("541354"), Unidades("761175")})
+        End Using
+    End Sub
+
+    Private Shared Sub CorrePassoDeNovo(classe As String, versao As String, codigoCurso As Integer)
+        SQL.X(Cnn(), "DELETE FROM C_Curso WHERE CodigoInternoCurso = @Codigo", SQL.Parameter("Codigo", codigoCurso))
+        SQL.X(Cnn(), "DELETE FROM D_VersaoWeb WHERE Versao = @Versao", SQL.Parameter("Versao", versao))
+        BDsUpdater.DaPassos().Single(Function(p) p.GetType().Name = classe).Run(1)
+    End Sub
+
+    ' One column of the rows of the course's plan (m) and their module links (md) that the filter keeps.
+    Private Shared Function Plano(codigoCurso As Integer, coluna As String, filtro As String) As String()
+        Return SQL.Q(Cnn(), "SELECT " & coluna & " FROM C_Curso c INNER JOIN C_MatrizCurricular m ON m.FK_Curso = c.PK_Curso LEFT JOIN C_ModuloDisciplina md ON md.FK_MatrizCurricular = m.PK_MatrizCurricular " &
+                     "WHERE c.CodigoInternoCurso = @Codigo AND " & filtro & " ORDER BY 1", SQL.Parameter("Codigo", codigoCurso)).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(0))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ASchoolWithoutTheComplementaryTrainingSubjectStillGetsTheGeriatricsCourse()
+        Using bd = BasesDeDados.Actualizadas()
+            ' Its lookup by ministry code -999993 gives 0, which the step takes as "not needed".
+            SQL.X(Cnn(), "UPDATE C_Disciplina SET Cod_MISI = 0 WHERE Cod_MISI = @Codigo", SQL.Parameter("Codigo", -999993))
+            CorrePassoDeNovo("Prof_2012316", "2012.316", 90047)
+            Assert.Equal({"16", "17", "19", "20"}, Plano(90047, "DISTINCT m.Ordem", "m.FK_ComponenteFormacao = 14"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheJazzCourseGivesItsProjectSubjectTheThreeProjectModules()
+        Using bd = BasesDeDados.Actualizadas()
+            ' A school that holds the three project modules, internal codes 4871 to 4873.
+            Dim projecto = {4871, 4872, 4873}.Select(Function(codigo) CStr(BriteRix.Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Projeto", 0, codigo, "teste"))).ToArray()
+            CorrePassoDeNovo("Prof_2012583", "2012.583", 6003)
+            Assert.Equal(projecto, Plano(6003, "md.FK_ModuloCurricular", "m.FK_Disciplina = 323"))
         End Using
     End Sub
 

@@ -52,4 +52,18 @@ Public Class PassosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ThePrintLocalityIsSetOnTheSchoolThatTheStepRunsFor()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim cnn = SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString
+            Dim concelho = CInt(SQL.Q(cnn, "INSERT INTO D_ConcelhosMISI (Concelho) VALUES ('Braga'); SELECT SCOPE_IDENTITY()").Rows(0)(0))
+            Dim escola = CInt(SQL.Q(cnn, "INSERT INTO D_Escola (FK_Concelho) VALUES (@Concelho); SELECT SCOPE_IDENTITY()", SQL.Parameter("Concelho", concelho)).Rows(0)(0))
+            SQL.X(cnn, "INSERT INTO D_Escola (LocalidadeImpressao) VALUES ('Porto')")
+            SQL.X(cnn, "DELETE FROM D_VersaoWeb WHERE Versao = @Versao", SQL.Parameter("Versao", "2012.580"))
+
+            BDsUpdater.DaPassos().Single(Function(p) p.GetType().Name = "Prof_2012580").Run(escola)
+            Assert.Equal({"Braga", "Porto"}, Linhas("SELECT LocalidadeImpressao FROM D_Escola ORDER BY PK_Escola"))
+        End Using
+    End Sub
+
 End Class
