@@ -82,4 +82,18 @@ Public Class PassosCatalogoTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheMusicCourseStepGivesEachSubjectModulesOfItsOwn()
+        Using bd = BasesDeDados.Actualizadas()
+            ' A school whose physical education subject has internal code 1: 2012.657 gives it twelve modules too.
+            SQL.X(Cnn(), "INSERT INTO C_Disciplina (NomeExtenso, CodigoInternoDiscipExtra) VALUES (@Nome, @Codigo)", SQL.Parameter("Nome", "Educação Física"), SQL.Parameter("Codigo", "1"))
+            CorrePassoDeNovo("Prof_2012657", "2012.657", 6005)
+
+            ' No module of the course serves two of its subjects.
+            Assert.Empty(SQL.Q(Cnn(), "SELECT a.FK_ModuloCurricular FROM C_ModuloDisciplina a INNER JOIN C_ModuloDisciplina b ON b.FK_ModuloCurricular = a.FK_ModuloCurricular AND b.FK_MatrizCurricular > a.FK_MatrizCurricular " &
+                                      "INNER JOIN C_MatrizCurricular ma ON ma.PK_MatrizCurricular = a.FK_MatrizCurricular INNER JOIN C_MatrizCurricular mb ON mb.PK_MatrizCurricular = b.FK_MatrizCurricular " &
+                                      "INNER JOIN C_Curso c ON c.PK_Curso = ma.FK_Curso WHERE mb.FK_Curso = ma.FK_Curso AND c.CodigoInternoCurso = @Codigo", SQL.Parameter("Codigo", 6005)).Rows)
+        End Using
+    End Sub
+
 End Class
