@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ' Record types, enumerations and messages of the SIGE3 web service that SIGE3WebServiceSoapClient
-' sends and reads, beside those in Reference.vb to Reference.5.vb and sige3ws36.vb.
+' sends and reads, beside those in the other Reference files and sige3ws36.vb.
 
 Namespace Sige3ws36
     
