@@ -19,7 +19,7 @@ Partial Public Class Actualizacoes_Funcoes
             ' the column stays added but only partly filled. The next run sees the column and
             ' skips this method, so that backfill is not retried.
             GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
-            Dim stud1 As String = ""
+            Dim SQLPreenche As String = ""
 
             ' Branches are picked by the exact table and column text passed in. A pair with no
             ' matching Case gets only the ALTER TABLE, and its existing rows keep whatever the
@@ -30,45 +30,45 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "ID_Freguesia_Residencia_Antiga"
                             ' Copies the current parish into the new column so the value from
                             ' before the upgrade is kept alongside it.
-                            stud1 = "UPDATE " & Tabela & " SET ID_Freguesia_Residencia_Antiga = ID_Freguesia_Residencia "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET ID_Freguesia_Residencia_Antiga = ID_Freguesia_Residencia "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "ApelidoDoAluno"
-                            stud1 = "UPDATE " & Tabela & " SET ApelidoDoAluno = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET ApelidoDoAluno = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                     End Select
 
                 Case "P_Professor"
                     Select Case Campo
                         Case "Telefone"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "NumBI", "ProfessorExterno"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "NumeroIdentificacao"
                             ' The copy must run before the drop below. Reversed, the NumBI values
                             ' would be lost. This step needs NumBI to exist in P_Professor when
                             ' NumeroIdentificacao is added.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = NumBI "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = NumBI "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' After this drop, NumBI is gone, so a later CriaCampo for NumBI on
                             ' P_Professor would add it again and set it to 0.
-                            stud1 = "ALTER TABLE " & Tabela & " DROP COLUMN NumBI "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "ALTER TABLE " & Tabela & " DROP COLUMN NumBI "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                     End Select
 
                 Case "D_EncarregadoEducacao"
                     Select Case Campo
                         Case "NIF", "FK_Nacionalidade", "FK_Naturalidade", "FK_Distrito", "FK_Concelho", "FK_Freguesia", "FK_FormacaoProfissional", "FK_Profissao", "FK_SituacaoEmprego"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
                     End Select
                 Case "M_LinhaMatriculaModulo"
                     Select Case Campo
                         Case "ProvaRecuperacao", "NotaPorEquivalencia"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
                     End Select
                 Case "D_Configuracao"
@@ -76,55 +76,55 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "UsaProgramaDordazo", "UsaProgramaGestRec", "UsaProgramaGestRecP", _
                         "MarcacaoSumariosDiaria", "OrdemTurmaPeloNumeroMatricula", "MostraEnderecoHTTP", "SumariosPorHoraInicioFim", "ProfessorPodeApagarSumario", _
                         "FaltasRecupParaLimiteFaltas", "UsarGamaIPs", "SumariosPeloHorario", "ProfessorPodeApagarFaltas", "SMTPUseDefaultCredentials", "MostraConfigSMTP"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "UsaProgramaSIGE2", "UsaProgramaSIGE3", "DCPodeMexerSumarios", "DTPodeMarcarFaltas", "NumeroMaximoMinutosParaFazerSumario", "DCMexeHabilitacoes", "ConfigurarTipoSumario", "AnoCurricular123", "UsaCriteriosAvaliacao"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "SumariosObrigatoriosFaltas", "OrdemNaturalModulos", "MostraLicencaNosRelatorios", "OrdemPautasAlfabetica", "LimitarSumariosAosTemposModulos", "DTPodeApagarFaltas", "ProfessorPodeMudarModuloSumario"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "EnderecoHTTP"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '" & "http://updates.example/updates/EnsinoProfissional2/" & "' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '" & "http://updates.example/updates/EnsinoProfissional2/" & "' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "NumMinutosUmTempo"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 45 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 45 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "NumeroMaximoDiasParaFazerSumario"
                             ' Starts at 0 for every row, and only the lookup below can raise it.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'ir buscar o valor para MarcacaoSumariosDiaria
-                            stud1 = "SELECT MarcacaoSumariosDiaria FROM D_Configuracao GROUP BY MarcacaoSumariosDiaria"
+                            SQLPreenche = "SELECT MarcacaoSumariosDiaria FROM D_Configuracao GROUP BY MarcacaoSumariosDiaria"
                             ' GROUP BY returns each distinct MarcacaoSumariosDiaria value once.
                             ' Only the first returned row is checked, so if configuration rows
                             ' disagree, which value wins depends on row order. With no rows, or a
                             ' NULL first value, the column stays 0.
-                            Dim Conf As Data.DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            Dim Conf As Data.DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             If Conf.Rows.Count <> 0 Then
                                 If Conf.Rows(0).Item("MarcacaoSumariosDiaria") Is DBNull.Value = False Then
                                     If CBool(Conf.Rows(0).Item("MarcacaoSumariosDiaria")) Then
                                         'marcação diaria apenas no dia actual (0 dias)
-                                        stud1 = "UPDATE D_Configuracao SET NumeroMaximoDiasParaFazerSumario = 1 "
-                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                                        SQLPreenche = "UPDATE D_Configuracao SET NumeroMaximoDiasParaFazerSumario = 1 "
+                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                                     End If
                                 End If
                             End If
                         Case "PortaSMTP"
                             ' The port is stored as text ('587'), not as a number.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '587' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '587' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                             ' Has no WHERE, so SMTP, LoginSMTP and PasswSMTP are overwritten on
                             ' every row, including any values set before PortaSMTP existed.
-                            stud1 = "UPDATE " & Tabela & " SET SMTP = 'smtp.gmail.com', LoginSMTP = 'noreply@updates.example', PasswSMTP = '<SMTP_PASSWORD>' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET SMTP = 'smtp.gmail.com', LoginSMTP = 'noreply@updates.example', PasswSMTP = '<SMTP_PASSWORD>' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "SMTPEnableSSL"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "WebServiceSIGE3"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -133,42 +133,42 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "P_ProfessorSumario"
                     Select Case Campo
                         Case "FK_DistribuicaoModulo", "TipoSumario"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "HoraInicio"
                             ' The column is blanked first so the helper below starts from the same
                             ' empty value on every summary row.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'preencher as horas
                             Actualizacoes_Funcoes2.ColocaHorasNosSumarios(True)
                         Case "HoraFim"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'preencher as horas
                             Actualizacoes_Funcoes2.ColocaHorasNosSumarios(False)
                         Case "SumarioAulasConjuntas"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                     End Select
 
                 Case "M_Turma"
                     Select Case Campo
                         Case "DTDiaSemanaAtende", "FK_TempoLectivoDTTempoAtende"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case "FK_EscolaAgrupamento"
                             ' Zero first, so every class is unset before
                             ' ColocaFKEscolaAgrupamento_Turmas runs.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             Actualizacoes_Funcoes3.ColocaFKEscolaAgrupamento_Turmas()
 
 
                         Case "ExportarTurmaParaMISI", "ExportarFSE"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -176,14 +176,14 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "M_SumarioOrientadorAluno"
                     Select Case Campo
                         Case "TipoSumario"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 'FCT' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 'FCT' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "HoraInicioSumario", "HoraFimSumario"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '00:00' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '00:00' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "FK_TipoSumario"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -191,32 +191,32 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "C_Disciplina"
                     Select Case Campo
                         Case "Cod_MISI"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
                             ' Every subject starts at 0. ColocaCodigosDisciplinasMISI then sets
                             ' codes where it finds a match, and unmatched subjects stay at 0.
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'tentar fazendo match com o MISI
                             Actualizacoes_MISI.ColocaCodigosDisciplinasMISI(NomeProvider)
                         Case "PodeMexerCodMISI"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Order matters: all rows are first set to 1, then subjects that
                             ' already have a nonzero Cod_MISI are set to 0. Example: Cod_MISI 0
                             ' gives 1, and Cod_MISI 345 gives 0. This needs Cod_MISI to exist and
                             ' be filled before PodeMexerCodMISI is added.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (Cod_MISI <> 0)"
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (Cod_MISI <> 0)"
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "ParametroDisciplinaMISI"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
                 Case "M_MatriculaComportamentoAluno"
                     Select Case Campo
                         Case "FK_Disciplina", "FK_Turma"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' The helper runs only when FK_Turma is added. If FK_Disciplina were
                             ' added after it, its own UPDATE would reset to 0 whatever the helper
                             ' had set, so FK_Disciplina has to be added first.
@@ -229,15 +229,15 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "M_OfertaCurricular"
                     Select Case Campo
                         Case "NumMaxFaltInjustificadas"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
                     End Select
                 Case "C_CursoContratoFormacao"
                     Select Case Campo
                         Case "AnoLectivoInicio", "AnoLectivoFim"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Same ordering rule: the helper runs only for AnoLectivoFim.
                             ' AnoLectivoInicio must be added before it, or its later zeroing would
                             ' undo the helper's values.
@@ -250,27 +250,27 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "M_EquipaPedagogicaActas"
                     Select Case Campo
                         Case "ActaBloqueada"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
                 Case "M_EquipaPedagogicaSinteses"
                     Select Case Campo
                         Case "Periodo"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
                 Case "M_Habilitacao"
                     Select Case Campo
                         Case "AnoLectivoConclusao"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "MCD_DecLei139", "MediaCurso_DecLei139", "MediaAcessoES_DecLei139"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -279,8 +279,8 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "C_ModuloCurricular"
                     Select Case Campo
                         Case "CodigoInterno"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' CodigoInterno is zeroed before GeraTabela_TMP_ModuloCurricular runs,
                             ' so that call sees the column present with 0 in every row.
                             Actualizacoes_Scripts_Modulos.GeraTabela_TMP_ModuloCurricular(NomeProvider)
@@ -292,24 +292,24 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "C_Curso"
                     Select Case Campo
                         Case "Cod_ME"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Courses start at Cod_ME 0, and ColocaCodigosCursos runs afterwards.
                             ' Courses it does not set stay at 0.
                             Actualizacoes_MISI.ColocaCodigosCursos(NomeProvider)
 
                         Case "AreaFormacaoUFCD", "CodigoReferenciaUFCD"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "CursoOficial"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case "CodigoInternoCurso"
                             ' Each course's internal code starts equal to its key. Example:
                             ' PK_Curso 12 gives CodigoInternoCurso 12.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = PK_Curso "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = PK_Curso "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -319,45 +319,45 @@ Partial Public Class Actualizacoes_Funcoes
                     Select Case Campo
                         Case "EscalaoEIniciativas", "EscolaEnsinoRegular_Patrocinio", "Grau_Patrocinio", _
                         "Encaminhamento_Cooperacao"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "MatriculaActiva", "ExportarParaFSE"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "IDRegime_Patrocinio", "Capitacao_Desenvolvimento", "Despacho50_2005", _
                         "EscalaoAbonoFamilia", "AlunoComNEE", "RepresentantePais", "DelegadoTurma", "SubDelegadoTurma", _
                         "AlunoCEI"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "DataMatricula"
                             ' An enrolment date that did not exist before is taken from the row's
                             ' creation time.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = CreatedOn "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = CreatedOn "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "FK_Averbamento"
                             'criar registos iniciais (fazer update)
                             Actualizacoes_Funcoes3.CriaRegistosAverbamentoMatricula(NomeProvider)
                         Case "ExportarMISI"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
                             ' Order matters: first 1 for every enrolment, then 0 for inactive
                             ' ones. Example: MatriculaActiva 1 gives 1, and MatriculaActiva 0
                             ' gives 0. This needs MatriculaActiva to exist before ExportarMISI is
                             ' added.
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'tambem actualizo os alunos sem matricula activa
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (MatriculaActiva = 0) "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (MatriculaActiva = 0) "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "CodigoMISI_NEE"
                             'tambem actualizo os alunos com necessidades especiais
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (AlunoComNEE = 1) "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 WHERE (AlunoComNEE = 1) "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
                     End Select
                 Case "D_MapaApuramentoMISI"
                     Select Case Campo
                         Case "TotalRefeicoesEscalaoA", "TotalRefeicoesEscalaoB", "NaoTemCantina"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
@@ -365,19 +365,19 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "D_AccoesFormacaoMISI"
                     Select Case Campo
                         Case "AccaoRealizada"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
                 Case "D_Escola"
                     Select Case Campo
                         Case "CodigoEscola"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'ir buscar os codigos da escola
-                            stud1 = "SELECT FK_EscolaMISI, EscolaPrivada FROM D_Escola GROUP BY FK_EscolaMISI, EscolaPrivada"
-                            Dim dtCodigosMISI As Data.DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "SELECT FK_EscolaMISI, EscolaPrivada FROM D_Escola GROUP BY FK_EscolaMISI, EscolaPrivada"
+                            Dim dtCodigosMISI As Data.DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             For Each dr As Data.DataRow In dtCodigosMISI.Rows
                                 If dr.Item("EscolaPrivada") Is DBNull.Value = False Then
                                     If CBool(dr.Item("EscolaPrivada")) Then
@@ -385,22 +385,22 @@ Partial Public Class Actualizacoes_Funcoes
                                         Dim EscolaMISI As New EscolasPrivadoMISI(CInt(dr.Item("FK_EscolaMISI")))
                                         ' Only the D_Escola rows with this FK_EscolaMISI and
                                         ' EscolaPrivada pair get this code.
-                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Codigo & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 1) "
-                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                                        SQLPreenche = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Codigo & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 1) "
+                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                                     Else
                                         'ir buscar o codigo para escolas do MISI
                                         Dim EscolaMISI As New EscolasMISI(CInt(dr.Item("FK_EscolaMISI")))
                                         ' Same rule for non-private schools: only the rows with
                                         ' this pair are updated.
-                                        stud1 = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Cod_Escola & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 0) "
-                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                                        SQLPreenche = "UPDATE D_Escola SET CodigoEscola = " & EscolaMISI.Cod_Escola & " WHERE (FK_EscolaMISI = " & CInt(dr.Item("FK_EscolaMISI")) & ") AND (EscolaPrivada = 0) "
+                                        GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                                     End If
                                 End If
                             Next
                         Case "ImprimeFreguesiaNosMapas"
 
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                     End Select
 
@@ -408,8 +408,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "FK_Protocolo"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -418,8 +418,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "FK_Turma"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             Actualizacoes_Funcoes2.ColocaFKTurmaSumariosDTDC(NomeProvider)
                         Case Else
 
@@ -429,8 +429,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "FaltasJustificadasRecupera", "FaltasInJustificadasRecupera"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -440,8 +440,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "FK_EpocaRecuperacao", "FaltouProva"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             If Campo = "FK_EpocaRecuperacao" Then
                                 Actualizacoes_Funcoes2.ColocaFKEpocaRecuperacao(NomeProvider)
                             End If
@@ -453,8 +453,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "SalaProva"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -464,8 +464,8 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "Nota"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -477,8 +477,8 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "FK_OfertaCurricular"
                             ' Zero first, so a schedule date with no matching M_OfertaTurno keeps
                             ' 0 after the join below.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Takes the curricular offer from the shift the date already points to
                             ' through FK_OfertaTurno. H_HorarioDatas must already have
                             ' FK_OfertaTurno filled for this to set anything.
@@ -493,8 +493,8 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "AnoLectivo"
                             ' Every act first gets the year 2010. ColocaAnoLectivoActasDC then
                             ' runs, and acts it does not update keep 2010.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 2010 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 2010 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                             Actualizacoes_Funcoes3.ColocaAnoLectivoActasDC(NomeProvider)
 
@@ -506,20 +506,20 @@ Partial Public Class Actualizacoes_Funcoes
                     Select Case Campo
                         Case "NumMinutosTempoLetivo"
                             ' 45 minutes per teaching period for every existing school year.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 45 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 45 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "DisponivelParaConsulta", "PublicarNotas1P", "PublicarNotas2P", "PublicarNotas3P"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 1 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "BloquearNotasPelaAssiduidade"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "ValorMinimoAssiduidadeParaNotas"
                             ' 90 is written as the minimum attendance value for every school year.
                             ' BloquearNotasPelaAssiduidade starts at 0, so the threshold has no
                             ' effect until that flag is turned on.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 90 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 90 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
 
                         Case Else
 
@@ -530,20 +530,20 @@ Partial Public Class Actualizacoes_Funcoes
 
                     Select Case Campo
                         Case "Faltou"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case "FK_MatriculaAlunoFCTEstagio"
                             'retirar a FK_MatriculaAlunoFCTEstagio da tabela antiga e colocar na nova
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Links attendance to the internship through the shared
                             ' FK_MatriculaAlunoFCT. Attendance with no matching internship stays
                             ' at 0. If one FCT enrolment has several internship rows, SQL Server
                             ' updates each attendance row only once, and which internship it gets
                             ' is not defined.
-                            stud1 = "UPDATE M_MatriculaAlunoAssiduidadeFCT SET M_MatriculaAlunoAssiduidadeFCT.FK_MatriculaAlunoFCTEstagio = M_MatriculaAlunoFCTEstagio.PK_MatriculaAlunoFCTEstagio "
-                            stud1 &= "FROM M_MatriculaAlunoAssiduidadeFCT INNER JOIN M_MatriculaAlunoFCTEstagio ON M_MatriculaAlunoAssiduidadeFCT.FK_MatriculaAlunoFCT = M_MatriculaAlunoFCTEstagio.FK_MatriculaAlunoFCT "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE M_MatriculaAlunoAssiduidadeFCT SET M_MatriculaAlunoAssiduidadeFCT.FK_MatriculaAlunoFCTEstagio = M_MatriculaAlunoFCTEstagio.PK_MatriculaAlunoFCTEstagio "
+                            SQLPreenche &= "FROM M_MatriculaAlunoAssiduidadeFCT INNER JOIN M_MatriculaAlunoFCTEstagio ON M_MatriculaAlunoAssiduidadeFCT.FK_MatriculaAlunoFCT = M_MatriculaAlunoFCTEstagio.FK_MatriculaAlunoFCT "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
@@ -551,8 +551,8 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "D_CronogramaPAP"
                     Select Case Campo
                         Case "FK_Curso"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' FK_Curso is zeroed first, so ColocaCursoNoCronogramaPAP starts with
                             ' every schedule unset.
                             Actualizacoes_Funcoes3.ColocaCursoNoCronogramaPAP(NomeProvider)
@@ -562,8 +562,8 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "M_DistribuicaoModulo"
                     Select Case Campo
                         Case "CargaHorariaTempos"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' CargaHorariaTempos is zeroed first, so distributions that
                             ' ColocaTemposNaDistribuicaoModulo does not reach stay at 0.
                             Actualizacoes_Funcoes3.ColocaTemposNaDistribuicaoModulo(NomeProvider)
@@ -574,8 +574,8 @@ Partial Public Class Actualizacoes_Funcoes
                 Case "D_AgrupamentosMISI"
                     Select Case Campo
                         Case "CodConcelho"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'preencher a tabela de Agrupamentos
                             Dim AgMisiUpd As New AgrupamentosMisiUpdate
                             AgMisiUpd.Save()
@@ -586,22 +586,22 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "BasVocacional", "Sec_Artistico_ArtesVisuaisEAudioVisuais", _
                         "Sec_Artistico_Musica", "Sec_Artistico_Danca", "Sec_Recorrente_ArtesVisuaisEAudioVisuais", _
                         "Sec_Vocacional"
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = '' "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = '' "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                     End Select
 
                 Case "M_ContratoAlunoEmpresa"
                     Select Case Campo
                         Case "FK_MatriculaAlunoFCTEstagio"
                             'retirar a FK_MatriculaAlunoFCTEstagio da tabela antiga e colocar na nova
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             ' Same migration as the attendance table: the contract is linked to
                             ' the internship that shares its FK_MatriculaAlunoFCT. Contracts with
                             ' no match stay at 0, and several matches leave the choice undefined.
-                            stud1 = "UPDATE M_ContratoAlunoEmpresa SET M_ContratoAlunoEmpresa.FK_MatriculaAlunoFCTEstagio = M_MatriculaAlunoFCTEstagio.PK_MatriculaAlunoFCTEstagio "
-                            stud1 &= "FROM M_ContratoAlunoEmpresa INNER JOIN M_MatriculaAlunoFCTEstagio ON M_ContratoAlunoEmpresa.FK_MatriculaAlunoFCT = M_MatriculaAlunoFCTEstagio.FK_MatriculaAlunoFCT "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE M_ContratoAlunoEmpresa SET M_ContratoAlunoEmpresa.FK_MatriculaAlunoFCTEstagio = M_MatriculaAlunoFCTEstagio.PK_MatriculaAlunoFCTEstagio "
+                            SQLPreenche &= "FROM M_ContratoAlunoEmpresa INNER JOIN M_MatriculaAlunoFCTEstagio ON M_ContratoAlunoEmpresa.FK_MatriculaAlunoFCT = M_MatriculaAlunoFCTEstagio.FK_MatriculaAlunoFCT "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                         Case Else
 
                     End Select
@@ -610,8 +610,8 @@ Partial Public Class Actualizacoes_Funcoes
                         Case "FK_MatriculaAlunoFCTEstagio"
                             ' The zero here is the marker UpdateRegistosTabelaDossierFCT looks
                             ' for. Any other starting value would hide rows from it.
-                            stud1 = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
-                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, stud1, GalmelioMais.Core.SQL.EmptyParam)
+                            SQLPreenche = "UPDATE " & Tabela & " SET " & Campo & " = 0 "
+                            GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLPreenche, GalmelioMais.Core.SQL.EmptyParam)
                             'ir buscar os registos onde FK_MatriculaAlunoFCTEstagio é zero
                             Actualizacoes_Funcoes3.UpdateRegistosTabelaDossierFCT(NomeProvider)
                         Case Else
