@@ -19,16 +19,16 @@ Partial Public Class AREA_UFCD_481
         ' the guard would not see the seeded rows and a rerun would insert them again.
         sSQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '481') GROUP BY PK_Curso_UFCD_Profissional"
 
-        Dim Trabalho As DataTable
+        Dim DtExiste As DataTable
         ' The check and all three batches read DefaultConnectionString from the same provider,
         ' so the existence test and the inserts go to the same database.
-        Trabalho = SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sSQL)
+        DtExiste = SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sSQL)
 
         ' Any single row with CodigoArea '481' makes the method return before any insert is
         ' built, whether that row came from an earlier run or was entered by hand. The three
         ' batches below are separate ExecuteSQL calls. Once any of them has written rows, a
         ' later run stops here and does not add the batches that did not run.
-        If Trabalho.Rows.Count <> 0 Then Exit Sub
+        If DtExiste.Rows.Count <> 0 Then Exit Sub
 
         ' Doubles each single quote so the version can sit inside the quoted literals it is
         ' concatenated into; for example, 2'1 becomes 2''1. This must run before the first
