@@ -119,7 +119,7 @@ Partial Public Class Actualizacoes_Funcoes3
             Dim MedicaoESNova As Double
 
             Dim Mcd As Decimal = 0D
-            Dim vascurricularMAT As Integer = 0
+            Dim DisciplinasComNota As Integer = 0
             Dim SomaNotas As Double = 0
             Dim cNEG As Integer = 0
 
@@ -132,7 +132,7 @@ Partial Public Class Actualizacoes_Funcoes3
                 Dim idDisciplina As Integer = drDisciplinas.Try("IDDisciplina", 0)
 
                 For Each dr1 As DataRow In dtMatriculas.Select("FK_Aluno = " & idAluno & " AND NumeroOfertaCurso = " & idNumeroOferta & " AND FK_OfertaCurricular = " & idOfertaCurricular & " AND FK_Disciplina = " & idDisciplina & "")
-                    vascurricularMAT += 1
+                    DisciplinasComNota += 1
                     Dim ClassificacaoFinal As Double = dr1.Try("ClassificacaoFinal", 0R)
                     If ClassificacaoFinal < 10 Then
                         cNEG += 1
@@ -140,7 +140,7 @@ Partial Public Class Actualizacoes_Funcoes3
                         SomaNotas += ClassificacaoFinal
                     End If
                     ' Only the first matching grade row is used per subject, so each subject
-                    ' counts once in vascurricularMAT.
+                    ' counts once in DisciplinasComNota.
                     Exit For
                 Next
 
@@ -148,12 +148,12 @@ Partial Public Class Actualizacoes_Funcoes3
 
             ' The update is skipped when no subject had a grade row, which also avoids dividing by
             ' zero, or when any subject grade is below 10.
-            If vascurricularMAT = 0 OrElse cNEG <> 0 Then
+            If DisciplinasComNota = 0 OrElse cNEG <> 0 Then
             Else
 
                 ' For example, grades 12, 14 and 15 give 41 / 3 = 13.67, rounded to one decimal as
                 ' 13.7. Only grades of 10 or more reach this point, so Mcd is never 0.
-                Mcd = UtilService.Arredonda(SomaNotas / vascurricularMAT, 1)
+                Mcd = UtilService.Arredonda(SomaNotas / DisciplinasComNota, 1)
 
                 MedicaoCursoNova = habServ.CalculaNotaMediaCurso(New List(Of DTODisciplinasHabilitacoes), Mcd, fct, pap)
                 MedicaoESNova = habServ.CalculaNotaMediaAcessoEnsinoSuperior(New List(Of DTODisciplinasHabilitacoes), Mcd, fct, pap)
