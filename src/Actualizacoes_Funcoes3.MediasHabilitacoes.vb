@@ -161,9 +161,9 @@ Partial Public Class Actualizacoes_Funcoes3
                 ' Results go only to the _DecLei139 columns, leaving MCD, MediaCurso and
                 ' MediaAcessoES unchanged. The comma is replaced so that a number formatted with a
                 ' comma decimal separator becomes a valid SQL literal.
-                Dim SQlInserirRegistosBDNova As String = "UPDATE M_Habilitacao SET MCD_DecLei139 = " & Replace(Mcd, ",", ".") & ", MediaCurso_DecLei139 = " & Replace(MedicaoCursoNova, ",", ".") & ", MediaAcessoES_DecLei139 = " & Replace(MedicaoESNova, ",", ".") & " WHERE (PK_Habilitacao = " & idHabilitacao & ")"
+                Dim SQLUpdateMedias As String = "UPDATE M_Habilitacao SET MCD_DecLei139 = " & Replace(Mcd, ",", ".") & ", MediaCurso_DecLei139 = " & Replace(MedicaoCursoNova, ",", ".") & ", MediaAcessoES_DecLei139 = " & Replace(MedicaoESNova, ",", ".") & " WHERE (PK_Habilitacao = " & idHabilitacao & ")"
 
-                GalmelioMais.Core.SQL.X(cnn, SQlInserirRegistosBDNova, GalmelioMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(cnn, SQLUpdateMedias, GalmelioMais.Core.SQL.EmptyParam)
             End If
         Next
 
