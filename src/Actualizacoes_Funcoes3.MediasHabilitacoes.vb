@@ -187,14 +187,14 @@ Partial Public Class Actualizacoes_Funcoes3
 
         SQL = "SELECT PK_MatriculaAlunoFCTEstagio, FK_MatriculaAlunoFCT FROM M_MatriculaAlunoFCTEstagio WHERE (FK_MatriculaAlunoFCT IN " & DAL.UtilService.BuildIN(ListaAlunosFCT, "") & ")"
         Dim DT_Estagio As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, GalmelioMais.Core.SQL.EmptyParam)
-        Dim d As New Dictionary(Of Integer, Integer)
+        Dim EstagioPorMatriculaFCT As New Dictionary(Of Integer, Integer)
         For Each row As DataRow In DT_Estagio.Rows
             Dim PK_FCT As Integer = row.Try("PK_MatriculaAlunoFCTEstagio", 0)
             Dim FK_FCT As Integer = row.Try("FK_MatriculaAlunoFCT", 0)
             ' Only the first placement returned for each FCT enrolment is kept. The query has no
             ' ORDER BY, so which one is kept is not fixed.
-            If Not d.ContainsKey(FK_FCT) Then
-                d.Add(FK_FCT, PK_FCT)
+            If Not EstagioPorMatriculaFCT.ContainsKey(FK_FCT) Then
+                EstagioPorMatriculaFCT.Add(FK_FCT, PK_FCT)
             End If
         Next
 
@@ -204,8 +204,8 @@ Partial Public Class Actualizacoes_Funcoes3
 
             ' Dossiers whose enrolment has no placement keep their current link. Matched dossiers
             ' are rewritten on every run, even when the value is already set.
-            If d.ContainsKey(FK_MatriculaFCT) Then
-                SQL = "UPDATE DossierFCT_AlunoProfissional SET FK_MatriculaAlunoFCTEstagio = " & d(FK_MatriculaFCT) & " WHERE PK_DossierFCTAlunoProfissional = " & PK_DossierFCT & ""
+            If EstagioPorMatriculaFCT.ContainsKey(FK_MatriculaFCT) Then
+                SQL = "UPDATE DossierFCT_AlunoProfissional SET FK_MatriculaAlunoFCTEstagio = " & EstagioPorMatriculaFCT(FK_MatriculaFCT) & " WHERE PK_DossierFCTAlunoProfissional = " & PK_DossierFCT & ""
                 GalmelioMais.Core.SQL.X(cnnImagens, SQL, GalmelioMais.Core.SQL.EmptyParam)
             End If
 
