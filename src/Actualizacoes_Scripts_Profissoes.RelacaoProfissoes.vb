@@ -131,7 +131,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         ' count, not code groups. Nothing in this method wraps the batches in one transaction, so
         ' if a later batch fails after earlier ones went through, their rows stay in the table
         ' until the next run drops it.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         ' A new builder per batch keeps the rows just handed to SQL.X out of the next batch. The
         ' table has no key, so carrying the old text forward would insert every earlier row again
@@ -188,7 +188,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'2471', N'Técnicos da Administração Pública Não Classificados em Outra Parte', N'3359', N'Outros agentes de nível intermédio da Administração Pública, para aplicação da lei e similares') ")
 
         ' Second batch: 40 rows, old codes 2142 through 2471.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -250,7 +250,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         ' Third batch: 40 rows, old codes 3111 through 3412. The next batch resumes at 3413, in
         ' the middle of the 34xx codes, which shows the boundaries follow row count only and carry
         ' no meaning.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -298,7 +298,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'4213', N'Empregados da Banca de Casinos e Similares', N'4212', N'Empregado de banca nos casinos e outros empregados de apostas') ")
 
         ' Fourth batch: 40 rows, old codes 3413 through 4213.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -361,7 +361,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'7111', N'Mineiros, Trabalhadores de Pedreiras e Trabalhadores Similares', N'8111', N'Mineiros e trabalhadores das pedreiras') ")
 
         ' Fifth batch: 40 rows, old codes 4214 through 7111.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -409,7 +409,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'7322', N'Vidreiros, Moldadores, Cortadores, Polidores de Vidro e Trabalhadores Similares', N'7315', N'Sopradores, cortadores, polidores e acabadores, de vidro') ")
 
         ' Sixth batch: 40 rows, old codes 7112 through 7322.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -460,7 +460,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'8142', N'Operadores de Instalações do Fabrico de Pasta para Papel', N'8171', N'Operador de instalações para o fabrico de pasta de papel e de papel') ")
 
         ' Seventh batch: 40 rows, old codes 7323 through 8142.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -520,7 +520,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sb.Append("INSERT INTO [dbo].[Tmp_RelacaoProfissoes] ([CodProfAntigo], [NomeProfAntigo], [CodProfNovo], [NomeProfNovo]) VALUES (N'8278', N'Cervejeiros e Operadores de Máquinas da Preparação de Vinhos e de Outras Bebidas', N'8160', N'Operadores de máquinas do fabrico de produtos alimentares e similares') ")
 
         ' Eighth batch: 40 rows, old codes 8143 through 8278.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
         sb = New Text.StringBuilder
 
@@ -579,7 +579,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         ' Ninth and last batch: 41 rows, old codes 8279 through 9999, for 361 rows in all. Old
         ' codes ascend through every batch, so a row added out of place, or a code added twice, is
         ' easy to spot when reading down the list.
-        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.ToString, 6000, {SQL.EmptyParam})
 
     End Sub
 

@@ -84,7 +84,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         ' Sends the 40 statements above as one command text, using the overload that takes a
         ' timeout. The DROP and CREATE calls use the overload without one. Only the four-digit
         ' codes go to the database; the 50-character width of CodProf leaves room to spare.
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' A new builder per batch is required. Appending to the old one would resend the previous
@@ -131,7 +131,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'3435', N'Outros técnicos de nível intermédio das actividades culturais e artísticas'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'3511', N'Técnico operador das tecnologias de informação e comunicação (TIC) '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'3512', N'Técnico de apoio aos utilizadores das tecnologias da informação e comunicação (TIC)') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Third batch: codes 3513 to 5141, 40 rows.
@@ -176,7 +176,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'5131', N'Empregado de mesa '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'5132', N'Empregado de bar'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'5141', N'Cabeleireiro e barbeiro') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Fourth batch: codes 5142 to 6123, 40 rows.
@@ -223,7 +223,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'6121', N'Produtores e trabalhadores qualificados na produção animal de carne e de leite '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'6122', N'Avicultor e trabalhador qualificado da avicultura '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'6123', N'Apicultor e sericicultor') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Fifth batch: codes 6129 to 7234, 40 rows.
@@ -268,7 +268,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'7232', N'Técnico de manutenção e reparação de motores de avião '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'7233', N'Mecânico e reparador, de máquinas agrícolas e industriais '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'7234', N'Reparador de bicicletas e similares') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Sixth batch: codes 7311 to 8113, 40 rows.
@@ -315,7 +315,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'8111', N'Mineiros e trabalhadores das pedreiras '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'8112', N'Operadores de instalações de processamento de minérios e rochas'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'8113', N'Perfurador de poços, sondador e similares') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Seventh batch: codes 8114 to 9121, 40 rows.
@@ -360,7 +360,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'9111', N'Trabalhador de limpeza em casas particulares'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'9112', N'Trabalhador de limpeza em escritórios, hotéis e outros estabelecimentos '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'9121', N'Lavadeiro e engomador de roupa') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Eighth batch: codes 9122 to 9999, then 0111 to 0312, 40 rows.
@@ -411,7 +411,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'0213', N'Sargentos da Força Aérea (NE)'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'0311', N'Praças da Marinha (NE)'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'0312', N'Praças do Exército (NE)') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Ninth batch: code 0313, then 1111 to 2133, 40 rows.
@@ -456,7 +456,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2131', N'Biólogos, botânicos, zoólogos e especialistas relacionados'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2132', N'Engenheiros agrónomos, florestais e consultores das pescas '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2133', N'Especialista da protecção do ambiente') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Tenth batch: codes 2141 to 2354, 40 rows.
@@ -501,7 +501,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2352', N'Professor do ensino especial'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2353', N'Outros professores de línguas '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2354', N'Outros professores de música') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Eleventh batch: codes 2355 to 2653, 40 rows.
@@ -546,7 +546,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2651', N'Artistas de artes visuais (plásticas)'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2652', N'Compositores, músicos e cantores '); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2653', N'Bailarinos e coreógrafos') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
 
         ' Last batch: codes 2654 to 2659, only 4 rows. A new code can go into any batch, since the
@@ -556,7 +556,7 @@ Partial Public Class Actualizacoes_Scripts_Profissoes
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2655', N'Actor'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2656', N'Locutor e apresentador, de rádio, de televisão e de outros meios de comunicação'); ")
         sqld.Append("INSERT INTO [dbo].[Tmp_Profissoes] ([CodProf], [NomeProf]) VALUES (N'2659', N'Outros artistas e intérpretes criativos das artes do espectáculo') ")
-        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam}.ToArray())
+        GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sqld.ToString, 6000, New Data.SqlClient.SqlParameter() {GalmelioMais.Core.SQL.EmptyParam})
 
     End Sub
 
