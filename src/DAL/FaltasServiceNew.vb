@@ -3,7 +3,7 @@ Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 
 ''' <summary>
-''' Per-module attendance of the courses under Portaria 235, which FaltasService.7 and .8 hand over
+''' Per-module attendance of the courses under Portaria 235, which FaltasService.AssiduidadeAluno and .AssiduidadeTurno hand over
 ''' to: their counting, over the classes of the curricular year (PorAnoCurricular) or of the whole
 ''' course as EventosService lists them, with the module hours of
 ''' ModuloServiceNew.GetCargaHorariaModuloTotal_Portaria235 and the subject's absence limit of
@@ -11,7 +11,7 @@ Imports BriteRix.DALDTOs
 ''' </summary>
 Public Class FaltasServiceNew
 
-    ''' <summary>The form of FaltasService.7: one student's module lines of one subject offer.</summary>
+    ''' <summary>The form of FaltasService.AssiduidadeAluno: one student's module lines of one subject offer.</summary>
     Public Function GetAssiduidadeMatriculaDisciplina(IDEscola As Integer, FKTurma As Integer, FKAluno As Integer, FKMatricula As Integer, FKDisciplina As Integer, FKOfertaCurricular As Integer, OrdemNaturalModulos As Boolean, ListaModulos As List(Of DTOMatriculaDeAlunoEmModulo), PorAnoCurricular As Boolean, UsaHoraInicioHoraFim As Boolean) As List(Of DTOAssiduidadeMatriculaModulo)
         Dim ServicoCurso As New CursoService
         Return Assiduidade(IDEscola, FKTurma, FKDisciplina, OrdemNaturalModulos, (From x In ListaModulos Select x.Pk_LinhaMatriculaModulo).ToList(), PorAnoCurricular, UsaHoraInicioHoraFim,
@@ -19,7 +19,7 @@ Public Class FaltasServiceNew
     End Function
 
     ''' <summary>
-    ''' The form of FaltasService.8: module lines of several students. A component or matrix of 0 is
+    ''' The form of FaltasService.AssiduidadeTurno: module lines of several students. A component or matrix of 0 is
     ''' the shift offer's.
     ''' </summary>
     Public Function GetAssiduidadeMatriculaDisciplina(IDEscola As Integer, FKTurma As Integer, FKDisciplina As Integer, FKOfertaTurno As Integer, OrdemNaturalModulos As Boolean, FKModulo As Integer, ListaPKLMatricModulo As List(Of Integer), PorAnoCurricular As Boolean, SumariosPorHoraInicioFim As Boolean, FKComponenteFormacao As Integer, FKMatriz As Integer) As List(Of DTOAssiduidadeMatriculaModulo)
@@ -124,7 +124,7 @@ Public Class FaltasServiceNew
     End Function
 
     ''' <summary>
-    ''' The counting of FaltasService.7 and .8 for one student's absences in one module: those of
+    ''' The counting of FaltasService.AssiduidadeAluno and .AssiduidadeTurno for one student's absences in one module: those of
     ''' the kinds EnumTipoFalta names, less each that a recovery tied to its line makes up (the
     ''' disciplinary ones are never made up) and one for each recovery of the module tied to no
     ''' line. Gives the absences and their time, then the J* lessons (negative lines of the

@@ -271,7 +271,7 @@ Public Class ModuloService
     ''' <summary>
     ''' The load of the curricular module in the class's course (the classes sharing its
     ''' NumeroOfertaCurso), for the subject and training component: {hours (CargaHoraria), lesson
-    ''' periods (CargaHorariaTempos)}, summed over its distributions, as FaltasService.8 reads it.
+    ''' periods (CargaHorariaTempos)}, summed over its distributions, as FaltasService.AssiduidadeTurno reads it.
     ''' </summary>
     Public Function GetCargaHorariaModulo(ByVal IDTurma As Integer, ByVal IDModuloCurricular As Integer, ByVal IDDisciplina As Integer, ByVal IDComponenteFormacao As Integer) As List(Of Double)
         Dim turmas As List(Of Integer) = (New TurmaService).DaLista3TurmasCurso(IDTurma, 0).Where(Function(t) t <> 0).ToList()

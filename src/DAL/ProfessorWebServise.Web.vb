@@ -13,7 +13,7 @@ Partial Public Class ProfessorWebServise
 
     ''' <summary>
     ''' The lessons (summaries) and hours (start to end) given in a module distribution on the shifts
-    ''' listed, by curricular module, as FaltasService.8 counts them: each summary once, unnumbered ones
+    ''' listed, by curricular module, as FaltasService.AssiduidadeTurno counts them: each summary once, unnumbered ones
     ''' left out.
     ''' </summary>
     Public Function GetTotalSumariosDoModulo(ByVal IDDistribuicaoModulo As Integer, ByVal IDsOfertaTurno As List(Of Integer)) As Dictionary(Of Integer, Tuple(Of Integer, Double))

@@ -13,7 +13,7 @@ Public Enum TipoFaltaEnum As Integer
 End Enum
 
 ''' <summary>
-''' The same keys under the names FaltasService.7 counts by, as .8 counts 1, 3 and 4: the
+''' The same keys under the names FaltasService.AssiduidadeAluno counts by, as .AssiduidadeTurno counts 1, 3 and 4: the
 ''' unjustified (1), the disciplinary (3) and the justified that a recovery makes up (4).
 ''' </summary>
 Public Enum EnumTipoFalta As Integer

@@ -30,7 +30,7 @@ Namespace DALDTOs
         ''' </summary>
         Property FK_MotivoJustificacaoFalta As Integer?
         Property FK_ProfessorSumario As Integer
-        ' The names that FaltasService.7 and .8 read: the student and the lesson's module.
+        ' The names that FaltasService.AssiduidadeAluno and .AssiduidadeTurno read: the student and the lesson's module.
         ReadOnly Property FK_Aluno As Integer
             Get
                 Return PK_Aluno

@@ -28,7 +28,7 @@ Public Class DTOMedidasCorretRecupSumariosFaltas
     Public Property _DataSumarioDate As Date
     Public Property _Turno As Integer
 
-    ' The names that FaltasService.7 and .8 read, over the values the constructor keeps (the
+    ' The names that FaltasService.AssiduidadeAluno and .AssiduidadeTurno read, over the values the constructor keeps (the
     ' second argument is the student in EstatutoAlunoService.6); 0 stands for no line or shift.
     Public ReadOnly Property FK_Aluno As Integer
         Get
