@@ -3,7 +3,7 @@ Partial Public Class CursoService
 
     ''' <summary>
     ''' The highest grade of the class's modules that is still a fail: a module grade counts only
-    ''' above it (MatriculaService.8 and ImpressoesServiceNew2 compare with "&gt;"; their comment gives
+    ''' above it (MatriculaService.IDsESituacoes and ImpressoesServiceNew2 compare with "&gt;"; their comment gives
     ''' 9.4, so 9.5 and up, which round to 10 on the 0-20 scale, pass).
     ''' </summary>
     Public Shared Function GetNotaMaximaNegativa(ByVal IDTurma As Integer) As Double
