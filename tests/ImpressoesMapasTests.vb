@@ -1,6 +1,6 @@
 Imports BriteRix.DAL
 
-' Reports that wait on other parts: drop into tests/ once ImpressoesServiceNEW.5 (Mapa077c), ImpressoesServiceNew.2 (P118)
+' Reports that wait on other parts: drop into tests/ once ImpressoesServiceNew.Mapa077c, ImpressoesServiceNew.P117P118 (P118)
 ' and ImpressoesServiceNew (P019a) are in the build. Mapa077c also needs H_HorarioDatas.HoraInicio/HoraTermo after the updates.
 Public Class ImpressoesMapasTests
 
