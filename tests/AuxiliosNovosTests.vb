@@ -3,7 +3,7 @@ Imports DataRow = System.Data.DataRow
 Imports BriteRix.DAL
 Imports GalmelioMais.Core
 
-' The support tools of AuxiliosService.8 and .9: offers out of the matrix order, classes and offers
+' The support tools of AuxiliosService.OfertasEUtilizadores and .Docentes: offers out of the matrix order, classes and offers
 ' missing from a course, duplicate users and teachers, and the teachers' copy for the MISI export.
 Public Class AuxiliosNovosTests
 
