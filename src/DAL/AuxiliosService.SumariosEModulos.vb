@@ -174,7 +174,7 @@ Partial Public Class AuxiliosService
    Public Sub CopiaSumarios(IDTurmaAntiga As Integer, IDDisciplinaAntiga As Integer, IDProfessorAntigo As Integer, IDOfertaTurnoAntiga As Integer, IDDistribuicaoAntiga As Integer, IDTurmaNova As Integer, IDDisciplinaNova As Integer, IDProfessorNovo As Integer, IDOfertaTurnoNovo As Integer, IDDistribuicaoNova As Integer, DataInicio As Date, DataFim As Date, UtilizadorLOG As String)
       Dim SQL As String = ""
       Dim PS As ProfessorService = New ProfessorService
-      Dim AS1 As AnoLectivoService = New AnoLectivoService
+      Dim ServicoAnoLectivo As AnoLectivoService = New AnoLectivoService
       ' Trimmed to 50 characters; the 24-character prefix leaves 26 for the user name.
       Dim LogWeb As String = Left("AUX_COPIAR_SUMARIOS_WEB_" + UtilizadorLOG, 50)
 
@@ -245,7 +245,7 @@ Partial Public Class AuxiliosService
          PSNovo.DataSumario = data
 
          'Vou buscar o PK do tempo lectivo, na T.EducativaTurma, àquela Turma.AnoLectivo para a hora do sumário
-         Dim NovoPKTempoLectivo As Integer = AS1.GetPKTempoLectivo(1, T.AnoLectivo, HoraInicio, IDTurmaNova)
+         Dim NovoPKTempoLectivo As Integer = ServicoAnoLectivo.GetPKTempoLectivo(1, T.AnoLectivo, HoraInicio, IDTurmaNova)
          ' When no time slot is found for the target class and start hour, the source summary's
          ' slot is kept.
          If NovoPKTempoLectivo = 0 Then
@@ -337,11 +337,11 @@ Partial Public Class AuxiliosService
          Dim DatMa As Date = us.TryGetValue(Of Date)(dr("DataMatricula"), #1/1/1900#)
          Dim MatAct As Boolean = us.TryGetValue(Of Boolean)(dr("MatriculaActiva"), False)
          Dim DesTur As String = us.TryGetValue(Of String)(dr("Designacao"), "")
-         Dim Appano As String = UtilService.GetDescricaoAnoCurricular(dr.Try("FK_Ano", 0), AnoCurricular123)
+         Dim DescricaoAno As String = UtilService.GetDescricaoAnoCurricular(dr.Try("FK_Ano", 0), AnoCurricular123)
 
          ' Fields with no source in this query are filled with zero, False, Nothing or an empty
          ' string. The date is formatted in the current culture.
-         LAmod.Add(New DTOMatriculaDeAlunoEmModulo(IDM, Appano, 0, DatMa.ToShortDateString, 0, False, MatAct, DesTur, 0, 0, A.Nome, Nothing, ""))
+         LAmod.Add(New DTOMatriculaDeAlunoEmModulo(IDM, DescricaoAno, 0, DatMa.ToShortDateString, 0, False, MatAct, DesTur, 0, 0, A.Nome, Nothing, ""))
 
       Next
 

@@ -103,21 +103,21 @@ Partial Public Class FaltasService
 
 
         Else 'Se a nova tiver alunos de outra turma do curso
-            Dim t3a As List(Of Integer) = sc.DaLista3TurmasCurso(idTurma, IDEscola)
+            Dim Lista3TurmasCurso As List(Of Integer) = sc.DaLista3TurmasCurso(idTurma, IDEscola)
             ' Pads the list so indexes 0 to 2 always exist for the IN lists below. With fewer than
             ' four entries it ends with four, e.g. two class ids become those two plus two zeros.
             ' Only the first three are ever read.
-            For i = t3a.Count To 3
-                t3a.Add(0)
+            For i = Lista3TurmasCurso.Count To 3
+                Lista3TurmasCurso.Add(0)
             Next
             ' Course mode follows the class's current students into the other classes of the
             ' course. It has no start date, only DataFim.
             Dim idsAlunos As List(Of Integer) = (New TurmaWebService).GetPKsAlunosDaTurma(idTurma)
-            strQueryFaltas = strQueryFaltas & "WHERE (" & Matricula.Columns.Fk_Aluno & " IN " & UtilService.BuildIN(idsAlunos, "") & ") AND (" & OfertaCurricular.Columns.Fk_Turma & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(LinhaMatriculaFaltum.DataFaltaColumn.QualifiedName, DataFim.Date) & ") "
+            strQueryFaltas = strQueryFaltas & "WHERE (" & Matricula.Columns.Fk_Aluno & " IN " & UtilService.BuildIN(idsAlunos, "") & ") AND (" & OfertaCurricular.Columns.Fk_Turma & " IN (" & Lista3TurmasCurso(0) & ", " & Lista3TurmasCurso(1) & ", " & Lista3TurmasCurso(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(LinhaMatriculaFaltum.DataFaltaColumn.QualifiedName, DataFim.Date) & ") "
 
-            strQuerySumarios = strQuerySumarios & "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(ProfessorSumario.DataSumarioColumn.QualifiedName, DataFim.Date) & ") "
+            strQuerySumarios = strQuerySumarios & "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " IN (" & Lista3TurmasCurso(0) & ", " & Lista3TurmasCurso(1) & ", " & Lista3TurmasCurso(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(ProfessorSumario.DataSumarioColumn.QualifiedName, DataFim.Date) & ") "
 
-            strQuerySumariosMistos = strQuerySumariosMistos & "AND (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " IN (" & t3a(0) & ", " & t3a(1) & ", " & t3a(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(ProfessorSumario.DataSumarioColumn.QualifiedName, DataFim.Date) & ") "
+            strQuerySumariosMistos = strQuerySumariosMistos & "AND (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " IN (" & Lista3TurmasCurso(0) & ", " & Lista3TurmasCurso(1) & ", " & Lista3TurmasCurso(2) & ")) AND (" & UtilService.SQLDateLessOrEqual(ProfessorSumario.DataSumarioColumn.QualifiedName, DataFim.Date) & ") "
 
         End If
 

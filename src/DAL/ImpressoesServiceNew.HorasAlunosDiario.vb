@@ -359,15 +359,15 @@ Partial Public Class ImpressoesServiceNew
 
                     dia = UtilService.CDateMinha(ListaDias(indexdias)).Date
                 Else
-                    Dim strdeamostotalhoradia As String = ""
+                    Dim StrDia As String = ""
                     If CInt(ListaDias(indexdias)) < 10 Then
-                        strdeamostotalhoradia = "0" & ListaDias(indexdias)
+                        StrDia = "0" & ListaDias(indexdias)
                     Else
-                        strdeamostotalhoradia = ListaDias(indexdias)
+                        StrDia = ListaDias(indexdias)
                     End If
                     ' The Date constructor throws ArgumentOutOfRangeException for a day the month
                     ' lacks, such as 31 with Mes 4.
-                    dia = New Date(Ano, Mes, CInt(strdeamostotalhoradia)).Date
+                    dia = New Date(Ano, Mes, CInt(StrDia)).Date
                 End If
 
                 If TemSituacao Then

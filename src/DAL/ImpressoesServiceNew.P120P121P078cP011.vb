@@ -172,8 +172,8 @@ Namespace DAL
             DT.AcceptChanges()
 
             'Buscar todos os modulos de todas as disciplinas
-            Dim SR1 As New HabilitacaoService
-            Dim ListaDisciplinas As List(Of DTODisciplinasHabilitacoes) = SR1.DaListaDisciplinasHabilitacoes(IDTurma, IDAluno, IDEscola, CodigoEscolaMISI, "")
+            Dim ServicoHabilitacao As New HabilitacaoService
+            Dim ListaDisciplinas As List(Of DTODisciplinasHabilitacoes) = ServicoHabilitacao.DaListaDisciplinasHabilitacoes(IDTurma, IDAluno, IDEscola, CodigoEscolaMISI, "")
             Dim ListaDisciplinas2 As List(Of DTODisciplinasHabilitacoes) = ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> 323).ToList
             Dim im As New Imagem(Imagem.Fk_AlunoColumn.ColumnName, IDAluno)
             Dim PkDisciplinaAPSE = New CursoService().GetPKDisciplinaPeloCodigoInterno("3")
@@ -194,10 +194,10 @@ Namespace DAL
                 Dim LST = New MatriculaService().DaModulosMatriculaDisciplinaDosAnosTurmas(DTOD.PK_LinhaMatricula, DTOD.Pk_OfertaCurricular, IDAluno, DTOD.Pk_Disciplina, ConfigOrdemNAturalModulos, AnoCurricular123)
                 Dim Strings As New List(Of String)
 
-                Dim SSSS As New ModuloService
+                Dim ServicoModulo As New ModuloService
                 ' Years are fetched once per subject, for the distinct module enrollment keys
                 ' only.
-                Dim _DIC = SSSS.GetAnosDosModulos(LST.Select(Function(ano) ano.Pk_LinhaMatriculaModulo).Distinct.ToList, AnoCurricular123)
+                Dim _DIC = ServicoModulo.GetAnosDosModulos(LST.Select(Function(ano) ano.Pk_LinhaMatriculaModulo).Distinct.ToList, AnoCurricular123)
 
                 If ConfigOrdemNAturalModulos = False Then
                     LST.Sort(New ComparadorDTOMatriculaDeAlunoEmModulo)

@@ -208,7 +208,7 @@ Partial Public Class ImpressoesServiceNew
             Dim IDAluno As String = al.FK_Aluno
 
 
-            Dim smalltemp() As String
+            Dim StringSplitNota() As String
 
             Dim celulas As New List(Of String)
             If ImpNumeroProcesso Then
@@ -229,15 +229,15 @@ Partial Public Class ImpressoesServiceNew
             DtNotas.AcceptChanges()
             For i = 0 To ListaNotas.Count - 1
 
-                smalltemp = Split(ListaNotas(i), "#")
-                Dim iddisc As Integer = smalltemp(0)
+                StringSplitNota = Split(ListaNotas(i), "#")
+                Dim iddisc As Integer = StringSplitNota(0)
                 ' In the layout of the key built for removed entries
                 ' (disc#sigla#module#code#Nt#comp), field 2 holds the module id and field 5 the
                 ' component. This puts unica in the same disc#comp#module order as the DTOAssLsit
                 ' keys.
-                Dim idcomp As Integer = smalltemp(2)
-                Dim SGL As String = smalltemp(4)
-                Dim IDModuloCurr As Integer = smalltemp(5)
+                Dim idcomp As Integer = StringSplitNota(2)
+                Dim SGL As String = StringSplitNota(4)
+                Dim IDModuloCurr As Integer = StringSplitNota(5)
                 ' "--" stays when the module was filtered out or the student has no record in it.
                 Dim textressult As String = "--"
 

@@ -324,7 +324,7 @@ Partial Public Class MatriculaService
 
         Dim TurmaOfertaCurso As New Turma(IDTurma)
 
-        Dim oamod As Integer = TurmaOfertaCurso.NumeroOfertaCurso
+        Dim NumeroOfertaCurso As Integer = TurmaOfertaCurso.NumeroOfertaCurso
 
         ' Matches enrolments of the student in any school year whose class has the same
         ' NumeroOfertaCurso as the given class.
@@ -333,7 +333,7 @@ Partial Public Class MatriculaService
            InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn).
            InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).
            InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).
-           Where(Matricula.Columns.Fk_Aluno).IsEqualTo(IDAluno).And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(oamod).ExecuteDataSet
+           Where(Matricula.Columns.Fk_Aluno).IsEqualTo(IDAluno).And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(NumeroOfertaCurso).ExecuteDataSet
 
         For Each dr As DataRow In ds.Tables(0).Rows
             ' Each ID appears once, in the order first returned.

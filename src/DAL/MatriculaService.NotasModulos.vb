@@ -28,12 +28,12 @@ Partial Public Class MatriculaService
         ' The leading 0 keeps the IN list valid when DaLista3TurmasCurso returns no classes,
         ' because the filter becomes IN (0). With classes 7 and 9 it becomes (0, 7, 9). The values
         ' are Integers, so only digits and commas reach the SQL text.
-        Dim stringinstuguescursos As String = "(0"
+        Dim StringTurmasCurso As String = "(0"
         Dim Lista3TurmasCurso As List(Of Integer) = serv.DaLista3TurmasCurso(IDTurma, IDEscola)
         For i As Integer = 0 To Lista3TurmasCurso.Count - 1
-            stringinstuguescursos = stringinstuguescursos & ", " & Lista3TurmasCurso(i)
+            StringTurmasCurso = StringTurmasCurso & ", " & Lista3TurmasCurso(i)
         Next
-        stringinstuguescursos = stringinstuguescursos & ")"
+        StringTurmasCurso = StringTurmasCurso & ")"
 
 
         If OrdemNaturalModulos = True Then
@@ -49,7 +49,7 @@ Partial Public Class MatriculaService
             ' In this branch, module distributions with CargaHoraria 0 are excluded. The other
             ' branch filters on Ordem instead.
             ComandoSql = ComandoSql & _
-                "Where (" & MatrizCurricular.Columns.Fk_Disciplina & " = @IDDisciplina) AND (" & OfertaCurricular.Columns.Fk_Turma & " IN " & stringinstuguescursos & ") AND (" & Tables.DistribuicaoModulo & "." & DistribuicaoModulo.Columns.CargaHoraria & " <> 0) "
+                "Where (" & MatrizCurricular.Columns.Fk_Disciplina & " = @IDDisciplina) AND (" & OfertaCurricular.Columns.Fk_Turma & " IN " & StringTurmasCurso & ") AND (" & Tables.DistribuicaoModulo & "." & DistribuicaoModulo.Columns.CargaHoraria & " <> 0) "
 
             ' Numero is listed in GROUP BY so that it can be used in ORDER BY.
             ComandoSql = ComandoSql & _
@@ -71,7 +71,7 @@ Partial Public Class MatriculaService
                InnerJoin(ModuloCurricular.Pk_ModuloCurricularColumn, DistribuicaoModulo.Fk_ModuloCurricularColumn).
                BuildSqlStatement
 
-            ComandoSql = ComandoSql & "WHERE (C_MatrizCurricular.FK_Disciplina = @IDDisciplina) AND (M_OfertaCurricular.FK_Turma IN " & stringinstuguescursos & ")  "
+            ComandoSql = ComandoSql & "WHERE (C_MatrizCurricular.FK_Disciplina = @IDDisciplina) AND (M_OfertaCurricular.FK_Turma IN " & StringTurmasCurso & ")  "
 
             ComandoSql = ComandoSql & "GROUP BY " & ModuloCurricular.Columns.Pk_ModuloCurricular & ", " & ModuloCurricular.Columns.Designacao & ", " & ModuloCurricular.CodigoInternoColumn.QualifiedName & "  "
             ' Modules whose highest Ordem is 0 are dropped, and the ordering follows that same
