@@ -235,7 +235,7 @@ Partial Public Class AuxiliosService
                     ' copies the year 1 row. If neither year has one, PKDistCur stays 0 and the
                     ' offer below is still inserted with it.
                     If PKDistCur = 0 Then
-                        Dim PKDistCurAnoTrasObj As Integer = curService.GetPKDistribuicaoCurricular(FK_MatrizCurricular, CInt(AnoCurricular) - 1)
+                        Dim PKDistCurAnoTrasObj As Integer = curService.GetPKDistribuicaoCurricular(FK_MatrizCurricular, AnoCurricular - 1)
                         If PKDistCurAnoTrasObj <> 0 Then
                             strSql = "INSERT INTO C_DistribuicaoCurricular (FK_MatrizCurricular, Ano, Ordem, CargaHorariaMaxima, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) "
                             strSql &= "SELECT FK_MatrizCurricular, " & AnoCurricular & " AS Ano, Ordem, CargaHorariaMaxima, FK_Escola, GETDATE() AS CreatedOn, 'AUXILIO INOVAR TURMA NAO EXISTE CURSO' AS CreatedBy, GETDATE() AS ModifiedOn, 'AUXILIO INOVAR TURMA NAO EXISTE CURSO' AS ModifiedBy "

@@ -112,7 +112,7 @@ Partial Public Class MatriculaService
                 ' text must be dd-MM-yyyy or ParseExact throws FormatException. The parsed date is
                 ' then turned back into a String in the current culture.
                 Dim partes As String() = Split(r("DataNota"), " ")
-                Data = CDate(Date.ParseExact(partes(0), "dd-MM-yyyy", CultureInfo.InvariantCulture.DateTimeFormat))
+                Data = Date.ParseExact(partes(0), "dd-MM-yyyy", CultureInfo.InvariantCulture.DateTimeFormat)
             End If
             Dim ProvaRecuperacao As Boolean = False
             Dim Nota_PorEquivalencia As Boolean = False
