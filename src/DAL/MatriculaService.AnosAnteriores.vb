@@ -478,8 +478,7 @@ Namespace DAL
         Public Function GetEscalaoAseDoAluno(ByVal IDMatricula As Integer) As String
             Dim Matricula As New Matricula(IDMatricula)
             If Not Matricula.EscalaoAse Is DBNull.Value Then
-                Dim retunring As String = Matricula.EscalaoAse
-                Return retunring
+                Return Matricula.EscalaoAse
             Else
                 Return ""
             End If
