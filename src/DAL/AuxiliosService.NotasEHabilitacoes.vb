@@ -290,7 +290,7 @@ Partial Public Class AuxiliosService
             For Each dtd As DTODisciplinasHabilitacoes In dtDisciplinas
                 ' Discipline 323 is skipped here and when saving, matching its exclusion in the
                 ' listing query.
-                If dtd.Pk_Disciplina = 323 Then Continue For
+                If dtd.Pk_Disciplina = BriteRix.Disciplina.FCT Then Continue For
                 ' Only grades still at 0 are calculated. Existing final grades are left as they
                 ' are.
                 If dtd.ClassificacaoFinal <> 0 Then Continue For
@@ -308,7 +308,7 @@ Partial Public Class AuxiliosService
                 ' This saves every non-zero grade in the list, not only the ones just calculated,
                 ' so the list's contents after CheckNotaFinalPortuguesComPLNM are what get stored.
                 For Each dtd In dtDisciplinas
-                    If dtd.Pk_Disciplina = 323 Then Continue For
+                    If dtd.Pk_Disciplina = BriteRix.Disciplina.FCT Then Continue For
                     If dtd.ClassificacaoFinal = 0 Then Continue For
 
                     ' The log is written before the save, so an entry exists even when the line is

@@ -174,7 +174,7 @@ Namespace DAL
             'Buscar todos os modulos de todas as disciplinas
             Dim ServicoHabilitacao As New HabilitacaoService
             Dim ListaDisciplinas As List(Of DTODisciplinasHabilitacoes) = ServicoHabilitacao.DaListaDisciplinasHabilitacoes(IDTurma, IDAluno, IDEscola, CodigoEscolaMISI, "")
-            Dim ListaDisciplinas2 As List(Of DTODisciplinasHabilitacoes) = ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> 323).ToList
+            Dim ListaDisciplinas2 As List(Of DTODisciplinasHabilitacoes) = ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> BriteRix.Disciplina.FCT).ToList
             Dim im As New Imagem(Imagem.Fk_AlunoColumn.ColumnName, IDAluno)
             Dim PkDisciplinaAPSE = New CursoService().GetPKDisciplinaPeloCodigoInterno("3")
             For Each DTOD As DTODisciplinasHabilitacoes In ListaDisciplinas2.OrderBy(Function(x) x.Ordem)

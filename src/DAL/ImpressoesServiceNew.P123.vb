@@ -123,7 +123,7 @@ Namespace DAL
                 Dim DicPKModulos As Dictionary(Of Integer, Integer) = (New ModuloService).GetPKModulo(pksModulos)
 
                 Dim ModulosUFCD As New Dictionary(Of Integer, String)
-                If DisciplinaHabilitacao.Pk_Disciplina = 323 Then
+                If DisciplinaHabilitacao.Pk_Disciplina = BriteRix.Disciplina.FCT Then
                     ModulosUFCD = ModuloService.CheckModuloUFCD_PelaLinhaMatricModulo(pksModulos)
                 End If
 
@@ -310,7 +310,7 @@ Namespace DAL
                     End If
 
                     ' For this subject, only module rows that have a UFCD entry are output.
-                    If DisciplinaHabilitacao.Pk_Disciplina = 323 AndAlso Not ModulosUFCD.ContainsKey(PK_LinhaMatriculaModulo) Then
+                    If DisciplinaHabilitacao.Pk_Disciplina = BriteRix.Disciplina.FCT AndAlso Not ModulosUFCD.ContainsKey(PK_LinhaMatriculaModulo) Then
                         'Linha de modulo não associada a uma unidade de formação - Esta linha não é apresentada
                     Else
                         DT.Rows.Add(DisciplinaHabilitacao.Pk_Disciplina, DisciplinaHabilitacao.NomeExtenso, ComponenteFormacao.Designacao, AnoCurricular, ModuloDesignacao, AssiduidadeNumero, AulasPrevistas, Assiduidade, MaximoFaltas_Modulo, FaltasJustificadas_Modulo, FaltasInjustificadas_Modulo, RecuperadasJustificadas_Modulo, RecuperadasInjustificadas_Modulo, Modulo.Nota, DataAula, NumAula)

@@ -298,7 +298,7 @@ Namespace DAL
                             ' When normal FCT summaries are excluded, the FCT subject gets no
                             ' sessions from summaries; its only figures are the placement hours
                             ' added after this loop.
-                            If IDDisciplina = 323 AndAlso Not IncluirSumariosNormaisFCT Then Continue For
+                            If IDDisciplina = BriteRix.Disciplina.FCT AndAlso Not IncluirSumariosNormaisFCT Then Continue For
                             'horas
                             Dim ListaMedsCorrRecupSumFaltasAluno As List(Of DTOMedidasCorretRecupSumariosFaltas) = New List(Of DTOMedidasCorretRecupSumariosFaltas)
                             If listaFaltasRecupSumariosFaltasPorMatric.ContainsKey(idMatCurAntigo) AndAlso ListaLinhas.Count > 0 Then
@@ -382,7 +382,7 @@ Namespace DAL
                                     If IncluirFaltasRecuperadas Then
                                         Dim numFaltasRecup As Integer = 0, tempoFaltasRecup As TimeSpan = Nothing
 
-                                        If IDDisciplina = 323 AndAlso Not IncluirSumariosNormaisFCT Then
+                                        If IDDisciplina = BriteRix.Disciplina.FCT AndAlso Not IncluirSumariosNormaisFCT Then
                                         Else
                                             If FaltasRecuperadasPelaDataSumario Then
                                                 For Each oFaltaRec As DTOMedidasCorretRecupSumariosFaltas In ListaMedsCorrRecupSumFaltasAluno.Where(Function(c) c._DataSumarioDate.Date <= DataLimiteAbandono)
@@ -428,7 +428,7 @@ Namespace DAL
 
                                 If IncluirFaltasRecuperadas Then
                                     Dim numFaltasRecup As Integer = 0, tempoFaltasRecup As TimeSpan = Nothing
-                                    If IDDisciplina = 323 AndAlso Not IncluirSumariosNormaisFCT Then
+                                    If IDDisciplina = BriteRix.Disciplina.FCT AndAlso Not IncluirSumariosNormaisFCT Then
                                     Else
                                         If FaltasRecuperadasPelaDataSumario Then
                                             ' Records here were already limited to this subject's
@@ -484,7 +484,7 @@ Namespace DAL
                     ' the per-session value, or by 1 when none was set: 30 hours at 0.75 give 40
                     ' sessions. Assigning the Double to an Integer rounds half to even, so 2.5
                     ' becomes 2.
-                    If IDDisciplina = 323 Then 'FCT
+                    If IDDisciplina = BriteRix.Disciplina.FCT Then 'FCT
                         Dim ucTotais As Double = oFCTService.DaTotalHorasFrequentadasFCTAluno(CInt(oRowAluno("IDAluno")), ListaTurmas, DataEntradaNaTurma, DataFim)
                         ' adiciona ao acumulado no periodo
                         HorasFaltas += ucTotais
