@@ -29,7 +29,6 @@ Partial Public Class AuxiliosService
         Dim LogDAO As New LogService
         Dim PKMatricula As Integer
         Dim FKAluno As Integer
-        Dim NumeroProcesso As Integer
         Dim Turma As Integer
         Dim Escalao As String
         Dim Descricao As String
@@ -87,9 +86,7 @@ Partial Public Class AuxiliosService
         Dim LogDAO As New LogService
         Dim PKMatricula As Integer
         Dim FKAluno As Integer
-        Dim NumeroProcesso As Integer
         Dim Turma As Integer
-        Dim Escalao As String
         Dim Descricao As String
         Dim SQL As String = ""
 

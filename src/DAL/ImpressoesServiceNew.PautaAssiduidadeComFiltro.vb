@@ -241,7 +241,6 @@ Partial Public Class ImpressoesServiceNew
                 ' "--" stays when the module was filtered out or the student has no record in it.
                 Dim textressult As String = "--"
 
-                Dim Trovato As Boolean = False
                 Dim unica As String = iddisc & "#" & IDModuloCurr & "#" & idcomp
                 If DTOAssLsit.ContainsKey(unica) Then
                     Dim dto = DTOAssLsit(unica).Find(Function(x) x.PK_Aluno = IDAluno)
