@@ -29,7 +29,7 @@ Public Class DTOMedidasCorretRecupSumariosFaltas
     Public Property _Turno As Integer
 
     ' The names that FaltasService.AssiduidadeAluno and .AssiduidadeTurno read, over the values the constructor keeps (the
-    ' second argument is the student in EstatutoAlunoService.6); 0 stands for no line or shift.
+    ' second argument is the student in EstatutoAlunoService.FaltasSumariosRecuperou); 0 stands for no line or shift.
     Public ReadOnly Property FK_Aluno As Integer
         Get
             Return FK_MedidaCorretivaRecuperacao
