@@ -1,6 +1,6 @@
 Namespace DAL
 ''' <summary>
-''' The trainers' data sheet for the European Social Fund (FSE) from 2016 on. ProfessorService.6 hands the
+''' The trainers' data sheet for the European Social Fund (FSE) from 2016 on. ProfessorService.DTurmaDCurso hands the
 ''' 2016+ years to it; nothing in the library says that sheet's layout, so it is not written here.
 ''' </summary>
 Public Class FSEService
