@@ -3,7 +3,7 @@ Imports GalmelioMais.Core.Shared
 Imports SubSonic
 
 ''' <summary>
-''' The helpers that FazActualizacoes (DAL/ActualizacaoService.2.vb) calls by their short names and
+''' The helpers that FazActualizacoes (DAL/ActualizacaoService.FazActualizacoes.vb) calls by their short names and
 ''' that no other file holds. Each works out its job from its calls and the comments beside them.
 ''' A helper that adds a row or a link looks for it first, so a second run adds nothing. Where the
 ''' callers give no data (the modules or subjects of a course, the rows of a list), the helper does
