@@ -190,35 +190,35 @@ Namespace DAL
           ' Numero_Max_Tempos and every weekday appears in the grid.
           If selecionado.Count = 0 Then
 
-            Dim obj2 As New DTOHorarioSemanal
+            Dim horarioSemanal As New DTOHorarioSemanal
             Dim chave2 = tmp
             If Not horarios.ContainsKey(chave2) Then horarios(chave2) = New DTOHorarioSemanal
-            obj2 = horarios(chave2)
-            obj2.Tempo = chave2
-            obj2.FK_Turma = idTurma
+            horarioSemanal = horarios(chave2)
+            horarioSemanal.Tempo = chave2
+            horarioSemanal.FK_Turma = idTurma
 
 
             Dim keyDt = iData.ToShortDateString & chave2
 
             If Not keyDts.ContainsKey(keyDt) Then keyDts(keyDt) = New DTOHorarioDatas
-            Dim obj4 = keyDts(keyDt)
+            Dim horarioDia = keyDts(keyDt)
 
-            obj4.Data = iData
-            obj4.DetalhesHorario = New List(Of DTOHorarioDatasDetalhes)
+            horarioDia.Data = iData
+            horarioDia.DetalhesHorario = New List(Of DTOHorarioDatasDetalhes)
 
             Select Case iData.DayOfWeek
               Case DayOfWeek.Monday
-                obj2.Segunda = obj4
+                horarioSemanal.Segunda = horarioDia
               Case DayOfWeek.Tuesday
-                obj2.Terca = obj4
+                horarioSemanal.Terca = horarioDia
               Case DayOfWeek.Wednesday
-                obj2.Quarta = obj4
+                horarioSemanal.Quarta = horarioDia
               Case DayOfWeek.Thursday
-                obj2.Quinta = obj4
+                horarioSemanal.Quinta = horarioDia
               Case DayOfWeek.Friday
-                obj2.Sexta = obj4
+                horarioSemanal.Sexta = horarioDia
               Case DayOfWeek.Saturday
-                obj2.Sabado = obj4
+                horarioSemanal.Sabado = horarioDia
             End Select
 
           Else
@@ -227,14 +227,14 @@ Namespace DAL
             ' subjects or shifts at once.
             For Each r In selecionado
 
-              Dim obj2 As New DTOHorarioSemanal
+              Dim horarioSemanal As New DTOHorarioSemanal
               Dim chave2 = tmp
               If Not horarios.ContainsKey(chave2) Then horarios(chave2) = New DTOHorarioSemanal
-              obj2 = horarios(chave2)
-              obj2.Tempo = chave2
-              obj2.FK_Turma = idTurma
+              horarioSemanal = horarios(chave2)
+              horarioSemanal.Tempo = chave2
+              horarioSemanal.FK_Turma = idTurma
 
-              Dim objet4 As New List(Of DTOHorarioDatasDetalhes)
+              Dim detalhes As New List(Of DTOHorarioDatasDetalhes)
 
 
               Dim pt As Boolean = False
@@ -247,7 +247,7 @@ Namespace DAL
 
                 Dim SiglaDis As String = ""
 
-                Dim Pturm As String = ""
+                Dim abreviaturaSala As String = ""
                 ' Several shifts of the same offer appear this week, so the code is labelled with
                 ' the shift, e.g. Sigla MAT and Numero 2 give "MAT T(2)". Numero 0, a no-shift
                 ' cell, stays unlabelled.
@@ -270,7 +270,7 @@ Namespace DAL
 
                 ' The room abbreviation stays empty when the room id is not in hashSalas.
                 If hashSalas.ContainsKey(CInt(r(HorarioData.Columns.Fk_Sala))) Then
-                  Pturm = hashSalas(CInt(r(HorarioData.Columns.Fk_Sala))).Abreviatura
+                  abreviaturaSala = hashSalas(CInt(r(HorarioData.Columns.Fk_Sala))).Abreviatura
                 End If
 
 
@@ -280,7 +280,7 @@ Namespace DAL
                   Data.DataRows.Try(Of Integer)(r, HorarioData.Columns.Fk_OfertaTurno, 0),
                   SiglaDis,
                   Data.DataRows.Try(Of Integer)(r, HorarioData.Columns.Fk_Sala, 0),
-                  Pturm,
+                  abreviaturaSala,
                   Data.DataRows.Try(Of Integer)(r, HorarioData.Columns.Fk_OfertaCurricular, 0),
                   0,
                   Data.DataRows.Try(Of String)(r, HorarioData.Columns.HoraInicio, tempoL.Inicio),
@@ -292,31 +292,31 @@ Namespace DAL
                   ' keeps the DTO's default FKProfessores.
                   detalhe.FKProfessores = idOfertas(detalhe.PK_HorarioDatas)
                 End If
-                objet4.Add(detalhe)
+                detalhes.Add(detalhe)
               Next
 
               Dim keyDt = iData.ToShortDateString & chave2
 
               If Not keyDts.ContainsKey(keyDt) Then keyDts(keyDt) = New DTOHorarioDatas
-              Dim obj4 = keyDts(keyDt)
+              Dim horarioDia = keyDts(keyDt)
 
-              obj4.Data = iData
+              horarioDia.Data = iData
 
-              obj4.DetalhesHorario.AddRange(objet4)
+              horarioDia.DetalhesHorario.AddRange(detalhes)
 
               Select Case iData.DayOfWeek
                 Case DayOfWeek.Monday
-                  obj2.Segunda = obj4
+                  horarioSemanal.Segunda = horarioDia
                 Case DayOfWeek.Tuesday
-                  obj2.Terca = obj4
+                  horarioSemanal.Terca = horarioDia
                 Case DayOfWeek.Wednesday
-                  obj2.Quarta = obj4
+                  horarioSemanal.Quarta = horarioDia
                 Case DayOfWeek.Thursday
-                  obj2.Quinta = obj4
+                  horarioSemanal.Quinta = horarioDia
                 Case DayOfWeek.Friday
-                  obj2.Sexta = obj4
+                  horarioSemanal.Sexta = horarioDia
                 Case DayOfWeek.Saturday
-                  obj2.Sabado = obj4
+                  horarioSemanal.Sabado = horarioDia
               End Select
 
             Next
