@@ -359,12 +359,12 @@ Partial Public Class EstatutoAlunoService
                                         .IsEqualTo(AnoLetivo).ExecuteDataSet()
         For Each dRow As DataRow In ds.Tables(0).Rows
 
-            Dim dummyNomeMes As String = UtilService.DaNomeMes(DataRows.Try(Of Integer)(dRow, "Mes", 0), False, False)
+            Dim nomeMes As String = UtilService.DaNomeMes(DataRows.Try(Of Integer)(dRow, "Mes", 0), False, False)
 
             L.Add(New DTOEstatutoAlunoMesBloqueado(
                 DataRows.Try(Of Integer)(dRow, "PK_EstatutoAlunoMesesBloqueados", 0),
                 DataRows.Try(Of Integer)(dRow, "Mes", 0),
-                dummyNomeMes,
+                nomeMes,
                 DataRows.Try(Of Boolean)(dRow, "Bloqueado", False)
             ))
 
@@ -374,20 +374,20 @@ Partial Public Class EstatutoAlunoService
             ' The default list runs September to December, then January to August, with every
             ' month at PK 0 and unlocked.
             For mes As Integer = 9 To 12
-                Dim dummyNomeMes As String = UtilService.DaNomeMes(mes, False, False)
+                Dim nomeMes As String = UtilService.DaNomeMes(mes, False, False)
                 L.Add(New DTOEstatutoAlunoMesBloqueado(
                     0,
                     mes,
-                    dummyNomeMes,
+                    nomeMes,
                     False
                 ))
             Next
             For mes As Integer = 1 To 8
-                Dim dummyNomeMes As String = UtilService.DaNomeMes(mes, False, False)
+                Dim nomeMes As String = UtilService.DaNomeMes(mes, False, False)
                 L.Add(New DTOEstatutoAlunoMesBloqueado(
                     0,
                     mes,
-                    dummyNomeMes,
+                    nomeMes,
                     False
                 ))
             Next
@@ -457,12 +457,12 @@ Partial Public Class EstatutoAlunoService
             End If
             ' School, year, month and lock flag are all set before saving, so the row takes the
             ' values passed here.
-            Dim dummy As New EstatutoAlunoMesesBloqueado(I._PKEstatutoAlunoMesBloqueado)
-            dummy.Fk_Escola = IDEscola
-            dummy.AnoLetivo = AnoLetivo
-            dummy.Mes = I._Mes
-            dummy.Bloqueado = I._MesBloqueado
-            dummy.Save(UtilizadorLOG)
+            Dim mesBloqueado As New EstatutoAlunoMesesBloqueado(I._PKEstatutoAlunoMesBloqueado)
+            mesBloqueado.Fk_Escola = IDEscola
+            mesBloqueado.AnoLetivo = AnoLetivo
+            mesBloqueado.Mes = I._Mes
+            mesBloqueado.Bloqueado = I._MesBloqueado
+            mesBloqueado.Save(UtilizadorLOG)
         Next
     End Sub
 
