@@ -2492,14 +2492,14 @@ Namespace DAL
                             ' named X gets Descricao "Teste de Matemática, X". Only rows selected
                             ' above, whose Descricao was NULL, are touched, so descriptions
                             ' already typed in are left alone.
-                            Dim stri As String = "Teste de " & NOmeDisciplina & ", " & NOmeProfessor
+                            Dim descricao As String = "Teste de " & NOmeDisciplina & ", " & NOmeProfessor
                             ' The description is built into the SQL text rather than passed as a
                             ' parameter, so every single quote is stripped first. A quote left in
                             ' would end the string literal early and break the statement. As a
                             ' result, names that contain an apostrophe are stored without it. PK
                             ' is an Integer and is appended as a plain number.
                             SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, " update P_ProfessorAgenda " & _
-                                                                                                  "set Descricao = '" & Replace(stri, "'", "") & "' " & _
+                                                                                                  "set Descricao = '" & Replace(descricao, "'", "") & "' " & _
                                                                                                   "where PK_ProfessorAgenda = " & PK, SQL.EmptyParam)
 
                         Next

@@ -354,7 +354,7 @@ Partial Public Class CursoService
 
         ' The matrix is found through the turno's parent oferta curricular, so the turno is loaded
         ' first to read Fk_OfertaCurricular.
-        Dim MyOfertaTurner As New OfertaTurno(IDOfertaTurno)
+        Dim MyOfertaTurno As New OfertaTurno(IDOfertaTurno)
         Dim myDS As New DataSet
 
         myDS = DB.Select(
@@ -363,7 +363,7 @@ Partial Public Class CursoService
         ).From(OfertaCurricular.Schema) _
          .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
          .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
-         .Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(MyOfertaTurner.Fk_OfertaCurricular) _
+         .Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(MyOfertaTurno.Fk_OfertaCurricular) _
          .ExecuteDataSet()
 
         If myDS.Tables(0).Rows.Count <> 0 Then

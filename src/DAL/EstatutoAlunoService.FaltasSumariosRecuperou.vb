@@ -155,7 +155,7 @@ Partial Public Class EstatutoAlunoService
                 Dim idmodulo As Integer = us.TryGetValue(Of Integer)(row("PK_ModuloCurricular"), 0)
                 Dim Modcodigo As String = us.TryGetValue(Of String)(row("Codigo"), "")
                 Dim modulo As String = us.TryGetValue(Of String)(row("Designacao"), "")
-                Dim ffk_distribuicao As Integer = us.TryGetValue(Of Integer)(row("Fk_DistribuicaoModulo"), 0)
+                Dim fk_distribuicao As Integer = us.TryGetValue(Of Integer)(row("Fk_DistribuicaoModulo"), 0)
                 Dim tiposdiferentes As Boolean = False
                 Dim fazer As Boolean = True
 
@@ -182,13 +182,13 @@ Partial Public Class EstatutoAlunoService
                 End If
 
                 Dim fkmatrizcurricular As Integer = 0
-                If dictdist.ContainsKey(ffk_distribuicao) Then
-                    fkmatrizcurricular = dictdist.Item(ffk_distribuicao)
+                If dictdist.ContainsKey(fk_distribuicao) Then
+                    fkmatrizcurricular = dictdist.Item(fk_distribuicao)
                 End If
 
                 ' The summary date is passed twice: as a short date string, and as a Date with no
                 ' time that falls back to 1 Jan 1900 when missing.
-                results.Add(New DTOMedidasCorretRecupSumariosFaltas(FkMatricula, idmedidacorretiva, idsumario, ffk_distribuicao, idmodulo, Modcodigo, modulo, UtilService.CDateMinha(DataSumario).ToShortDateString(), CStr(fkmatrizcurricular), FkLinhaMatriculaFalta, IdTempoTipoFalta, FKTipoFalta, Tempo, True, horainicio, horatermo, row.Try(Of Date)("DataSumario", New Date(1900, 1, 1)).Date, 0))
+                results.Add(New DTOMedidasCorretRecupSumariosFaltas(FkMatricula, idmedidacorretiva, idsumario, fk_distribuicao, idmodulo, Modcodigo, modulo, UtilService.CDateMinha(DataSumario).ToShortDateString(), CStr(fkmatrizcurricular), FkLinhaMatriculaFalta, IdTempoTipoFalta, FKTipoFalta, Tempo, True, horainicio, horatermo, row.Try(Of Date)("DataSumario", New Date(1900, 1, 1)).Date, 0))
             End If
         Next
 

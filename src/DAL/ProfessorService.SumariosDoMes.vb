@@ -21,7 +21,7 @@ Namespace DAL
             ' Collects the IDs added so far. Each later query excludes them, so a teacher already
             ' found as class director is not added again as course director, internship supervisor
             ' or project tutor.
-            Dim Listaple As New List(Of Integer)
+            Dim ListaIDsProfessores As New List(Of Integer)
 
 
             'criar datatable 
@@ -52,7 +52,7 @@ Namespace DAL
             For Each Data As DataRow In Dtable.Rows
 
                 Dim IDProfessor As Int32 = DataRows.Try(Data, "IDProfessor", 0)
-                If Listaple.Contains(IDProfessor) Then Continue For
+                If ListaIDsProfessores.Contains(IDProfessor) Then Continue For
                 ' List.Find returns Nothing when no loaded teacher has this ID. The row is still
                 ' added, with an empty name.
                 Dim DadosProf As BriteRix.DALIDENT.Professor = listadeprofessores.Find(Function(ii) ii.Pk_Professor = IDProfessor)
@@ -63,7 +63,7 @@ Namespace DAL
 
 
                 Dt.AcceptChanges()
-                Listaple.Add(IDProfessor)
+                ListaIDsProfessores.Add(IDProfessor)
             Next
 
             ' Course directors who have DC summaries, skipping anyone already listed as a class
@@ -77,13 +77,13 @@ Namespace DAL
                   .InnerJoin(SumarioDTurmaDCurso.Fk_ProfessorColumn, Turma.Fk_ProfessorDirectorCursoColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioDTurmaDCurso.Columns.TipoSumario).IsEqualTo("DC") _
-                  .And(Turma.Fk_ProfessorDirectorCursoColumn).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
+                  .And(Turma.Fk_ProfessorDirectorCursoColumn).NotIn(If(ListaIDsProfessores.Count = 0, New List(Of Integer) From {0}, ListaIDsProfessores)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
 
                 Dim IDProfessor As Int32 = DataRows.Try(Data, "IDProfessor", 0)
-                If Listaple.Contains(IDProfessor) Then Continue For
+                If ListaIDsProfessores.Contains(IDProfessor) Then Continue For
                 Dim DadosProf As BriteRix.DALIDENT.Professor = listadeprofessores.Find(Function(ii) ii.Pk_Professor = IDProfessor)
                 Dim nome As String = ""
                 If (DadosProf IsNot Nothing) Then nome = DadosProf.Nome
@@ -91,7 +91,7 @@ Namespace DAL
                 Dt.Rows.Add(IDProfessor, nome)
 
                 Dt.AcceptChanges()
-                Listaple.Add(IDProfessor)
+                ListaIDsProfessores.Add(IDProfessor)
             Next
 
             ' The internship supervisor comes from the internship record. The school year comes
@@ -106,7 +106,7 @@ Namespace DAL
                   .InnerJoin(MatriculaAlunoFCTEstagio.Fk_MatriculaAlunoFCTColumn, MatriculaAlunoFCT.Pk_MatriculaAlunoFCTColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioOrientadorAluno.Columns.TipoSumario).IsEqualTo("FCT") _
-                  .And(MatriculaAlunoFCTEstagio.Columns.Fk_ProfessorOrientador).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
+                  .And(MatriculaAlunoFCTEstagio.Columns.Fk_ProfessorOrientador).NotIn(If(ListaIDsProfessores.Count = 0, New List(Of Integer) From {0}, ListaIDsProfessores)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
@@ -119,7 +119,7 @@ Namespace DAL
                 Dt.Rows.Add(IDProfessor, nome)
 
                 Dt.AcceptChanges()
-                Listaple.Add(IDProfessor)
+                ListaIDsProfessores.Add(IDProfessor)
             Next
 
             ' The summary's FCT enrolment key column is matched against the PAP enrolment key.
@@ -134,7 +134,7 @@ Namespace DAL
                   .InnerJoin(SumarioOrientadorAluno.Fk_MatriculaAlunoFCTColumn, MatriculaAlunoPAP.Pk_MatriculaAlunoPAPColumn) _
                   .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
                   .And(SumarioOrientadorAluno.Columns.TipoSumario).IsEqualTo("PAP") _
-                  .And(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).NotIn(If(Listaple.Count = 0, New List(Of Integer) From {0}, Listaple)) _
+                  .And(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).NotIn(If(ListaIDsProfessores.Count = 0, New List(Of Integer) From {0}, ListaIDsProfessores)) _
                   .ExecuteDataSet.Tables(0)
 
             For Each Data As DataRow In Dtable.Rows
@@ -147,7 +147,7 @@ Namespace DAL
                 Dt.Rows.Add(IDProfessor, nome)
 
                 Dt.AcceptChanges()
-                Listaple.Add(IDProfessor)
+                ListaIDsProfessores.Add(IDProfessor)
             Next
 
 
