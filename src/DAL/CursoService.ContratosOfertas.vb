@@ -141,9 +141,7 @@ Partial Public Class CursoService
         If PosParentese = 0 Then
             Return Trim(NomeCurso)
         End If
-        Dim NosmeOK As String = Trim(Mid(NomeCurso, 1, PosParentese - 1))
-
-        Return NosmeOK
+        Return Trim(Mid(NomeCurso, 1, PosParentese - 1))
 
     End Function
 

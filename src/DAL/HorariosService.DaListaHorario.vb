@@ -328,9 +328,7 @@ Namespace DAL
 
 
       ' No sort by Tempo is applied; row order is the dictionary's.
-      Dim obje = horarios.Values.ToList
-
-      Return obje
+      Return horarios.Values.ToList
 
     End Function
 
