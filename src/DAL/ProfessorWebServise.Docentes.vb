@@ -441,9 +441,9 @@ Namespace DAL
 
             ' Holds Fk_EscolaAgrupamento values. With no active assignment the list is empty,
             ' unlike the offering lists above, which return -1.
-            Dim LPksDocentes As List(Of Integer) = dt1.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
+            Dim LPksEscolas As List(Of Integer) = dt1.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
 
-            Return LPksDocentes
+            Return LPksEscolas
         End Function
 
     End Class
