@@ -46,8 +46,8 @@ Partial Public Class EstatutoAlunoService
 
         Dim Sql As String = ""
 
-        ' Rows.Add at 229 and 281 fills these columns by position, so their order must match those
-        ' arrays.
+        ' The two final.Rows.Add calls below fill these columns by position, so their order must
+        ' match those arrays.
         final.Columns.Add("IDMatricula", GetType(Integer))
         final.Columns.Add("IDMatriz", GetType(Integer))
 
@@ -180,7 +180,7 @@ Partial Public Class EstatutoAlunoService
                 Sql = "SELECT SUM(DATEDIFF(minute, " & TempoTipoFaltum.HoraInicioColumn.QualifiedName & ", " & TempoTipoFaltum.HoraTermoColumn.QualifiedName & ") / CAST(60 AS decimal)) AS Horas, "
                 Sql &= EstatutoAlunoProvasRecuperacao.Fk_MatriculaColumn.QualifiedName & ", " & EstatutoAlunoProvasRecuperacao.Fk_MatrizCurricularColumn.QualifiedName & ", " & TempoTipoFaltum.Fk_TipoFaltaColumn.QualifiedName & ", "
                 ' These flags mark the source of each row in the merged table, so the Select calls
-                ' at 218 and 270 can keep recovery tests and corrective measures apart.
+                ' below can keep recovery tests and corrective measures apart.
                 Sql &= "CAST(1 AS INT) AS ProvaRecuperacao, CAST(0 AS INT) AS MedidaCorretiva "
                 Sql &= "FROM  " & Tables.EstatutoAlunoSumarioRecupera & " INNER JOIN "
                 Sql &= Tables.TempoTipoFaltum & " ON " & EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn.QualifiedName & " = " & TempoTipoFaltum.Pk_TempoTipoFaltaColumn.QualifiedName & " INNER JOIN "
