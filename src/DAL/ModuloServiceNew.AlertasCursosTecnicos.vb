@@ -8,7 +8,7 @@ Imports SubSonic
 Namespace DAL
 Partial Public Class ModuloServiceNew
 
-#Region "Métodosù"
+#Region "Métodos"
     Public Function GetAlertasSumariosTerminadosAlunosSemNotas_Mensal_Quinzenal(IdEscola As Integer, AnoLetivo As Integer, FKProfessorParaFiltro As Integer, FKProfessorDTParaFiltro As Integer, cnnStrUtilizadores As String) As List(Of DTOComunicaoAlertaParaInovarAlunos)
         Dim service As New TurmaService
 
