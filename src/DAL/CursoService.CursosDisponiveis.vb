@@ -60,7 +60,7 @@ Namespace DAL
                 .ExecuteDataSet()
 
             'Apenas retiramos o que nao tem ofertas para a escola, pois tem o sistema util
-            Dim rows() As DataRow = ds.Tables(0).Select("Escola = " & CInt(IDEscola))
+            Dim rows() As DataRow = ds.Tables(0).Select("Escola = " & IDEscola)
 
             Dim i As Integer = 0
             Do Until i = rows.Length
@@ -252,7 +252,7 @@ Namespace DAL
                 Dim ano2 As New NomeAnoEscolar(NomeAnoEscolar.Columns.Designacao, Ano)
                 Dim AnoEscolares As Integer = ano2.Pk_NomeAnoEscolar
                 'Apenas retiramos o que nao tem ofertas para a escola, pois tem o sistema util
-                Dim rows() As DataRow = ds.Tables(0).Select("Escola = " & CInt(IDEscola) & " AND FKAno <> " & CInt(AnoEscolares) & " ")
+                Dim rows() As DataRow = ds.Tables(0).Select("Escola = " & IDEscola & " AND FKAno <> " & AnoEscolares & " ")
                 ' Deleting rows taken from the array returned by Select does not disturb this
                 ' loop. The rows only leave the table at the AcceptChanges below, and reading
                 ' items of a deleted row would throw.
@@ -265,7 +265,7 @@ Namespace DAL
                 ds.AcceptChanges()
             End If
             'Apenas retiramos o que nao tem ofertas para a escola, pois tem o sistema util
-            Dim rows2() As DataRow = ds.Tables(0).Select("Escola = " & CInt(IDEscola))
+            Dim rows2() As DataRow = ds.Tables(0).Select("Escola = " & IDEscola)
             For Each row2 As DataRow In rows2
                 dt.Rows.Add(CInt(row2.Item("PK_Curso")), CStr(row2.Item("NomeCurso")))
                 dt.AcceptChanges()

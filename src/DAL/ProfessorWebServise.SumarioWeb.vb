@@ -449,8 +449,8 @@ Partial Public Class ProfessorWebServise
                 Titulo &= vbNewLine & " "
                 Titulo &= vbNewLine & " "
             Else
-                Titulo &= vbNewLine & "Sumário Nº : " & CStr(SumarioNumerado)
-                Titulo &= vbNewLine & "Módulo : " & CStr(TextoCodigoModulo)
+                Titulo &= vbNewLine & "Sumário Nº : " & SumarioNumerado
+                Titulo &= vbNewLine & "Módulo : " & TextoCodigoModulo
             End If
 
             ' The slot count is added only when the offer IDs sum above 0; an empty list sums to
