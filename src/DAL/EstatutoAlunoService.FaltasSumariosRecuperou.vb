@@ -164,7 +164,7 @@ Partial Public Class EstatutoAlunoService
 
                 ' With no absence type, and either link marked -1, the type falls back to 4.
                 If (FKTipoFalta = 0 AndAlso (IdTempoTipoFalta = -1 OrElse FkLinhaMatriculaFalta = -1)) Then
-                    FKTipoFalta = 4
+                    FKTipoFalta = TipoFaltaEnum.Justificada
                 End If
 
                 Dim idEstRec As Integer = row.Try("Pk_EstatutoAlunoSumarioRecupera", 0)

@@ -193,7 +193,7 @@ Partial Public Class EstatutoAlunoService
             Dim Retro As Boolean = True
             Dim PK_TipoFalta As Integer = R.Try("Fk_TipoFalta", 0)
             ' A row with link -1 and no absence type, read as 0, is given type 4.
-            If PK_TipoFalta = 0 AndAlso PK_TempoTipoFalta = -1 Then PK_TipoFalta = 4
+            If PK_TipoFalta = 0 AndAlso PK_TempoTipoFalta = -1 Then PK_TipoFalta = TipoFaltaEnum.Justificada
 
             ' The names read here must equal the aliases used in both SELECT parts. Null times
             ' become "00:00".
@@ -316,7 +316,7 @@ Partial Public Class EstatutoAlunoService
             Dim Retro As Boolean = True
             ' The absence type is null for link -1 rows, so it reads as 0 and becomes type 4.
             Dim PK_TipoFalta As Integer = R.Try("Fk_TipoFalta", 0)
-            If PK_TipoFalta = 0 AndAlso PK_TempoTipoFalta = -1 Then PK_TipoFalta = 4
+            If PK_TipoFalta = 0 AndAlso PK_TempoTipoFalta = -1 Then PK_TipoFalta = TipoFaltaEnum.Justificada
 
             ' Both names are the CASE aliases above. A null becomes "00:00".
             Dim HoraInicio As String = R.Try(Of String)(TempoTipoFaltum.Columns.HoraInicio, "00:00")

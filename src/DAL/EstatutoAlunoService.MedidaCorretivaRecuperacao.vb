@@ -270,7 +270,7 @@ Partial Public Class EstatutoAlunoService
             ' A link with slot key -1 has no slot row, so its absence type reads 0 and is set to 4
             ' here.
             If FKTipoFalta = 0 AndAlso FK_TempoTipoFalta = -1 Then
-                FKTipoFalta = 4
+                FKTipoFalta = TipoFaltaEnum.Justificada
             End If
             Dim TIpoFaltaHoraInicio As String = DataRows.Try(Of String)(r, TempoTipoFaltum.Columns.HoraInicio, "00:00")
             Dim TipoFaltaHoraFim As String = DataRows.Try(Of String)(r, TempoTipoFaltum.Columns.HoraTermo, "00:00")

@@ -226,7 +226,7 @@ Partial Public Class ProfessorService
 
         Dim _sintesesFalta As New ProfessorSintesesFalta(_idSintesesFalta)
         _sintesesFalta.Fk_ProfessorSintese = IDProfessorSintese
-        _sintesesFalta.Fk_TipoFalta = 1
+        _sintesesFalta.Fk_TipoFalta = TipoFaltaEnum.Injustificada
         _sintesesFalta.Periodo = Periodo
         _sintesesFalta.TotalDias = FInjustificada
         ' Each save commits on its own here, so if a later save throws, the totals already written
@@ -251,7 +251,7 @@ Partial Public Class ProfessorService
 
         _sintesesFalta = New ProfessorSintesesFalta(_idSintesesFalta)
         _sintesesFalta.Fk_ProfessorSintese = IDProfessorSintese
-        _sintesesFalta.Fk_TipoFalta = 2
+        _sintesesFalta.Fk_TipoFalta = TipoFaltaEnum.Material
         _sintesesFalta.Periodo = Periodo
         _sintesesFalta.TotalDias = FMaterial
         _sintesesFalta.Save(UtilizadorLOG)
@@ -274,7 +274,7 @@ Partial Public Class ProfessorService
 
         _sintesesFalta = New ProfessorSintesesFalta(_idSintesesFalta)
         _sintesesFalta.Fk_ProfessorSintese = IDProfessorSintese
-        _sintesesFalta.Fk_TipoFalta = 3
+        _sintesesFalta.Fk_TipoFalta = TipoFaltaEnum.Disciplinar
         _sintesesFalta.Periodo = Periodo
         _sintesesFalta.TotalDias = FDisciplinar
         _sintesesFalta.Save(UtilizadorLOG)
@@ -297,7 +297,7 @@ Partial Public Class ProfessorService
 
         _sintesesFalta = New ProfessorSintesesFalta(_idSintesesFalta)
         _sintesesFalta.Fk_ProfessorSintese = IDProfessorSintese
-        _sintesesFalta.Fk_TipoFalta = 4
+        _sintesesFalta.Fk_TipoFalta = TipoFaltaEnum.Justificada
         _sintesesFalta.Periodo = Periodo
         _sintesesFalta.TotalDias = FJustificada
         _sintesesFalta.Save(UtilizadorLOG)
