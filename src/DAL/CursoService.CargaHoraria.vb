@@ -204,7 +204,7 @@ Partial Public Class CursoService
     Public Function DaTotalTemposDisciplinaTurma(ByVal IDTurma As Integer, ByVal IDDisciplina As Integer, IDComponenteFormacao As Integer, ValorFormulaParaMinutosTempoLectivo As Dictionary(Of Integer, Double), TotalFaltasPorAnoLectivo As Boolean, IDEscola As Integer, VFormulaPorDefeito As Double, SumariosPorInicioFim As Boolean) As Double
         Dim TotalCargaHorariaDisciplina As New DataSet
         Dim TotalTempos As Double = 0
-        Dim ListaTursmasEscola As New List(Of Integer)
+        Dim ListaTurmasEscola As New List(Of Integer)
         Dim myTurmaService As New TurmaService
         Dim myUtilService As New UtilService
 
@@ -212,9 +212,9 @@ Partial Public Class CursoService
         If TotalFaltasPorAnoLectivo = False Then
             ' When the flag is False, the workload is summed over every class DaLista3TurmasCurso
             ' returns for this class and school. When it is True, only IDTurma is used.
-            ListaTursmasEscola = myTurmaService.DaLista3TurmasCurso(IDTurma, IDEscola)
+            ListaTurmasEscola = myTurmaService.DaLista3TurmasCurso(IDTurma, IDEscola)
         Else
-            ListaTursmasEscola.Add(IDTurma)
+            ListaTurmasEscola.Add(IDTurma)
         End If
 
         If SumariosPorInicioFim Then
@@ -223,7 +223,7 @@ Partial Public Class CursoService
             .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
             .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
             .InnerJoin(Disciplina.Pk_DisciplinaColumn, MatrizCurricular.Fk_DisciplinaColumn) _
-            .Where(OfertaCurricular.Columns.Fk_Turma).In(ListaTursmasEscola) _
+            .Where(OfertaCurricular.Columns.Fk_Turma).In(ListaTurmasEscola) _
             .And(MatrizCurricular.Columns.Fk_Disciplina).IsEqualTo(IDDisciplina) _
             .And(MatrizCurricular.Columns.Fk_ComponenteFormacao).IsEqualTo(IDComponenteFormacao) _
             .ExecuteDataSet
@@ -235,7 +235,7 @@ Partial Public Class CursoService
             .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
             .InnerJoin(Disciplina.Pk_DisciplinaColumn, MatrizCurricular.Fk_DisciplinaColumn) _
             .InnerJoin(DistribuicaoModulo.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn) _
-            .Where(OfertaCurricular.Columns.Fk_Turma).In(ListaTursmasEscola) _
+            .Where(OfertaCurricular.Columns.Fk_Turma).In(ListaTurmasEscola) _
             .And(MatrizCurricular.Columns.Fk_Disciplina).IsEqualTo(IDDisciplina) _
             .And(MatrizCurricular.Columns.Fk_ComponenteFormacao).IsEqualTo(IDComponenteFormacao) _
             .ExecuteDataSet

@@ -265,7 +265,7 @@ Partial Public Class EstatutoAlunoService
             Dim sDescModCur As String = utilSrvc.TryGetValue(r("Designacao"), "")
             Dim FK_DistrMod As Integer = utilSrvc.TryGetValue(r("Fk_DistribuicaoModulo"), 0)
             Dim IsFaltaPara As Boolean = False
-            Dim IsMedidaCorretiova As Boolean = True
+            Dim IsMedidaCorretiva As Boolean = True
             Dim FKTipoFalta As Integer = DataRows.Try(r, "Fk_TipoFalta", 0)
             ' A link with slot key -1 has no slot row, so its absence type reads 0 and is set to 4
             ' here.

@@ -142,7 +142,7 @@ Partial Public Class ProfessorService
         End If
 
         Dim Query As New SqlQuery
-        Dim ListaAlunosDaDisciaplina As New List(Of DTOAlunosDaDisciplinaDoProfessor)
+        Dim ListaAlunosDaDisciplina As New List(Of DTOAlunosDaDisciplinaDoProfessor)
 
         Query = DB.Select(New Aggregate(Matricula.NumeroOrdemTurmaColumn, "NumeroOrdem", AggregateFunction.GroupBy), _
                   New Aggregate(Matricula.Fk_AlunoColumn, "IDAluno", AggregateFunction.GroupBy), _
@@ -218,7 +218,7 @@ Partial Public Class ProfessorService
             ' Caso :turma de RG1  os alunos tem Geo B filtrados  pela oferta turno não aparecem todos
             If IDProfessor = 0 Then
                 ' Se ja existe o aluno prosseguir
-                If ListaAlunosDaDisciaplina.Exists(Function(Lindiv) Lindiv.IDMatricula = IDMatricula) Then
+                If ListaAlunosDaDisciplina.Exists(Function(Lindiv) Lindiv.IDMatricula = IDMatricula) Then
                     ' This only runs when no teacher filter is set. The first row for an
                     ' IDMatricula wins, in whatever order the database returns rows, so
                     ' NumeroTurno and IDLinhaMatricula come from that row. With a teacher filter,
@@ -232,7 +232,7 @@ Partial Public Class ProfessorService
             ' in the list.
             Aluno.LoadAluno(IDAluno)
 
-            ListaAlunosDaDisciaplina.Add(New DTOAlunosDaDisciplinaDoProfessor( _
+            ListaAlunosDaDisciplina.Add(New DTOAlunosDaDisciplinaDoProfessor( _
                                          DataRows.Try(Linha, "NumeroOrdem", 0), _
                                          IDAluno, _
                                          Aluno.Nome, _
@@ -244,7 +244,7 @@ Partial Public Class ProfessorService
                                          DataRows.Try(Linha, "NumeroTurno", 0)))
         Next
 
-        Return ListaAlunosDaDisciaplina
+        Return ListaAlunosDaDisciplina
     End Function
 
     ''' <summary>
@@ -302,7 +302,7 @@ Partial Public Class ProfessorService
 
 
         Dim SQL As String = ""
-        Dim ListaAlunosDaDisciaplina As New List(Of DTOAlunosDaDisciplinaDoProfessor)
+        Dim ListaAlunosDaDisciplina As New List(Of DTOAlunosDaDisciplinaDoProfessor)
 
         SQL = "Select " & Matricula.NumeroOrdemTurmaColumn.QualifiedName & " As NumeroOrdem , "
         SQL &= Matricula.Fk_AlunoColumn.QualifiedName & " As IDAluno , "
@@ -405,7 +405,7 @@ Partial Public Class ProfessorService
             ' Caso :turma de RG1  os alunos tem Geo B filtrados  pela oferta turno não aparecem todos
             If IDProfessor = 0 Then
                 ' Se ja existe um aluno nesta turma e esperar para a disciplina em questão e qque não seja um aluno com autorização de matrícula
-                If ListaAlunosDaDisciaplina.Exists(Function(Lindiv) Lindiv.IDMatricula = IDMatricula) Then
+                If ListaAlunosDaDisciplina.Exists(Function(Lindiv) Lindiv.IDMatricula = IDMatricula) Then
                     Continue For
                 End If
             End If
@@ -413,7 +413,7 @@ Partial Public Class ProfessorService
             Dim Aluno = New Entidade
             Aluno.LoadAluno(IDAluno)
 
-            ListaAlunosDaDisciaplina.Add(New DTOAlunosDaDisciplinaDoProfessor( _
+            ListaAlunosDaDisciplina.Add(New DTOAlunosDaDisciplinaDoProfessor( _
                                          DataRows.Try(Linha, "NumeroOrdem", 0), _
                                          IDAluno, _
                                          Aluno.Nome, _
@@ -425,7 +425,7 @@ Partial Public Class ProfessorService
                                          DataRows.Try(Linha, "NumeroTurno", 0)))
         Next
 
-        Return ListaAlunosDaDisciaplina
+        Return ListaAlunosDaDisciplina
     End Function
 
     ''' <summary>

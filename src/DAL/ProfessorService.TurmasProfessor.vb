@@ -45,8 +45,8 @@ Partial Public Class ProfessorService
             If Not ListaProfessores.Contains(Linha.Item("IDProfessor")) Then ListaProfessores.Add(Linha.Item("IDProfessor"))
         Next
 
-        Dim DtDocenteApoiosEducaticvos As DataTable = DB.Select(New Aggregate(FichaAlunoApoio.Fk_ProfessorApoioColumn, "IDProfessor", AggregateFunction.GroupBy)).From(FichaAlunoApoio.Schema).Where(FichaAlunoApoio.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(FichaAlunoApoio.Columns.Fk_ProfessorApoio).NotIn(If(ListaProfessores.Count = 0, New List(Of Integer) From {0}, ListaProfessores)).ExecuteDataSet().Tables(0)
-        For Each Linha As DataRow In DtDocenteApoiosEducaticvos.Rows
+        Dim DtDocenteApoiosEducativos As DataTable = DB.Select(New Aggregate(FichaAlunoApoio.Fk_ProfessorApoioColumn, "IDProfessor", AggregateFunction.GroupBy)).From(FichaAlunoApoio.Schema).Where(FichaAlunoApoio.Columns.AnoLectivo).IsEqualTo(AnoLectivo).And(FichaAlunoApoio.Columns.Fk_ProfessorApoio).NotIn(If(ListaProfessores.Count = 0, New List(Of Integer) From {0}, ListaProfessores)).ExecuteDataSet().Tables(0)
+        For Each Linha As DataRow In DtDocenteApoiosEducativos.Rows
             If Not ListaProfessores.Contains(Linha.Item("IDProfessor")) Then ListaProfessores.Add(Linha.Item("IDProfessor"))
         Next
 
