@@ -1,6 +1,6 @@
 Imports BriteRix.DALDTOs
 
-' The comparers that order the DTO lists (issue 19).
+' The comparers that order the DTO lists.
 Public Class ComparadoresTests
 
     Private Shared Function Ordena(Of T, K)(itens As IEnumerable(Of T), comparador As IComparer(Of T), chave As Func(Of T, K)) As K()

@@ -3,9 +3,9 @@ Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 Imports GalmelioMais.Core
 
-' The teachers (issue 30): saved through ProfessorService, they show in the main database's lists; a
+' The teachers: saved through ProfessorService, they show in the main database's lists; a
 ' login linked to an identification teacher, and the web service's teachers, give that teacher's name.
-' New teachers saved with a login get an account in the sign-in service, its role and a link (issue 33).
+' New teachers saved with a login get an account in the sign-in service, its role and a link.
 Public Class DocentesTests
 
     Private Shared ReadOnly Property Utilizadores As String

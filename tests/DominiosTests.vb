@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 Imports Criterios = BriteRix.CriteriosServices
 
-' A school's assessment domains and their criteria, kept through SisoDb (issue 19).
+' A school's assessment domains and their criteria, kept through SisoDb.
 Public Class DominiosTests
 
     Private Const Ano As Integer = 2026

@@ -1,4 +1,4 @@
-' A student found by name and by process number and loaded by key (issue 11).
+' A student found by name and by process number and loaded by key.
 Public Class EntidadeTests
 
 

@@ -1,7 +1,7 @@
 Imports System.Diagnostics
 Imports BriteRix.DAL
 
-' The school's licence (issue 10): kept in the main database, asked of the licence server, whose
+' The school's licence: kept in the main database, asked of the licence server, whose
 ' stand-in (stubs/LicenseServer) always refuses. ComServidor starts the stand-in servers for these
 ' tests and Sige3Tests'.
 Public Class LicencaTests

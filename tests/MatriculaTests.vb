@@ -1,6 +1,6 @@
 Imports BriteRix.DAL
 
-' Enrolments in a class, its grade sheet, module grades and the removal of an enrolment (issue 11),
+' Enrolments in a class, its grade sheet, module grades and the removal of an enrolment,
 ' on a school's databases made from the schema and brought up to date.
 Public Class MatriculaTests
 

@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 
-' The students' export to a SIGE3 3.36 server (issue 29), whose cards hold nullable exit flags, on the
+' The students' export to a SIGE3 3.36 server, whose cards hold nullable exit flags, on the
 ' SIGE3 stand-in reporting 3.36.0.
 Public Class Sige336Tests
 

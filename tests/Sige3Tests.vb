@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 Imports BriteRix.DALDTOs
 
-' The SIGE3 export (issue 9), against the SIGE3 stand-in of stubs/Sige3Server, started on a free
+' The SIGE3 export, against the SIGE3 stand-in of stubs/Sige3Server, started on a free
 ' port of 127.0.0.1 for each test and stopped after it.
 Public Class Sige3Tests
 

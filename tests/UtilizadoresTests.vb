@@ -1,7 +1,7 @@
 Imports System.Web.Security
 Imports BriteRix.DAL
 
-' Users' access records, notifications to teachers, logs and the web version record (issue 18),
+' Users' access records, notifications to teachers, logs and the web version record,
 ' on a school's databases made from the schema and brought up to date.
 Public Class UtilizadoresTests
 
