@@ -1,6 +1,6 @@
 Imports BriteRix.DAL
 
-' Review sweep of the courses, internships and canteen-card jobs: faults found on their public calls.
+' Courses: a proposed grade authorised on its date, and a next-year class given the first year's offers.
 Public Class CursosSweepTests
 
     <Fact>

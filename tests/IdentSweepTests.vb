@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 Imports GalmelioMais.Core
 
-' Users, notifications, events, logs and versions (review sweep, round 4): the jobs that the
+' Users, notifications, events, logs and versions: the jobs that the
 ' earlier tests leave out, on databases brought up to date, with data made through the DAL records.
 Public Class IdentSweepTests
 
