@@ -62,7 +62,7 @@ Public Class TurmaDeQuatro
     ' teacher gives the lesson itself when DaAula, otherwise through the shift.
     Public Function Aula(dia As Date, professor As DALIDENT.Professor, daAula As Boolean) As HorarioData
         professor.Save("teste")
-        Call New ProfessorTurno With {.Fk_OfertaTurno = OfertaTurno.Pk_OfertaTurno, .Fk_Professor = professor.Pk_Professor, .Inicio = New Date(2026, 9, 1), .Fim = New Date(2027, 6, 30)}.Save("teste")
+        Call New ProfessorTurno With {.Fk_OfertaTurno = OfertaTurno.Pk_OfertaTurno, .Fk_Professor = professor.Pk_Professor, .Inicio = New Date(AnoLetivo, 9, 1), .Fim = New Date(AnoLetivo + 1, 6, 30)}.Save("teste")
         Dim ano As New AnoLectivo With {.Ano = AnoLetivo, .Fk_Escola = 1}
         ano.Save("teste")
         Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Fk_TurmaSeAplicavel = Turma.Pk_Turma, .Tempo = 1, .HoraInicio = "08:30", .HoraTermo = "09:20"}.Save("teste")

@@ -15,7 +15,7 @@ Friend Class TurmaFCT
         Dim t As New Turma() With {.Fk_Ano = 14, .AnoLectivo = 2025, .Designacao = "A"}
         t.Save(Utilizador)
         IDTurma = t.Pk_Turma
-        Dim mc As New MatrizCurricular() With {.Fk_Disciplina = 323}
+        Dim mc As New MatrizCurricular() With {.Fk_Disciplina = Disciplina.FCT}
         mc.Save(Utilizador)
         Dim dc As New DistribuicaoCurricular() With {.Fk_MatrizCurricular = mc.Pk_MatrizCurricular, .Ano = 14}
         dc.Save(Utilizador)
