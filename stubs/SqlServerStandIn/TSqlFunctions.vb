@@ -88,10 +88,10 @@ Friend Module TSqlFunctions
         Else
             s = CStr(v)
         End If
-        Dim size = t.IndexOf("("c)
-        If size > 0 AndAlso Not t.Contains("MAX") Then
-            Dim n = CInt(t.Substring(size + 1).TrimEnd(")"c))
-            If s.Length > n Then s = s.Substring(0, n)
+        Dim open = t.IndexOf("("c)
+        If open > 0 AndAlso Not t.Contains("MAX") Then
+            Dim length = CInt(t.Substring(open + 1).TrimEnd(")"c))
+            If s.Length > length Then s = s.Substring(0, length)
         End If
         Return s
     End Function
