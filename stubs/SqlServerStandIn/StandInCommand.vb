@@ -6,7 +6,7 @@ Public Class StandInCommand
 
     Private _connection As StandInConnection
     Private _transaction As StandInTransaction
-    Private ReadOnly _holder As New SqliteCommand()
+    Private ReadOnly _parameterHolder As New SqliteCommand()
 
     Public Overrides Property CommandText As String
     Public Overrides Property CommandTimeout As Integer = 30
@@ -34,7 +34,7 @@ Public Class StandInCommand
 
     Protected Overrides ReadOnly Property DbParameterCollection As DbParameterCollection
         Get
-            Return _holder.Parameters
+            Return _parameterHolder.Parameters
         End Get
     End Property
 
@@ -65,7 +65,7 @@ Public Class StandInCommand
         c.CommandText = sql
         c.CommandTimeout = CommandTimeout
         If _transaction IsNot Nothing Then c.Transaction = _transaction.Inner
-        For Each p As DbParameter In _holder.Parameters
+        For Each p As DbParameter In _parameterHolder.Parameters
             Dim name = p.ParameterName
             If Not name.StartsWith("@", StringComparison.Ordinal) AndAlso Not name.StartsWith(":", StringComparison.Ordinal) AndAlso Not name.StartsWith("$", StringComparison.Ordinal) Then name = "@" & name
             Dim q As New SqliteParameter(name, If(p.Value, DBNull.Value))
@@ -125,7 +125,7 @@ Public Class StandInCommand
     End Function
 
     Protected Overrides Sub Dispose(disposing As Boolean)
-        If disposing Then _holder.Dispose()
+        If disposing Then _parameterHolder.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 End Class

@@ -285,8 +285,8 @@ Friend Module TSqlTranslator
         If (at(0) = "EXEC" OrElse at(0) = "EXECUTE") AndAlso at(1) = "SP_RENAME" Then Return New List(Of String) From {Rename(t)}
         If at(0) = "SELECT" AndAlso TopLevel(t, 0, "INTO") < TopLevel(t, 0, "FROM") Then
             Dim intoAt = TopLevel(t, 0, "INTO"), k = intoAt + 1
-            Dim nome = TableName(t, k)
-            Return New List(Of String) From {"CREATE TABLE [" & Bare(nome) & "] AS " & String.Concat(Expr(NestedJoins(t.GetRange(0, intoAt).Concat(t.Skip(k)).ToList())))}
+            Dim name = TableName(t, k)
+            Return New List(Of String) From {"CREATE TABLE [" & Bare(name) & "] AS " & String.Concat(Expr(NestedJoins(t.GetRange(0, intoAt).Concat(t.Skip(k)).ToList())))}
         End If
         If at(0) = "INSERT" Then t = InsertColumns(t)
         If at(0) = "UPDATE" Then t = UpdateFrom(NoDbo(t))
