@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 
-' Reports that wait on other parts: drop into tests/ once ImpressoesServiceNew.Mapa077c, ImpressoesServiceNew.P117P118 (P118)
-' and ImpressoesServiceNew (P019a) are in the build. Mapa077c also needs H_HorarioDatas.HoraInicio/HoraTermo after the updates.
+' Reports on TurmaDeQuatro: a teacher's week (Mapa077c), the class's grades in a module (P118) and a
+' student's certificate of attendance (P019a).
 Public Class ImpressoesMapasTests
 
     <Fact>
