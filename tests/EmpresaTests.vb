@@ -11,7 +11,6 @@ Public Class EmpresaTests
     <Fact>
     Public Sub ACompanyIsSavedFoundAndRefusedAsADuplicate()
         Using bd = BasesDeDados.Actualizadas()
-            Dim dados As New TurmaFCT()
             Dim cp As New T_Codigos_Postai() With {.Codigo = "4700", .CP3 = "123", .Localidade = "Braga"}
             cp.Save(TurmaFCT.Utilizador)
             Dim serv As New EmpresaService()
