@@ -26,7 +26,7 @@ Namespace DAL
                 Dim item As CursoDordaZo = Me(i)
                 ' Conditions combine as AND, so a row that fails any one of them is removed.
                 For Each w As Where In Me.Wheres
-                    Dim remove__1 As Boolean = False
+                    Dim remove As Boolean = False
                     ' ColumnName is looked up as a property name on the record.
                     Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
@@ -38,12 +38,12 @@ Namespace DAL
                                 ' Object.Equals also compares types, so a boxed Integer 5 does not
                                 ' equal a Long 5 parameter and the row is dropped.
                                 If Not val.Equals(w.ParameterValue) Then
-                                    remove__1 = True
+                                    remove = True
                                 End If
                         End Select
                     End If
 
-                    If remove__1 Then
+                    If remove Then
                         Me.Remove(item)
                         ' Stops checking this row once it is removed, so it is never removed
                         ' twice.

@@ -22,7 +22,7 @@ Namespace DAL
             For i As Integer = Me.Count - 1 To 0 Step -1
                 Dim item As Disciplina = Me(i)
                 For Each w As Where In Me.Wheres
-                    Dim remove__1 As Boolean = False
+                    Dim remove As Boolean = False
                     Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
@@ -31,12 +31,12 @@ Namespace DAL
                                 ' Object.Equals compares types too, so Integer 5 does not match
                                 ' Long 5.
                                 If Not Object.Equals(val, w.ParameterValue) Then
-                                    remove__1 = True
+                                    remove = True
                                 End If
                         End Select
                     End If
 
-                    If remove__1 Then
+                    If remove Then
                         Me.Remove(item)
                         Exit For
                     End If
