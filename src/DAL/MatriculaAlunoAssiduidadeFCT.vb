@@ -304,13 +304,13 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_MatriculaAlunoFCT_Unused)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_MatriculaAlunoFCT_Unused)
 
             ' False clears the column to null. True only fills in 0 when the column is null and
             ' leaves an existing value untouched.
             If value = False Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoFCT_Unused, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoFCT_Unused, 0)
             End If
         End Set
@@ -343,11 +343,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.Data)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.Data)
 
             If value = False Then
                 SetColumnValue(Columns.Data, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.Data, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -380,11 +380,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of Double) = GetColumnValue(Of System.Nullable(Of Double))(Columns.Horas)
+            Dim valueInDb As System.Nullable(Of Double) = GetColumnValue(Of System.Nullable(Of Double))(Columns.Horas)
 
             If value = False Then
                 SetColumnValue(Columns.Horas, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.Horas, 0)
             End If
         End Set
@@ -416,11 +416,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
 
             If value = False Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -463,11 +463,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
 
             If value = False Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -510,11 +510,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of Boolean) = GetColumnValue(Of System.Nullable(Of Boolean))(Columns.Faltou)
+            Dim valueInDb As System.Nullable(Of Boolean) = GetColumnValue(Of System.Nullable(Of Boolean))(Columns.Faltou)
 
             If value = False Then
                 SetColumnValue(Columns.Faltou, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.Faltou, False)
             End If
         End Set
@@ -547,11 +547,11 @@ Public Class MatriculaAlunoAssiduidadeFCT
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _____temp As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_MatriculaAlunoFCTEstagio)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_MatriculaAlunoFCTEstagio)
 
             If value = False Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoFCTEstagio, Nothing)
-            ElseIf value And ((_____temp Is Nothing)) Then
+            ElseIf value And ((valueInDb Is Nothing)) Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoFCTEstagio, 0)
             End If
         End Set
