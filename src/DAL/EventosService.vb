@@ -101,12 +101,12 @@ Namespace DAL
             Dim l As New List(Of DTOEvento)
 
             Dim u As New UtilService
-            Dim t_ As New TurmaService
-            Dim t__ As New CursoService
+            Dim servicoTurma As New TurmaService
+            Dim servicoCurso As New CursoService
 
             ' ConfigTotalFaltasPorAnoLectivo is passed inverted here.
             Dim DTOMxPortaria235 As List(Of DTOCargaHorariaTurmaCurso) =
-                t__.GetMaximoFaltasMXTurma(pkTurma, AnoLectivo, Not ConfigTotalFaltasPorAnoLectivo, False, TipoMXPortaria235, False)
+                servicoCurso.GetMaximoFaltasMXTurma(pkTurma, AnoLectivo, Not ConfigTotalFaltasPorAnoLectivo, False, TipoMXPortaria235, False)
 
             'Tempo/Hora 
             Dim TH As DataSet = DB.Select(AnoLectivoTempoLectivoTurma.Columns.Pk_AnoLectivoTempoLectivo,
@@ -129,7 +129,7 @@ Namespace DAL
                 listaIDTurmas.Add(pkTurma)
 
             Else
-                listaIDTurmas = t_.DaLista3TurmasCurso(pkTurma, IDEscola)
+                listaIDTurmas = servicoTurma.DaLista3TurmasCurso(pkTurma, IDEscola)
             End If
 
             Dim estrutura As SqlQuery = DB.Select(LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta,
@@ -329,29 +329,29 @@ Namespace DAL
             Dim l As New List(Of DTOEvento)
 
             Dim u As New UtilService
-            Dim t__ As New CursoService
-            Dim t___ As New TurmaWebService
-            Dim TIDsMatriculas As List(Of Integer) = t___.GetPKsMatriculasDaTurma(pkTurma)
+            Dim servicoCurso As New CursoService
+            Dim servicoTurmaWeb As New TurmaWebService
+            Dim TIDsMatriculas As List(Of Integer) = servicoTurmaWeb.GetPKsMatriculasDaTurma(pkTurma)
 
             'Caso o user da um click rapido no F5 a turma pode ainda não estar carregada e dá um erro a chamada ao webserver!
             If TIDsMatriculas.Count = 0 Then TIDsMatriculas.Add(-1)
 
             ' Times of day in the arguments are dropped; the range runs from 00:00 of dataInicio
             ' to 23:59:00 of dataTermo.
-            Dim t_1 As New Date(dataInicio.Year, dataInicio.Month, dataInicio.Day, 0, 0, 0)
-            Dim t_2 As New Date(dataTermo.Year, dataTermo.Month, dataTermo.Day, 23, 59, 0)
+            Dim inicio As New Date(dataInicio.Year, dataInicio.Month, dataInicio.Day, 0, 0, 0)
+            Dim termo As New Date(dataTermo.Year, dataTermo.Month, dataTermo.Day, 23, 59, 0)
             ' Stays 0 when PkOfertaCurricular is 0 or negative.
             Dim pkDisciplina As Integer = 0
 
             If PkOfertaCurricular > 0 Then
-                pkDisciplina = t__.DaIDDisciplinaPelaOfertaCurricular(PkOfertaCurricular)
+                pkDisciplina = servicoCurso.DaIDDisciplinaPelaOfertaCurricular(PkOfertaCurricular)
             End If
 
-            Dim t_ As New ComportamentoAlunoService
+            Dim servicoComportamento As New ComportamentoAlunoService
 
             Dim ComportamentoLista As List(Of DTOComportamentoAluno) _
-                        = t_.GetComportamentosAluno(GalmelioMais.Core.[Shared].AppItem.Ocorrencias, pkTurma, pkAluno _
-                                                             , pkDisciplina, t_1, t_2)
+                        = servicoComportamento.GetComportamentosAluno(GalmelioMais.Core.[Shared].AppItem.Ocorrencias, pkTurma, pkAluno _
+                                                             , pkDisciplina, inicio, termo)
 
             ' One event per behaviour record, carrying the record's Comportamento text as detail.
             For Each t In ComportamentoLista
