@@ -200,7 +200,7 @@ Namespace DAL
                     sigeH.ExternalID = idDay & "_" & Horas(0) & "_" & FKDiscip & "_" & IDTurma & "_" & FKALuno
                     sigeH.Utilizador = Utilizador
                     Dim salaInovar As New Sala(K.FK_Sala)
-                    Dim ws7sala As New WSSala With {
+                    Dim salaSige As New WSSala With {
                         .ExternalID = "I9_PROF_" & salaInovar.Pk_Sala,
                         .Nome = salaInovar.Abreviatura,
                         .Sala = salaInovar.Abreviatura
@@ -234,7 +234,7 @@ Namespace DAL
                                 End If
                             Else
                                 For Each p1 In profs
-                                    Dim resultHorarioSalaProfessor = ws.SalvarHorarioSalaProfessor(sigeH, ws7sala, p1.NumeroContribuinte)
+                                    Dim resultHorarioSalaProfessor = ws.SalvarHorarioSalaProfessor(sigeH, salaSige, p1.NumeroContribuinte)
                                     If Not resultHorarioSalaProfessor.Ok Then
                                         erro = "Turma » " & NomeTurma & vbNewLine &
                                                 "Docente » " & p1.Nome & vbNewLine & vbNewLine &
@@ -257,7 +257,7 @@ Namespace DAL
                                 End If
                             Else
                                 For Each p1 In profs
-                                    Dim resultHorarioSalaProfessor = ws.SalvarHorarioSalaProfessor(sigeH, ws7sala, p1.NumeroContribuinte)
+                                    Dim resultHorarioSalaProfessor = ws.SalvarHorarioSalaProfessor(sigeH, salaSige, p1.NumeroContribuinte)
                                     If Not resultHorarioSalaProfessor.Ok Then
                                         erro = "Turma » " & NomeTurma & vbNewLine &
                                                "Docente » " & p1.Nome & vbNewLine & vbNewLine &
