@@ -70,7 +70,7 @@ Partial Public Class FaltasService
             End If
             ' This selects the students' enrolment lines in this discipline, component and course
             ' offer, including lines in other classes, and leaves out lines whose situation is 5.
-            Dim dsTmp9876 = DB.Select(LinhaMatricula.Columns.Pk_LinhaMatricula).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn) _
+            Dim dsLinhasMatricula = DB.Select(LinhaMatricula.Columns.Pk_LinhaMatricula).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn) _
                             .InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn) _
                             .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
                             .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
@@ -82,7 +82,7 @@ Partial Public Class FaltasService
                             .And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(NumeroOfertaCurso) _
                             .And(LinhaMatricula.Columns.Fk_SituacaoMatricula).IsNotEqualTo(5).ExecuteDataSet()
 
-            Dim ListaFK_LinhasMatricula = dsTmp9876.Tables(0).Distinct("Pk_LinhaMatricula")
+            Dim ListaFK_LinhasMatricula = dsLinhasMatricula.Tables(0).Distinct("Pk_LinhaMatricula")
 
             ' -1 keeps the IN list non-empty, so the statement stays valid SQL when the students
             ' have no matching enrolment lines.
