@@ -196,7 +196,7 @@ Namespace DAL
             Dim CicloSige As Integer = GetCicloSige(Ciclos, New Integer() {5, 105, 501}.ToList)
             Dim CicloSigeVelho As Integer = GetCicloSige(Ciclos, New Integer() {6, 106, 601}.ToList)
 
-            Dim EscalionReprovado As Integer = 0
+            Dim AlunosEnviados As Integer = 0
 
             Dim RegimeTurmaProfissional As New Sige3ws.WSRegimeEnsino
             RegimeTurmaProfissional = DaRegimeTurmaProfissional(webService)
@@ -330,7 +330,7 @@ Namespace DAL
 
                             webService.UtilizadorAdicionarTurma(ResultadoID.Value, TurmaSige.[ID])
 
-                            EscalionReprovado += 1
+                            AlunosEnviados += 1
 
                         End With
                     End If
@@ -341,7 +341,7 @@ Namespace DAL
 
             Next
 
-            Return Tuple.Create(EscalionReprovado, "")
+            Return Tuple.Create(AlunosEnviados, "")
 
         End Function
 
@@ -365,7 +365,7 @@ Namespace DAL
             Dim CicloSige As Integer = GetCicloSige(Ciclos, New Integer() {5, 105, 501}.ToList)
             Dim CicloSigeVelho As Integer = GetCicloSige(Ciclos, New Integer() {6, 106, 601}.ToList)
 
-            Dim EscalionReprovado As Integer = 0
+            Dim AlunosEnviados As Integer = 0
 
             Dim IDMatricula = MatricualaService.DaIDMatriculaAluno(PKALuno, PKTurma)
 
@@ -470,7 +470,7 @@ Namespace DAL
 
                     webService.UtilizadorAdicionarTurma(ResultadoID.Value, TurmaSige.[ID])
 
-                    EscalionReprovado += 1
+                    AlunosEnviados += 1
                     ' The log is written only when the student was sent.
                     UtilService.GravaLOGSige(PKTurma, newTurma.AnoLectivo, "ACTUALIZAR ALUNO", Utilizador, EnderecoIP)
 
@@ -478,7 +478,7 @@ Namespace DAL
                 End With
 
             End If
-            Return EscalionReprovado
+            Return AlunosEnviados
         End Function
 
         ''' <summary>
