@@ -115,12 +115,12 @@ Namespace DAL
             For Each OProfessor In Lista
                 ' Must be read before GravaDocente, because that call overwrites PK_Professor with
                 ' the saved key and the zero that marks a new teacher is lost.
-                Dim gguidRGen As Boolean = False
+                Dim ProfessorNovo As Boolean = False
 
                 If OProfessor.PK_Professor = 0 Then
-                    gguidRGen = True
+                    ProfessorNovo = True
                 Else
-                    gguidRGen = False
+                    ProfessorNovo = False
                 End If
 
                 OProfessor.PK_Professor = ServicoEB.GravaDocente(OProfessor, user, "@Prof:" & ip)
@@ -138,7 +138,7 @@ Namespace DAL
 
                 ' A blank login gets no account, for example when the chosen field is empty on the
                 ' DTO.
-                If gguidRGen AndAlso Trim(CodigoUser) <> "" Then
+                If ProfessorNovo AndAlso Trim(CodigoUser) <> "" Then
                     Dim Membro As MembershipUser = GalmelioMembership.GetUser(CodigoUser)
                     ' An existing login is left alone: no role is given and no link to this
                     ' teacher is made.
