@@ -771,11 +771,11 @@ Public Class EmpresaService
     End Function
 
     Public Function CheckProfessorDoEstagioDoAluno(ByVal IDMatriculaAlunoFCTEstagio As Integer, ByVal IDProfessor As Integer) As Boolean
-        Dim saoe As New MatriculaAlunoFCTEstagio(IDMatriculaAlunoFCTEstagio)
+        Dim Estagio As New MatriculaAlunoFCTEstagio(IDMatriculaAlunoFCTEstagio)
         ' A placement that does not exist, or has no supervisor, never matches any teacher.
-        If saoe.IsNew Then Return False
-        If Not saoe.Fk_ProfessorOrientadorHasValue Then Return False
-        If saoe.Fk_ProfessorOrientador = IDProfessor Then
+        If Estagio.IsNew Then Return False
+        If Not Estagio.Fk_ProfessorOrientadorHasValue Then Return False
+        If Estagio.Fk_ProfessorOrientador = IDProfessor Then
             Return True
         Else
             Return False
