@@ -850,10 +850,10 @@ Public Class CursoServiceNew
                 Dim strSql As String = "SELECT " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " "
                 strSql &= "FROM " & Tables.OfertaCurricular & " "
                 strSql &= "WHERE (" & OfertaCurricular.Fk_DistribuicaoCurricularColumn.QualifiedName & " = @FKDist) AND (" & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = @FKTurma)"
-                Dim dtxx As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKDist", PKDistrCurricular), SQL.Parameter("FKTurma", IDTurmaNovoAno))
+                Dim dtOfertaExistente As DataTable = Q(BdItem.Principal, strSql, SQL.Parameter("FKDist", PKDistrCurricular), SQL.Parameter("FKTurma", IDTurmaNovoAno))
                 ' An existing offer for this distribution and class is skipped, so repeated calls
                 ' do not duplicate offers.
-                If dtxx.Rows.Count > 0 Then Continue For
+                If dtOfertaExistente.Rows.Count > 0 Then Continue For
 
                 '*** Cria a oferta curricular
                 Dim objOC As New OfertaCurricular(0)
