@@ -345,7 +345,7 @@ Namespace DAL
 				if Not value Then
 					SetColumnValue(Columns.Fk_Escola, Nothing)
 				ElseIf value And Not current.HasValue Then
-					SetColumnValue(Columns.Fk_Escola, CType(0,Integer))
+					SetColumnValue(Columns.Fk_Escola, 0)
 				end if
 			End Set
 		End Property
@@ -473,7 +473,7 @@ Namespace DAL
 				if Not value Then
 					SetColumnValue(Columns.Cod_Misi, Nothing)
 				ElseIf value And Not current.HasValue Then
-					SetColumnValue(Columns.Cod_Misi, CType(0,Integer))
+					SetColumnValue(Columns.Cod_Misi, 0)
 				end if
 			End Set
 		End Property

@@ -418,7 +418,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.Fk_Escola, CType(Nothing, Integer?))
                 ElseIf value = True And tmp Is Nothing Then
-                    SetColumnValue(Columns.Fk_Escola, CType(0, Integer))
+                    SetColumnValue(Columns.Fk_Escola, 0)
                 End If
             End Set
         End Property
@@ -458,7 +458,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.AnoLectivoInteiro, CType(Nothing, Integer?))
                 ElseIf value = True And tmp Is Nothing Then
-                    SetColumnValue(Columns.AnoLectivoInteiro, CType(0, Integer))
+                    SetColumnValue(Columns.AnoLectivoInteiro, 0)
                 End If
             End Set
         End Property
@@ -508,7 +508,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.AnoEconomico, CType(Nothing, Integer?))
                 ElseIf value = True And tmp Is Nothing Then
-                    SetColumnValue(Columns.AnoEconomico, CType(0, Integer))
+                    SetColumnValue(Columns.AnoEconomico, 0)
                 End If
             End Set
         End Property
@@ -548,7 +548,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.Momento, CType(Nothing, Integer?))
                 ElseIf value = True And tmp Is Nothing Then
-                    SetColumnValue(Columns.Momento, CType(0, Integer))
+                    SetColumnValue(Columns.Momento, 0)
                 End If
             End Set
         End Property
@@ -600,7 +600,7 @@ Namespace DAL
                 ' that a send was attempted.
                 Dim tmp As Boolean? = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
                 If tmp Is Nothing Then
-                    Return CType(False, Boolean)
+                    Return False
                 Else
                     Return tmp
                 End If
@@ -627,7 +627,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.EnvioComSucesso, CType(Nothing, Boolean?))
                 ElseIf value = True And tmp Is Nothing Then
-                    SetColumnValue(Columns.EnvioComSucesso, CType(False, Boolean))
+                    SetColumnValue(Columns.EnvioComSucesso, False)
                 End If
             End Set
         End Property

@@ -256,7 +256,7 @@ Namespace DAL
                 ' Fk_TurmaHasValue to detect NULL.
                 Dim varFk_Turma As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma)
                 If Not varFk_Turma.HasValue Then
-                    Return CType(0, Integer)
+                    Return 0
                 Else
                     Return varFk_Turma.Value
                 End If
@@ -283,7 +283,7 @@ Namespace DAL
                 If (Not value) Then
                     SetColumnValue(Columns.Fk_Turma, Nothing)
                 ElseIf ((value = True) And (Not varFk_Turma.HasValue)) Then
-                    SetColumnValue(Columns.Fk_Turma, CType(0, Integer))
+                    SetColumnValue(Columns.Fk_Turma, 0)
                 End If
             End Set
         End Property
@@ -295,7 +295,7 @@ Namespace DAL
                 ' a stored 0.
                 Dim varFk_MomentoProposta As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_MomentoProposta)
                 If Not varFk_MomentoProposta.HasValue Then
-                    Return CType(0, Integer)
+                    Return 0
                 Else
                     Return varFk_MomentoProposta.Value
                 End If
@@ -318,7 +318,7 @@ Namespace DAL
                 If (Not value) Then
                     SetColumnValue(Columns.Fk_MomentoProposta, Nothing)
                 ElseIf ((value = True) And (Not varFk_MomentoProposta.HasValue)) Then
-                    SetColumnValue(Columns.Fk_MomentoProposta, CType(0, Integer))
+                    SetColumnValue(Columns.Fk_MomentoProposta, 0)
                 End If
             End Set
         End Property
@@ -502,7 +502,7 @@ Namespace DAL
                 ' PropostaIntercalarHasValue to distinguish them.
                 Dim varPropostaIntercalar As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.PropostaIntercalar)
                 If Not varPropostaIntercalar.HasValue Then
-                    Return CType(False, Boolean)
+                    Return False
                 Else
                     Return varPropostaIntercalar.Value
                 End If
@@ -527,7 +527,7 @@ Namespace DAL
                 If (Not value) Then
                     SetColumnValue(Columns.PropostaIntercalar, Nothing)
                 ElseIf ((value = True) And (Not varPropostaIntercalar.HasValue)) Then
-                    SetColumnValue(Columns.PropostaIntercalar, CType(False, Boolean))
+                    SetColumnValue(Columns.PropostaIntercalar, False)
                 End If
             End Set
         End Property

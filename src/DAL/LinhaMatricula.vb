@@ -286,7 +286,7 @@ Namespace DAL
 				Dim result As Integer? = GetColumnValue (Of Integer?)(Columns.Fk_Matricula)
 				' A NULL column reads as 0. Use Fk_MatriculaHasValue to tell it apart from a
 				' stored 0.
-				Return If (result.HasValue = False, CType(0, Integer), result.Value)
+				Return If (result.HasValue = False, 0, result.Value)
 			End Get
 			Set(value As Integer)
 				SetColumnValue(Columns.Fk_Matricula, value)
@@ -304,7 +304,7 @@ Namespace DAL
 				If value = false
 					SetColumnValue(Columns.Fk_Matricula, nothing)
 				ElseIf value and result.HasValue = false
-					SetColumnValue(Columns.Fk_Matricula, CType(0, Integer))
+					SetColumnValue(Columns.Fk_Matricula, 0)
 				End If
 			End Set
 		End Property
@@ -312,7 +312,7 @@ Namespace DAL
 		Public Property Fk_OfertaTurno As Integer
 			Get
 				Dim result As Integer? = GetColumnValue (Of Integer?)(Columns.Fk_OfertaTurno)
-				Return If (result.HasValue = False, CType(0, Integer), result.Value)
+				Return If (result.HasValue = False, 0, result.Value)
 			End Get
 			Set(value As Integer)
 				SetColumnValue(Columns.Fk_OfertaTurno, value)
@@ -328,7 +328,7 @@ Namespace DAL
 				If value = false
 					SetColumnValue(Columns.Fk_OfertaTurno, nothing)
 				ElseIf value and result.HasValue = false
-					SetColumnValue(Columns.Fk_OfertaTurno, CType(0, Integer))
+					SetColumnValue(Columns.Fk_OfertaTurno, 0)
 				End If
 			End Set
 		End Property
@@ -336,7 +336,7 @@ Namespace DAL
 		Public Property Fk_SituacaoMatricula As Integer
 			Get
 				Dim result As Integer? = GetColumnValue (Of Integer?)(Columns.Fk_SituacaoMatricula)
-				Return If (result.HasValue = False, CType(0, Integer), result.Value)
+				Return If (result.HasValue = False, 0, result.Value)
 			End Get
 			Set(value As Integer)
 				SetColumnValue(Columns.Fk_SituacaoMatricula, value)
@@ -352,7 +352,7 @@ Namespace DAL
 				If value = false
 					SetColumnValue(Columns.Fk_SituacaoMatricula, nothing)
 				ElseIf value and result.HasValue = false
-					SetColumnValue(Columns.Fk_SituacaoMatricula, CType(0, Integer))
+					SetColumnValue(Columns.Fk_SituacaoMatricula, 0)
 				End If
 			End Set
 		End Property

@@ -277,7 +277,7 @@ Namespace DAL
 		Public Property Fk_Empresa() As Integer
 			Get
 				Dim u As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Empresa)
-				Return If(u.HasValue, u.Value, CInt(0))
+				Return If(u.HasValue, u.Value, 0)
 			End Get
 			Set
 				SetColumnValue(Columns.Fk_Empresa, value)
@@ -294,7 +294,7 @@ Namespace DAL
 				If( Not hasValue ) Then
 					SetColumnValue(Columns.Fk_Empresa, DirectCast(Nothing, System.Object))
 				ElseIf hasValue And (Not u.HasValue) Then
-					SetColumnValue(Columns.Fk_Empresa, CType(0, Integer))
+					SetColumnValue(Columns.Fk_Empresa, 0)
 				End If
 			End Set
 		End Property

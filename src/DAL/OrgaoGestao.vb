@@ -209,7 +209,7 @@ Namespace DAL
                 If Not value Then
                     SetColumnValue(Columns.CodigoDAPP, Nothing)
                 ElseIf value And (Not sourceData.HasValue) Then
-                    SetColumnValue(Columns.CodigoDAPP, CType(0, Integer))
+                    SetColumnValue(Columns.CodigoDAPP, 0)
                 End If
             End Set
         End Property

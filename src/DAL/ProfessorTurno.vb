@@ -375,7 +375,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_OfertaTurno, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_OfertaTurno, CType(0, Integer))
+                SetColumnValue(Columns.Fk_OfertaTurno, 0)
             End If
         End Set
     End Property
@@ -400,7 +400,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_Professor, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_Professor, CType(0, Integer))
+                SetColumnValue(Columns.Fk_Professor, 0)
             End If
         End Set
     End Property
@@ -508,7 +508,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_ProfessorSubstitui, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_ProfessorSubstitui, CType(0, Integer))
+                SetColumnValue(Columns.Fk_ProfessorSubstitui, 0)
             End If
         End Set
     End Property
@@ -590,7 +590,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_Professor_Deleted, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_Professor_Deleted, CType(0, Integer))
+                SetColumnValue(Columns.Fk_Professor_Deleted, 0)
             End If
         End Set
     End Property
@@ -615,7 +615,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_ProfessorSubstitui_Deleted, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_ProfessorSubstitui_Deleted, CType(0, Integer))
+                SetColumnValue(Columns.Fk_ProfessorSubstitui_Deleted, 0)
             End If
         End Set
     End Property
@@ -650,7 +650,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_OfertaProfessorSubstituido, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_OfertaProfessorSubstituido, CType(0, Integer))
+                SetColumnValue(Columns.Fk_OfertaProfessorSubstituido, 0)
             End If
         End Set
     End Property
@@ -700,7 +700,7 @@ Public Class ProfessorTurno
             If Not value Then
                 SetColumnValue(Columns.Fk_MotivoSubstituicao, Nothing)
             ElseIf value And Not current.HasValue Then
-                SetColumnValue(Columns.Fk_MotivoSubstituicao, CType(0, Integer))
+                SetColumnValue(Columns.Fk_MotivoSubstituicao, 0)
             End If
         End Set
     End Property

@@ -307,7 +307,7 @@ Partial Public Class ProfissaoMISI
                 If value = True And CheckValue Is Nothing Then
                     'The value is true, so we want to see if there is an underlying value
                     'In this case, we'll just set something.
-                    SetColumnValue(Columns.IDDordazoN, CInt(0))
+                    SetColumnValue(Columns.IDDordazoN, 0)
                 End If
             End If
         End Set

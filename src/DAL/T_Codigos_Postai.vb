@@ -319,7 +319,7 @@ Namespace DAL
 				If Not value Then
 					SetColumnValue("Antigos", Nothing)
 				ElseIf value And shouldSet Then
-					SetColumnValue("Antigos", CType(False, Boolean))
+					SetColumnValue("Antigos", False)
 				End If
 			End Set
 		End Property

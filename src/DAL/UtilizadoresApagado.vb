@@ -249,7 +249,7 @@ Namespace DAL
 				' A NULL column reads as 0, so a stored 0 and a NULL look the same here; use
 				' Fk_EscolaHasValue to tell them apart.
 				Dim l_Column = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
-				Return If(l_Column.HasValue, l_Column.Value, CInt(0))
+				Return If(l_Column.HasValue, l_Column.Value, 0)
 			End Get
 			Set
 				SetColumnValue(Columns.Fk_Escola, Value)
@@ -268,7 +268,7 @@ Namespace DAL
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Escola, Nothing)
 				ElseIf Value = True And Not l_isNull.HasValue Then
-					SetColumnValue(Columns.Fk_Escola, CInt(0))
+					SetColumnValue(Columns.Fk_Escola, 0)
 				End If
 			End Set
 		End Property
@@ -277,7 +277,7 @@ Namespace DAL
 		Public Property Fk_Utilizador As Integer
 			Get
 				Dim l_Column = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
-				Return If(l_Column.HasValue, l_Column.Value, CInt(0))
+				Return If(l_Column.HasValue, l_Column.Value, 0)
 			End Get
 			Set
 				SetColumnValue(Columns.Fk_Utilizador, Value)
@@ -294,7 +294,7 @@ Namespace DAL
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Utilizador, Nothing)
 				ElseIf Value = True And Not l_isNull.HasValue Then
-					SetColumnValue(Columns.Fk_Utilizador, CInt(0))
+					SetColumnValue(Columns.Fk_Utilizador, 0)
 				End If
 			End Set
 		End Property
@@ -303,7 +303,7 @@ Namespace DAL
 		Public Property Fk_Professor As Integer
 			Get
 				Dim l_Column = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
-				Return If(l_Column.HasValue, l_Column.Value, CInt(0))
+				Return If(l_Column.HasValue, l_Column.Value, 0)
 			End Get
 			Set
 				SetColumnValue(Columns.Fk_Professor, Value)
@@ -320,7 +320,7 @@ Namespace DAL
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Professor, Nothing)
 				ElseIf Value = True And Not l_isNull.HasValue Then
-					SetColumnValue(Columns.Fk_Professor, CInt(0))
+					SetColumnValue(Columns.Fk_Professor, 0)
 				End If
 			End Set
 		End Property

@@ -409,8 +409,8 @@ Namespace DAL.Logs
                                                  .ExecuteDataSet.Tables(0)
                     ' If no row matches the class ID, AnoTurma and Turma are left unset.
                     If dtTurma.Rows.Count > 0 Then
-                        logItem.AnoTurma = UtilService.GetDescricaoAnoCurricular(dtTurma.Rows(0).[Try](Turma.Columns.Fk_Ano, CInt(0)), True)
-                        logItem.Turma = dtTurma.Rows(0).[Try](Turma.Columns.Designacao, CStr(""))
+                        logItem.AnoTurma = UtilService.GetDescricaoAnoCurricular(dtTurma.Rows(0).[Try](Turma.Columns.Fk_Ano, 0), True)
+                        logItem.Turma = dtTurma.Rows(0).[Try](Turma.Columns.Designacao, "")
                     End If
                 End If
                 If idDisciplina > 0 Then
