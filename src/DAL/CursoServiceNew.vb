@@ -21,8 +21,7 @@ Public Class CursoServiceNew
     End Property
 
     Public Shared Function IsCodigoMisiDisciplinaTecnicaBase(codMisi As Integer) As Boolean
-        Dim r As Boolean = CodigosMisiDisciplinasTecnicasBase.Contains(codMisi)
-        Return r
+        Return CodigosMisiDisciplinasTecnicasBase.Contains(codMisi)
     End Function
 
     ''' <summary>
@@ -731,8 +730,7 @@ Public Class CursoServiceNew
         Return False
     End Function
     Public Function GetCodigosCursosAngola() As List(Of Integer)
-        Dim lr As List(Of Integer) = {6000, 6001, 6002}.ToList
-        Return lr
+        Return {6000, 6001, 6002}.ToList
     End Function
 
     ''' <summary>

@@ -700,8 +700,7 @@ Public Class EmpresaService
         Dim A As New Entidade
         A.LoadAluno(MatFCT.Fk_Aluno)
         Dim ListaE As List(Of DTOAlunosFCTEstagio) = FCTService.GetEstagiosAlunosFCT((New Integer() {IDMatriculaFCT}).ToList)
-        Dim rDTO As New DTOAlunosFCT(IDMatriculaFCT, A.Processo, 0, MatFCT.Fk_Aluno, A.Nome, ListaE)
-        Return rDTO
+        Return New DTOAlunosFCT(IDMatriculaFCT, A.Processo, 0, MatFCT.Fk_Aluno, A.Nome, ListaE)
     End Function
 
     Public Function GravaContratoAlunoEmpresa(ByVal IDClausula As Integer, ByVal dtoEstagio As DTOAlunosFCTEstagio, ByVal Titulo As String, ByVal Clausula As String, ByVal Contrato As String, ByVal UtilizadorLOG As String) As Integer

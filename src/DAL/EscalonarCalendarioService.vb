@@ -91,8 +91,7 @@ Public Class EscalonarCalendarioService
         ' null or zero grade counts as no grade.
         str = str & "WHERE (" & ProvaRecuperacao.Fk_EpocaRecuperacaoColumn.QualifiedName & " = @IDEpoca) AND (ISNULL(" & ProvaRecuperacao.FaltouProvaColumn.QualifiedName & ", 0) = 0) AND (ISNULL(" & ProvaRecuperacao.NotaColumn.QualifiedName & ", 0) = 0) "
         ' The period id is sent as a parameter rather than joined into the SQL text.
-        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, str, GalmelioMais.Core.SQL.Parameter(Of Integer)("IDEpoca", IDEpoca))
-        Return dt
+        Return GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, str, GalmelioMais.Core.SQL.Parameter(Of Integer)("IDEpoca", IDEpoca))
     End Function
 
     Public Function GetDicDisciplinasAlunos(LDTODados As List(Of DTODadosCalendarioProvas)) As LinkedList(Of LinhaDisciplinaModuloAlunos)

@@ -303,8 +303,7 @@ Namespace DAL
             Try
                 LDisciplinasSige = GetDisciplinasSige(ws)
             Catch efg As Exception
-                Dim erro As String = "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + efg.ToString
-                Return erro
+                Return "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + efg.ToString
             End Try
 
             Dim DTempos As Dictionary(Of String, String) = GetListaTempos(AnoLetivo, lIDTurmas)
@@ -363,8 +362,7 @@ Namespace DAL
                     Next
                 Next
             Catch ex As Exception
-                Dim erro As String = "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + ex.ToString
-                Return erro
+                Return "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + ex.ToString
             End Try
 
             If PBar Is Nothing Then

@@ -223,8 +223,7 @@ Namespace DAL
             SQL &= "WHERE (" & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = @FKMatricula) AND (" & LinhaMatricula.Fk_SituacaoMatriculaColumn.QualifiedName & " = 1) "
             SQL &= "GROUP BY " & LinhaMatricula.Pk_LinhaMatriculaColumn.QualifiedName & " "
             Dim DT As DataTable = Q(1, SQL, Parameter("FKMatricula", FKMatricula))
-            Dim Activo As Boolean = (DT.Rows.Count > 0)
-            Return Activo
+            Return DT.Rows.Count > 0
         End Function
 
         Public Sub GravaDadosMatriculaEncEdu_V2(ByVal IDMatricula As Integer, ByVal TipoEncEdu As Integer, ByVal Nome As String, _
