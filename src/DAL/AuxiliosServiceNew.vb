@@ -283,7 +283,7 @@ Public Class AuxiliosServiceNew
 
         ' Target curricular year is 3, or 2 when the base class has Fk_Ano 14.
         Dim AnoCurricularParaDistribuicao As Integer = 3
-        If Turma.Fk_Ano = 14 Then AnoCurricularParaDistribuicao = 2
+        If Turma.Fk_Ano = Ano._10ºAno Then AnoCurricularParaDistribuicao = 2
 
         Dim StrSQL As String = "SELECT M_OfertaCurricular.PK_OfertaCurricular, M_OfertaCurricular.Ordem, C_DistribuicaoCurricular.FK_MatrizCurricular "
         StrSQL += "FROM M_OfertaCurricular INNER JOIN "

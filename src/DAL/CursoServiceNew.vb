@@ -832,11 +832,11 @@ Public Class CursoServiceNew
                 Dim PKDistrCurricular As Integer = 0
                 ' Year key 14 maps to the year-1 distribution, 15 to year 2 and 16 to year 3.
                 Select Case dr_FutureYear.Try("PK_Ano", 0)
-                    Case 14
+                    Case Ano._10ºAno
                         PKDistrCurricular = IDDistribuicaoAno1
-                    Case 15
+                    Case Ano._11ºAno
                         PKDistrCurricular = IDDistribuicaoAno2
-                    Case 16
+                    Case Ano._12ºAno
                         PKDistrCurricular = IDDistribuicaoAno3
                 End Select
 

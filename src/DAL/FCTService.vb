@@ -2082,11 +2082,11 @@ Public Class FCTService
             ' FK_Ano 14, 15 and 16 fill the first, second and third value. Any other year is left
             ' out.
             Select Case row.Try("FK_Ano", 0)
-                Case 14
+                Case Ano._10ºAno
                     VarHoras1Ano += row.Try(Of Double)("Horas", 0)
-                Case 15
+                Case Ano._11ºAno
                     VarHoras2Ano += row.Try(Of Double)("Horas", 0)
-                Case 16
+                Case Ano._12ºAno
                     VarHoras3Ano += row.Try(Of Double)("Horas", 0)
             End Select
         Next

@@ -66,7 +66,7 @@ Public Class FaltasServiceNew
         If Matriculas.Count = 0 Then Matriculas.Add(-1)
         Dim Faltas As List(Of DTOFaltasAlunoDisciplinaDiscriminado) = New FaltasService().DaListaFaltasAlunoDisciplinaDiscriminado(IDEscola, FKTurma, Matriculas, FKDisciplina, DataInicio, DataFim, PorAnoCurricular, FKComponenteFormacao, OrdemNaturalModulos, Turma.NumeroOfertaCurso, FKMatriz, JuntarFaltasFJAsterisco)
         Dim Recuperadas As List(Of DTOMedidasCorretRecupSumariosFaltas) = New EstatutoAlunoService().GetFaltasSumariosRecuperou(Turmas, New List(Of Integer) From {FKMatriz})
-        Dim DatasEntrada As Dictionary(Of Integer, Date) = If(PorAnoCurricular, New MatriculaServiceNew().GetLinhaMatricModuloComDataMatricula(Linhas), ServicoMatricula.GetDataMatriculaInicioCurso(Turma.NumeroOfertaCurso, Turma.Fk_Ano = 14))
+        Dim DatasEntrada As Dictionary(Of Integer, Date) = If(PorAnoCurricular, New MatriculaServiceNew().GetLinhaMatricModuloComDataMatricula(Linhas), ServicoMatricula.GetDataMatriculaInicioCurso(Turma.NumeroOfertaCurso, Turma.Fk_Ano = Ano._10ºAno))
         Dim DatasFecho As Dictionary(Of Integer, Date) = ServicoMatricula.GetLinhaMatricNotasComDataSituacaoNotX(Linhas)
         Dim Horas As Dictionary(Of Integer, List(Of Double)) = New ModuloServiceNew().GetCargaHorariaModuloTotal_Portaria235(Turma.NumeroOfertaCurso, New List(Of Integer) From {FKMatriz}, If(PorAnoCurricular, FKTurma, 0))
         Dim Maximo As Integer = (From x In New CursoService().GetMaximoFaltasMXTurma(FKTurma, Turma.AnoLectivo, Not PorAnoCurricular, PorHoras, If(PorAnoCurricular, UtilService.TipoConfigMXPortaria235.FaltasPorAnoCurricular, UtilService.TipoConfigMXPortaria235.FaltasPorCurso), False)

@@ -677,13 +677,13 @@ Public Class ImpressoesServiceNew2
         ListaTurmasAverbamento.Add(listaTurmasC110(0))
 
         Dim ObjectoTurmaActual As New Turma(IDTurma)
-        If ObjectoTurmaActual.Fk_Ano = 15 Then
+        If ObjectoTurmaActual.Fk_Ano = Ano._11ºAno Then
 
             ListaTurmasAverbamento.Add(listaTurmasC110.Item(1))
 
         End If
 
-        If ObjectoTurmaActual.Fk_Ano = 16 Then
+        If ObjectoTurmaActual.Fk_Ano = Ano._12ºAno Then
 
             ListaTurmasAverbamento.Add(listaTurmasC110.Item(2))
             ListaValoresAverbamento = UtilService.GetListaValoresAverbamento(0)
@@ -1134,7 +1134,7 @@ Public Class ImpressoesServiceNew2
 
             ' The averbamento value can replace only these four computed outcomes, never AM, TR or
             ' a carried-over situation.
-            If (ObjectoTurmaActual.Fk_Ano = 16 OrElse VerificarAverbamentoAnosNaoTerminais) AndAlso {"Não Admitido PAP", "Admitido PAP", "Não Concluiu", "Concluiu"}.Contains(SituacaoFinal) Then
+            If (ObjectoTurmaActual.Fk_Ano = Ano._12ºAno OrElse VerificarAverbamentoAnosNaoTerminais) AndAlso {"Não Admitido PAP", "Admitido PAP", "Não Concluiu", "Concluiu"}.Contains(SituacaoFinal) Then
 
                 Dim AveragemValor As Integer = MatriculaService.GetAverbamentoMatricula(IDMatricula)
                 Dim LisValoresAverbamentoMatricula As List(Of DTOGenericoPK_Valor) = ListaValoresAverbamento.Where(Function(x) x.PK_Registo = AveragemValor).ToList
@@ -1142,7 +1142,7 @@ Public Class ImpressoesServiceNew2
 
                     ' When Fk_Ano is 16 without the flag, any matching value replaces the result.
                     ' When the flag is set, only records 3 and 4 do.
-                    If ObjectoTurmaActual.Fk_Ano = 16 AndAlso Not VerificarAverbamentoAnosNaoTerminais Then
+                    If ObjectoTurmaActual.Fk_Ano = Ano._12ºAno AndAlso Not VerificarAverbamentoAnosNaoTerminais Then
 
                         SituacaoFinal = LisValoresAverbamentoMatricula(0).Valor_Registo
 

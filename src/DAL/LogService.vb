@@ -132,11 +132,11 @@ Public Class LogService
             Dim DescricaoAno As String = ""
             ' Only Fk_Ano 14, 15 and 16 get a label; any other value leaves Ano empty.
             Select Case T.Fk_Ano
-                Case 14
+                Case Ano._10ºAno
                     DescricaoAno = "1(10)"
-                Case 15
+                Case Ano._11ºAno
                     DescricaoAno = "2(11)"
-                Case 16
+                Case Ano._12ºAno
                     DescricaoAno = "3(12)"
             End Select
 
@@ -267,11 +267,11 @@ Public Class LogService
 
             Dim DescrAno As String = ""
             Select Case DRSM(0).Try("FK_Ano", 0)
-                Case 14
+                Case Ano._10ºAno
                     DescrAno = "1(10)"
-                Case 15
+                Case Ano._11ºAno
                     DescrAno = "2(11)"
-                Case 16
+                Case Ano._12ºAno
                     DescrAno = "3(12)"
             End Select
 

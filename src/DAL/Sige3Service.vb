@@ -221,11 +221,11 @@ Namespace DAL
                 ' Local year keys 14, 15 and 16 map to the school-year names "10", "11" and "12".
                 ' For any other key, AnoSige stays the blank WSAno created above.
                 Select Case newTurma.Fk_Ano
-                    Case 14
+                    Case Ano._10ºAno
                         AnoSige = DaAnoSige(webService, AnosSige, "10")
-                    Case 15
+                    Case Ano._11ºAno
                         AnoSige = DaAnoSige(webService, AnosSige, "11")
-                    Case 16
+                    Case Ano._12ºAno
                         AnoSige = DaAnoSige(webService, AnosSige, "12")
                 End Select
 
@@ -389,11 +389,11 @@ Namespace DAL
             Dim ListaIdentificacoes As List(Of DALIDENT.IdentAluno) = DaListaIdentificacoes(ListaIDsAlunos)
 
             Select Case newTurma.Fk_Ano
-                Case 14
+                Case Ano._10ºAno
                     AnoSige = DaAnoSige(webService, AnosSige, "10")
-                Case 15
+                Case Ano._11ºAno
                     AnoSige = DaAnoSige(webService, AnosSige, "11")
-                Case 16
+                Case Ano._12ºAno
                     AnoSige = DaAnoSige(webService, AnosSige, "12")
             End Select
 
