@@ -247,7 +247,7 @@ Partial Public Class ImpressoesServiceNew
                 For Each row In DadosModulos
                     ' Modules with no grade or a zero grade get no row.
                     If row.Nota = Nothing OrElse row.Nota = 0.0 Then Continue For
-                    If row.FK_SituacaoModulo = 5 Then Continue For
+                    If row.FK_SituacaoModulo = TipoSituacaoClassificacao.NaoConsiderada Then Continue For
                     Dim DataNota As String = ""
                     ' DataNota stays empty when the source is DBNull or blank.
                     If Not row.DataNota Is DBNull.Value Then

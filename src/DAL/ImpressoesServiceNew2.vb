@@ -470,7 +470,7 @@ Public Class ImpressoesServiceNew2
                     End If
 
                     ' Situation 5 always replaces the grade with -999, which is printed as "NF".
-                    If FK_SituacaoModulo = 5 Then
+                    If FK_SituacaoModulo = TipoSituacaoClassificacao.NaoConsiderada Then
                         Nota = -999
                     End If
 

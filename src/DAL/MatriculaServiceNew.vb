@@ -513,7 +513,7 @@ Namespace DAL
                 Dim LPksModulosApagar As New List(Of Integer)
 
                 'Exclui os Modulos passados que estão em Disciplinas repetidas ***
-                For Each tpl As DTOMatriculaDeAlunoEmModulo In LMAct.Where(Function(x) x.FK_SituacaoModulo <> 5)
+                For Each tpl As DTOMatriculaDeAlunoEmModulo In LMAct.Where(Function(x) x.FK_SituacaoModulo <> TipoSituacaoClassificacao.NaoConsiderada)
 
                     If DicionarioLMMEAnos.ContainsKey(tpl.Pk_LinhaMatriculaModulo) AndAlso Left(DicionarioLMMEAnos(tpl.Pk_LinhaMatriculaModulo), 1) = CStr(AnoTP) Then
                         ' An ungraded module of the current year, not in situation 5, is allowed
