@@ -20,13 +20,13 @@ Namespace DAL
                 Dim item As TipoAbonoFamilium = Me(i)
                 Dim removeItem As Boolean = False
                 
-                Dim isLoadedtmpPropInfo As System.Reflection.PropertyInfo
+                Dim propInfo As System.Reflection.PropertyInfo
                 For Each whereItem As Where In wheres
                     removeItem = False
                     ' ColumnName must name a readable property of TipoAbonoFamilium.
-                    isLoadedtmpPropInfo = item.GetType().GetProperty(whereItem.ColumnName)
-                    If isLoadedtmpPropInfo.CanRead Then
-                        Dim propValue As Object = isLoadedtmpPropInfo.GetValue(item, Nothing)
+                    propInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                    If propInfo.CanRead Then
+                        Dim propValue As Object = propInfo.GetValue(item, Nothing)
                         
                         Select Case whereItem.Comparison
                             Case Comparison.Equals
