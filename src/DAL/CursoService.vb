@@ -23,9 +23,9 @@ Partial Public Class CursoService
 
 
         Dim AnoLetivoParaPortaria235 As Integer = New CursoServiceNew().GetAnoLetivoParaPortaria235("", False)
-        Dim GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma As Integer = New TurmaWebService().GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma(0, 0, FKTurma)
+        Dim AnoInicialCurso As Integer = New TurmaWebService().GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma(0, 0, FKTurma)
 
-        Dim UsaRegraAno235 As Boolean = GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma >= AnoLetivoParaPortaria235
+        Dim UsaRegraAno235 As Boolean = AnoInicialCurso >= AnoLetivoParaPortaria235
         ' This also stops the technical-component summary row from being appended at the end.
         If TipoMXPortaria235 = UtilService.TipoConfigMXPortaria235.FaltasPorModulo Then
             UsaRegraAno235 = False  ' SE o TipoMXPortaria235 for de Módulo, nunca será total curso
@@ -332,11 +332,11 @@ Partial Public Class CursoService
                             .BuildSqlStatement()
 
 
-        Dim GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma As Integer = New TurmaWebService().GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma(0, 0, FKTurma)
+        Dim AnoInicialCurso As Integer = New TurmaWebService().GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma(0, 0, FKTurma)
 
         ' Here the rule depends only on the year comparison. With FaltasPorModulo the summary row
         ' is still appended, and no module limits are zeroed.
-        Dim UsaRegraAno235 As Boolean = GetAnoInicialCursoDaOferta_PelaOfertaOuMatriculaIDTurma >= AnoLetivoParaPortaria235
+        Dim UsaRegraAno235 As Boolean = AnoInicialCurso >= AnoLetivoParaPortaria235
 
         Dim listaParametros As New List(Of System.Data.SqlClient.SqlParameter)
 
