@@ -646,7 +646,7 @@ Namespace DAL
         ''' unmapped levels. The enrolment query filters by school year only.
         ''' </summary>
         Public Function DaEquivalenciaEscaloesSIGE3(IDEscola As Integer, AnoLectivo As Integer) As DTOConfigEscalaoSIGE3 Implements ISige3Service.DaEquivalenciaEscaloesSIGE3
-            Dim XXEM As New List(Of DTOEquivaEscalaoSIGE3)
+            Dim ListaEquivalencias As New List(Of DTOEquivaEscalaoSIGE3)
 
             Dim ListaEscaloesEBOLD_Escola_utilizados As New List(Of String)
             Dim ListaEscaloesEBOLD_nao_utilizados As New List(Of String)
@@ -712,15 +712,15 @@ Namespace DAL
 
                 ListaEscaloesEBOLD_nao_utilizados.Add(Linha("EscalaoInovar"))
 
-                XXEM.Add(New DTOEquivaEscalaoSIGE3(Linha("Pk_EquivEscalaoSIGE3Escaloes"), Linha("IDEscalaoSIGE3"), Linha("EscalaoSIGE3"), Linha("EscalaoInovar")))
+                ListaEquivalencias.Add(New DTOEquivaEscalaoSIGE3(Linha("Pk_EquivEscalaoSIGE3Escaloes"), Linha("IDEscalaoSIGE3"), Linha("EscalaoSIGE3"), Linha("EscalaoInovar")))
             Next
 
             For I As Integer = 0 To ListaEscaloesEBOLD_Escola_utilizados.Count - 1
                 ' Local levels with no mapping get key 0 (new on save), SIGE ID -1 and name "--".
-                XXEM.Add(New DTOEquivaEscalaoSIGE3(0, -1, "--", ListaEscaloesEBOLD_Escola_utilizados(I)))
+                ListaEquivalencias.Add(New DTOEquivaEscalaoSIGE3(0, -1, "--", ListaEscaloesEBOLD_Escola_utilizados(I)))
             Next
 
-            Dim Equiv As New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, 0, "", 0, "", XXEM)
+            Dim Equiv As New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, 0, "", 0, "", ListaEquivalencias)
 
             Return Equiv
 
