@@ -177,7 +177,7 @@ Public Class FCTService
         SQL &= ModuloCurricular.CodigoInternoColumn.QualifiedName & " "
 
         ' Both queries bind IDTurma as a parameter. The dates are inlined by SQLIsBetween.
-        Dim DTListaTotalSumarios As DataTable = CoreSQL.Q(CType(1, BdItem), SQL, CoreSQL.Parameter("IDTurma", IDTurma))
+        Dim DTListaTotalSumarios As DataTable = CoreSQL.Q(BdItem.Principal, SQL, CoreSQL.Parameter("IDTurma", IDTurma))
         'obter a situacão de desistido
         Dim FKSMDesistido As Integer = SERV.DaIDSituacaoMatricula(2, "F")
         'obter a situacão de anulada por faltas
@@ -194,7 +194,7 @@ Public Class FCTService
         ' situation 1. These decide each student's cut-off date.
         SQL &= "WHERE (M_OfertaCurricular.FK_Turma = @IDTurma) AND (M_LinhaMatricula.FK_SituacaoMatricula <> 1) AND (C_MatrizCurricular.FK_Disciplina = 323) AND (M_OfertaCurricular.CargaHoraria <> 0) "
 
-        Dim DTTotalMatriculas As DataTable = CoreSQL.Q(CType(1, BdItem), SQL, CoreSQL.Parameter("IDTurma", IDTurma))
+        Dim DTTotalMatriculas As DataTable = CoreSQL.Q(BdItem.Principal, SQL, CoreSQL.Parameter("IDTurma", IDTurma))
 
         ' The list includes -1 whenever shift-less summaries exist, so RES then also holds a -1
         ' entry.
@@ -460,7 +460,7 @@ Public Class FCTService
         ' with the same name stay separate entries.
         SQL &= "ORDER BY " & Empresa.DesignacaoSocialColumn.QualifiedName & " "
 
-        Dim DT As DataTable = CoreSQL.Q(CType(1, BdItem), SQL, CoreSQL.Parameter("IDAluno", IDAluno))
+        Dim DT As DataTable = CoreSQL.Q(BdItem.Principal, SQL, CoreSQL.Parameter("IDAluno", IDAluno))
 
         Dim LIDEmpresa As List(Of Integer) = DT.Distinct("FK_Empresa").ToList
         For Each IDEmpresa As Integer In LIDEmpresa
@@ -683,7 +683,7 @@ Public Class FCTService
         SQL &= "AND (" & UtilService.SQLIsBetween(SumarioOrientadorAluno.Columns.DataSumario, DataInicio.Date, DataFim.Date) & ") "
 
         ' All values here are inlined into the SQL text, so no parameters are passed.
-        Dim DT As DataTable = CoreSQL.Q(CType(1, BdItem), SQL, CoreSQL.EmptyParam)
+        Dim DT As DataTable = CoreSQL.Q(BdItem.Principal, SQL, CoreSQL.EmptyParam)
 
         Dim LIDPROFESSOR As List(Of Integer) = DT.ColumnAsList("Fk_ProfessorOrientador")
         For Each IDTurma As Integer In LIDTurma

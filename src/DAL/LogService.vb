@@ -216,7 +216,7 @@ Public Class LogService
         SQL &= "C_Disciplina ON C_MatrizCurricular.FK_Disciplina = C_Disciplina.PK_Disciplina "
         SQL &= "WHERE (M_Matricula.FK_Aluno = @FKAluno) "
 
-        Dim DTMatricula As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.Parameter("FKAluno", FKAluno))
+        Dim DTMatricula As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, SQL, GalmelioMais.Core.SQL.Parameter("FKAluno", FKAluno))
 
         ' With no module lines, the empty table is returned with all its columns, so callers can
         ' still bind to it.
@@ -234,7 +234,7 @@ Public Class LogService
         SQL &= "FROM D_Log "
         SQL &= "WHERE (Tipo LIKE 'ALTEROU REGISTO NOTA PROPOSTA MODULO -%') AND (Fk_RegistoTabelaOrigem IN " & UtilService.BuildIN(IDsLinhaMatricula, "") & ") "
 
-        Dim DTLOGnotas As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
+        Dim DTLOGnotas As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         For Each R As DataRow In DTLOGnotas.Rows
 
