@@ -289,10 +289,10 @@ Namespace DAL
 			    Set(ByVal value As Boolean)
 			        ' False clears the column to NULL. True stores 0 only when the column is NULL,
 			        ' and an existing value is kept.
-			        Dim hasValue as Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
+			        Dim valueInDb as Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
 			        if (not value) Then
 			           SetColumnValue(Columns.Fk_Utilizador, Nothing)
-			        ElseIf(value and not hasValue.Hasvalue) Then
+			        ElseIf(value and not valueInDb.Hasvalue) Then
 			           SetColumnValue(Columns.Fk_Utilizador, 0)
 			        End If
 			    End Set
@@ -348,10 +348,10 @@ Namespace DAL
 			        End If
 			    End Get
 			    Set(ByVal value As Boolean)
-			        Dim hasValue as DateTime? = GetColumnValue(Of DateTime?)(Columns.DataEntrada)
+			        Dim valueInDb as DateTime? = GetColumnValue(Of DateTime?)(Columns.DataEntrada)
 			        if (not value) Then
 			           SetColumnValue(Columns.DataEntrada, Nothing)
-			        ElseIf(value and not hasValue.Hasvalue) Then
+			        ElseIf(value and not valueInDb.Hasvalue) Then
 			           ' Writes the same 1900-01-01 placeholder the getter returns for NULL, so
 			           ' the read value does not change when HasValue is set to True.
 			           SetColumnValue(Columns.DataEntrada, New DateTime(1900, 1, 1))
@@ -388,10 +388,10 @@ Namespace DAL
 			        End If
 			    End Get
 			    Set(ByVal value As Boolean)
-			        Dim hasValue as DateTime? = GetColumnValue(Of DateTime?)(Columns.DataSaida)
+			        Dim valueInDb as DateTime? = GetColumnValue(Of DateTime?)(Columns.DataSaida)
 			        if (not value) Then
 			           SetColumnValue(Columns.DataSaida, Nothing)
-			        ElseIf(value and not hasValue.Hasvalue) Then
+			        ElseIf(value and not valueInDb.Hasvalue) Then
 			           SetColumnValue(Columns.DataSaida, New DateTime(1900, 1, 1))
 			        End If
 			    End Set
@@ -427,10 +427,10 @@ Namespace DAL
 			        End If
 			    End Get
 			    Set(ByVal value As Boolean)
-			        Dim hasValue as DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+			        Dim valueInDb as DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
 			        if (not value) Then
 			           SetColumnValue(Columns.CreatedOn, Nothing)
-			        ElseIf(value and not hasValue.Hasvalue) Then
+			        ElseIf(value and not valueInDb.Hasvalue) Then
 			           SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
 			        End If
 			    End Set
@@ -475,10 +475,10 @@ Namespace DAL
 			        End If
 			    End Get
 			    Set(ByVal value As Boolean)
-			        Dim hasValue as DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+			        Dim valueInDb as DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
 			        if (not value) Then
 			           SetColumnValue(Columns.ModifiedOn, Nothing)
-			        ElseIf(value and not hasValue.Hasvalue) Then
+			        ElseIf(value and not valueInDb.Hasvalue) Then
 			           SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
 			        End If
 			    End Set

@@ -312,11 +312,11 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False sets the column to null. True fills in 1 January 1900 only when the column
                 ' is null and keeps an existing date.
-                Dim hasValueCache As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
                 Else
-                    If value And Not hasValueCache.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                     End If
                 End If
@@ -362,11 +362,11 @@ Namespace DAL
             End Get
             Set(ByVal value As Boolean)
                 ' False sets null. True fills in 1 January 1900 only when the column is null.
-                Dim hasValueCache As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
                 Else
-                    If value And Not hasValueCache.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                     End If
                 End If

@@ -273,11 +273,11 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False sets the column to null. True sets 0 only when the column is null, and
                 ' keeps an existing value.
-                Dim hasValueCache As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Minimo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Minimo)
                 If Not value Then
                     SetColumnValue(Columns.Minimo, Nothing)
                 Else
-                    If value And Not hasValueCache.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Minimo, 0)
                     End If
                 End If
@@ -310,11 +310,11 @@ Namespace DAL
             End Get
             Set(ByVal value As Boolean)
                 ' False sets null. True sets 0 only when the column is null.
-                Dim hasValueCache As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Maximo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Maximo)
                 If Not value Then
                     SetColumnValue(Columns.Maximo, Nothing)
                 Else
-                    If value And Not hasValueCache.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Maximo, 0)
                     End If
                 End If

@@ -302,11 +302,11 @@ Public Class EscolaParalelismoMISI
         Set(ByVal value As Boolean)
             ' Setting False stores null. Setting True keeps an existing value and only turns a
             ' null into 0.
-            Dim hasValueBackup As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.Fk_Escola)
+            Dim valueInDb As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.Fk_Escola)
             If value = False Then
                 SetColumnValue(Columns.Fk_Escola, Nothing)
             Else
-                If value = True And hasValueBackup Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.Fk_Escola, 0)
                 End If
             End If
@@ -351,11 +351,11 @@ Public Class EscolaParalelismoMISI
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim hasValueBackup As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.NivelEnsino)
+            Dim valueInDb As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.NivelEnsino)
             If value = False Then
                 SetColumnValue(Columns.NivelEnsino, Nothing)
             Else
-                If value = True And hasValueBackup Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.NivelEnsino, 0)
                 End If
             End If
@@ -390,13 +390,13 @@ Public Class EscolaParalelismoMISI
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim hasValueBackup As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.DataParalelismo)
+            Dim valueInDb As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.DataParalelismo)
             If value = False Then
                 SetColumnValue(Columns.DataParalelismo, Nothing)
             Else
                 ' Setting True turns a null into the 1900-01-01 placeholder, so the stored value
                 ' matches what the getter already returned.
-                If value = True And hasValueBackup Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.DataParalelismo, New DateTime(1900, 1, 1))
                 End If
             End If
@@ -430,11 +430,11 @@ Public Class EscolaParalelismoMISI
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim hasValueBackup As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.CreatedOn)
+            Dim valueInDb As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.CreatedOn)
             If value = False Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
             Else
-                If value = True And hasValueBackup Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End If
@@ -477,11 +477,11 @@ Public Class EscolaParalelismoMISI
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim hasValueBackup As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.ModifiedOn)
+            Dim valueInDb As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.ModifiedOn)
             If value = False Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
             Else
-                If value = True And hasValueBackup Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End If

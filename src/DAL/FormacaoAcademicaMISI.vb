@@ -267,10 +267,10 @@ Public Class FormacaoAcademicaMISI
  			Set(ByVal value As Boolean)
                 ' False writes NULL. True writes 0 only when the column is NULL and keeps any
                 ' present value, so 7 stays 7 and NULL becomes 0.
-                Dim descriptor As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CodFormacao)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CodFormacao)
  				If Not value Then
  		   			SetColumnValue(Columns.CodFormacao, Nothing)
- 				ElseIf value And Not descriptor.HasValue Then
+ 				ElseIf value And Not valueInDb.HasValue Then
  		   			SetColumnValue(Columns.CodFormacao, 0)
  				End If
  			End Set
@@ -311,10 +311,10 @@ Public Class FormacaoAcademicaMISI
  			Set(ByVal value As Boolean)
                 ' The same rule applies as for CodFormacaoHasValue: False clears to NULL, and True
                 ' fills 0 only when empty.
-                Dim descriptor As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDDordazo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDDordazo)
  				If Not value Then
  		   			SetColumnValue(Columns.IDDordazo, Nothing)
- 				ElseIf value And Not descriptor.HasValue Then
+ 				ElseIf value And Not valueInDb.HasValue Then
  		   			SetColumnValue(Columns.IDDordazo, 0)
  				End If
  			End Set

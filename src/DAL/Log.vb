@@ -296,10 +296,10 @@ Public Class Log
         Set(value As Boolean)
             ' Setting this to True keeps any existing date and only fills 1900-01-01 when the
             ' column is null. Setting it to False writes a null.
-            Dim bc As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+            Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
             If Not value Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf value And Not bc.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -335,10 +335,10 @@ Public Class Log
         Set(value As Boolean)
             ' Setting this to True keeps an existing value and writes 0 only when the column is
             ' null.
-            Dim bc As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_RegistoTabelaOrigem)
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_RegistoTabelaOrigem)
             If Not value Then
                 SetColumnValue(Columns.Fk_RegistoTabelaOrigem, Nothing)
-            ElseIf value And Not bc.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Fk_RegistoTabelaOrigem, 0)
             End If
         End Set

@@ -238,10 +238,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False clears the column to NULL. True keeps any existing value and only puts 0
                 ' in place of NULL.
-                Dim isNullable As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
                 If Not value Then
                     SetColumnValue(Columns.Fk_MatriculaAlunoPAP, Nothing)
-                ElseIf value And Not isNullable.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_MatriculaAlunoPAP, 0)
                 End If
             End Set
@@ -278,10 +278,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False clears the column to NULL. True keeps any existing date and only puts 1
                 ' January 1900 in place of NULL.
-                Dim isNullable As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And Not isNullable.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -317,10 +317,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' This works the same way as CreatedOnHasValue: True on NULL stores 1 January
                 ' 1900.
-                Dim isNullable As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And Not isNullable.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -357,10 +357,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False clears the grade to NULL. True keeps any existing grade and only puts 0 in
                 ' place of NULL.
-                Dim isNullable As Double? = GetColumnValue(Of Double?)(Columns.Nota)
+                Dim valueInDb As Double? = GetColumnValue(Of Double?)(Columns.Nota)
                 If Not value Then
                     SetColumnValue(Columns.Nota, Nothing)
-                ElseIf value And Not isNullable.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Nota, 0)
                 End If
             End Set

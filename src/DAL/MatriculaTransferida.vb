@@ -286,11 +286,11 @@ Public Class MatriculaTransferida
 				Return GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Matricula) IsNot Nothing
 			End Get
 			Set(ByVal value As Boolean)
-				Dim hasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Matricula)
+				Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Matricula)
 				' False clears the column to Null.
 				If Not value Then
 					SetColumnValue(Columns.Fk_Matricula, Nothing)
-				ElseIf value And (hasValue Is Nothing) Then
+				ElseIf value And (valueInDb Is Nothing) Then
 					' True only fills a Null with 0 and keeps any value already present.
 					SetColumnValue(Columns.Fk_Matricula, 0)
 				End If
@@ -315,10 +315,10 @@ Public Class MatriculaTransferida
 				Return GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_TipologiaEscolaMISI) IsNot Nothing
 			End Get
 			Set(ByVal value As Boolean)
-				Dim hasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_TipologiaEscolaMISI)
+				Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_TipologiaEscolaMISI)
 				If Not value Then
 					SetColumnValue(Columns.Fk_TipologiaEscolaMISI, Nothing)
-				ElseIf value And (hasValue Is Nothing) Then
+				ElseIf value And (valueInDb Is Nothing) Then
 					' True only fills a Null with 0 and keeps an existing value.
 					SetColumnValue(Columns.Fk_TipologiaEscolaMISI, 0)
 				End If
@@ -363,10 +363,10 @@ Public Class MatriculaTransferida
 				Return GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn) IsNot Nothing
 			End Get
 			Set(ByVal value As Boolean)
-				Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+				Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
 				If Not value Then
 					SetColumnValue(Columns.CreatedOn, Nothing)
-				ElseIf value And (hasValue Is Nothing) Then
+				ElseIf value And (valueInDb Is Nothing) Then
 					' True only fills a Null with 1 January 1900 and keeps an existing date.
 					SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
 				End If
@@ -401,10 +401,10 @@ Public Class MatriculaTransferida
 				Return GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn) IsNot Nothing
 			End Get
 			Set(ByVal value As Boolean)
-				Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+				Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
 				If Not value Then
 					SetColumnValue(Columns.ModifiedOn, Nothing)
-				ElseIf value And (hasValue Is Nothing) Then
+				ElseIf value And (valueInDb Is Nothing) Then
 					' True only fills a Null with 1 January 1900 and keeps an existing date.
 					SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
 				End If

@@ -343,10 +343,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False clears the column to NULL. True stores 0 only when the column is currently
                 ' NULL, and an existing value is left unchanged.
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Escola, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Escola, 0)
                 End If
             End Set
@@ -377,10 +377,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Modulo)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Modulo)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Modulo, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Modulo, 0)
                 End If
             End Set
@@ -411,10 +411,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_DistribuicaoModulo)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_DistribuicaoModulo)
                 If Not value Then
                     SetColumnValue(Columns.Fk_DistribuicaoModulo, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_DistribuicaoModulo, 0)
                 End If
             End Set
@@ -445,10 +445,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Turma, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Turma, 0)
                 End If
             End Set
@@ -483,10 +483,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.DataConcluido)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.DataConcluido)
                 If Not value Then
                     SetColumnValue(Columns.DataConcluido, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     ' Setting HasValue to True on a NULL date stores 1 January 1900, the same
                     ' value the getter returns for NULL.
                     SetColumnValue(Columns.DataConcluido, New DateTime(1900, 1, 1))
@@ -519,10 +519,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -567,10 +567,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -611,10 +611,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
                 If Not value Then
                     SetColumnValue(Columns.DeletedOn, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.DeletedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -655,10 +655,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Disciplina)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Disciplina)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Disciplina, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Disciplina, 0)
                 End If
             End Set
@@ -689,10 +689,10 @@ Namespace DAL
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_ComponenteFormacao)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_ComponenteFormacao)
                 If Not value Then
                     SetColumnValue(Columns.Fk_ComponenteFormacao, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_ComponenteFormacao, 0)
                 End If
             End Set

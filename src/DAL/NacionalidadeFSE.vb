@@ -249,10 +249,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' Setting False writes NULL. Setting True writes 0 only when the column is
                 ' currently NULL, and an existing value is kept.
-                Dim bHasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Misi)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Misi)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Misi, Nothing)
-                ElseIf value And Not bHasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Misi, 0)
                 End If
             End Set
@@ -281,10 +281,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' True only fills a NULL with 1 January 1900 and leaves a stored date unchanged.
                 ' False clears it to NULL.
-                Dim bHasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And Not bHasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -321,10 +321,10 @@ Namespace DAL
                 Return False
             End Get
             Set(ByVal value As Boolean)
-                Dim bHasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And Not bHasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set

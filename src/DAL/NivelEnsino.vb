@@ -270,10 +270,10 @@ Namespace DAL
             Set(ByVal value As Boolean)
                 ' False writes NULL. True writes 0 only if Ordem is currently NULL and leaves an
                 ' existing number unchanged.
-                Dim bHasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Ordem)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Ordem)
                 If Not value Then
                     SetColumnValue(Columns.Ordem, Nothing)
-                ElseIf value And Not bHasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Ordem, 0)
                 End If
             End Set

@@ -364,11 +364,11 @@ Public Class NumeroInternoENE
             Return False
         End Get
         Set(ByVal AutoKeySetting As Boolean)
-            Dim dto As DateTime?
-            dto = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+            Dim valueInDb As DateTime?
+            valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
             If (Not AutoKeySetting) Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf ((AutoKeySetting And (Not dto.HasValue()))) Then
+            ElseIf ((AutoKeySetting And (Not valueInDb.HasValue()))) Then
                 ' True fills a null with the same fixed DateTime that the getter returns for null,
                 ' and leaves an existing value unchanged.
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
@@ -415,11 +415,11 @@ Public Class NumeroInternoENE
             Return False
         End Get
         Set(ByVal AutoKeySetting As Boolean)
-            Dim dto As DateTime?
-            dto = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+            Dim valueInDb As DateTime?
+            valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
             If (Not AutoKeySetting) Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf ((AutoKeySetting And (Not dto.HasValue()))) Then
+            ElseIf ((AutoKeySetting And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
             End If
             ' end If 

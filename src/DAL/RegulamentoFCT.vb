@@ -295,12 +295,12 @@ Namespace DAL
                 Return Not GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola) Is Nothing
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
                 ' False clears the column to null. True stores 0 only when the column is null and
                 ' leaves an existing value alone.
                 If Not value Then
                     SetColumnValue(Columns.Fk_Escola, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Escola, 0)
                 End If
             End Set
@@ -360,10 +360,10 @@ Namespace DAL
                 Return Not GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn) Is Nothing
             End Get
             Set(ByVal value As Boolean)
-                Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -403,10 +403,10 @@ Namespace DAL
             End Get
             Set(ByVal value As Boolean)
                 ' False clears the column. True fills in the placeholder only when it is empty.
-                Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And Not hasValue.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set

@@ -239,10 +239,10 @@ Namespace DAL
 				  End If
 			  End Get
 			  Set(ByVal value As Boolean)
-				  Dim hasVal As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Tipo)
+				  Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Tipo)
 				  If Not value Then
 					  SetColumnValue(Columns.Tipo, Nothing)
-				  ElseIf value And Not hasVal.HasValue Then
+				  ElseIf value And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.Tipo, 0)
 				  End If
 			  End Set
@@ -290,10 +290,10 @@ Namespace DAL
 				  End If
 			  End Get
 			  Set(ByVal value As Boolean)
-				  Dim hasVal As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+				  Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
 				  If Not value Then
 					  SetColumnValue(Columns.Fk_Escola, Nothing)
-				  ElseIf value And Not hasVal.HasValue Then
+				  ElseIf value And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.Fk_Escola, 0)
 				  End If
 			  End Set

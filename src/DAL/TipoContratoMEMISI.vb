@@ -224,10 +224,10 @@ Namespace DAL
 				  End If
 			  End Get
 			  Set(ByVal value As Boolean)
-				  Dim hasVal As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CodME)
+				  Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CodME)
 				  If Not value Then
 					  SetColumnValue(Columns.CodME, Nothing)
-				  ElseIf value And Not hasVal.HasValue Then
+				  ElseIf value And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.CodME, 0)
 				  End If
 			  End Set
