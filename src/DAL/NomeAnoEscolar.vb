@@ -198,13 +198,13 @@ Public Class NomeAnoEscolar
                 Return False
             End If
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             ' False writes a database null. True writes 0 only when the column is null, so an
             ' existing value such as 3 stays 3.
             Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.OrdemNoNivel)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.OrdemNoNivel, Nothing)
-            ElseIf ((AutoKeySetting And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not id32.HasValue()))) Then
                 SetColumnValue(Columns.OrdemNoNivel, 0)
             End If
         End Set
@@ -236,11 +236,11 @@ Public Class NomeAnoEscolar
                 Return False
             End If
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_NivelEnsino)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.Fk_NivelEnsino, Nothing)
-            ElseIf ((AutoKeySetting And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not id32.HasValue()))) Then
                 SetColumnValue(Columns.Fk_NivelEnsino, 0)
             End If
         End Set

@@ -279,13 +279,13 @@ Public Class NumeroInternoENE
                 Return False
             End If
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             ' False writes a database null. True writes 0 only when the column is null, so an
             ' existing value is kept.
             Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_Aluno)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.Fk_Aluno, Nothing)
-            ElseIf ((AutoKeySetting And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not id32.HasValue()))) Then
                 SetColumnValue(Columns.Fk_Aluno, 0)
             End If
         End Set
@@ -327,11 +327,11 @@ Public Class NumeroInternoENE
                 Return False
             End If
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.AnoLectivo)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.AnoLectivo, Nothing)
-            ElseIf ((AutoKeySetting And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not id32.HasValue()))) Then
                 SetColumnValue(Columns.AnoLectivo, 0)
             End If
         End Set
@@ -363,12 +363,12 @@ Public Class NumeroInternoENE
             End If ' end If 
             Return False
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             Dim valueInDb As DateTime?
             valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf ((AutoKeySetting And (Not valueInDb.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 ' True fills a null with the same fixed DateTime that the getter returns for null,
                 ' and leaves an existing value unchanged.
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
@@ -414,12 +414,12 @@ Public Class NumeroInternoENE
             End If ' end If 
             Return False
         End Get
-        Set(ByVal AutoKeySetting As Boolean)
+        Set(ByVal value As Boolean)
             Dim valueInDb As DateTime?
             valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
-            If (Not AutoKeySetting) Then
+            If (Not value) Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf ((AutoKeySetting And (Not valueInDb.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
             End If
             ' end If 
