@@ -265,10 +265,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_EquipaPedagSinteseIntercalar)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_EquipaPedagSinteseIntercalar)
             If Not value Then
                 SetColumnValue(Columns.Fk_EquipaPedagSinteseIntercalar, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Fk_EquipaPedagSinteseIntercalar, 0)
             End If
         End Set
@@ -301,10 +301,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_AvaliacaoQualitativa)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_AvaliacaoQualitativa)
             If Not value Then
                 SetColumnValue(Columns.Fk_AvaliacaoQualitativa, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Fk_AvaliacaoQualitativa, 0)
             End If
         End Set
@@ -347,10 +347,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_TipoAvaliacaoQualitativa)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_TipoAvaliacaoQualitativa)
             If Not value Then
                 SetColumnValue(Columns.Fk_TipoAvaliacaoQualitativa, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Fk_TipoAvaliacaoQualitativa, 0)
             End If
         End Set
@@ -395,10 +395,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
             If Not value Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -440,10 +440,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
             If Not value Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -486,10 +486,10 @@ Public Class EquipaPedagSinteseAvalIntercalar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim _valueLoaded As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.DeletedOn)
+            Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.DeletedOn)
             If Not value Then
                 SetColumnValue(Columns.DeletedOn, Nothing)
-            ElseIf value And Not _valueLoaded.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.DeletedOn, New DateTime(1900, 1, 1))
             End If
         End Set

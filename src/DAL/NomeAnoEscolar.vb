@@ -201,10 +201,10 @@ Public Class NomeAnoEscolar
         Set(ByVal value As Boolean)
             ' False writes a database null. True writes 0 only when the column is null, so an
             ' existing value such as 3 stays 3.
-            Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.OrdemNoNivel)
+            Dim valueInDb As Int32? = GetColumnValue(Of Int32?)(Columns.OrdemNoNivel)
             If (Not value) Then
                 SetColumnValue(Columns.OrdemNoNivel, Nothing)
-            ElseIf ((value And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.OrdemNoNivel, 0)
             End If
         End Set
@@ -237,10 +237,10 @@ Public Class NomeAnoEscolar
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_NivelEnsino)
+            Dim valueInDb As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_NivelEnsino)
             If (Not value) Then
                 SetColumnValue(Columns.Fk_NivelEnsino, Nothing)
-            ElseIf ((value And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.Fk_NivelEnsino, 0)
             End If
         End Set

@@ -282,10 +282,10 @@ Public Class NumeroInternoENE
         Set(ByVal value As Boolean)
             ' False writes a database null. True writes 0 only when the column is null, so an
             ' existing value is kept.
-            Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_Aluno)
+            Dim valueInDb As Int32? = GetColumnValue(Of Int32?)(Columns.Fk_Aluno)
             If (Not value) Then
                 SetColumnValue(Columns.Fk_Aluno, Nothing)
-            ElseIf ((value And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.Fk_Aluno, 0)
             End If
         End Set
@@ -328,10 +328,10 @@ Public Class NumeroInternoENE
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim id32 As Int32? = GetColumnValue(Of Int32?)(Columns.AnoLectivo)
+            Dim valueInDb As Int32? = GetColumnValue(Of Int32?)(Columns.AnoLectivo)
             If (Not value) Then
                 SetColumnValue(Columns.AnoLectivo, Nothing)
-            ElseIf ((value And (Not id32.HasValue()))) Then
+            ElseIf ((value And (Not valueInDb.HasValue()))) Then
                 SetColumnValue(Columns.AnoLectivo, 0)
             End If
         End Set
