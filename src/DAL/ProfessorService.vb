@@ -15,9 +15,9 @@ Namespace DAL
         Dim ServicoCurso As New CursoService
 
         Public Function DaNIFDoProfessor(ByVal idProfessor As Integer) As String
-            Dim PPP As New Professor(idProfessor)
+            Dim Prof As New Professor(idProfessor)
 
-            Return PPP.NumeroContribuinte
+            Return Prof.NumeroContribuinte
         End Function
 
         Public Function DaListaProfessores(ByVal IDEscola As Integer) As List(Of DTOProfessores)
@@ -27,11 +27,11 @@ Namespace DAL
             Dim Professores As New List(Of DTOProfessores)
             Dim lstProfessor As New ProfessorCollection
             lstProfessor = lstProfessor.Where(Professor.Columns.Apagado, 0).Load
-            For Each ccx As Professor In lstProfessor
+            For Each Prof As Professor In lstProfessor
                 ' IIf evaluates both branches, so DaPrimeiroUltimoNome runs even when NomeReduzido
                 ' is filled.
-                Professores.Add(New DTOProfessores(ccx.Nome, IIf(Trim(ccx.NomeReduzido) = "", ServicoUtil.DaPrimeiroUltimoNome(ccx.Nome), ccx.NomeReduzido), ccx.NumeroContribuinte,
-                                                   ccx.Email, IDEscola, ccx.Pk_Professor, ccx.Telefone, ccx.NumeroIdentificacao, "", "", ccx.ProfessorExterno))
+                Professores.Add(New DTOProfessores(Prof.Nome, IIf(Trim(Prof.NomeReduzido) = "", ServicoUtil.DaPrimeiroUltimoNome(Prof.Nome), Prof.NomeReduzido), Prof.NumeroContribuinte,
+                                                   Prof.Email, IDEscola, Prof.Pk_Professor, Prof.Telefone, Prof.NumeroIdentificacao, "", "", Prof.ProfessorExterno))
 
             Next
 
