@@ -288,11 +288,11 @@ Namespace DAL
                 ' date here; use CreatedOnHasValue for that. Writing the read value back stores
                 ' the date, not null.
                 Dim result As DateTime
-                Dim hasDate As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
-                If (Not hasDate.HasValue) Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                If (Not valueInDb.HasValue) Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = hasDate.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -339,11 +339,11 @@ Namespace DAL
                 ' A null column reads as 1 January 1900; use ModifiedOnHasValue to tell it from a
                 ' stored date.
                 Dim result As DateTime
-                Dim hasDate As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
-                If (Not hasDate.HasValue) Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                If (Not valueInDb.HasValue) Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = hasDate.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get

@@ -383,12 +383,12 @@ Namespace DAL
 				' False clears the column to NULL. True writes 0 only when the column is NULL and
 				' leaves an existing value alone. Example: with FK_Aluno = 12, setting True keeps
 				' 12; after setting False, Fk_Aluno reads 0 and Fk_AlunoHasValue reads False.
-				Dim isNull As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_Aluno)
+				Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_Aluno)
 				If (Not Value) Then
 					SetColumnValue(Columns.Fk_Aluno, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.Fk_Aluno, 0)
 				End If
 			End Set
@@ -412,12 +412,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_Disciplina).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_Disciplina)
+				Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_Disciplina)
 				If (Not Value) Then
 					SetColumnValue(Columns.Fk_Disciplina, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.Fk_Disciplina, 0)
 				End If
 			End Set
@@ -441,12 +441,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_ProfessorApoio).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_ProfessorApoio)
+				Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Fk_ProfessorApoio)
 				If (Not Value) Then
 					SetColumnValue(Columns.Fk_ProfessorApoio, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.Fk_ProfessorApoio, 0)
 				End If
 			End Set
@@ -480,12 +480,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of Integer))(Columns.AnoLectivo).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.AnoLectivo)
+				Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.AnoLectivo)
 				If (Not Value) Then
 					SetColumnValue(Columns.AnoLectivo, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.AnoLectivo, 0)
 				End If
 			End Set
@@ -520,12 +520,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.PropostoEm).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.PropostoEm)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.PropostoEm)
 				If (Not Value) Then
 					SetColumnValue(Columns.PropostoEm, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					' Setting True on a NULL date stores 1 January 1900, the same value the getter
 					' already returned for NULL. The getter result does not change, but the column
 					' becomes non-null.
@@ -551,12 +551,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AvaliadoEm).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AvaliadoEm)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AvaliadoEm)
 				If (Not Value) Then
 					SetColumnValue(Columns.AvaliadoEm, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.AvaliadoEm, New System.DateTime(1900, 1, 1))
 				End If
 			End Set
@@ -579,12 +579,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AceiteEm).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AceiteEm)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.AceiteEm)
 				If (Not Value) Then
 					SetColumnValue(Columns.AceiteEm, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.AceiteEm, New System.DateTime(1900, 1, 1))
 				End If
 			End Set
@@ -637,12 +637,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.TerminadoEm).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.TerminadoEm)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.TerminadoEm)
 				If (Not Value) Then
 					SetColumnValue(Columns.TerminadoEm, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.TerminadoEm, New System.DateTime(1900, 1, 1))
 				End If
 			End Set
@@ -667,12 +667,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of Boolean))(Columns.AprovadoExecutivo).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of Boolean) = GetColumnValue(Of System.Nullable(Of Boolean))(Columns.AprovadoExecutivo)
+				Dim valueInDb As System.Nullable(Of Boolean) = GetColumnValue(Of System.Nullable(Of Boolean))(Columns.AprovadoExecutivo)
 				If (Not Value) Then
 					SetColumnValue(Columns.AprovadoExecutivo, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					' Setting True on a NULL column stores False, the same value the getter
 					' returned for NULL.
 					SetColumnValue(Columns.AprovadoExecutivo, False)
@@ -697,12 +697,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.CreatedOn)
 				If (Not Value) Then
 					SetColumnValue(Columns.CreatedOn, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.CreatedOn, New System.DateTime(1900, 1, 1))
 				End If
 			End Set
@@ -735,12 +735,12 @@ Namespace DAL
 				Return GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn).HasValue()
 			End Get
 			Set
-				Dim isNull As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
+				Dim valueInDb As System.Nullable(Of DateTime) = GetColumnValue(Of System.Nullable(Of DateTime))(Columns.ModifiedOn)
 				If (Not Value) Then
 					SetColumnValue(Columns.ModifiedOn, Nothing)
 					Return
 				End If
-				If (Value And (Not isNull.HasValue())) Then
+				If (Value And (Not valueInDb.HasValue())) Then
 					SetColumnValue(Columns.ModifiedOn, New System.DateTime(1900, 1, 1))
 				End If
 			End Set

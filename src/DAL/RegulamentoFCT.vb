@@ -277,11 +277,11 @@ Namespace DAL
             Get
                 ' A null column reads as 0, which looks the same as a stored 0. Use
                 ' Fk_EscolaHasValue to tell them apart.
-                Dim hasValue As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
-                If Not hasValue.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return hasValue.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -341,11 +341,11 @@ Namespace DAL
             Get
                 ' A null column reads back as this fixed placeholder date, never as Nothing.
                 Dim timeNow As New DateTime(1900, 1, 1)
-                Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
-                If Not hasValue.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                If Not valueInDb.HasValue Then
                     Return timeNow
                 Else
-                    Return hasValue.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As DateTime)
@@ -384,11 +384,11 @@ Namespace DAL
             Get
                 ' As with CreatedOn, a null column reads as the fixed placeholder date.
                 Dim timeNow As New DateTime(1900, 1, 1)
-                Dim hasValue As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
-                If Not hasValue.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                If Not valueInDb.HasValue Then
                     Return timeNow
                 Else
-                    Return hasValue.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As DateTime)

@@ -264,10 +264,10 @@ Namespace DAL
 			Set
 				' False always writes NULL. True writes the placeholder 0 only when the column is
 				' currently NULL, so an existing value is kept.
-				Dim l_isNull = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
+				Dim valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Escola, Nothing)
-				ElseIf Value = True And Not l_isNull.HasValue Then
+				ElseIf Value = True And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.Fk_Escola, 0)
 				End If
 			End Set
@@ -290,10 +290,10 @@ Namespace DAL
 				Return If(GetColumnValue(Of Integer?)(Columns.Fk_Utilizador).HasValue, True, False)
 			End Get
 			Set
-				Dim l_isNull = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
+				Dim valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Utilizador, Nothing)
-				ElseIf Value = True And Not l_isNull.HasValue Then
+				ElseIf Value = True And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.Fk_Utilizador, 0)
 				End If
 			End Set
@@ -316,10 +316,10 @@ Namespace DAL
 				Return If(GetColumnValue(Of Integer?)(Columns.Fk_Professor).HasValue, True, False)
 			End Get
 			Set
-				Dim l_isNull = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
+				Dim valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
 				If Not Value Then
 					SetColumnValue(Columns.Fk_Professor, Nothing)
-				ElseIf Value = True And Not l_isNull.HasValue Then
+				ElseIf Value = True And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.Fk_Professor, 0)
 				End If
 			End Set
@@ -386,10 +386,10 @@ Namespace DAL
 			Set
 				' False writes NULL. True writes 1900-01-01 only when the column is NULL, so an
 				' existing date stays as it was.
-				Dim l_isNull = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+				Dim valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
 				If Not Value Then
 					SetColumnValue(Columns.CreatedOn, Nothing)
-				ElseIf Value = True And Not l_isNull.HasValue Then
+				ElseIf Value = True And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
 				End If
 			End Set
@@ -424,10 +424,10 @@ Namespace DAL
 			Set
 				' Same rule as CreatedOnHasValue: the 1900-01-01 placeholder is written only over
 				' a NULL.
-				Dim l_isNull = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+				Dim valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
 				If Not Value Then
 					SetColumnValue(Columns.ModifiedOn, Nothing)
-				ElseIf Value = True And Not l_isNull.HasValue Then
+				ElseIf Value = True And Not valueInDb.HasValue Then
 					SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
 				End If
 			End Set
