@@ -312,9 +312,7 @@ Public Class FCTService
         End If
 
         'Arredondamento para baixo em todas as situalões para nao aparecer 0,05
-        Dim TotalHorasUFCD As Double = UTIL.ArredondaParaValoresFSE((TotalSumarios - TotalAnuladas) * ValorFormulaParaHoras)
-
-        Return TotalHorasUFCD
+        Return UTIL.ArredondaParaValoresFSE((TotalSumarios - TotalAnuladas) * ValorFormulaParaHoras)
 
     End Function
 

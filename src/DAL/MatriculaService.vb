@@ -396,9 +396,7 @@ Partial Public Class MatriculaService
         Dim lDtDados As New DataTable
 
         lDtDados = lServicoTurma.DaListaDisciplinasTurmaDataTable(IDTurma, 1)
-        Dim lNumeroColunas As Integer = lDtDados.Rows.Count
-
-        Return lNumeroColunas
+        Return lDtDados.Rows.Count
     End Function
 
     Public Function DaListaDisciplinasPautaTurma(IDTurma As Integer, EntraFCT As Boolean) As List(Of String)

@@ -793,9 +793,7 @@ Namespace DAL
                 Return ""
             Else
                 ' There is no ORDER BY, so if several rows match, the first one returned decides.
-                Dim AgrupMatricula As String = DT.Rows(0).Try("AgrupadorDeMatricula", "")
-
-                Return AgrupMatricula
+                Return DT.Rows(0).Try("AgrupadorDeMatricula", "")
             End If
         End Function
 
