@@ -302,8 +302,8 @@ Namespace DAL
             ' before anything is sent.
             Try
                 LDisciplinasSige = GetDisciplinasSige(ws)
-            Catch efg As Exception
-                Return "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + efg.ToString
+            Catch ex As Exception
+                Return "Falha na ligação com o serviço do SIGE." + vbNewLine + vbNewLine + ex.ToString
             End Try
 
             Dim DTempos As Dictionary(Of String, String) = GetListaTempos(AnoLetivo, lIDTurmas)
