@@ -3,7 +3,7 @@ Imports BriteRix.DALDTOs
 
 ' Timetables and lesson summaries, the jobs that HorariosTests and ProfessorTests leave out:
 ' days and grids, teachers set on cells, modules not taught, numbering, joint lessons, shifts.
-Public Class HorariosSweepTests
+Public Class HorariosSumariosTests
 
     Private Shared ReadOnly Segunda As New Date(2026, 10, 5)
 

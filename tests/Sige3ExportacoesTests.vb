@@ -4,7 +4,7 @@ Imports BriteRix.DALDTOs
 ' The canteen-card exports (SIGE3) along the paths Sige3Tests doesn't take: a band mapped in the
 ' school's configuration, the band kept from the server, an export stopped by its error paths; and
 ' the licence check when its server can't be reached.
-Public Class Sige3SweepTests
+Public Class Sige3ExportacoesTests
 
     Shared Sub New()
         Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(BasesDeDados).TypeHandle)

@@ -4,7 +4,7 @@ Imports BriteRix.DALDTOs
 ' Reports that count a class's lessons and absences: the hours per subject over the course, the
 ' daily hours and the class-council sheet (P117), on TurmaDeCurso (a first-year class); and the
 ' enrolment situation that the ministry (MISI) exports read.
-Public Class MapasSweepTests
+Public Class MapasAulasFaltasTests
 
     ' Two lessons of the first subject on 5 and 6 October, both students enrolled from 15 September,
     ' Ana absent (unexcused) from the first lesson of the 5th. Returns the lessons.

@@ -3,7 +3,7 @@ Imports GalmelioMais.Core
 
 ' Users, notifications, events, logs and versions: the jobs that the
 ' earlier tests leave out, on databases brought up to date, with data made through the DAL records.
-Public Class IdentSweepTests
+Public Class IdentTests
 
     Private Shared ReadOnly Property Utilizadores As String
         Get

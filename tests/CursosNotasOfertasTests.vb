@@ -1,7 +1,7 @@
 Imports BriteRix.DAL
 
 ' Courses: a proposed grade authorised on its date, and a next-year class given the first year's offers.
-Public Class CursosSweepTests
+Public Class CursosNotasOfertasTests
 
     <Fact>
     Public Sub AProposedGradeWithItsCriteriaGradeIsAuthorisedOnItsDate()
