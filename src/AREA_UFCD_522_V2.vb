@@ -12,16 +12,16 @@ Public Class AREA_UFCD_522_V2
     ''' every new row. Nothing is written unless both checks pass, and both are read-only.
     ''' </summary>
     Public Shared Sub CriaAreaUFCD_522_V2(ByVal NomeProvider As String, ByVal VersaoAtualizacao As String)
-        Dim Trr As System.Data.DataTable
+        Dim DtExiste As System.Data.DataTable
         Dim cmdCriaNovaArea As System.Text.StringBuilder
         Dim strQuery As String
         ' GROUP BY returns one row per key, so only the row count matters here and the key values
         ' are never read.
         strQuery = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '522') GROUP BY PK_Curso_UFCD_Profissional"
-        Trr = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
+        DtExiste = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
         ' No row with CodigoArea 522 means this database has no such area, so the step adds
         ' nothing rather than creating units under an area that is not there.
-        If Trr.Rows.Count = 0 Then
+        If DtExiste.Rows.Count = 0 Then
             Exit Sub
         End If
 
@@ -30,8 +30,8 @@ Public Class AREA_UFCD_522_V2
         ' checked. If some of the other 44 codes are already present for area 522 but 6416 is not,
         ' those rows are inserted again alongside the existing ones.
         strQuery = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '522') AND (CodigoUFCD = '6416') GROUP BY PK_Curso_UFCD_Profissional"
-        Trr = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
-        If Trr.Rows.Count <> 0 Then
+        DtExiste = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strQuery)
+        If DtExiste.Rows.Count <> 0 Then
             Exit Sub
         End If
 
