@@ -48,9 +48,9 @@ Public Class Entidade
     ''' </summary>
     Public Function DaPKAlunoPeloProcesso(ByVal NumeroProcesso As Integer, ByVal IDEscola As Integer) As Integer
         Dim DS As DataSet
-        Dim COO As SubSonic.SqlQuery
-        COO = DALIDENT.DB.Select(DALIDENT.IdentAluno.Columns.Pk_IdentAluno).From(DALIDENT.IdentAluno.Schema).Where(DALIDENT.IdentAluno.Columns.NumeroProcesso).IsEqualTo(NumeroProcesso).And(DALIDENT.IdentAluno.Columns.Fk_Escola).IsEqualTo(IDEscola)
-        DS = COO.ExecuteDataSet
+        Dim Qry As SubSonic.SqlQuery
+        Qry = DALIDENT.DB.Select(DALIDENT.IdentAluno.Columns.Pk_IdentAluno).From(DALIDENT.IdentAluno.Schema).Where(DALIDENT.IdentAluno.Columns.NumeroProcesso).IsEqualTo(NumeroProcesso).And(DALIDENT.IdentAluno.Columns.Fk_Escola).IsEqualTo(IDEscola)
+        DS = Qry.ExecuteDataSet
         If DS.Tables(0).Rows.Count <> 0 Then
             Return DS.Tables(0).Rows(0).Item(0)
         Else
@@ -63,11 +63,11 @@ Public Class Entidade
         ' found, they keep the previous student's values, so check Existe before reading them.
         _Existe = False
         Dim DS As DataSet
-        Dim COO As SubSonic.SqlQuery
+        Dim Qry As SubSonic.SqlQuery
 
-        COO = DALIDENT.DB.Select(DALIDENT.IdentAluno.Columns.Pk_IdentAluno, DALIDENT.IdentAluno.Columns.NumeroProcesso, DALIDENT.IdentAluno.Columns.Nome, DALIDENT.IdentAluno.Columns.Nascimento, DALIDENT.IdentAluno.Columns.Pai, DALIDENT.IdentAluno.Columns.Mae,
+        Qry = DALIDENT.DB.Select(DALIDENT.IdentAluno.Columns.Pk_IdentAluno, DALIDENT.IdentAluno.Columns.NumeroProcesso, DALIDENT.IdentAluno.Columns.Nome, DALIDENT.IdentAluno.Columns.Nascimento, DALIDENT.IdentAluno.Columns.Pai, DALIDENT.IdentAluno.Columns.Mae,
                           DALIDENT.IdentAluno.Columns.N_Benef, DALIDENT.IdentAluno.Columns.Cedula, DALIDENT.IdentAluno.Columns.Passaporte, DALIDENT.IdentAluno.Columns.Nib, DALIDENT.IdentAluno.Columns.Bi, DALIDENT.IdentAluno.Columns.NFiscal, DALIDENT.IdentAluno.Columns.NFiscalMAE, DALIDENT.IdentAluno.Columns.NFiscalPAI, DALIDENT.IdentAluno.Columns.NArquivoMorto).From(DALIDENT.IdentAluno.Schema).Where(DALIDENT.IdentAluno.Columns.Pk_IdentAluno).IsEqualTo(PK_Aluno)
-        DS = COO.ExecuteDataSet
+        DS = Qry.ExecuteDataSet
         ' Each returned row overwrites every field, so if more than one row came back, the
         ' last one wins.
         For Each l As DataRow In DS.Tables(0).Rows
