@@ -21,17 +21,17 @@ Namespace DALIDENT
             For i As Integer = Me.Count - 1 To 0 Step -1
                 Dim item As MatriculaComportamentoAluno = Me(i)
                 For Each w As Where In wheres
-                    Dim iz_debugado As Boolean = False
+                    Dim remove As Boolean = False
                     If ((item.GetType().GetProperty(w.ColumnName)).CanRead) Then
                         Dim val = item.GetType().GetProperty(w.ColumnName).GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case Comparison.Equals
                                 If Not (Object.Equals(val, w.ParameterValue)) Then
-                                    iz_debugado = True
+                                    remove = True
                                 End If
                         End Select
                     End If
-                    If iz_debugado Then
+                    If remove Then
                         Me.Remove(item)
                         Exit For
                     End If
