@@ -174,28 +174,28 @@ End Class
                 tblSchema.Columns.Add(column)
 
                 '-- Codigo --'
-                Dim Codigodrop As New TableSchema.TableColumn(tblSchema)
-				Codigodrop.ColumnName = "Codigo"
-				Codigodrop.DataType = DbType.AnsiString
-				Codigodrop.MaxLength = 50
-				Codigodrop.AutoIncrement = false
-				Codigodrop.IsNullable = true
-				Codigodrop.IsPrimaryKey = false
-				Codigodrop.IsForeignKey = false
-				Codigodrop.IsReadOnly = false
-                tblSchema.Columns.Add(Codigodrop)
+                Dim colvarCodigo As New TableSchema.TableColumn(tblSchema)
+				colvarCodigo.ColumnName = "Codigo"
+				colvarCodigo.DataType = DbType.AnsiString
+				colvarCodigo.MaxLength = 50
+				colvarCodigo.AutoIncrement = false
+				colvarCodigo.IsNullable = true
+				colvarCodigo.IsPrimaryKey = false
+				colvarCodigo.IsForeignKey = false
+				colvarCodigo.IsReadOnly = false
+                tblSchema.Columns.Add(colvarCodigo)
 
                 '-- Descricao --'
-                Dim Descricaodrop As New TableSchema.TableColumn(tblSchema)
-				Descricaodrop.ColumnName = "Descricao"
-				Descricaodrop.DataType = DbType.AnsiString
-				Descricaodrop.MaxLength = 255
-				Descricaodrop.AutoIncrement = false
-				Descricaodrop.IsNullable = true
-				Descricaodrop.IsPrimaryKey = false
-				Descricaodrop.IsForeignKey = false
-				Descricaodrop.IsReadOnly = false
-                tblSchema.Columns.Add(Descricaodrop)
+                Dim colvarDescricao As New TableSchema.TableColumn(tblSchema)
+				colvarDescricao.ColumnName = "Descricao"
+				colvarDescricao.DataType = DbType.AnsiString
+				colvarDescricao.MaxLength = 255
+				colvarDescricao.AutoIncrement = false
+				colvarDescricao.IsNullable = true
+				colvarDescricao.IsPrimaryKey = false
+				colvarDescricao.IsForeignKey = false
+				colvarDescricao.IsReadOnly = false
+                tblSchema.Columns.Add(colvarDescricao)
 
                 '-- FK_Escola --'
                 Dim Fk_Escola As New TableSchema.TableColumn(tblSchema)
@@ -210,76 +210,76 @@ End Class
                 tblSchema.Columns.Add(Fk_Escola)
 
                 '-- CreatedOn --'
-                Dim CreatedOndrop As New TableSchema.TableColumn(tblSchema)
-				CreatedOndrop.ColumnName = "CreatedOn"
-				CreatedOndrop.DataType = DbType.DateTime
-				CreatedOndrop.MaxLength = 0
-				CreatedOndrop.AutoIncrement = false
-				CreatedOndrop.IsNullable = true
-				CreatedOndrop.IsPrimaryKey = false
-				CreatedOndrop.IsForeignKey = false
-				CreatedOndrop.IsReadOnly = false
-                tblSchema.Columns.Add(CreatedOndrop)
+                Dim colvarCreatedOn As New TableSchema.TableColumn(tblSchema)
+				colvarCreatedOn.ColumnName = "CreatedOn"
+				colvarCreatedOn.DataType = DbType.DateTime
+				colvarCreatedOn.MaxLength = 0
+				colvarCreatedOn.AutoIncrement = false
+				colvarCreatedOn.IsNullable = true
+				colvarCreatedOn.IsPrimaryKey = false
+				colvarCreatedOn.IsForeignKey = false
+				colvarCreatedOn.IsReadOnly = false
+                tblSchema.Columns.Add(colvarCreatedOn)
 
                 '-- CreatedBy --'
-                Dim CreatedBydrop As New TableSchema.TableColumn(tblSchema)
-				CreatedBydrop.ColumnName = "CreatedBy"
-				CreatedBydrop.DataType = DbType.AnsiString
-				CreatedBydrop.MaxLength = 250
-				CreatedBydrop.AutoIncrement = false
-				CreatedBydrop.IsNullable = true
-				CreatedBydrop.IsPrimaryKey = false
-				CreatedBydrop.IsForeignKey = false
-				CreatedBydrop.IsReadOnly = false
-                tblSchema.Columns.Add(CreatedBydrop)
+                Dim colvarCreatedBy As New TableSchema.TableColumn(tblSchema)
+				colvarCreatedBy.ColumnName = "CreatedBy"
+				colvarCreatedBy.DataType = DbType.AnsiString
+				colvarCreatedBy.MaxLength = 250
+				colvarCreatedBy.AutoIncrement = false
+				colvarCreatedBy.IsNullable = true
+				colvarCreatedBy.IsPrimaryKey = false
+				colvarCreatedBy.IsForeignKey = false
+				colvarCreatedBy.IsReadOnly = false
+                tblSchema.Columns.Add(colvarCreatedBy)
 
                 '-- ModifiedOn --'
-                Dim ModifiedOndrop As New TableSchema.TableColumn(tblSchema)
-				ModifiedOndrop.ColumnName = "ModifiedOn"
-				ModifiedOndrop.DataType = DbType.DateTime
-				ModifiedOndrop.MaxLength = 0
-				ModifiedOndrop.AutoIncrement = false
-				ModifiedOndrop.IsNullable = true
-				ModifiedOndrop.IsPrimaryKey = false
-				ModifiedOndrop.IsForeignKey = false
-				ModifiedOndrop.IsReadOnly = false
-                tblSchema.Columns.Add(ModifiedOndrop)
+                Dim colvarModifiedOn As New TableSchema.TableColumn(tblSchema)
+				colvarModifiedOn.ColumnName = "ModifiedOn"
+				colvarModifiedOn.DataType = DbType.DateTime
+				colvarModifiedOn.MaxLength = 0
+				colvarModifiedOn.AutoIncrement = false
+				colvarModifiedOn.IsNullable = true
+				colvarModifiedOn.IsPrimaryKey = false
+				colvarModifiedOn.IsForeignKey = false
+				colvarModifiedOn.IsReadOnly = false
+                tblSchema.Columns.Add(colvarModifiedOn)
 
                 '-- ModifiedBy --'
-                Dim ModifiedBydrop As New TableSchema.TableColumn(tblSchema)
-				ModifiedBydrop.ColumnName = "ModifiedBy"
-				ModifiedBydrop.DataType = DbType.AnsiString
-				ModifiedBydrop.MaxLength = 250
-				ModifiedBydrop.AutoIncrement = false
-				ModifiedBydrop.IsNullable = true
-				ModifiedBydrop.IsPrimaryKey = false
-				ModifiedBydrop.IsForeignKey = false
-				ModifiedBydrop.IsReadOnly = false
-                tblSchema.Columns.Add(ModifiedBydrop)
+                Dim colvarModifiedBy As New TableSchema.TableColumn(tblSchema)
+				colvarModifiedBy.ColumnName = "ModifiedBy"
+				colvarModifiedBy.DataType = DbType.AnsiString
+				colvarModifiedBy.MaxLength = 250
+				colvarModifiedBy.AutoIncrement = false
+				colvarModifiedBy.IsNullable = true
+				colvarModifiedBy.IsPrimaryKey = false
+				colvarModifiedBy.IsForeignKey = false
+				colvarModifiedBy.IsReadOnly = false
+                tblSchema.Columns.Add(colvarModifiedBy)
 
                 '-- DeletedOn --'
-                Dim DeletedOndrop As New TableSchema.TableColumn(tblSchema)
-				DeletedOndrop.ColumnName = "DeletedOn"
-				DeletedOndrop.DataType = DbType.DateTime
-				DeletedOndrop.MaxLength = 0
-				DeletedOndrop.AutoIncrement = false
-				DeletedOndrop.IsNullable = true
-				DeletedOndrop.IsPrimaryKey = false
-				DeletedOndrop.IsForeignKey = false
-				DeletedOndrop.IsReadOnly = false
-                tblSchema.Columns.Add(DeletedOndrop)
+                Dim colvarDeletedOn As New TableSchema.TableColumn(tblSchema)
+				colvarDeletedOn.ColumnName = "DeletedOn"
+				colvarDeletedOn.DataType = DbType.DateTime
+				colvarDeletedOn.MaxLength = 0
+				colvarDeletedOn.AutoIncrement = false
+				colvarDeletedOn.IsNullable = true
+				colvarDeletedOn.IsPrimaryKey = false
+				colvarDeletedOn.IsForeignKey = false
+				colvarDeletedOn.IsReadOnly = false
+                tblSchema.Columns.Add(colvarDeletedOn)
 
                 '-- DeletedBy --'
-                Dim DeletedBydrop As New TableSchema.TableColumn(tblSchema)
-				DeletedBydrop.ColumnName = "DeletedBy"
-				DeletedBydrop.DataType = DbType.AnsiString
-				DeletedBydrop.MaxLength = 250
-				DeletedBydrop.AutoIncrement = false
-				DeletedBydrop.IsNullable = true
-				DeletedBydrop.IsPrimaryKey = false
-				DeletedBydrop.IsForeignKey = false
-				DeletedBydrop.IsReadOnly = false
-                tblSchema.Columns.Add(DeletedBydrop)
+                Dim colvarDeletedBy As New TableSchema.TableColumn(tblSchema)
+				colvarDeletedBy.ColumnName = "DeletedBy"
+				colvarDeletedBy.DataType = DbType.AnsiString
+				colvarDeletedBy.MaxLength = 250
+				colvarDeletedBy.AutoIncrement = false
+				colvarDeletedBy.IsNullable = true
+				colvarDeletedBy.IsPrimaryKey = false
+				colvarDeletedBy.IsForeignKey = false
+				colvarDeletedBy.IsReadOnly = false
+                tblSchema.Columns.Add(colvarDeletedBy)
 
                 ' BaseSchema is set before the schema is registered with the provider
                 ' "SubSonicProviderIdentificacao". This must be the same name used to build the
