@@ -532,9 +532,9 @@ Friend Class Prof_2012493
         SQL &= "AND MC." & DAL.MatrizCurricular.Columns.Fk_Disciplina & " = HD." & DAL.HabilitacaoDisciplina.Columns.Fk_Disciplina & " "
         SQL &= "WHERE H." & DAL.Habilitacao.Columns.Fk_Matricula & " IS NULL AND HD." & DAL.HabilitacaoDisciplina.Columns.Fk_ComponenteFormacao & " = 0"
 
-        ' Runs on BdItem 1 rather than the SubSonicProvider connection string used by the other
+        ' Runs on BdItem.Principal rather than the SubSonicProvider connection string used by the other
         ' steps in this file.
-        GalmelioMais.Core.SQL.X(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(GalmelioMais.Core.[Shared].BdItem.Principal, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
         SQL = "UPDATE HD SET HD." & DAL.HabilitacaoDisciplina.Columns.Componente & " = 'F. Técnica' "
         SQL &= "FROM " & DAL.Tables.Habilitacao & " AS H INNER JOIN " & DAL.Tables.HabilitacaoDisciplina & " AS HD "
@@ -550,7 +550,7 @@ Friend Class Prof_2012493
         ' run changes nothing.
         SQL &= "AND MC." & DAL.MatrizCurricular.Columns.Fk_ComponenteFormacao & " = 14 AND MC." & DAL.MatrizCurricular.Columns.Fk_GrupoOpcaoDisciplinar & " IS NULL "
 
-        GalmelioMais.Core.SQL.X(CType(1, GalmelioMais.Core.[Shared].BdItem), SQL, GalmelioMais.Core.SQL.EmptyParam)
+        GalmelioMais.Core.SQL.X(GalmelioMais.Core.[Shared].BdItem.Principal, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
     End Sub
 

@@ -1866,7 +1866,7 @@ Friend Class Prof_2012582
 
     Private Function GetFKDisciplina(ByVal NomeDisciplina As String) As Integer
         Dim sql As String = "SELECT PK_Disciplina FROM C_Disciplina WHERE (NomeExtenso = '" & NomeDisciplina & "') GROUP BY PK_Disciplina"
-        Dim DtDisciplina As DataTable = GalmelioMais.Core.SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), sql, GalmelioMais.Core.SQL.EmptyParam)
+        Dim DtDisciplina As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
         If DtDisciplina.Rows.Count > 0 Then
             Return GalmelioMais.Core.Extensions.Data.DataRows.Try(DtDisciplina.Rows(0), "PK_Disciplina", 0)
         Else
