@@ -345,7 +345,7 @@ Public Class EquivEscalaoSIGE3
             Dim varResult As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Escola)
             ' A null column reads as 0, so 0 and null look the same here; Fk_EscolaHasValue tells
             ' them apart.
-            Return If(Not varResult.HasValue, CType(0, Integer), varResult.Value)
+            Return If(Not varResult.HasValue, 0, varResult.Value)
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Fk_Escola, value)
@@ -364,7 +364,7 @@ Public Class EquivEscalaoSIGE3
             If Not value Then
                 SetColumnValue(Columns.Fk_Escola, Nothing)
             ElseIf value And Not tmpVal.HasValue Then
-                SetColumnValue(Columns.Fk_Escola, CType(0, Integer))
+                SetColumnValue(Columns.Fk_Escola, 0)
             End If
         End Set
     End Property
@@ -373,7 +373,7 @@ Public Class EquivEscalaoSIGE3
     Public Property AnoLectivo() As Integer
         Get
             Dim varResult As Integer? = GetColumnValue(Of Integer?)(Columns.AnoLectivo)
-            Return If(Not varResult.HasValue, CType(0, Integer), varResult.Value)
+            Return If(Not varResult.HasValue, 0, varResult.Value)
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.AnoLectivo, value)
@@ -390,7 +390,7 @@ Public Class EquivEscalaoSIGE3
             If Not value Then
                 SetColumnValue(Columns.AnoLectivo, Nothing)
             ElseIf value And Not tmpVal.HasValue Then
-                SetColumnValue(Columns.AnoLectivo, CType(0, Integer))
+                SetColumnValue(Columns.AnoLectivo, 0)
             End If
         End Set
     End Property
@@ -399,7 +399,7 @@ Public Class EquivEscalaoSIGE3
     Public Property IDEscalaoNormalSIGE3_Regular() As Integer
         Get
             Dim varResult As Integer? = GetColumnValue(Of Integer?)(Columns.IDEscalaoNormalSIGE3_Regular)
-            Return If(Not varResult.HasValue, CType(0, Integer), varResult.Value)
+            Return If(Not varResult.HasValue, 0, varResult.Value)
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.IDEscalaoNormalSIGE3_Regular, value)
@@ -416,7 +416,7 @@ Public Class EquivEscalaoSIGE3
             If Not value Then
                 SetColumnValue(Columns.IDEscalaoNormalSIGE3_Regular, Nothing)
             ElseIf value And Not tmpVal.HasValue Then
-                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Regular, CType(0, Integer))
+                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Regular, 0)
             End If
         End Set
     End Property
@@ -514,7 +514,7 @@ Public Class EquivEscalaoSIGE3
     Public Property IDEscalaoNormalSIGE3_Profissional() As Integer
         Get
             Dim varResult As Integer? = GetColumnValue(Of Integer?)(Columns.IDEscalaoNormalSIGE3_Profissional)
-            Return If(Not varResult.HasValue, CType(0, Integer), varResult.Value)
+            Return If(Not varResult.HasValue, 0, varResult.Value)
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.IDEscalaoNormalSIGE3_Profissional, value)
@@ -531,7 +531,7 @@ Public Class EquivEscalaoSIGE3
             If Not value Then
                 SetColumnValue(Columns.IDEscalaoNormalSIGE3_Profissional, Nothing)
             ElseIf value And Not tmpVal.HasValue Then
-                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Profissional, CType(0, Integer))
+                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Profissional, 0)
             End If
         End Set
     End Property
@@ -550,7 +550,7 @@ Public Class EquivEscalaoSIGE3
     Public Property IDEscalaoNormalSIGE3_Recorrente() As Integer
         Get
             Dim varResult As Integer? = GetColumnValue(Of Integer?)(Columns.IDEscalaoNormalSIGE3_Recorrente)
-            Return If(Not varResult.HasValue, CType(0, Integer), varResult.Value)
+            Return If(Not varResult.HasValue, 0, varResult.Value)
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.IDEscalaoNormalSIGE3_Recorrente, value)
@@ -567,7 +567,7 @@ Public Class EquivEscalaoSIGE3
             If Not value Then
                 SetColumnValue(Columns.IDEscalaoNormalSIGE3_Recorrente, Nothing)
             ElseIf value And Not tmpVal.HasValue Then
-                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Recorrente, CType(0, Integer))
+                SetColumnValue(Columns.IDEscalaoNormalSIGE3_Recorrente, 0)
             End If
         End Set
     End Property

@@ -247,7 +247,7 @@ Public Class Ident_Boletim
 	Public Property Id_Aluno() As Integer
 		Get
 			' A database null reads as 0. Use Id_AlunoHasValue to tell null apart from a stored 0.
-			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Aluno).GetValueOrDefault(CType(0,Integer))
+			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Aluno).GetValueOrDefault(0)
 		End Get
 		Set(ByVal value As Integer)
 			SetColumnValue(Columns.Id_Aluno, value)
@@ -270,7 +270,7 @@ Public Class Ident_Boletim
 		    If value = False Then 
                 SetColumnValue(Columns.Id_Aluno, Nothing)
             ElseIf value And temp is Nothing Then
-                SetColumnValue(Columns.Id_Aluno, CType(0,Integer))
+                SetColumnValue(Columns.Id_Aluno, 0)
 			 End If 
 			 End Set
 	End Property
@@ -278,7 +278,7 @@ Public Class Ident_Boletim
 	<XmlAttribute("Id_Vacina")> _
 	Public Property Id_Vacina() As Integer
 		Get
-			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Vacina).GetValueOrDefault(CType(0,Integer))
+			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Vacina).GetValueOrDefault(0)
 		End Get
 		Set(ByVal value As Integer)
 			SetColumnValue(Columns.Id_Vacina, value)
@@ -299,7 +299,7 @@ Public Class Ident_Boletim
 		    If value = False Then 
                 SetColumnValue(Columns.Id_Vacina, Nothing)
             ElseIf value And temp is Nothing Then
-                SetColumnValue(Columns.Id_Vacina, CType(0,Integer))
+                SetColumnValue(Columns.Id_Vacina, 0)
 			 End If 
 			 End Set
 	End Property
@@ -388,7 +388,7 @@ Public Class Ident_Boletim
 	<XmlAttribute("Id_Utilizador")> _
 	Public Property Id_Utilizador() As Integer
 		Get
-			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Utilizador).GetValueOrDefault(CType(0,Integer))
+			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Utilizador).GetValueOrDefault(0)
 		End Get
 		Set(ByVal value As Integer)
 			SetColumnValue(Columns.Id_Utilizador, value)
@@ -409,7 +409,7 @@ Public Class Ident_Boletim
 		    If value = False Then 
                 SetColumnValue(Columns.Id_Utilizador, Nothing)
             ElseIf value And temp is Nothing Then
-                SetColumnValue(Columns.Id_Utilizador, CType(0,Integer))
+                SetColumnValue(Columns.Id_Utilizador, 0)
 			 End If 
 			 End Set
 	End Property
@@ -417,7 +417,7 @@ Public Class Ident_Boletim
 	<XmlAttribute("Id_Posto")> _
 	Public Property Id_Posto() As Integer
 		Get
-			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Posto).GetValueOrDefault(CType(0,Integer))
+			Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Posto).GetValueOrDefault(0)
 		End Get
 		Set(ByVal value As Integer)
 			SetColumnValue(Columns.Id_Posto, value)
@@ -438,7 +438,7 @@ Public Class Ident_Boletim
 		    If value = False Then 
                 SetColumnValue(Columns.Id_Posto, Nothing)
             ElseIf value And temp is Nothing Then
-                SetColumnValue(Columns.Id_Posto, CType(0,Integer))
+                SetColumnValue(Columns.Id_Posto, 0)
 			 End If 
 			 End Set
 	End Property
