@@ -93,7 +93,7 @@ Public Class Ident_Boletim
 			'Schema declaration
 			Dim tblSchema As TableSchema.Table = New TableSchema.Table("Ident_Boletim", TableType.Table, DataService.GetInstance("SubSonicProviderMiretec"))
 			tblSchema.Columns = New TableSchema.TableColumnCollection()
-            CType(tblSchema, TableSchema.AbstractTableSchema).SchemaName = "dbo"
+            tblSchema.SchemaName = "dbo"
 			' The order of Columns.Add calls sets the indexes used by the *Column properties, from
 			' 0 for ID_Boletim to 9 for Data_Hora_Alt. Inserting a column here shifts every index
 			' after it.
