@@ -34,8 +34,7 @@ Friend Class Prof_2012304
     ''' </summary>
     Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As Date = New Date(2015, 11, 3, 18, 30, 0)
-            Return dataCriacao
+            Return New Date(2015, 11, 3, 18, 30, 0)
         End Get
     End Property
 

@@ -43,8 +43,7 @@ Friend Class Prof_2012305
 
     Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As Date = New Date(2015, 11, 25, 14, 0, 0)
-            Return dataCriacao
+            Return New Date(2015, 11, 25, 14, 0, 0)
         End Get
     End Property
 

@@ -36,8 +36,7 @@ Friend Class Prof_2012306
 
     Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As Date = New Date(2015, 12, 3, 11, 50, 0)
-            Return dataCriacao
+            Return New Date(2015, 12, 3, 11, 50, 0)
         End Get
     End Property
 

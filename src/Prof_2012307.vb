@@ -35,8 +35,7 @@ Friend Class Prof_2012307
 
     Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As Date = New Date(2015, 12, 16, 14, 25, 0)
-            Return dataCriacao
+            Return New Date(2015, 12, 16, 14, 25, 0)
         End Get
     End Property
 

@@ -43,8 +43,7 @@ Friend Class Prof_2012310
 
     Public ReadOnly Property CreatedOn() As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As Date = New Date(2016, 1, 11, 15, 50, 0)
-            Return dataCriacao
+            Return New Date(2016, 1, 11, 15, 50, 0)
         End Get
     End Property
 

@@ -26,8 +26,7 @@ Class Prof_2012554
     ''' </summary>
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim d0 = New DateTime(2020, 09, 16, 12, 45, 0)
-            Return d0
+            Return New DateTime(2020, 09, 16, 12, 45, 0)
         End Get
     End Property
 

@@ -16,8 +16,7 @@ Class Prof_2012593
 
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim data = New DateTime(2021, 11, 11, 16, 40, 0)
-            Return data
+            Return New DateTime(2021, 11, 11, 16, 40, 0)
         End Get
     End Property
 

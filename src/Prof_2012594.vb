@@ -15,8 +15,7 @@ Class Prof_2012594
 
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim data = New DateTime(2021, 11, 17, 8, 50, 0)
-            Return data
+            Return New DateTime(2021, 11, 17, 8, 50, 0)
         End Get
     End Property
 

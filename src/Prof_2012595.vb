@@ -16,8 +16,7 @@ Class Prof_2012595
 
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim data = New DateTime(2021, 12, 9, 15, 30, 0)
-            Return data
+            Return New DateTime(2021, 12, 9, 15, 30, 0)
         End Get
     End Property
 

@@ -15,8 +15,7 @@ Class Prof_2012597
 
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim data = New DateTime(2021, 12, 30, 11, 10, 0)
-            Return data
+            Return New DateTime(2021, 12, 30, 11, 10, 0)
         End Get
     End Property
 

@@ -12,8 +12,7 @@ Class Prof_2012598
 
     Public ReadOnly Property CreatedOn As Date Implements IUpdateBD.CreatedOn
         Get
-            Dim data = New DateTime(2022, 1, 14, 16, 30, 0)
-            Return data
+            Return New DateTime(2022, 1, 14, 16, 30, 0)
         End Get
     End Property
 
