@@ -10,7 +10,7 @@ Namespace Profissional
 ''' Snapshots use rows keyed MasterKey#label.
 ''' </summary>
 Public MustInherit Class BdMapBase
-    Private D As Dictionary(Of String, String)
+    Private Dic As Dictionary(Of String, String)
 
 
     Const table_name = "H_CorrespondenciasHorariosProfissional"
@@ -37,38 +37,38 @@ Public MustInherit Class BdMapBase
     ''' Returns the live dictionary; changes made through it are saved only by the next SetFor.
     ''' </summary>
     Public Function GetDic() As Dictionary(Of String, String)
-        Return D
+        Return Dic
     End Function
 
     Protected Sub LoadData()
         ' Loads once per instance; later calls reuse the cached map.
-        If D IsNot Nothing Then Exit Sub
+        If Dic IsNot Nothing Then Exit Sub
         Dim dataStr = GetValorProgressoImportacao()
         Try
-            D = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
+            Dic = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
         Catch ex As Exception
-            D = New Dictionary(Of String, String)
+            Dic = New Dictionary(Of String, String)
             For Each k In dataStr.Split(";")
                 If k = "" Then Continue For
                 Dim par = Split(k, "=")
                 Dim key = If(par.Count < 1, "", par(0))
                 Dim data = If(par.Count < 2, "", par(1))
-                D(key) = data
+                Dic(key) = data
             Next
         End Try
     End Sub
 
     Protected Sub TryGetFor(key As String, ByRef value As String)
         LoadData()
-        If D.ContainsKey(key) Then
-            value = D(key)
+        If Dic.ContainsKey(key) Then
+            value = Dic(key)
         End If
     End Sub
 
     Protected Sub SetFor(key As String, value As String)
         LoadData()
         ' Every set rewrites the whole serialized map: one database round trip per call.
-        D(key) = value
+        Dic(key) = value
         SaveToBd()
     End Sub
 
@@ -83,7 +83,7 @@ Public MustInherit Class BdMapBase
 
     Private Sub SaveToBd()
         EnsureTableCreated()
-        Upsert(MasterKey, D.Serialize)
+        Upsert(MasterKey, Dic.Serialize)
     End Sub
 
     Private Shared Sub Upsert(item As String, valor As String)
@@ -101,15 +101,15 @@ Public MustInherit Class BdMapBase
     Protected Sub UpdateToSnapshot(data As String)
         Dim dataStr As String = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, String.Format(qSelect, table_name), SQL.Parameter("Item", MasterKey & "#" & data)).FirstCell(Of String)("")
         Try
-            D = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
+            Dic = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
         Catch ex As Exception
-            D = New Dictionary(Of String, String)
+            Dic = New Dictionary(Of String, String)
             For Each k In dataStr.Split(";")
                 If k = "" Then Continue For
                 If Not k.Contains("=") Then Continue For
                 Dim key = Split(k, "=")(0)
                 Dim data2 = Split(k, "=")(1)
-                D(key) = data2
+                Dic(key) = data2
             Next
         End Try
         SaveToBd()
@@ -117,7 +117,7 @@ Public MustInherit Class BdMapBase
 
     Private Sub SnapShotToBd(key As String)
         EnsureTableCreated()
-        Upsert(key, D.Serialize)
+        Upsert(key, Dic.Serialize)
     End Sub
 
     Private Shared Sub EnsureTableCreated()
