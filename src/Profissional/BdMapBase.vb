@@ -74,11 +74,9 @@ Public MustInherit Class BdMapBase
 
     Private Function GetValorProgressoImportacao() As String
         EnsureTableCreated()
-        Dim strResult As String = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString,
+        Return SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString,
             String.Format(qSelect, table_name),
             SQL.Parameter("Item", MasterKey)).FirstCell(Of String)("")
-
-        Return strResult
     End Function
 
     Private Sub SaveToBd()
