@@ -37,7 +37,7 @@ Namespace Impressao
 
         Public Sub New(ByVal idTurma As Integer)
             Me.GetOcurrenciasDisciplinar(idTurma)
-            Me.GePEnasOcurrenciasDisciplinar(idTurma)
+            Me.GetPenasOcurrenciasDisciplinar(idTurma)
         End Sub
 
         Private Sub GetOcurrenciasDisciplinar(ByVal idTurma As Integer)
@@ -75,7 +75,7 @@ Namespace Impressao
 
         End Sub
 
-        Private Sub GePEnasOcurrenciasDisciplinar(ByVal idTurma As Integer)
+        Private Sub GetPenasOcurrenciasDisciplinar(ByVal idTurma As Integer)
             Dim data As New DataTable
             data.Columns.Add("Tipificacao", GetType(String))
             data.Columns.Add("NumOcorrenciasNaSala", GetType(String))
