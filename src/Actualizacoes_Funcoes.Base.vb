@@ -76,7 +76,7 @@ Partial Public Class Actualizacoes_Funcoes
                                             SQL.Parameter("FK_SistemaEnsino", FK_SistemaEnsino), SQL.Parameter("FK_NivelEnsino", FK_NivelEnsino), SQL.Parameter("Portaria", If(Portaria, "")),
                                             SQL.Parameter("IDEscola", IDEscola), SQL.Parameter("LogVersao", If(LogVersao, ""))).Rows(0)(0))
         ' C_Curso gets CodigoReferenciaUFCD only in 2012.289; the older course steps run before it exists.
-        If VerificaExisteCampoTabela("C_Curso", "CodigoReferenciaUFCD", NomeProvider) Then SQL.X(cnn, "UPDATE C_Curso SET CodigoReferenciaUFCD = @Codigo WHERE (PK_Curso = @PK)", SQL.Parameter("Codigo", CStr(CodigoReferenciaUFCD)), SQL.Parameter("PK", pkCurso))
+        If VerificaExisteCampoTabela("C_Curso", "CodigoReferenciaUFCD", NomeProvider) Then SQL.X(cnn, "UPDATE C_Curso SET CodigoReferenciaUFCD = @Codigo WHERE (PK_Curso = @PK)", SQL.Parameter("Codigo", CodigoReferenciaUFCD), SQL.Parameter("PK", pkCurso))
         For Each entrada As String In Disciplinas
             Dim c() As String = entrada.Split("#"c)
             Dim Campo = Function(i As Integer) As Object
