@@ -35,7 +35,7 @@ Friend Class Prof_2012684
 
         ' Appended to every course name in this step, so all eight names end with the same
         ' curriculum period.
-        Dim vigenciaCriricular As String = " (A Partir De 2025/2026)"
+        Dim vigenciaCurricular As String = " (A Partir De 2025/2026)"
 
         ' The same ordinance text is stored with each of the eight courses.
         Dim portaria As String = "Portaria n° 235-A/2018 de 23 de Agosto"
@@ -44,21 +44,21 @@ Friend Class Prof_2012684
         ' a number, UC flag and ordinance. The number is the area times 1000 plus the digits after
         ' "RA", e.g. 813 * 1000 + 146 = 813146. Keep all three in agreement. Internal codes here
         ' run 90148 to 90155 in call order.
-        CriaNovoCursoTecnicoDesporto("Técnico/a de Desporto", vigenciaCriricular, 90148, 813, "813RA146", 813146, True, portaria)
+        CriaNovoCursoTecnicoDesporto("Técnico/a de Desporto", vigenciaCurricular, 90148, 813, "813RA146", 813146, True, portaria)
 
-        CriaNovoCursoTecnicoMecatronicaAutomovel("Técnico/a de Mecatrónica Automóvel", vigenciaCriricular, 90149, 525, "525RA130", 525130, True, portaria)
+        CriaNovoCursoTecnicoMecatronicaAutomovel("Técnico/a de Mecatrónica Automóvel", vigenciaCurricular, 90149, 525, "525RA130", 525130, True, portaria)
 
-        CriaNovoCursoTecnicoDesignDeComunicacaoGrafica("Técnico/a de Design de Comunicação Gráfica", vigenciaCriricular, 90150, 213, "213RA091", 213091, True, portaria)
+        CriaNovoCursoTecnicoDesignDeComunicacaoGrafica("Técnico/a de Design de Comunicação Gráfica", vigenciaCurricular, 90150, 213, "213RA091", 213091, True, portaria)
 
-        CriaNovoCursoTecnicoMassagemEsteticaBemEstar("Técnico/a de Massagem de Estética e Bem-Estar", vigenciaCriricular, 90151, 815, "815RA149", 815149, True, portaria)
+        CriaNovoCursoTecnicoMassagemEsteticaBemEstar("Técnico/a de Massagem de Estética e Bem-Estar", vigenciaCurricular, 90151, 815, "815RA149", 815149, True, portaria)
 
-        CriaNovoCursoTecnicoAnimacaoTuristica("Técnico/a de Animação Turística", vigenciaCriricular, 90152, 812, "812RA177", 812177, True, portaria)
+        CriaNovoCursoTecnicoAnimacaoTuristica("Técnico/a de Animação Turística", vigenciaCurricular, 90152, 812, "812RA177", 812177, True, portaria)
 
-        CriaNovoCursoTecnicoAcaoEducativa("Técnico/a de Ação Educativa", vigenciaCriricular, 90153, 761, "761RA165", 761165, True, portaria)
+        CriaNovoCursoTecnicoAcaoEducativa("Técnico/a de Ação Educativa", vigenciaCurricular, 90153, 761, "761RA165", 761165, True, portaria)
 
-        CriaNovoCursoTecnicoEletronicaComunicacoes("Técnico/a de Eletrónica e Comunicações", vigenciaCriricular, 90154, 523, "523RA129", 523129, True, portaria)
+        CriaNovoCursoTecnicoEletronicaComunicacoes("Técnico/a de Eletrónica e Comunicações", vigenciaCurricular, 90154, 523, "523RA129", 523129, True, portaria)
 
-        CriaNovoCursoTecnicoDesenvolvimentoSoftware("Técnico/a de Desenvolvimento de Software", vigenciaCriricular, 90155, 481, "481RA116", 481116, True, portaria)
+        CriaNovoCursoTecnicoDesenvolvimentoSoftware("Técnico/a de Desenvolvimento de Software", vigenciaCurricular, 90155, 481, "481RA116", 481116, True, portaria)
 
     End Sub
 

@@ -35,7 +35,7 @@ Friend Class Prof_2012689
 
         ' Appended to every course name in this step, so all twelve names end with the same
         ' curriculum period.
-        Dim vigenciaCriricular As String = "(A Partir De 2025/2026)"
+        Dim vigenciaCurricular As String = "(A Partir De 2025/2026)"
 
         ' The same ordinance text is stored with each of the twelve courses.
         Dim portaria As String = "Portaria nº 235-A/2018 de 23 de Agosto"
@@ -44,32 +44,32 @@ Friend Class Prof_2012689
         ' a number, UC flag and ordinance. The number is the area times 1000 plus the digits after
         ' "RA", e.g. 815 * 1000 + 147 = 815147. Internal codes here run 90179 to 90190 in call
         ' order.
-        CriaNovoCursoCabeleireiro("Cabeleireiro/a", vigenciaCriricular, 90179, 815, "815RA147", 815147, True, portaria)
+        CriaNovoCursoCabeleireiro("Cabeleireiro/a", vigenciaCurricular, 90179, 815, "815RA147", 815147, True, portaria)
 
         ' This course has the same training area 815 as the course above. Areas repeat between
         ' courses, while reference codes and internal codes differ for each one.
-        CriaNovoCursoEsteticista("Esteticista", vigenciaCriricular, 90180, 815, "815RA148", 815148, True, portaria)
+        CriaNovoCursoEsteticista("Esteticista", vigenciaCurricular, 90180, 815, "815RA148", 815148, True, portaria)
 
-        CriaNovoCursoTecnicoCuidadorAnimaisCompanhia("Técnico/a Cuidador/a de Animais de Companhia", vigenciaCriricular, 90181, 819, "819RA150", 819150, True, portaria)
+        CriaNovoCursoTecnicoCuidadorAnimaisCompanhia("Técnico/a Cuidador/a de Animais de Companhia", vigenciaCurricular, 90181, 819, "819RA150", 819150, True, portaria)
 
-        CriaNovoCursoModistadeAtelier("Modista de Atelier", vigenciaCriricular, 90182, 542, "542RA156", 542156, True, portaria)
+        CriaNovoCursoModistadeAtelier("Modista de Atelier", vigenciaCurricular, 90182, 542, "542RA156", 542156, True, portaria)
 
         ' The text code keeps its leading zero but the number does not: 543 * 1000 + 87 = 543087.
-        CriaNovoCursoTecnicoMarcenariaCarpintaria("Técnico/a de Marcenaria e Carpintaria", vigenciaCriricular, 90183, 543, "543RA087", 543087, True, portaria)
+        CriaNovoCursoTecnicoMarcenariaCarpintaria("Técnico/a de Marcenaria e Carpintaria", vigenciaCurricular, 90183, 543, "543RA087", 543087, True, portaria)
 
-        CriaNovoCursoTecnicoDesenhoProjetoMoldes("Técnico/a de Desenho e Projeto de Moldes", vigenciaCriricular, 90184, 521, "521RA120", 521120, True, portaria)
+        CriaNovoCursoTecnicoDesenhoProjetoMoldes("Técnico/a de Desenho e Projeto de Moldes", vigenciaCurricular, 90184, 521, "521RA120", 521120, True, portaria)
 
-        CriaNovoCursoTecnicoProjetoModelacaoDigital("Técnico/a de Projeto e Modelação Digital da Construção Civil", vigenciaCriricular, 90185, 582, "582RA164", 582164, True, portaria)
+        CriaNovoCursoTecnicoProjetoModelacaoDigital("Técnico/a de Projeto e Modelação Digital da Construção Civil", vigenciaCurricular, 90185, 582, "582RA164", 582164, True, portaria)
 
-        CriaNovoCursoTecnicoVendasMarketing("Técnico/a de Vendas e Marketing", vigenciaCriricular, 90186, 341, "341RA109", 341109, True, portaria)
+        CriaNovoCursoTecnicoVendasMarketing("Técnico/a de Vendas e Marketing", vigenciaCurricular, 90186, 341, "341RA109", 341109, True, portaria)
 
-        CriaNovoCursoTecnicoDesignModa("Técnico/a de Design de Moda", vigenciaCriricular, 90187, 542, "542RA134", 542134, True, portaria)
+        CriaNovoCursoTecnicoDesignModa("Técnico/a de Design de Moda", vigenciaCurricular, 90187, 542, "542RA134", 542134, True, portaria)
 
-        CriaNovoCursoTecnicoSistemasTermicosEnergias("Técnico/a de Sistemas Térmicos de Energias Renováveis", vigenciaCriricular, 90188, 522, "522RA126", 522126, True, portaria)
+        CriaNovoCursoTecnicoSistemasTermicosEnergias("Técnico/a de Sistemas Térmicos de Energias Renováveis", vigenciaCurricular, 90188, 522, "522RA126", 522126, True, portaria)
 
-        CriaNovoCursoTecnicoProtecaoCivil("Técnico/a de Proteção Civil", vigenciaCriricular, 90189, 861, "861RA169", 861169, True, portaria)
+        CriaNovoCursoTecnicoProtecaoCivil("Técnico/a de Proteção Civil", vigenciaCurricular, 90189, 861, "861RA169", 861169, True, portaria)
 
-        CriaNovoCursoTecnicoDesenhoDigital3D("Técnico/a de Desenho Digital 3D", vigenciaCriricular, 90190, 213, "213RA090", 213090, True, portaria)
+        CriaNovoCursoTecnicoDesenhoDigital3D("Técnico/a de Desenho Digital 3D", vigenciaCurricular, 90190, 213, "213RA090", 213090, True, portaria)
 
     End Sub
 

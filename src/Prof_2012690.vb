@@ -33,27 +33,27 @@ Friend Class Prof_2012690
     ''' </summary>
     Public Overrides Sub ChildRun(pkEscola As Integer)
 
-        Dim vigenciaCriricular As String = " (A Partir De 2025/2026)"
+        Dim vigenciaCurricular As String = " (A Partir De 2025/2026)"
 
         Dim portaria As String = "Portaria nº 235-A/2018 de 23 de Agosto"
 
         ' Arguments after the name are: internal code, training area, reference code, that code as
         ' a number, UC flag and ordinance. The number is the area times 1000 plus the digits after
         ' "RA", e.g. 521 * 1000 + 121 = 521121. Internal codes here run 90192 to 90197.
-        CriaNovoCursoTecnicoDesenhoProjetoDesignIndustrial("Técnico/a de Desenho e Projeto/Design Industrial", vigenciaCriricular, 90192, 521, "521RA121", 521121, True, portaria)
+        CriaNovoCursoTecnicoDesenhoProjetoDesignIndustrial("Técnico/a de Desenho e Projeto/Design Industrial", vigenciaCurricular, 90192, 521, "521RA121", 521121, True, portaria)
 
-        CriaNovoCursoTecnicoTermalismo("Técnico/a de Termalismo", vigenciaCriricular, 90193, 729, "729RA141", 729141, True, portaria)
+        CriaNovoCursoTecnicoTermalismo("Técnico/a de Termalismo", vigenciaCurricular, 90193, 729, "729RA141", 729141, True, portaria)
 
-        CriaNovoCursoTecnicoProducaoAgropecuaria("Técnico/a de Produção Agropecuária", vigenciaCriricular, 90194, 621, "621RA204", 621204, True, portaria)
+        CriaNovoCursoTecnicoProducaoAgropecuaria("Técnico/a de Produção Agropecuária", vigenciaCurricular, 90194, 621, "621RA204", 621204, True, portaria)
 
         ' Same training area 621 as the course above, but with its own reference and internal
         ' codes.
-        CriaNovoCursoTecnicoGestaoEquina("Técnico/a de Gestão Equina", vigenciaCriricular, 90195, 621, "621RA138", 621138, True, portaria)
+        CriaNovoCursoTecnicoGestaoEquina("Técnico/a de Gestão Equina", vigenciaCurricular, 90195, 621, "621RA138", 621138, True, portaria)
 
-        CriaNovoCursoTecnicoProducaoConteudosInterativos("Técnico/a de Produção de Conteúdos Interativos", vigenciaCriricular, 90196, 213, "213RA171", 213171, True, portaria)
+        CriaNovoCursoTecnicoProducaoConteudosInterativos("Técnico/a de Produção de Conteúdos Interativos", vigenciaCurricular, 90196, 213, "213RA171", 213171, True, portaria)
 
         ' Leading zeros in the text code drop out of the number: 811 * 1000 + 2 = 811002.
-        CriaNovoCursoTecnicoAlojamentoHoteleiro("Técnico/a de Alojamento Hoteleiro", vigenciaCriricular, 90197, 811, "811RA002", 811002, True, portaria)
+        CriaNovoCursoTecnicoAlojamentoHoteleiro("Técnico/a de Alojamento Hoteleiro", vigenciaCurricular, 90197, 811, "811RA002", 811002, True, portaria)
 
     End Sub
 
