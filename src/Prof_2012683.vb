@@ -54,11 +54,11 @@ Friend Class Prof_2012683
     Private Sub CriaNovoCursoTecnicoSistemasComputRedes(ByVal nomeCurso As String, ByVal vigenciaCurricular As String, ByVal codigoInternoNovoCurso As Integer, ByVal areaFormacaoUFCD As Integer, ByVal codigoReferenciaUFCD As String, ByVal codigoReferenciaUFCDInt As Integer, ByVal cursoDoTipoUC As Boolean, ByVal portaria As String)
 
         ' Science subjects for the new course: Matematica with 300 and FisicaEQuimica with 200.
-        Dim listDisciplisas As New List(Of DiscCientifica) From {
+        Dim listDisciplinas As New List(Of DiscCientifica) From {
             New DiscCientifica(Disciplina.Matematica, 300),
             New DiscCientifica(Disciplina.FisicaEQuimica, 200)}
 
-        Utils.CriaNewCursoBase("SubSonicProvider", String.Format("{0} {1}", nomeCurso, vigenciaCurricular), codigoInternoNovoCurso, areaFormacaoUFCD, codigoReferenciaUFCD, codigoReferenciaUFCDInt, cursoDoTipoUC, listDisciplisas,
+        Utils.CriaNewCursoBase("SubSonicProvider", String.Format("{0} {1}", nomeCurso, vigenciaCurricular), codigoInternoNovoCurso, areaFormacaoUFCD, codigoReferenciaUFCD, codigoReferenciaUFCDInt, cursoDoTipoUC, listDisciplinas,
                                portaria, _LogVersao)
 
     End Sub
