@@ -90,7 +90,7 @@ Public Class ImpProfessoresProfissional
         ' A teacher with no user row, or with an empty Login, keeps the identity record but gets
         ' no account and no map entry.
         If dtUtilizador.Rows.Count = 0 Then Exit Sub
-        Dim IDUsetilizadorProf As Integer = dtUtilizador.Rows(0).Try("PK_Utilizador", 0)
+        Dim IDUtilizadorProf As Integer = dtUtilizador.Rows(0).Try("PK_Utilizador", 0)
         Dim Login As String = dtUtilizador.Rows(0).Try("Login", "")
         ' The stored password is this encrypted value, and DaIDUtilizador must search with the
         ' same value to find the new row.
@@ -104,7 +104,7 @@ Public Class ImpProfessoresProfissional
         ' and the link are added only where missing.
         If dt.Rows.Count > 0 Then
             Dim FK_Utilizador As Integer = dt.Rows(0).Try("FK_Utilizador", 0)
-            Equivalencia.Item(IDUsetilizadorProf) = FK_Utilizador
+            Equivalencia.Item(IDUtilizadorProf) = FK_Utilizador
             Dim dtNP = SQL.Q(cnnUtilizadores, "SELECT * FROM UtilizadorNoPerfil WHERE FK_Utilizador = " & FK_Utilizador & " AND FK_PerfilDaAplicacao = " & FKPerfilDocente)
             If dtNP.Rows.Count = 0 Then
                 ' The link table is in a different database, so the user it points to is checked
@@ -128,7 +128,7 @@ Public Class ImpProfessoresProfissional
                 Dim idU As Integer = DaIDUtilizador(Login, Passw)
                 ' If the new user can't be found, the map entry, profile and link are all skipped.
                 If idU = 0 Then Exit Sub
-                Equivalencia.Item(IDUsetilizadorProf) = idU
+                Equivalencia.Item(IDUtilizadorProf) = idU
                 SQL.X(cnnUtilizadores, "INSERT INTO UtilizadorNoPerfil (FK_Utilizador, FK_PerfilDaAplicacao, PodeApagar) VALUES (" & idU & ", " & FKPerfilDocente & ", 1)")
                 SQL.X(cnnI, "INSERT INTO D_LigacaoUtilizadorProfessor (FK_Utilizador, FK_Professor) VALUES (" & idU & ", " & IDProfIdent & ")")
             End If
