@@ -43,13 +43,13 @@ Class Prof_2012694
         '      1005, 1014, 1025, 1027, 1040, 1043, 1044, 1052, 1054,1300, 1314, 1501, 1510, 1513, 1514, 1728
         '   F de  (referência ID Módulos) -> Geografia (5) | Geografia (37)
         '     1004, 1026
-        Dim modulosCorrecacao As Dictionary(Of Disciplina, List(Of Integer))
+        Dim modulosCorrecao As Dictionary(Of Disciplina, List(Of Integer))
 
         ' Keys are the target subjects; each list holds the codes handed to
         ' CorrigeModulosDeDisciplinaCurso for that subject. The initializer adds entries through
         ' Dictionary.Add, so naming the same subject twice throws when the step runs instead of
         ' merging the lists.
-        modulosCorrecacao = New Dictionary(Of Disciplina, List(Of Integer)) From {
+        modulosCorrecao = New Dictionary(Of Disciplina, List(Of Integer)) From {
             {
                 Disciplina.FisicaEQuimica,
                 New List(Of Integer) From {
@@ -102,7 +102,7 @@ Class Prof_2012694
         ' All four subjects are handled in one call. Each code appears in only one list, so no
         ' code is given two target subjects.
         Utils.CorrigeModulosDeDisciplinaCurso("SubSonicProvider",
-                                              modulosCorrecacao,
+                                              modulosCorrecao,
                                               False,
                                               Me._LogVersao)
 
