@@ -31,7 +31,7 @@ Class Prof_2012323
         Dim FKSistemaEnsino As Integer = 2
         Dim FKNivelEnsino As Integer = 5
 
-        Dim PK_Curso_Profisisonal As Integer
+        Dim PK_Curso_Profissional As Integer
 
 
         ' These lookups run before the existence check, so they run on every call, even when the
@@ -173,11 +173,11 @@ Class Prof_2012323
 
         ' The reference code is passed as the literal 815343. It matches the CodigoReferenciaUFCD
         ' that ChildRun supplies, so both must change together.
-        PK_Curso_Profisisonal = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FKSistemaEnsino, FKNivelEnsino, listaDisciplinas, dicModulosComponentes, CInt("815343"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012323")
+        PK_Curso_Profissional = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FKSistemaEnsino, FKNivelEnsino, listaDisciplinas, dicModulosComponentes, CInt("815343"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012323")
 
         ' This must follow CriaNovoCurso because it needs the returned PK_Curso. AreaFormacaoUFCD
         ' and CodigoReferenciaUFCD are written quoted, CodigoInternoCurso unquoted.
-        sqlCurso = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PK_Curso_Profisisonal & ")"
+        sqlCurso = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PK_Curso_Profissional & ")"
         X(DataService.GetInstance(NomeProvider).DefaultConnectionString, sqlCurso, EmptyParam)
 
     End Sub
