@@ -218,13 +218,13 @@ Public Class CriteriosServices
                     ' Fk_Ano values 14, 15 and 16 pick Peso10, Peso11 and Peso12. Any other value,
                     ' or a domain with no stored criterion, leaves percentagem at 0.
                     Select Case iIAno
-                        Case 14
+                        Case Ano._10ºAno
                             ' CInt rounds half to even, so a weight of 32.5 gives 32 and 33.5
                             ' gives 34.
                             raval.percentagem = CInt(raval.rCriterio.Peso10)
-                        Case 15
+                        Case Ano._11ºAno
                             raval.percentagem = CInt(raval.rCriterio.Peso11)
-                        Case 16
+                        Case Ano._12ºAno
                             raval.percentagem = CInt(raval.rCriterio.Peso12)
                     End Select
 
