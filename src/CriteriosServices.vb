@@ -184,7 +184,7 @@ Public Class CriteriosServices
         ' the first is read.
         Dim iDisciplina As Integer = DataRows.Try(dt.Rows(0), DAL.MatrizCurricular.Columns.Fk_Disciplina, 0)
         Dim iGrupo As Integer = DataRows.Try(dt.Rows(0), DAL.MatrizCurricular.Columns.Fk_GrupoOpcaoDisciplinar, 0)
-        Dim iIAno As Integer = DataRows.Try(dt.Rows(0), DAL.Turma.Columns.Fk_Ano, 0)
+        Dim iAno As Integer = DataRows.Try(dt.Rows(0), DAL.Turma.Columns.Fk_Ano, 0)
         Dim iAnoLetivo As Integer = DataRows.Try(dt.Rows(0), DAL.Turma.Columns.AnoLectivo, 0)
 
         ' Ids that were null become 0 and match no domain, which gives an empty list.
@@ -217,7 +217,7 @@ Public Class CriteriosServices
 
                     ' Fk_Ano values 14, 15 and 16 pick Peso10, Peso11 and Peso12. Any other value,
                     ' or a domain with no stored criterion, leaves percentagem at 0.
-                    Select Case iIAno
+                    Select Case iAno
                         Case Ano._10ºAno
                             ' CInt rounds half to even, so a weight of 32.5 gives 32 and 33.5
                             ' gives 34.
