@@ -411,10 +411,10 @@ Public Class ProfessorFaltum
             ' fills only a NULL, using 1900-01-01. Because that is the same date the Dia getter
             ' reports for NULL, Dia reads the same before and after; only DiaHasValue and the
             ' stored column change.
-            Dim lType As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Dia)
+            Dim temp As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Dia)
             If value = False Then
                 SetColumnValue(Columns.Dia, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Dia, New Date(1900, 1, 1))
             End If
         End Set
@@ -464,10 +464,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroTurno)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroTurno)
             If value = False Then
                 SetColumnValue(Columns.NumeroTurno, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 ' Filling a NULL with 0 matches what NumeroTurno already returned for NULL, so the
                 ' visible value stays the same. Only the HasValue flag and the stored column
                 ' change.
@@ -507,10 +507,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Professor)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Professor)
             If value = False Then
                 SetColumnValue(Columns.Fk_Professor, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_Professor, 0)
             End If
         End Set
@@ -537,10 +537,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Turma)
             If value = False Then
                 SetColumnValue(Columns.Fk_Turma, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_Turma, 0)
             End If
         End Set
@@ -567,10 +567,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Disciplina)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Disciplina)
             If value = False Then
                 SetColumnValue(Columns.Fk_Disciplina, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_Disciplina, 0)
             End If
         End Set
@@ -597,10 +597,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_GrupoOpcaoDisciplinar)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_GrupoOpcaoDisciplinar)
             If value = False Then
                 SetColumnValue(Columns.Fk_GrupoOpcaoDisciplinar, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_GrupoOpcaoDisciplinar, 0)
             End If
         End Set
@@ -627,10 +627,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_ActividadeNaoLectiva)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_ActividadeNaoLectiva)
             If value = False Then
                 SetColumnValue(Columns.Fk_ActividadeNaoLectiva, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_ActividadeNaoLectiva, 0)
             End If
         End Set
@@ -657,10 +657,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_TipoDisciplina)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_TipoDisciplina)
             If value = False Then
                 SetColumnValue(Columns.Fk_TipoDisciplina, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_TipoDisciplina, 0)
             End If
         End Set
@@ -689,10 +689,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.EFalta)
+            Dim temp As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.EFalta)
             If value = False Then
                 SetColumnValue(Columns.EFalta, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 ' Setting EFaltaHasValue to True on a NULL column stores False, which is what
                 ' EFalta already reported, so the flag reads the same as before.
                 SetColumnValue(Columns.EFalta, False)
@@ -727,10 +727,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataMaximaRealizacaoSumario)
+            Dim temp As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataMaximaRealizacaoSumario)
             If value = False Then
                 SetColumnValue(Columns.DataMaximaRealizacaoSumario, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.DataMaximaRealizacaoSumario, New Date(1900, 1, 1))
             End If
         End Set
@@ -767,10 +767,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Utilizador)
+            Dim temp As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Utilizador)
             If value = False Then
                 SetColumnValue(Columns.Fk_Utilizador, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.Fk_Utilizador, 0)
             End If
         End Set
@@ -803,10 +803,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+            Dim temp As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
             If value = False Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.CreatedOn, New Date(1900, 1, 1))
             End If
         End Set
@@ -849,10 +849,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+            Dim temp As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
             If value = False Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.ModifiedOn, New Date(1900, 1, 1))
             End If
         End Set
@@ -895,10 +895,10 @@ Public Class ProfessorFaltum
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim lType As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DeletedOn)
+            Dim temp As Nullable(Of Date) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DeletedOn)
             If value = False Then
                 SetColumnValue(Columns.DeletedOn, Nothing)
-            ElseIf value = True And lType.HasValue = False Then
+            ElseIf value = True And temp.HasValue = False Then
                 SetColumnValue(Columns.DeletedOn, New Date(1900, 1, 1))
             End If
         End Set
