@@ -8,7 +8,7 @@ Partial Public Class Actualizacoes_Scripts_Modulos
         Dim strSql As String = "SELECT PK_ModuloCurricular, CodigoInterno "
         strSql += "FROM C_ModuloCurricular "
         strSql += "WHERE (PK_ModuloCurricular = 1)"
-        Dim db As DataTable = SQL.Q(1, strSql, SQL.EmptyParam)
+        Dim db As DataTable = SQL.Q(BdItem.Principal, strSql, SQL.EmptyParam)
 
         ' A null or missing CodigoInterno counts as 0. Any other value means the migration already
         ' ran, so nothing is rebuilt.

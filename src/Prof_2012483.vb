@@ -40,7 +40,7 @@ Class Prof_2012483
 
         ' Runs only after the table exists. Copies one link row per M_EquipaPedagogicaActas row,
         ' pairing its key with its existing FK_Turma. A second run inserts the same pairs again.
-        SQL.X(1, "insert into M_EquipaPedagogicaActasTurmas (FK_EquipaPedagogicaActas, FK_Turma) select PK_EquipaPedagogicaActas, FK_Turma from M_EquipaPedagogicaActas", SQL.EmptyParam)
+        SQL.X([Shared].BdItem.Principal, "insert into M_EquipaPedagogicaActasTurmas (FK_EquipaPedagogicaActas, FK_Turma) select PK_EquipaPedagogicaActas, FK_Turma from M_EquipaPedagogicaActas", SQL.EmptyParam)
 
     End Sub
 

@@ -38,7 +38,7 @@ Friend Class Prof_2012522
         ' Courses with a null or empty ordinance are skipped, so their classes keep the '' default
         ' given to CriaCampo.
         strSql += "WHERE (ISNULL(C_Curso.Portaria, '') <> '') "
-        SQL.Q(1, strSql, SQL.EmptyParam)
+        SQL.Q([Shared].BdItem.Principal, strSql, SQL.EmptyParam)
 
     End Sub
 

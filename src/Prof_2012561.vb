@@ -40,7 +40,7 @@ Class Prof_2012561
         sql += "GROUP BY D_AnoLectivo.Ano, D_AnoLectivoTempoLectivoTurma.FK_TurmaSeAplicavel, D_AnoLectivoTempoLectivoTurma.FK_AnoLectivo "
         ' Only school years from 1 to 2020 are processed.
         sql += "HAVING (D_AnoLectivo.Ano > 0) AND (D_AnoLectivo.Ano <= 2020) "
-        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         Dim anos = dt.Distinct("Ano").ToList
         ' Classes that already own timetable rows. This list stops duplicate copies, including
@@ -48,7 +48,7 @@ Class Prof_2012561
         Dim turmaExistente = dt.Distinct("FK_TurmaSeAplicavel").ToList
 
         sql = "SELECT PK_Turma, AnoLectivo FROM M_Turma WHERE (AnoLectivo IN " & BuildIN(anos, "") & ")"
-        Dim dtTurmas As DataTable = GalmelioMais.Core.SQL.Q(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+        Dim dtTurmas As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         ' Rows with class 0 are the shared timetable. Example: year 2019 with classes 10 and
         ' 11, neither listed, gets every class-0 row of that FK_AnoLectivo copied twice, once
@@ -64,7 +64,7 @@ Class Prof_2012561
                 sql += "SELECT Fk_AnoLectivo, Tempo, HoraInicio, HoraTermo, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, " & tur & " AS Fk_TurmaSeAplicavel "
                 sql += "FROM " & DAL.Tables.AnoLectivoTempoLectivoTurma & " "
                 sql += "WHERE (Fk_TurmaSeAplicavel = 0) AND (Fk_AnoLectivo = " & fkAnoLect & ") "
-                GalmelioMais.Core.SQL.X(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+                GalmelioMais.Core.SQL.X(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
                 ' Marking the class here keeps a second FK_AnoLectivo of the same year from
                 ' copying into it again.
                 turmaExistente.Add(tur)

@@ -32,7 +32,7 @@ Class Prof_2012566
         sql += "C_ModuloDisciplina ON C_ModuloCurricular.PK_ModuloCurricular = C_ModuloDisciplina.FK_ModuloCurricular INNER JOIN "
         sql += "C_MatrizCurricular ON C_ModuloDisciplina.FK_MatrizCurricular = C_MatrizCurricular.PK_MatrizCurricular "
         sql += "WHERE (C_MatrizCurricular.FK_Disciplina = 164) "
-        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
 
         Dim matrizes As List(Of Integer) = dt.ColumnAsList("PK_MatrizCurricular")
 
@@ -55,13 +55,13 @@ Class Prof_2012566
             ' This sets the end school year to 2019 and stamps the change with the version
             ' tag.
             sql = "UPDATE C_ModuloCurricular SET AnoLetivoDeTermo = 2019, ModifiedON = GETDATE(), ModifiedBy = '" & _LogVersao & "' WHERE (PK_ModuloCurricular = " & fkModuloCustomParaAtualizar & ")"
-            GalmelioMais.Core.SQL.X(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
         End If
 
         fkModuloCustomParaAtualizar = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4177) '3º Ano - Abordagem Estética i
         If fkModuloCustomParaAtualizar <> 0 Then
             sql = "UPDATE C_ModuloCurricular SET AnoLetivoDeTermo = 2019, ModifiedON = GETDATE(), ModifiedBy = '" & _LogVersao & "' WHERE (PK_ModuloCurricular = " & fkModuloCustomParaAtualizar & ")"
-            GalmelioMais.Core.SQL.X(1, sql, GalmelioMais.Core.SQL.EmptyParam)
+            GalmelioMais.Core.SQL.X(GalmelioMais.Core.[Shared].BdItem.Principal, sql, GalmelioMais.Core.SQL.EmptyParam)
         End If
     End Sub
 End Class

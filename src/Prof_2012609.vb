@@ -31,7 +31,7 @@ Friend Class Prof_2012609
     Public Overrides Sub ChildRun(ByVal pkEscola As Integer)
         'Disciplina Projeto Artístico
         Dim SQL = "SELECT PK_Curso FROM C_Curso WHERE (CodigoInternoCurso in (5328, 5329))"
-        Dim dt = GalmelioMais.Core.SQL.Q(1, SQL)
+        Dim dt = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, SQL)
         Dim sucesso = False
         ' The body runs once per matching course row, so the twelve CriaNovoModuloCurricular calls
         ' repeat for each course found.

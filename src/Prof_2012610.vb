@@ -32,7 +32,7 @@ Friend Class Prof_2012610
         'Super-Classe Desporto/Ginástica
 
         Dim SQL = "SELECT PK_Curso FROM C_Curso WHERE (CodigoInternoCurso = 6003)"
-        Dim dt = GalmelioMais.Core.SQL.Q(1, SQL)
+        Dim dt = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.Principal, SQL)
         For Each r As DataRow In dt.Rows
             Dim idCurso = r.Try("PK_Curso", 0)
             ' Discipline 241 at 11 is the same pair the new course lists as "241#11#...", and the
