@@ -194,12 +194,12 @@ Partial Public Class Actualizacoes_Excel
                 End If
 
 
-                Dim pk As String = ""
+                Dim StrQuery As String = ""
 
                 ' The .NET pattern dd-MM-yyyy and CONVERT style 105 (dd-mm-yyyy) must change
                 ' together. The hyphen is a literal in the pattern, so the string does not follow
                 ' the culture's date separator. Only the day is stored, with the time at midnight.
-                pk = "INSERT INTO D_DisciplinasMISI (CodDisc, Disciplina, TemParametro, Observacoes, PreEscolar, BasReg1C, BasReg2C, BasReg3C, BasRec1C, BasRec2C, BasRec3C, " & _
+                StrQuery = "INSERT INTO D_DisciplinasMISI (CodDisc, Disciplina, TemParametro, Observacoes, PreEscolar, BasReg1C, BasReg2C, BasReg3C, BasRec1C, BasRec2C, BasRec3C, " & _
                      "Sec_Regular_CursosGeral, Sec_Regular_CursosCH, Sec_Regular_CursosTecnologicos, Sec_Regular_Artistico, Sec_PlanosProprios, Sec_Profissional, Sec_Recorrente_CursosCH, Sec_Recorrente_CursosTecnologicos " & _
                      ", Sec_Recorrente_Artistico, CEF, EFA, Artistico_Musica, Artistico_Danca, CET, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " & _
                      "VALUES (" & CodDisc & ", @Disciplina, @TemParametros, @Obs, @PreEscolar, @BasReg1C, @BasReg2C, @BasReg3C, @BasRec1C, @BasRec2C, @BasRec3C, @SecRegularCursosGeral, @SecRegularCursosCH, @SecRegularCursosTecnologicos, " & _
@@ -207,7 +207,7 @@ Partial Public Class Actualizacoes_Excel
 
                 ' Rows without a subject name, including fully blank rows, are skipped.
                 If Disciplina <> "" Then
-                    SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, pk, SQL.Parameter(Of String)("Disciplina", Disciplina), SQL.Parameter(Of String)("TemParametros", TemParametros), _
+                    SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, StrQuery, SQL.Parameter(Of String)("Disciplina", Disciplina), SQL.Parameter(Of String)("TemParametros", TemParametros), _
                 SQL.Parameter(Of String)("Obs", Observacoes), SQL.Parameter(Of String)("PreEscolar", PreEscolar), SQL.Parameter(Of String)("BasReg1C", BasReg1C), SQL.Parameter(Of String)("BasReg2C", BasReg2C), _
                 SQL.Parameter(Of String)("BasReg3C", BasReg3C), SQL.Parameter(Of String)("BasRec1C", BasRec1C), SQL.Parameter(Of String)("BasRec2C", BasRec2C), SQL.Parameter(Of String)("BasRec3C", BasRec3C), _
                 SQL.Parameter(Of String)("SecRegularCursosGeral", SecRegularCursosGeral), SQL.Parameter(Of String)("SecRegularCursosCH", SecRegularCursosCH), SQL.Parameter(Of String)("SecRegularCursosTecnologicos", SecRegularCursosTecnologicos), _
