@@ -29,13 +29,13 @@ Public Class AREA_UFCD_861
         ' The result arrives as a DataTable and only its row count is read. The provider is looked
         ' up by name here and again before each insert call. The same name gives the same default
         ' connection string each time.
-        Dim Val As Data.DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLStr)
+        Dim dt As Data.DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQLStr)
         ' Only a count of zero starts the load. Any row already filed under area 861 skips all 162
         ' inserts, whether this method wrote it on an earlier run or it got there some other way.
         ' The two batches go out in separate calls. If the first call stores its 78 rows and the
         ' second call then fails, those 78 rows stay. Every later run finds them here and never
         ' sends the 84 rows of the second batch.
-        If Val.Rows.Count() = 0 Then
+        If dt.Rows.Count() = 0 Then
 
             ' Doubles every single quote so the version text stays inside one T-SQL string literal
             ' when it is pasted into CreatedBy and ModifiedBy. For example, a version of 2.1'b is
