@@ -19,16 +19,16 @@ Public Class AREA_UFCD_813_V2
         Dim sql_Area As String = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '813') AND " & _
         "(CodigoReferencia = '813353') GROUP BY PK_Curso_UFCD_Profissional"
 
-        Dim dtuserdetail As DataTable
+        Dim dtArea As DataTable
         ' The query goes through the same connection string that ExecuteSQL uses at the end of the
         ' method.
-        dtuserdetail = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Area)
+        dtArea = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql_Area)
 
         ' An empty result is the only path to the inserts. Any row makes the method return, so
         ' calling it again after a successful run inserts nothing. A unit appended to the list
         ' later will not reach a database that already holds any 813353 row, because the guard
         ' skips the whole batch.
-        If dtuserdetail.Rows.Count = 0 Then
+        If dtArea.Rows.Count = 0 Then
 
         Else
             Exit Sub
