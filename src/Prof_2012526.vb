@@ -102,22 +102,22 @@ Inherits AtualizacaoHelper
         ' entries are added.
         _ListaDisciplinas.Add("578#1#320##13")
 
-        ' _lquery points to the same list object, so these Adds fill the list stored under 578.
-        Dim _lquery As List(Of Integer) = _ListaConteudosAreas
+        ' _lModulos points to the same list object, so these Adds fill the list stored under 578.
+        Dim _lModulos As List(Of Integer) = _ListaConteudosAreas
 
 
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6089))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6090))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6091))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6092))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6089))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6090))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6091))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6092))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         ' Drops only the alias. The list stays referenced by _ListaConteudosAreas and the
         ' dictionary.
-        _lquery = Nothing
+        _lModulos = Nothing
 
         ' Dictionary.Add throws on a repeated key, so each discipline code may appear only once in
         ' this method.
@@ -160,16 +160,16 @@ Inherits AtualizacaoHelper
         _ListaDisciplinas.Add("274#4#220#21#13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         _ListaConteudosPorDisciplina.Add(274, _ListaConteudosAreas)
 
 
@@ -177,17 +177,17 @@ Inherits AtualizacaoHelper
 
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
+        _lModulos = _ListaConteudosAreas
 
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
 
         _ListaConteudosPorDisciplina.Add(17, _ListaConteudosAreas)
 
@@ -195,147 +195,147 @@ Inherits AtualizacaoHelper
         _ListaDisciplinas.Add("401#6#220#21#13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
+        _lModulos = _ListaConteudosAreas
 
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         _ListaConteudosPorDisciplina.Add(401, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("333#7#220#21#13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         _ListaConteudosPorDisciplina.Add(333, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("275#8#220#21#13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         _ListaConteudosPorDisciplina.Add(275, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("20#9#220#21#13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         _ListaConteudosPorDisciplina.Add(20, _ListaConteudosAreas)
 
 
         _ListaDisciplinas.Add("63#10#220##13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(107)
-        _lquery.Add(108)
-        _lquery.Add(109)
-        _lquery.Add(110)
-        _lquery.Add(111)
-        _lquery.Add(112)
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(107)
+        _lModulos.Add(108)
+        _lModulos.Add(109)
+        _lModulos.Add(110)
+        _lModulos.Add(111)
+        _lModulos.Add(112)
         _ListaConteudosPorDisciplina.Add(63, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("810#11#100##13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         _ListaConteudosPorDisciplina.Add(810, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("241#12#140##13")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(113)
-        _lquery.Add(114)
-        _lquery.Add(115)
-        _lquery.Add(116)
-        _lquery.Add(117)
-        _lquery.Add(118)
-        _lquery.Add(119)
-        _lquery.Add(120)
-        _lquery.Add(121)
-        _lquery.Add(122)
-        _lquery.Add(123)
-        _lquery.Add(124)
-        _lquery.Add(126)
-        _lquery.Add(127)
-        _lquery.Add(128)
-        _lquery.Add(125)
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(113)
+        _lModulos.Add(114)
+        _lModulos.Add(115)
+        _lModulos.Add(116)
+        _lModulos.Add(117)
+        _lModulos.Add(118)
+        _lModulos.Add(119)
+        _lModulos.Add(120)
+        _lModulos.Add(121)
+        _lModulos.Add(122)
+        _lModulos.Add(123)
+        _lModulos.Add(124)
+        _lModulos.Add(126)
+        _lModulos.Add(127)
+        _lModulos.Add(128)
+        _lModulos.Add(125)
         _ListaConteudosPorDisciplina.Add(241, _ListaConteudosAreas)
 
 
         _ListaDisciplinas.Add("461#13#100##6")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(20)
-        _lquery.Add(21)
-        _lquery.Add(22)
-        _lquery.Add(23)
-        _lquery.Add(24)
-        _lquery.Add(25)
-        _lquery.Add(26)
-        _lquery.Add(27)
-        _lquery.Add(28)
-        _lquery.Add(29)
-        _lquery.Add(30)
-        _lquery.Add(31)
-        _lquery.Add(32)
-        _lquery.Add(33)
-        _lquery.Add(34)
-        _lquery.Add(35)
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(20)
+        _lModulos.Add(21)
+        _lModulos.Add(22)
+        _lModulos.Add(23)
+        _lModulos.Add(24)
+        _lModulos.Add(25)
+        _lModulos.Add(26)
+        _lModulos.Add(27)
+        _lModulos.Add(28)
+        _lModulos.Add(29)
+        _lModulos.Add(30)
+        _lModulos.Add(31)
+        _lModulos.Add(32)
+        _lModulos.Add(33)
+        _lModulos.Add(34)
+        _lModulos.Add(35)
         _ListaConteudosPorDisciplina.Add(461, _ListaConteudosAreas)
 
 
         _ListaDisciplinas.Add("631#14#200##6")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3963))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3964))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3965))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3966))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3967))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3968))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3969))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3963))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3964))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3965))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3966))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3967))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3968))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3969))
         _ListaConteudosPorDisciplina.Add(631, _ListaConteudosAreas)
 
         _ListaDisciplinas.Add("693#15#200##6")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3938))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3939))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3940))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3941))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3942))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3943))
-        _lquery.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3944))
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3938))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3939))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3940))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3941))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3942))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3943))
+        _lModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(3944))
         _ListaConteudosPorDisciplina.Add(693, _ListaConteudosAreas)
 
 
@@ -366,11 +366,11 @@ Inherits AtualizacaoHelper
         _ListaDisciplinas.Add("323#20#600##14")
 
         _ListaConteudosAreas = New List(Of Integer)
-        _lquery = _ListaConteudosAreas
-        _lquery.Add(_ModulosConteudosPPendenteClistaMios)
-        _lquery.Add(_ModulosConteudosPPendenteClistaTICO)
-        _lquery.Add(_ModulosConteudosPPendenteClistaOCUP)
-        _lquery = Nothing
+        _lModulos = _ListaConteudosAreas
+        _lModulos.Add(_ModulosConteudosPPendenteClistaMios)
+        _lModulos.Add(_ModulosConteudosPPendenteClistaTICO)
+        _lModulos.Add(_ModulosConteudosPPendenteClistaOCUP)
+        _lModulos = Nothing
         _ListaConteudosPorDisciplina.Add(323, _ListaConteudosAreas)
 
 
