@@ -1,7 +1,6 @@
 Imports System.Text
 Imports GalmelioMais.Core
 #Disable Warning BC42105
-#Disable Warning BC42105
 ''' <summary>
 ''' Holds the one shared routine that fills area 524 of C_Cursos_UFCD_Profissional. The routine
 ''' keeps no state between calls, so each call depends only on its arguments and on what the table
@@ -142,6 +141,4 @@ Public Class AREA_UFCD_524
         End If
     End Sub
 End Class
-#Enable Warning BC42105
-
 #Enable Warning BC42105
