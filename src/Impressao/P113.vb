@@ -111,12 +111,12 @@ Namespace Impressao
 
         End Sub
 
-        Private Sub HashIDAlunoNomeAluno(ByVal l As IEnumerable(Of Integer))
+        Private Sub HashIDAlunoNomeAluno(ByVal idsAlunos As IEnumerable(Of Integer))
             Me.AlunosEnvolvidos = DB.Select( _
                 IdentAluno.Columns.NumeroProcesso + " NumProcesso", _
                 IdentAluno.Columns.Nome _
             ).From(IdentAluno.Schema) _
-            .Where(IdentAluno.Columns.Pk_IdentAluno).In(l) _
+            .Where(IdentAluno.Columns.Pk_IdentAluno).In(idsAlunos) _
             .ExecuteDataSet.Tables(0)
         End Sub
     End Class
