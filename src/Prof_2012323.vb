@@ -190,8 +190,7 @@ Class Prof_2012323
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
             ' A new DateTime with the same fixed value is built on every read.
-            Dim returnDate As New DateTime(2016, 6, 20, 18, 20, 0)
-            Return returnDate
+            Return New DateTime(2016, 6, 20, 18, 20, 0)
         End Get
     End Property
 

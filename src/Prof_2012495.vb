@@ -20,8 +20,7 @@ Friend Class Prof_2012495
 
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
-            Dim _date As New DateTime(2019, 2, 13, 12, 11, 10)
-            Return _date
+            Return New DateTime(2019, 2, 13, 12, 11, 10)
         End Get
     End Property
 

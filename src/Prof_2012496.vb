@@ -18,8 +18,7 @@ Friend Class Prof_2012496
 
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
-            Dim _date As New DateTime(2019, 2, 18, 17, 0, 0)
-            Return _date
+            Return New DateTime(2019, 2, 18, 17, 0, 0)
         End Get
     End Property
 

@@ -13,8 +13,7 @@ Class Prof_2012714
 
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As New DateTime(2026, 9, 14, 17, 0, 0)
-            Return dataCriacao
+            Return New DateTime(2026, 9, 14, 17, 0, 0)
         End Get
     End Property
 

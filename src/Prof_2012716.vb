@@ -15,8 +15,7 @@ Class Prof_2012716
 
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As New DateTime(2026, 10, 21, 12, 0, 0)
-            Return dataCriacao
+            Return New DateTime(2026, 10, 21, 12, 0, 0)
         End Get
     End Property
 

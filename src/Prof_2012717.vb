@@ -13,8 +13,7 @@ Class Prof_2012717
 
     Public ReadOnly Property CreatedOn As DateTime Implements IUpdateBD.CreatedOn
         Get
-            Dim dataCriacao As New DateTime(2026, 10, 26, 12, 0, 0)
-            Return dataCriacao
+            Return New DateTime(2026, 10, 26, 12, 0, 0)
         End Get
     End Property
 
