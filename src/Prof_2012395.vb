@@ -43,13 +43,13 @@ Friend Class Prof_2012395
     ''' Builds the subject list and the per-subject module lists, creates the course once, then
     ''' stamps its official codes. Each string in DisciplinasNovoCurso has fields separated by
     ''' '#'. The first field is the subject key, which must match the key used in
-    ''' ModulosDiscplinas. The second field numbers the entries 1 to 20 in the order they are
+    ''' ModulosDisciplinas. The second field numbers the entries 1 to 20 in the order they are
     ''' added.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoIndustriasAlimentares(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
         Dim DisciplinasNovoCurso As New List(Of String)
         Dim ModelosAvaliacao As New List(Of Integer)
-        Dim ModulosDiscplinas As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosDisciplinas As New Dictionary(Of Integer, List(Of Integer))
         Dim contadorDisciplinas As Integer = 0
 
         Dim nomeCurso As String = "Técnico de Industrias Alimentares (A Partir De 2015/2016)"
@@ -90,7 +90,7 @@ Friend Class Prof_2012395
         DisciplinasNovoCurso.Add("578#1#320##13")
         ' Dictionary.Add throws on a repeated key. Every subject key in this method, including
         ' the four looked-up ones, must be distinct or the whole step fails.
-        With ModulosDiscplinas
+        With ModulosDisciplinas
             Dim lista As New List(Of Integer)
             lista.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             lista.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
@@ -118,7 +118,7 @@ Friend Class Prof_2012395
         listaAux.Add(95)
         listaAux.Add(96)
         listaAux.Add(97)
-        ModulosDiscplinas.Add(399, listaAux)
+        ModulosDisciplinas.Add(399, listaAux)
 
         'TECNOLOGIA DE PROCESSOS
         DisciplinasNovoCurso.Add("331#3#220#21#13")
@@ -132,7 +132,7 @@ Friend Class Prof_2012395
         listaAux2.Add(104)
         listaAux2.Add(105)
         listaAux2.Add(106)
-        ModulosDiscplinas.Add(331, listaAux2)
+        ModulosDisciplinas.Add(331, listaAux2)
 
         'QUÍMICA E FÍSICA DOS ALIMENTOS
         DisciplinasNovoCurso.Add("274#4#220#21#13")
@@ -146,7 +146,7 @@ Friend Class Prof_2012395
         listaAux3.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
         listaAux3.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
         listaAux3.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-        ModulosDiscplinas.Add(274, listaAux3)
+        ModulosDisciplinas.Add(274, listaAux3)
 
 
         'MATÉRIAS-PRIMAS E TRANSFORMAÇÃO ALIMENTAR
@@ -161,7 +161,7 @@ Friend Class Prof_2012395
         listaAux4.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
         listaAux4.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
         listaAux4.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-        ModulosDiscplinas.Add(17, listaAux4)
+        ModulosDisciplinas.Add(17, listaAux4)
 
 
         'CONDIÇÕES FÍSICAS E REQUISITOS LEGAIS
@@ -173,7 +173,7 @@ Friend Class Prof_2012395
         listaAux5.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
         listaAux5.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
         listaAux5.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-        ModulosDiscplinas.Add(401, listaAux5)
+        ModulosDisciplinas.Add(401, listaAux5)
 
         'BASES DE HIGIENE E SANEAMENTO
         DisciplinasNovoCurso.Add("333#7#220#21#13")
@@ -184,7 +184,7 @@ Friend Class Prof_2012395
         listaAux6.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
         listaAux6.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
         listaAux6.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-        ModulosDiscplinas.Add(333, listaAux6)
+        ModulosDisciplinas.Add(333, listaAux6)
 
         'TECNOLOGIA DAS CARNES E DOS PEIXES
         DisciplinasNovoCurso.Add("275#8#220#21#13")
@@ -195,7 +195,7 @@ Friend Class Prof_2012395
         listaAux7.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
         listaAux7.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
         listaAux7.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-        ModulosDiscplinas.Add(275, listaAux7)
+        ModulosDisciplinas.Add(275, listaAux7)
 
 
         'TECNOLOGIA DOS OVOS E DO LEITE E DERIVADOS
@@ -207,7 +207,7 @@ Friend Class Prof_2012395
         listaAux8.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
         listaAux8.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
         listaAux8.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-        ModulosDiscplinas.Add(20, listaAux8)
+        ModulosDisciplinas.Add(20, listaAux8)
 
         'MATEMÁTICA II
         DisciplinasNovoCurso.Add("63#10#220##13")
@@ -218,7 +218,7 @@ Friend Class Prof_2012395
         listaAux9.Add(110)
         listaAux9.Add(111)
         listaAux9.Add(112)
-        ModulosDiscplinas.Add(63, listaAux9)
+        ModulosDisciplinas.Add(63, listaAux9)
 
         'TIC Iniciação - Carga horária: 100
         DisciplinasNovoCurso.Add("810#11#100##13")
@@ -231,7 +231,7 @@ Friend Class Prof_2012395
         listaAux10.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
         listaAux10.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
         listaAux10.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-        ModulosDiscplinas.Add(810, listaAux10)
+        ModulosDisciplinas.Add(810, listaAux10)
 
         DisciplinasNovoCurso.Add("241#12#140##13")
         Dim listaAux11 As New List(Of Integer)
@@ -252,7 +252,7 @@ Friend Class Prof_2012395
         listaAux11.Add(128)
         ' 125 is added after 128. The list is passed on in exactly this order.
         listaAux11.Add(125)
-        ModulosDiscplinas.Add(241, listaAux11)
+        ModulosDisciplinas.Add(241, listaAux11)
 
         DisciplinasNovoCurso.Add("81#13#150##6")
         Dim listaAux12 As New List(Of Integer)
@@ -264,7 +264,7 @@ Friend Class Prof_2012395
         listaAux12.Add(1959)
         listaAux12.Add(1960)
         listaAux12.Add(1961)
-        ModulosDiscplinas.Add(81, listaAux12)
+        ModulosDisciplinas.Add(81, listaAux12)
 
         DisciplinasNovoCurso.Add("316#14#150##6")
         Dim listaAux13 As New List(Of Integer)
@@ -295,7 +295,7 @@ Friend Class Prof_2012395
         listaAux13.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896))
         listaAux13.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
         listaAux13.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
-        ModulosDiscplinas.Add(316, listaAux13)
+        ModulosDisciplinas.Add(316, listaAux13)
 
         DisciplinasNovoCurso.Add("461#15#200##6")
         Dim listaAux14 As New List(Of Integer)
@@ -315,7 +315,7 @@ Friend Class Prof_2012395
         listaAux14.Add(33)
         listaAux14.Add(34)
         listaAux14.Add(35)
-        ModulosDiscplinas.Add(461, listaAux14)
+        ModulosDisciplinas.Add(461, listaAux14)
 
 
         ' Each missing general subject ends the method without creating the course, and all
@@ -328,27 +328,27 @@ Friend Class Prof_2012395
         ' General subjects are added with 0 in the hours field, a last field of 14 and an
         ' empty module list.
         DisciplinasNovoCurso.Add(pkDisciplinaUFCD & "#16#0##14")
-        ModulosDiscplinas.Add(pkDisciplinaUFCD, New List(Of Integer))
+        ModulosDisciplinas.Add(pkDisciplinaUFCD, New List(Of Integer))
 
         If pkDisciplinaVocacional = 0 Then
             Exit Sub
         End If
 
         DisciplinasNovoCurso.Add(pkDisciplinaVocacional & "#17#0##14")
-        ModulosDiscplinas.Add(pkDisciplinaVocacional, New List(Of Integer))
+        ModulosDisciplinas.Add(pkDisciplinaVocacional, New List(Of Integer))
 
         If pkDisciplinaCultura = 0 Then
             Exit Sub
         End If
 
         DisciplinasNovoCurso.Add(pkDisciplinaCultura & "#18#0##14")
-        ModulosDiscplinas.Add(pkDisciplinaCultura, New List(Of Integer))
+        ModulosDisciplinas.Add(pkDisciplinaCultura, New List(Of Integer))
 
         If pkDisciplinaFCT = 0 Then
             Exit Sub
         End If
         DisciplinasNovoCurso.Add(pkDisciplinaFCT & "#19#0##14")
-        ModulosDiscplinas.Add(pkDisciplinaFCT, New List(Of Integer))
+        ModulosDisciplinas.Add(pkDisciplinaFCT, New List(Of Integer))
 
 
         'FORMAÇÃO CIVICA
@@ -357,10 +357,10 @@ Friend Class Prof_2012395
         listaAux15.Add(idModuloUFCDFromacaoBase)
         listaAux15.Add(idModuloUFCDFromacaoGeral)
         listaAux15.Add(idModuloUFCDFromacaoEspecifica)
-        ModulosDiscplinas.Add(323, listaAux15)
+        ModulosDisciplinas.Add(323, listaAux15)
 
         'Criação do Curso Tecnico Industrias Alimentares
-        Dim pkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeCurso, anoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, DisciplinasNovoCurso, ModulosDiscplinas, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012395")
+        Dim pkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeCurso, anoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, DisciplinasNovoCurso, ModulosDisciplinas, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012395")
 
         ' CriaNovoCurso does not receive these values, so they are written afterwards on the
         ' returned key. Area and reference codes are stored as text, and the internal code as
