@@ -66,9 +66,9 @@ Friend Class Prof_2012395
         Dim pkDisciplinaFCT As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999994)
 
         ' These three module ids are used only by the Formação Cívica entry at the end.
-        Dim idModuloUFCDFromacaoBase As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
-        Dim idModuloUFCDFromacaoGeral As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
-        Dim idModuloUFCDFromacaoEspecifica As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
+        Dim idModuloUFCDFormacaoBase As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
+        Dim idModuloUFCDFormacaoGeral As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
+        Dim idModuloUFCDFormacaoEspecifica As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
 
 
         Dim sqlVerificaCurso As String = ""
@@ -354,9 +354,9 @@ Friend Class Prof_2012395
         'FORMAÇÃO CIVICA
         DisciplinasNovoCurso.Add("323#20#600##14")
         Dim listaAux15 As New List(Of Integer)
-        listaAux15.Add(idModuloUFCDFromacaoBase)
-        listaAux15.Add(idModuloUFCDFromacaoGeral)
-        listaAux15.Add(idModuloUFCDFromacaoEspecifica)
+        listaAux15.Add(idModuloUFCDFormacaoBase)
+        listaAux15.Add(idModuloUFCDFormacaoGeral)
+        listaAux15.Add(idModuloUFCDFormacaoEspecifica)
         ModulosDisciplinas.Add(323, listaAux15)
 
         'Criação do Curso Tecnico Industrias Alimentares
