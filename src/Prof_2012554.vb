@@ -48,7 +48,7 @@ Class Prof_2012554
         Check_FrancesContinuacao(LCodC)
         Check_AlemaoContinuacao(LCodC)
         Check_FrancesIniciacao(LCodC)
-        Check_AlemaoiIniciacao(LCodC)
+        Check_AlemaoIniciacao(LCodC)
         Check_EducacaoFisica(LCodC)
 
     End Sub
@@ -189,7 +189,7 @@ Class Prof_2012554
         Next CodC
     End Sub
 
-    Private Sub Check_AlemaoiIniciacao(ByVal LCodC As List(Of Integer))
+    Private Sub Check_AlemaoIniciacao(ByVal LCodC As List(Of Integer))
         Dim PKModulo1Ano = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6398)
         Dim PKModulo2Ano = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6399)
         Dim PKModulo3Ano = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6400)
