@@ -51,7 +51,7 @@ Friend Class Prof_2012529
 
         ' Arguments are the internal course code, the training area and the reference code. For
         ' this course the reference code is the area times 1000 plus 1: 212 becomes 212001.
-        CriaNovoCursoIterpretacaoAnimacaoCircense("SubSonicProvider", 90115, 212, 212001)
+        CriaNovoCursoInterpretacaoAnimacaoCircense("SubSonicProvider", 90115, 212, 212001)
 
         ' Same area, 212, with reference code 212002 and the next internal code, 90116. Internal
         ' and reference codes must stay distinct between the two courses.
@@ -69,7 +69,7 @@ Friend Class Prof_2012529
     ''' reruns do nothing. If the course is found, nothing is updated, including the training-area
     ''' tags.
     ''' </summary>
-    Private Sub CriaNovoCursoIterpretacaoAnimacaoCircense(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
+    Private Sub CriaNovoCursoInterpretacaoAnimacaoCircense(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
 
         Dim cursos As List(Of String)
         Dim PKModulosPorDisciplina As List(Of Integer)
