@@ -101,7 +101,7 @@ Class Prof_2012696
         Dim consulta As String
         Dim parameters As Object
         Dim resultados As DataTable
-        Dim listaMatrises As List(Of Integer)
+        Dim listaMatrizes As List(Of Integer)
 
         ' Selects matrices of subject 316 in course 90146 that hold the module with internal code
         ' 4886. ABS lets a course stored as -90146 match as well. GROUP BY returns each matrix
@@ -120,12 +120,12 @@ Class Prof_2012696
         parameters = SQL.EmptyParam
         resultados = SQL.Q(BdItem.Profissionais, consulta, parameters)
         ' When no matrix matches, the list is empty and the loop inserts nothing.
-        listaMatrises = resultados.ColumnAsList(Of Integer)("FK_MatrizCurricular")
+        listaMatrizes = resultados.ColumnAsList(Of Integer)("FK_MatrizCurricular")
 
         '--------------------------------------------------------------------------------
         '   Inserir em cada matriz de curso 
         '--------------------------------------------------------------------------------
-        For Each pkMatriz As Integer In listaMatrises
+        For Each pkMatriz As Integer In listaMatrizes
             Actualizacoes_Funcoes2.InsereModuloComMatriz(pkMatriz,
                                                         15,
                                                         "",
