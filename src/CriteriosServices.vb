@@ -25,7 +25,7 @@ Public Class CriteriosServices
     ''' </summary>
     Public Function GetCriterios(d As rDisciplina, anoLetivo As Integer) As List(Of CriterioDominio)
         Dim dColl As DAL.DominioCollection = DAL.DB.Select.From(DAL.Dominio.Schema).Where(DAL.Dominio.Columns.Fk_Disciplina).IsEqualTo(d.idDisciplina).And(DAL.Dominio.Columns.Fk_Grupo).IsEqualTo(d.idGrupo).And(DAL.Dominio.Columns.AnoLetivo).IsEqualTo(anoLetivo).OrderAsc(DAL.Dominio.Columns.Ordem).ExecuteAsCollection(Of DAL.DominioCollection)()
-        Dim iDominioDiscinct = dColl.Distinct(DAL.Dominio.Columns.Pk_Dominios)
+        Dim iDominioDistinct = dColl.Distinct(DAL.Dominio.Columns.Pk_Dominios)
         Dim ListaRetorno As New List(Of CriterioDominio)
         Using session = SisoDB.GetSession
             For Each rdominio In dColl
