@@ -8,11 +8,11 @@ Partial Public Class Actualizacoes_Scripts_Modulos
         Dim strSql As String = "SELECT PK_ModuloCurricular, CodigoInterno "
         strSql += "FROM C_ModuloCurricular "
         strSql += "WHERE (PK_ModuloCurricular = 1)"
-        Dim db As DataTable = SQL.Q(BdItem.Principal, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(BdItem.Principal, strSql, SQL.EmptyParam)
 
         ' A null or missing CodigoInterno counts as 0. Any other value means the migration already
         ' ran, so nothing is rebuilt.
-        If db.Rows.Count > 0 AndAlso db.Rows(0).Try("CodigoInterno", 0) <> 0 Then Return
+        If dt.Rows.Count > 0 AndAlso dt.Rows(0).Try("CodigoInterno", 0) <> 0 Then Return
 
         ' Any leftover table is dropped before it is regenerated.
         If Actualizacoes_Funcoes.VerificaExisteTabela("TMP_ModuloCurricular", NomeProvider) = True Then
