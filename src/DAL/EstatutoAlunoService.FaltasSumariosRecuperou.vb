@@ -61,7 +61,7 @@ Partial Public Class EstatutoAlunoService
         strSql &= "WHERE (" & EstatutoAlunoSumarioRecupera.Fk_MediaCorretivaColumn.QualifiedName & " IN (" & strSql22 & ")) "
         strSql &= "OR (" & EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName & " IN (" & strSql2 & ")) "
 
-        Dim dtEstStart As DataTable = SQL.Q(1, strSql, SQL.EmptyParam)
+        Dim dtEstStart As DataTable = SQL.Q([Shared].BdItem.Principal, strSql, SQL.EmptyParam)
 
         Dim ls As List(Of Integer) = New List(Of Integer)
 
@@ -109,7 +109,7 @@ Partial Public Class EstatutoAlunoService
 
         strSql &= "WHERE (" & EstatutoAlunoSumarioRecupera.Pk_EstatutoAlunoSumarioRecuperaColumn.QualifiedName & " IN " & UtilService.BuildIN(ls, "") & ")"
 
-        Dim dt As DataTable = SQL.Q(1, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q([Shared].BdItem.Principal, strSql, SQL.EmptyParam)
         ' May hold repeats, so it is made distinct before it goes into the IN list.
         Dim LFdistribuicaomod As List(Of Integer) = dt.ColumnAsList("Fk_DistribuicaoModulo")
 
@@ -129,7 +129,7 @@ Partial Public Class EstatutoAlunoService
             ' GROUP BY leaves one row per module and curriculum pair for the dictionary.
             Sql2 &= "GROUP BY " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & ", " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " "
 
-            Dim dtdist As DataTable = SQL.Q(1, Sql2, SQL.EmptyParam)
+            Dim dtdist As DataTable = SQL.Q([Shared].BdItem.Principal, Sql2, SQL.EmptyParam)
 
             If dtdist.Rows.Count > 0 Then
                 dictdist = dtdist.ToDictionary(Of Integer, Integer)("Pk_DistribuicaoModulo", "Fk_MatrizCurricular")

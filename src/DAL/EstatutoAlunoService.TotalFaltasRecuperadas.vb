@@ -153,7 +153,7 @@ Partial Public Class EstatutoAlunoService
         ' stays empty and nothing is skipped below.
         If listFaltasRecuperadasMCEmFichaDisciplinaNAOAPAGAR.Any() OrElse listFaltasRecuperadasPREmFichaDisciplinaNAOAPAGAR.Any() Then
 
-            dtSumarioRecuperaNaoApagar = Q(1, sqlQueryNaoApagar +
+            dtSumarioRecuperaNaoApagar = Q([Shared].BdItem.Principal, sqlQueryNaoApagar +
                        " AND (" &
                        String.Join(" OR ",
                            New String() {

@@ -142,7 +142,7 @@ Namespace DAL
                 sSQl = sSQl & Tables.Matricula & " ON " & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = " & Matricula.Pk_MatriculaColumn.QualifiedName & " "
                 sSQl = sSQl & "WHERE (" & LinhaMatricula.Fk_OfertaTurnoColumn.QualifiedName & " IN " & UtilService.BuildIN(OfertasTurnoConsideradas, "") & ") AND (" & Matricula.Fk_AlunoColumn.QualifiedName & " = @MFk_Aluno) "
 
-                Dim tabelaX As DataTable = SQL.Q(1, sSQl, SQL.Parameter(Of Integer)("MFk_Aluno", Matricula.Fk_Aluno))
+                Dim tabelaX As DataTable = SQL.Q([Shared].BdItem.Principal, sSQl, SQL.Parameter(Of Integer)("MFk_Aluno", Matricula.Fk_Aluno))
 
                 Dim DicSumariosPorModuloPorOfertaTurno As New Dictionary(Of Integer, Tuple(Of Integer, Double))
 

@@ -101,7 +101,7 @@ Partial Public Class ImpressoesServiceNew
         strSQL += LinhaMatricula.Fk_MatriculaColumn.QualifiedName & ", " & TempoTipoFaltum.HoraInicioColumn.QualifiedName & ", " & TempoTipoFaltum.HoraTermoColumn.QualifiedName & " "
         strSQL += "ORDER BY " & LinhaMatriculaFaltum.Columns.DataFalta & " "
 
-        Dim dtFaltas As DataTable = SQL.Q(1, strSQL,
+        Dim dtFaltas As DataTable = SQL.Q(BdItem.Principal, strSQL,
                                      SQL.Parameter("IDMatricula", IDMatricula))
 
         ' Module positions for every subject of the enrolment, loaded once and searched in memory

@@ -209,7 +209,7 @@ Namespace DAL
             sql &= "WHERE (" & LinhaMatriculaModulo.Pk_LinhaMatriculaModuloColumn.QualifiedName & " IN " & UtilService.BuildIN(LPKsLMM, "") & ") "
             sql &= "GROUP BY " & LinhaMatriculaModulo.Pk_LinhaMatriculaModuloColumn.QualifiedName & " "
 
-            Dim DT As DataTable = Q(1, sql, EmptyParam)
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, sql, EmptyParam)
             DicionarioLMMEoDataM = DT.ToDictionary(Of Integer, Date)("Pk_LinhaMatriculaModulo", "DataM")
 
             Return DicionarioLMMEoDataM
@@ -222,7 +222,7 @@ Namespace DAL
             ' removes repeats.
             SQL &= "WHERE (" & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = @FKMatricula) AND (" & LinhaMatricula.Fk_SituacaoMatriculaColumn.QualifiedName & " = 1) "
             SQL &= "GROUP BY " & LinhaMatricula.Pk_LinhaMatriculaColumn.QualifiedName & " "
-            Dim DT As DataTable = Q(1, SQL, Parameter("FKMatricula", FKMatricula))
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("FKMatricula", FKMatricula))
             Return DT.Rows.Count > 0
         End Function
 
@@ -307,7 +307,7 @@ Namespace DAL
             SQL &= "GROUP BY " & Matricula.Fk_AlunoColumn.QualifiedName & ", " & Matricula.Pk_MatriculaColumn.QualifiedName & ", " & Matricula.EscalaoAseColumn.QualifiedName & ", " & Matricula.EscalaoAbonoFamiliaColumn.QualifiedName & ", " & SituacaoMatricula.AbreviaturaColumn.QualifiedName & " "
             SQL &= "HAVING (" & SituacaoMatricula.AbreviaturaColumn.QualifiedName & " = 'MT') AND (" & Matricula.Fk_AlunoColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaIDAlunosNovos, "") & ") "
 
-            Dim DT As DataTable = Q(1, SQL, Parameter("IDTurma", IDTurma))
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("IDTurma", IDTurma))
 
             ' When no listed student has such an enrolment there is nothing to carry over, so the
             ' second query is skipped.
@@ -327,7 +327,7 @@ Namespace DAL
             SQL &= "GROUP BY " & Matricula.Fk_AlunoColumn.QualifiedName & ", " & Matricula.Pk_MatriculaColumn.QualifiedName & " "
             SQL &= "HAVING (" & Matricula.Fk_AlunoColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaIDAlunosNovos, "") & ") "
 
-            Dim DT2 As DataTable = Q(1, SQL, Parameter("IDTurma", IDTurma))
+            Dim DT2 As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("IDTurma", IDTurma))
 
             'Para cada aluno Novo Verificar se estava matriculado com Modulos no ano anterior
             'e se estiver recupera os pergutnas.
@@ -415,7 +415,7 @@ Namespace DAL
             SQL &= "GROUP BY " & Turma.Fk_AnoColumn.QualifiedName & ", CAST(" & Matricula.ObservacoesColumn.QualifiedName & " AS VARCHAR(8000)) "
             SQL &= "ORDER BY " & Turma.Fk_AnoColumn.QualifiedName & " "
 
-            Dim DT As DataTable = Q(1, SQL, Parameter("FKAluno", FKAluno))
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("FKAluno", FKAluno))
 
             For Each DR As DataRow In DT.Rows
                 Dim Obs As String = DR.Try("OBS", "")
@@ -785,7 +785,7 @@ Namespace DAL
             SQL &= "WHERE (M_Turma.AnoLectivo = @AnoLet) AND (M_Turma.FK_Ano = @FKAno) AND (FK_Aluno = @FKAluno) AND (NumeroOfertaCurso = @NTurma) AND (ISNULL(M_Matricula.AgrupadorDeMatricula, '') <> '') "
 
 
-            Dim DT As DataTable = Q(1, SQL, Parameter("AnoLet", AnoLectivoAnterior - 1), _
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("AnoLet", AnoLectivoAnterior - 1), _
                                     Parameter("FKAno", FKAnoTurma - 1), _
                                     Parameter("FKAluno", FKAluno), Parameter("NTurma", NumOferCur))
 
@@ -806,7 +806,7 @@ Namespace DAL
             SQL &= "WHERE (M_OfertaCurricular.FK_Turma = @FKTurma) AND (FK_Aluno = @FKAluno) "
             SQL &= "ORDER BY DataMatricula DESC "
 
-            Dim DT As DataTable = Q(1, SQL, Parameter("FKTurma", FKTurma), Parameter("FKAluno", FKAluno))
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("FKTurma", FKTurma), Parameter("FKAluno", FKAluno))
 
             ' True only when the student has two or more enrolments in the class. The grouper then
             ' comes from the one with the latest DataMatricula.

@@ -99,7 +99,7 @@ Partial Public Class ModuloServiceNew
 
         End If
 
-        Dim DTQuery As DataTable = SQL.Q(1, QueryString,
+        Dim DTQuery As DataTable = SQL.Q(BdItem.Principal, QueryString,
                                          Parameter("AnoLetivo", AnoLetivo),
                                          Parameter("FKEscola", FKEscola))
 
