@@ -88,13 +88,6 @@ Public NotInheritable Class SQL
     End Function
 
     ''' <summary>
-    ''' As Q for a BdItem given by its number.
-    ''' </summary>
-    Public Shared Function Q(bd As Integer, sql As String, ParamArray parameters() As Object) As DataTable
-        Return Q(CType(bd, BdItem), sql, parameters)
-    End Function
-
-    ''' <summary>
     ''' Executes sql and returns the number of rows it affected.
     ''' </summary>
     Public Shared Function X(connectionString As String, sql As String, ParamArray parameters() As Object) As Integer
@@ -110,10 +103,6 @@ Public NotInheritable Class SQL
 
     Public Shared Function X(bd As BdItem, sql As String, ParamArray parameters() As Object) As Integer
         Return Execute(GetConnectionString(bd), sql, Nothing, parameters)
-    End Function
-
-    Public Shared Function X(bd As Integer, sql As String, ParamArray parameters() As Object) As Integer
-        Return X(CType(bd, BdItem), sql, parameters)
     End Function
 
     Private Shared Function Execute(connectionString As String, sql As String, timeoutSeconds As Integer?, parameters() As Object) As Integer
