@@ -256,7 +256,7 @@ Partial Public Class CursoService
                 ' Discipline 323 replaces the 10% result with 5% of the same base, for example
                 ' ceil(120 * 0.05) = 6. In forced-total mode this drops the per-row rounding used
                 ' above and applies one rounding to the summed converted hours.
-                If PK_Disciplina = 323 Then
+                If PK_Disciplina = BriteRix.Disciplina.FCT Then
                     ' Definição da Percentagem de Faltas para a Disciplina de Desporto Educacional
 
                     If SumariosPorHoraInicioFim Then
@@ -423,7 +423,7 @@ Partial Public Class CursoService
                 Next
 
                 Dim PercentagemFaltasAAvaliar As Double = 0.0
-                If PK_Disciplina = 323 Then
+                If PK_Disciplina = BriteRix.Disciplina.FCT Then
                     PercentagemFaltasAAvaliar = PercentagemDesporto
                 Else
                     PercentagemFaltasAAvaliar = PercentagemFaltas
@@ -460,7 +460,7 @@ Partial Public Class CursoService
             ' by the summary row appended below.
             Select Case TipoMXPortaria235
                 Case UtilService.TipoConfigMXPortaria235.FaltasPorCurso, UtilService.TipoConfigMXPortaria235.FaltasPorAnoCurricular
-                    For Each Elem In From dto_carhorario In Lista Where dto_carhorario.PK_ComponenteFormacao = 14 AndAlso dto_carhorario.PK_Disciplina <> 323
+                    For Each Elem In From dto_carhorario In Lista Where dto_carhorario.PK_ComponenteFormacao = 14 AndAlso dto_carhorario.PK_Disciplina <> BriteRix.Disciplina.FCT
                         Elem.Maximo_Faltas = 0
                     Next
             End Select

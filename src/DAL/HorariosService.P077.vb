@@ -222,7 +222,7 @@ Namespace DAL
                 Dim CorrectProgramText As String = ""
                 Dim LEntidadProfessor As New List(Of Integer)
                 ' Subject 323 gets no row here, so it never appears in any student's subject list.
-                If r.Pk_Disciplina = 323 Then
+                If r.Pk_Disciplina = BriteRix.Disciplina.FCT Then
 
                 Else
                     Dim LProfessores = Ps.DaListaProfessoresTurmaDisciplina(r.Pk_OfertaCurricular)

@@ -121,7 +121,7 @@ Public Class ImpressoesServiceNew2
             IDDisciplina = CInt(Linha(0))
             NomeCurto = Linha(1)
             IDComponenteFormacao = CInt(Linha(2))
-            isFCT = IDDisciplina = 323
+            isFCT = IDDisciplina = BriteRix.Disciplina.FCT
 
             ' Filters on component as well as subject, because the same subject ID can appear
             ' under more than one component.

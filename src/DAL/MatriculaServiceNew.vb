@@ -489,7 +489,7 @@ Namespace DAL
 
             ' Discipline 323 is excluded, and only disciplines with situation "X" are taken, apart
             ' from the two fictitious ones below.
-            For Each L As DTODisciplinaTurmaAluno In ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> 323)
+            For Each L As DTODisciplinaTurmaAluno In ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> BriteRix.Disciplina.FCT)
 
                 If L.Situacao_Matricula <> "X" Then
                     Continue For
@@ -613,7 +613,7 @@ Namespace DAL
             For Each TD As DTODisciplinasTurma In TS.DaListaDisciplinasTurma(IDTurma, 0.0, False)
 
                 ' Discipline 323 is left out of both the list and the count.
-                If TD.Pk_Disciplina = 323 Then Continue For
+                If TD.Pk_Disciplina = BriteRix.Disciplina.FCT Then Continue For
 
                 TTDisciplinas = TTDisciplinas + 1
 

@@ -153,7 +153,7 @@ Public Class TurmaService
             If idTurma = 0 Then Continue For
             For Each r As DataRow In DaListaDisciplinasTurmaDataTable(idTurma, 1).Rows
                 Dim pk As Integer = CInt(r("PK_Disciplina"))
-                If (Not IncluiTodas AndAlso pk = 323) OrElse Not vistas.Add(pk) Then Continue For
+                If (Not IncluiTodas AndAlso pk = BriteRix.Disciplina.FCT) OrElse Not vistas.Add(pk) Then Continue For
                 res.Add(pk & "#" & If(IsDBNull(r("NomeAbreviado")), "", CStr(r("NomeAbreviado"))))
             Next
         Next
