@@ -118,11 +118,9 @@ Public Class AREA_UFCD_727
         query.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) VALUES ('10177', 'Sistemas de gestão kaizen aplicados à farmácia', '25', '727366', '727', 'Ciências Farmacêuticas', 'Tècnico/a Auxiliar de Farmácia', 'Nível 4', 'Nivel 4', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
         query.Append("INSERT INTO [dbo].[C_Cursos_UFCD_Profissional] (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn , ModifiedBy) VALUES ('10178', 'Plantas medicinais e fitoterapia', '25', '727366', '727', 'Ciências Farmacêuticas', 'Tècnico/a Auxiliar de Farmácia', 'Nível 4', 'Nivel 4', 'Tecnológica', '', GETDATE(), '" & VersaoAtualizacao & "', GETDATE(), '" & VersaoAtualizacao & "')")
 
-        ' Passed with the single ExecuteSQL call that runs all 67 inserts together.
-        Dim commandTimeout As Integer = 6000
-        ' Runs the whole batch in a single call, with the timeout set above. No result is read
-        ' back, so this method does not confirm how many rows were written.
-        Actualizacoes_Funcoes.ExecuteSQL(GetInstance(NomeProvider).DefaultConnectionString, query.ToString, commandTimeout)
+        ' Runs the whole batch in a single call. No result is read back, so this method does not
+        ' confirm how many rows were written.
+        Actualizacoes_Funcoes.ExecuteSQL(GetInstance(NomeProvider).DefaultConnectionString, query.ToString, 6000)
     End Sub
 
 End Class
