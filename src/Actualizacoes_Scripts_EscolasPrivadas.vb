@@ -144,7 +144,7 @@ Public Class Actualizacoes_Scripts_EscolasPrivadas
         ' The rows land in whichever database the provider named by NomeProvider points to. The
         ' SQL text takes no values from outside this method, so the list changes only by editing
         ' this file.
-        SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, s.ToString(), 6000, {SQL.EmptyParam}.ToArray())
+        SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, s.ToString(), 6000, {SQL.EmptyParam})
     End Sub
 
 End Class
