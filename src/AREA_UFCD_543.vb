@@ -15,9 +15,7 @@ Public Class AREA_UFCD_543
             Dim sb As String = GalmelioMais.Core.EmbeddedResourceLoader.LoadEmbeddedText("AREA_UFCD_543.csv")
 
             ' Every occurrence of the text VersaoAtualizacao in the script is replaced.
-            Dim sb_replace As String = sb.Replace("VersaoAtualizacao", VersaoAtualizacao)
-
-            BriteRix.Actualizacoes_Funcoes.ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb_replace)
+            BriteRix.Actualizacoes_Funcoes.ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.Replace("VersaoAtualizacao", VersaoAtualizacao))
 
         End If
 
