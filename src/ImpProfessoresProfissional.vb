@@ -33,7 +33,6 @@ Public Class ImpProfessoresProfissional
         ' Only teachers with a non-empty NumeroContribuinte are read, because that number is the
         ' first key for matching identity records.
         Dim dtProfessores = SQL.Q(cnnP, "SELECT * FROM P_Professor WHERE (Apagado = 0) AND (NOT NumeroContribuinte IS NULL) AND (NumeroContribuinte <> '') ORDER BY Nome")
-        Dim cont As Integer = 0
         Dim idProfProf As Integer
         Dim NIF As String
         Dim nome As String
@@ -52,7 +51,6 @@ Public Class ImpProfessoresProfissional
             BI = r.Try("NumeroIdentificacao", "")
 
             InsereProfessor(idProfProf, nome, nomeR, NIF, email, telefone, BI, FKPerfilDocente)
-            cont += 1
         Next
         Return Equivalencia
     End Function

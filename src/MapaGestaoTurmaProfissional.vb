@@ -135,7 +135,6 @@ Public Class MapaGestaoTurmaProfissional
                         first = False
                     End If
                     Dim nomeColuna As String
-                    Dim mod1 As Modulo = moduloItem
                     ' The column name is module code, "-", discipline sigla, so "M1" in "MAT"
                     ' gives "M1-MAT". DataTable rejects a repeated column name. GetDados keeps
                     ' module codes distinct per discipline and disciplines distinct per class,
