@@ -208,7 +208,6 @@ Public Class Entidade
     Public Function DaQueryListaPK_AlunosFiltroTexto(ByVal Procura As String, ByVal IDEscola As Integer) As String
         Dim UtilS As New UtilService
         Dim IDINFO As String = UtilS.DaNomeBaseDados("SubSonicProviderIdentificacao")
-        Dim Q1 As String
         ' Each space-separated word becomes a %word% segment, so "ana silva" gives
         ' "%ana%%silva%". That matches "ana" followed somewhere later by "silva", so word
         ' order matters. Repeated spaces produce empty segments ("%%"), which match anything.
@@ -231,7 +230,7 @@ Public Class Entidade
         ' The database name from the provider setting qualifies every table, as
         ' [db].[dbo].table. This lets the returned text run on a connection whose default
         ' database is a different one. Only the SQL text is returned; the caller executes it.
-        Q1 = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " " & _
+        Return "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " " & _
              "FROM [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & " " & _
              "WHERE ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Fk_Escola & " = " & IDEscola & ") " & _
              "AND (([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Nome & " LIKE '" & Filtro & "') " & _
@@ -244,7 +243,6 @@ Public Class Entidade
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.OutroDocIdent & " LIKE '" & Filtro & "') " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NArquivoMorto & " LIKE '" & Filtro & "')) " & _
              "GROUP BY [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " "
-        Return Q1
     End Function
 
 
@@ -255,8 +253,7 @@ Public Class Entidade
     Public Function DaQueryListaPK_AlunosFiltroNumero(ByVal Procura As Integer, ByVal IDEscola As Integer) As String
         Dim UtilS As New UtilService
         Dim IDINFO As String = UtilS.DaNomeBaseDados("SubSonicProviderIdentificacao")
-        Dim Q1 As String
-        Q1 = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " " & _
+        Return "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " " & _
              "FROM [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & " " & _
              "WHERE ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Fk_Escola & " = " & IDEscola & ") " & _
              "AND (([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NumeroProcesso & " = " & Procura & ") " & _
@@ -266,7 +263,6 @@ Public Class Entidade
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NFiscalPAI & " = " & Procura & ") " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NArquivoMorto & " = '" & Procura & "')) " & _
              "GROUP BY [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " "
-        Return Q1
     End Function
 
     ''' <summary>
