@@ -39,11 +39,11 @@ Public Class AREA_UFCD_342_V2
         ' the key only folds repeated keys together; only the row count is looked at afterwards.
         SQL = "SELECT PK_Curso_UFCD_Profissional FROM C_Cursos_UFCD_Profissional WHERE (CodigoArea = '342') AND (CodigoReferencia = '342360') GROUP BY PK_Curso_UFCD_Profissional"
         ' The result is used only for its row count; the key values it returns are never read.
-        Dim TB_Teste As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
+        Dim DtExiste As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL)
         ' Any row returned ends the routine before the quote escaping and before anything is
         ' written, so running the update again leaves the table as it was. Only an empty result
         ' leads on to the insert.
-        If TB_Teste.Rows.Count <> 0 Then Exit Sub
+        If DtExiste.Rows.Count <> 0 Then Exit Sub
         'Fim da verificacao
 
         VersaoAtualizacao = Replace(VersaoAtualizacao, "'", "''")

@@ -25,12 +25,12 @@ Public Class AREA_UFCD_727
         ' Reads through the connection string resolved from NomeProvider. The inserts below
         ' resolve it again from the same name, so the check and the writes target the same
         ' database.
-        Dim dt0 As DataTable = GalmelioMais.Core.SQL.Q(GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim DtExiste As DataTable = GalmelioMais.Core.SQL.Q(GetInstance(NomeProvider).DefaultConnectionString, _
                                                                    STRSQLVerifica)
         ' Any existing row with CodigoArea 727 stops the whole method, so this is all or nothing:
         ' if even one unit of the area is present, none of the 67 rows below is added, including
         ' ones that are missing. Rerunning after a full insert therefore adds no duplicates.
-        If dt0.Rows.Count <> 0 Then Exit Sub
+        If DtExiste.Rows.Count <> 0 Then Exit Sub
 
         ' Doubles every single quote so the version text stays inside the SQL string literals it
         ' is pasted into below. This must happen before any row is appended. The parameter is
