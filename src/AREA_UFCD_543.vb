@@ -12,10 +12,10 @@ Public Class AREA_UFCD_543
         If GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL).Rows.Count = 0 Then
 
 
-            Dim sb As String = GalmelioMais.Core.EmbeddedResourceLoader.LoadEmbeddedText("AREA_UFCD_543.csv")
+            Dim Script As String = GalmelioMais.Core.EmbeddedResourceLoader.LoadEmbeddedText("AREA_UFCD_543.csv")
 
             ' Every occurrence of the text VersaoAtualizacao in the script is replaced.
-            BriteRix.Actualizacoes_Funcoes.ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sb.Replace("VersaoAtualizacao", VersaoAtualizacao))
+            BriteRix.Actualizacoes_Funcoes.ExecuteSQL(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, Script.Replace("VersaoAtualizacao", VersaoAtualizacao))
 
         End If
 

@@ -131,9 +131,9 @@ Partial Public Class Actualizacoes_Funcoes3
                 Dim idOfertaCurricular As Integer = drDisciplinas.Try("IDOfertaCurricular", 0)
                 Dim idDisciplina As Integer = drDisciplinas.Try("IDDisciplina", 0)
 
-                For Each dr1 As DataRow In dtMatriculas.Select("FK_Aluno = " & idAluno & " AND NumeroOfertaCurso = " & idNumeroOferta & " AND FK_OfertaCurricular = " & idOfertaCurricular & " AND FK_Disciplina = " & idDisciplina & "")
+                For Each drMatriculas As DataRow In dtMatriculas.Select("FK_Aluno = " & idAluno & " AND NumeroOfertaCurso = " & idNumeroOferta & " AND FK_OfertaCurricular = " & idOfertaCurricular & " AND FK_Disciplina = " & idDisciplina & "")
                     DisciplinasComNota += 1
-                    Dim ClassificacaoFinal As Double = dr1.Try("ClassificacaoFinal", 0R)
+                    Dim ClassificacaoFinal As Double = drMatriculas.Try("ClassificacaoFinal", 0R)
                     If ClassificacaoFinal < 10 Then
                         cNEG += 1
                     Else

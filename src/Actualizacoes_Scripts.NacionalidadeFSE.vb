@@ -12,10 +12,10 @@ Partial Public Class Actualizacoes_Scripts
     ''' recreated.
     ''' </summary>
     Public Shared Sub VerificaScriptCriarTabelaTMP_ModuloCurricularCorreuBem(NomeProvider As String)
-        Dim parametro As New ModuloCurricular(1)
+        Dim primeiroModulo As New ModuloCurricular(1)
         ' Any nonzero value ends the method here. Only a zero value goes on to the drop and
         ' rebuild below.
-        If parametro.CodigoInterno <> 0 Then Exit Sub
+        If primeiroModulo.CodigoInterno <> 0 Then Exit Sub
         ' The drop is guarded by the existence check so that a missing table does not make DROP
         ' TABLE fail before the rebuild.
         If Actualizacoes_Funcoes.VerificaExisteTabela("TMP_ModuloCurricular", NomeProvider) Then

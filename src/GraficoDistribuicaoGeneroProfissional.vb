@@ -352,8 +352,8 @@ Public Class GraficoDistribuicaoGeneroProfissional
         ''' The divisor is males plus females in the chosen statuses. An empty list gives 0.
         ''' </summary>
         Private Function ContaPorSituacao(ByVal situacoes As List(Of String)) As Integer
-            Dim a = Me.Contagens.Where(Function(x) situacoes.Contains(x.Situacao)).Sum(Function(x) x.Masculino)
-            Return a + Me.Contagens.Where(Function(x) situacoes.Contains(x.Situacao)).Sum(Function(x) x.Feminino)
+            Dim masculinos = Me.Contagens.Where(Function(x) situacoes.Contains(x.Situacao)).Sum(Function(x) x.Masculino)
+            Return masculinos + Me.Contagens.Where(Function(x) situacoes.Contains(x.Situacao)).Sum(Function(x) x.Feminino)
         End Function
 
     End Class

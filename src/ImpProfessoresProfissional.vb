@@ -60,25 +60,25 @@ Public Class ImpProfessoresProfissional
     ''' matched.
     ''' </summary>
     Private Function VerificaDocenteJaExiste(NIF As String, nome As String) As Integer
-        Dim v = New DALIDENT.Professor(DALIDENT.Professor.Columns.NumeroContribuinte, NIF)
-        If v.IsNew Then v = New DALIDENT.Professor(DALIDENT.Professor.Columns.Nome, nome)
-        Return v.Pk_Professor
+        Dim docente = New DALIDENT.Professor(DALIDENT.Professor.Columns.NumeroContribuinte, NIF)
+        If docente.IsNew Then docente = New DALIDENT.Professor(DALIDENT.Professor.Columns.Nome, nome)
+        Return docente.Pk_Professor
     End Function
 
     Private Sub InsereProfessor(IDProf As Integer, Nome As String, NomeR As String, NIF As String, Email As String, Telefone As String, BI As String, FKPerfilDocente As Integer)
         Dim IDProfIdent = VerificaDocenteJaExiste(NIF, Nome)
         If IDProfIdent = 0 Then
-            Dim g As New DALIDENT.Professor
-            g.Nome = Nome
-            g.NomeReduzido = NomeR
-            g.NumeroContribuinte = NIF
-            g.Email = Email
-            g.Apagado = False
-            g.Telefone = Telefone
-            g.NumID = BI
-            g.Fk_Escola = 1
-            g.Save()
-            IDProfIdent = g.Pk_Professor
+            Dim novoDocente As New DALIDENT.Professor
+            novoDocente.Nome = Nome
+            novoDocente.NomeReduzido = NomeR
+            novoDocente.NumeroContribuinte = NIF
+            novoDocente.Email = Email
+            novoDocente.Apagado = False
+            novoDocente.Telefone = Telefone
+            novoDocente.NumID = BI
+            novoDocente.Fk_Escola = 1
+            novoDocente.Save()
+            IDProfIdent = novoDocente.Pk_Professor
         End If
         InsereProfessorUtilizador(IDProf, IDProfIdent, FKPerfilDocente)
     End Sub
