@@ -12,7 +12,7 @@ Public Class ComparadorDTOAlunosTurma
         Dim utilService As New DAL.UtilService
         ' Equality is tested on the normalised names before the empty checks, so two empty names
         ' return 0.
-        If UCase((utilService.StripAccents(x.NomeAluno))) = UCase(utilService.StripAccents(y.NomeAluno)) Then
+        If UCase(utilService.StripAccents(x.NomeAluno)) = UCase(utilService.StripAccents(y.NomeAluno)) Then
             Return 0
         ElseIf x.NomeAluno = "" Then
             Return -1
@@ -37,7 +37,7 @@ Public Class ComparadorDTOAlunosTurmaEmail
 
     Function Compare(ByVal x As DALDTOs.DTOAlunoTurmaParaEmail, ByVal y As DALDTOs.DTOAlunoTurmaParaEmail) As Integer Implements System.Collections.Generic.IComparer(Of BriteRix.DALDTOs.DTOAlunoTurmaParaEmail).Compare
         Dim utilService As New DAL.UtilService
-        If UCase((utilService.StripAccents(x.NomeAluno))) = UCase(utilService.StripAccents(y.NomeAluno)) Then
+        If UCase(utilService.StripAccents(x.NomeAluno)) = UCase(utilService.StripAccents(y.NomeAluno)) Then
             Return 0
         ElseIf x.NomeAluno = "" Then
             Return -1
@@ -178,9 +178,9 @@ Public Class ComparadorDTOMedidasCorretivas
         ElseIf DAL.UtilService.CDateMinha(x.Data_Medida).Date < DAL.UtilService.CDateMinha(y.Data_Medida).Date Then
             Return 1
         Else
-            If UCase((utilService.StripAccents(x.Nome_Disciplina))) > UCase(utilService.StripAccents(y.Nome_Disciplina)) Then
+            If UCase(utilService.StripAccents(x.Nome_Disciplina)) > UCase(utilService.StripAccents(y.Nome_Disciplina)) Then
                 Return 1
-            ElseIf UCase((utilService.StripAccents(x.Nome_Disciplina))) < UCase(utilService.StripAccents(y.Nome_Disciplina)) Then
+            ElseIf UCase(utilService.StripAccents(x.Nome_Disciplina)) < UCase(utilService.StripAccents(y.Nome_Disciplina)) Then
                 Return -1
             Else
                 Return 0
