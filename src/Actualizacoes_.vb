@@ -58,7 +58,7 @@ Friend Class Prof_2012492
         Dim ModulosParaCriar As New List(Of Integer)
         Dim Dicionario As New Dictionary(Of Integer, List(Of Integer))
 
-        Dim r As Integer
+        Dim pkCurso As Integer
 
         Dim NovoNomeCurso As String = "Técnico de Multimédia (A Partir De 2016/2017)"
         Dim NovoAnoLectivoInicial As Integer = 10
@@ -474,14 +474,14 @@ Friend Class Prof_2012492
 
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-        r = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoNomeCurso, NovoAnoLectivoInicial, NovaDuracao, NovoFK_SistemaEnsino, NovoFK_NivelEnsino, DisciplinasParaCriar, Dicionario, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012492")
+        pkCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoNomeCurso, NovoAnoLectivoInicial, NovaDuracao, NovoFK_SistemaEnsino, NovoFK_NivelEnsino, DisciplinasParaCriar, Dicionario, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012492")
 
         ' The UFCD area and reference are written as quoted text and the internal code as a
         ' number. With the values passed from ChildRun, the new row gets '213', '213006' and
         ' 90100. This runs only after a fresh creation, so a course found by the check above keeps
         ' its existing values.
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso
-        SQL &= " WHERE (PK_Curso = " & r & ")"
+        SQL &= " WHERE (PK_Curso = " & pkCurso & ")"
 
         GalmelioMais.Core.SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
 
