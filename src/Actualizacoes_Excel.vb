@@ -438,11 +438,11 @@ Partial Public Class Actualizacoes_Excel
                 ' blank code cell leaves CodDisc at 0, which matches any row stored with code 0.
                 StrQuery = "SELECT PK_DisciplinasMISI FROM D_DisciplinasMISI WHERE (CodDisc = " & CodDisc & ") GROUP BY PK_DisciplinasMISI"
 
-                Dim dt2 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StrQuery, SQL.EmptyParam)
+                Dim DtExiste As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, StrQuery, SQL.EmptyParam)
 
                 If Disciplina <> "" Then
 
-                    If dt2.Rows.Count = 0 Then
+                    If DtExiste.Rows.Count = 0 Then
                         StrQuery = "INSERT INTO D_DisciplinasMISI (CodDisc, Disciplina, TemParametro, Observacoes, PreEscolar, BasReg1C, BasReg2C, BasReg3C, BasRec1C, BasRec2C, BasRec3C, " & _
                  "Sec_Regular_CursosGeral, Sec_Regular_CursosCH, Sec_Regular_CursosTecnologicos, Sec_Regular_Artistico, Sec_PlanosProprios, Sec_Profissional, Sec_Recorrente_CursosCH, Sec_Recorrente_CursosTecnologicos " & _
                  ", Sec_Recorrente_Artistico, CEF, EFA, Artistico_Musica, Artistico_Danca, CET, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " & _
@@ -452,7 +452,7 @@ Partial Public Class Actualizacoes_Excel
                         ' Only the name and TemParametro change on an existing subject; the
                         ' remaining columns keep their stored values. When several rows share one
                         ' code, the first returned row is updated.
-                        StrQuery = "UPDATE D_DisciplinasMISI SET Disciplina = @Disciplina, TemParametro = @TemParametros WHERE (PK_DisciplinasMISI = " & CInt(dt2.Rows(0)(0)) & ")"
+                        StrQuery = "UPDATE D_DisciplinasMISI SET Disciplina = @Disciplina, TemParametro = @TemParametros WHERE (PK_DisciplinasMISI = " & CInt(DtExiste.Rows(0)(0)) & ")"
                     End If
 
 
@@ -725,11 +725,11 @@ Partial Public Class Actualizacoes_Excel
 
                 ' Inserts happen while the reader is still open. A code repeated further down the
                 ' sheet therefore finds the earlier insert here and is added only once.
-                Dim dt2 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, Str, SQL.Parameter(Of String)("Codigo", Codigo))
+                Dim DtExiste As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, Str, SQL.Parameter(Of String)("Codigo", Codigo))
 
                 ' Rows without a description are skipped here, whereas
                 ' ColocaCursosCEF_EFA_Prof_MISI inserts them.
-                If dt2.Rows.Count = 0 And Designacao <> "" Then
+                If DtExiste.Rows.Count = 0 And Designacao <> "" Then
 
                     Str = "INSERT INTO D_CursosCEF_EFA_Prof_MEMISI (CodigoMISI, Descricao, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) VALUES (@Codigo, @Designacao, CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy") & "', 105), 'GALMELIO-MIRETEC', CONVERT(DATETIME,'" & Date.Now.ToString("dd-MM-yyyy") & "', 105), 'GALMELIO-MIRETEC')"
                     SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, Str, SQL.Parameter(Of String)("Codigo", Codigo), SQL.Parameter(Of String)("Designacao", Designacao))
