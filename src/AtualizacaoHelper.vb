@@ -16,12 +16,12 @@ Public MustInherit Class AtualizacaoHelper
     Public MustOverride Function Version() As String
 
     Public Sub MotherRun(ByVal pkEscola As Integer)
-        Dim v As String = Version()
-        If v <> "" AndAlso VersaoJaAplicada(pkEscola, v) Then Exit Sub
+        Dim versao As String = Version()
+        If versao <> "" AndAlso VersaoJaAplicada(pkEscola, versao) Then Exit Sub
         ChildRun(pkEscola)
-        If v <> "" Then
+        If versao <> "" Then
             SQL.X(SubSonicHelper.ConnString.SubsonicProviderHelpers.ProfissionalOld, "INSERT INTO D_VersaoWeb (FK_Escola, Versao, CreatedOn, CreatedBy) VALUES (@IDEscola, @Versao, GETDATE(), @By)",
-                  SQL.Parameter("IDEscola", pkEscola), SQL.Parameter("Versao", v), SQL.Parameter("By", By()))
+                  SQL.Parameter("IDEscola", pkEscola), SQL.Parameter("Versao", versao), SQL.Parameter("By", By()))
         End If
     End Sub
 
