@@ -79,8 +79,6 @@ Partial Public Class Actualizacoes_Funcoes2
 
         Dim tQueryString As String = ""
         Dim tQueryModulo As String = ""
-        Dim tFKSubCat As String = ""
-        Dim tFKCat As String = ""
 
         If LogVersao = "" Then LogVersao = ""
 
@@ -138,8 +136,6 @@ Partial Public Class Actualizacoes_Funcoes2
 
         Dim tQueryString As String = ""
         Dim tQueryModulo As String = ""
-        Dim tFKSubCat As String = ""
-        Dim tFKCat As String = ""
 
         If LogVersao = "" Then LogVersao = ""
 
