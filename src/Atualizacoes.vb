@@ -40,7 +40,7 @@ Class Prof_2012540
         Dim ComponentesCursos As New List(Of String)
         Dim lModulos As List(Of Integer)
         Dim Modulos As New Dictionary(Of Integer, List(Of Integer))
-        Dim CF As Integer = 0
+        Dim pkCurso As Integer = 0
         Dim NomeCurso As String = "Intérprete/Ator/Atriz (A Partir De 2019/2020)"
         Dim AnoCurso As Integer = 10
         Dim Duracao As Integer = 3
@@ -346,11 +346,11 @@ Class Prof_2012540
         End With
         Modulos.Add(323, lModulos)
         'Criação e preenchimento do curso
-        CF = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoCurso, Duracao, Sistema, NivelEnsino, ComponentesCursos, Modulos, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+        pkCurso = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoCurso, Duracao, Sistema, NivelEnsino, ComponentesCursos, Modulos, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
         SQL = ""
-        ' CF is the key returned by CriaNovoCurso. The area and reference codes are written as
+        ' pkCurso is the key returned by CriaNovoCurso. The area and reference codes are written as
         ' quoted text, while the internal code is written as a number.
-        SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & CF & ")"
+        SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCurso & ")"
         GalmelioMais.Core.SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
     End Sub
 
