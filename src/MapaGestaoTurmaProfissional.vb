@@ -107,7 +107,6 @@ Public Class MapaGestaoTurmaProfissional
 
         For Each linha As LinhaMapaTurmaModulo In Me.PorTurma
 
-            Dim linhaMapaModulo As LinhaMapaTurmaModulo = linha
             Dim first As Boolean = True
             Dim dt As New DataTable
 
