@@ -21,7 +21,6 @@ Partial Public Class Actualizacoes_Funcoes
 
         Dim sSQL As String = ""
         Dim dtCM As DataTable
-        Dim sMsg As String = ""
         Dim dtNotas As DataTable
         Dim dtSumarios As DataTable
         Dim sMsgNotas As String

@@ -20,7 +20,6 @@ Partial Public Class Actualizacoes_Funcoes3
         ' "578#1#..." with key 578. Dictionary.Add throws ArgumentException on a repeated key, so
         ' each subject code may appear only once.
         Dim MSL_PRE As New Dictionary(Of Integer, List(Of Integer))
-        Dim idSistemaEnsino As Integer = 0
 
         Dim NomeCurso As String = "Interprete de Dança Contemporânea - ES Tomás Prirerel (A Partir De 2011/2012)"
         Dim AnoInicial As Integer = 10

@@ -768,8 +768,6 @@ Public Class MapaGestaoTurmaProfissional
 
             If ModuloAvalidado(idsAlunos) Then
 
-                Dim resultado As New List(Of MapaGestaoTurmaProfissional)
-
                 If NotasAvaliados(idsAlunos).Count = 0 Then
                     Return 0.ToString("0.00")
                 Else
