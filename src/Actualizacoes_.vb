@@ -603,7 +603,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
@@ -617,7 +616,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
@@ -630,7 +628,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
@@ -644,7 +641,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
@@ -658,7 +654,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
@@ -672,7 +667,6 @@ Friend Class Prof_2012494
             GalmelioMais.Core.SQL.X(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sSQL, GalmelioMais.Core.SQL.EmptyParam)
 
         Catch ex As Exception
-            Dim sError As String = ""
 
         End Try
 
