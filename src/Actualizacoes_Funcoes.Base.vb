@@ -78,18 +78,18 @@ Partial Public Class Actualizacoes_Funcoes
         ' C_Curso gets CodigoReferenciaUFCD only in 2012.289; the older course steps run before it exists.
         If VerificaExisteCampoTabela("C_Curso", "CodigoReferenciaUFCD", NomeProvider) Then SQL.X(cnn, "UPDATE C_Curso SET CodigoReferenciaUFCD = @Codigo WHERE (PK_Curso = @PK)", SQL.Parameter("Codigo", CodigoReferenciaUFCD), SQL.Parameter("PK", pkCurso))
         For Each entrada As String In Disciplinas
-            Dim c() As String = entrada.Split("#"c)
+            Dim partes() As String = entrada.Split("#"c)
             Dim Campo = Function(i As Integer) As Object
-                            If i < c.Length AndAlso c(i).Trim <> "" Then Return CInt(c(i))
+                            If i < partes.Length AndAlso partes(i).Trim <> "" Then Return CInt(partes(i))
                             Return DBNull.Value
                         End Function
             s = "INSERT INTO C_MatrizCurricular (FK_Curso, FK_Disciplina, Ordem, CargaHorariaTotal, FK_GrupoOpcaoDisciplinar, FK_ComponenteFormacao, TemAvaliacaoExterna, FK_TipoAvaliacao, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy) " &
                 "VALUES (@FK_Curso, @FK_Disciplina, @Ordem, @Carga, @Grupo, @Componente, 0, 2, GETDATE(), @LogVersao, GETDATE(), @LogVersao); SELECT SCOPE_IDENTITY()"
             Dim pkMatriz As Integer = CInt(SQL.Q(cnn, s, SQL.Parameter("FK_Curso", pkCurso), SQL.Parameter("FK_Disciplina", Campo(0)), SQL.Parameter("Ordem", Campo(1)),
-                                                 SQL.Parameter("Carga", If(c.Length > 2 AndAlso c(2).Trim <> "", CObj(CDbl(c(2))), DBNull.Value)), SQL.Parameter("Grupo", Campo(3)),
+                                                 SQL.Parameter("Carga", If(partes.Length > 2 AndAlso partes(2).Trim <> "", CObj(CDbl(partes(2))), DBNull.Value)), SQL.Parameter("Grupo", Campo(3)),
                                                  SQL.Parameter("Componente", Campo(4)), SQL.Parameter("LogVersao", If(LogVersao, ""))).Rows(0)(0))
             Dim modulos As List(Of Integer) = Nothing
-            If ModulosPorDisciplina IsNot Nothing AndAlso ModulosPorDisciplina.TryGetValue(CInt(c(0)), modulos) Then
+            If ModulosPorDisciplina IsNot Nothing AndAlso ModulosPorDisciplina.TryGetValue(CInt(partes(0)), modulos) Then
                 For Each pkModulo As Integer In modulos
                     If pkModulo <> 0 Then Actualizacoes_Funcoes2.InsereModuloNasOfertas(pkModulo, pkMatriz, 0, 0, False, LogVersao, 0)
                 Next
