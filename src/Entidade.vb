@@ -272,7 +272,7 @@ Public Class Entidade
     Public Function DaDataSetListaPK_AlunosFiltroTexto(ByVal Procura As String, ByVal IDEscola As Integer) As DataSet
         Dim UtilS As New UtilService
         Dim IDINFO As String = UtilS.DaNomeBaseDados("SubSonicProviderIdentificacao")
-        Dim Q1 As String
+        Dim sSQL As String
         Dim palavras As String() = Split(Procura, " ")
         Dim Filtro As String = ""
         For n As Integer = 0 To UBound(palavras)
@@ -287,7 +287,7 @@ Public Class Entidade
         End If
         ' Unlike the query-text variant, the filter is sent as a parameter, so quotes are not
         ' doubled here. Callers read the key from the column alias FK_Aluno.
-        Q1 = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " AS FK_Aluno " & _
+        sSQL = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " AS FK_Aluno " & _
              "FROM [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & " " & _
              "WHERE ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Fk_Escola & " = @IDEscola) " & _
              "AND (([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Nome & " LIKE @Pesquisa) " & _
@@ -300,7 +300,7 @@ Public Class Entidade
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.OutroDocIdent & " LIKE @Pesquisa) " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NArquivoMorto & " LIKE @Pesquisa)) " & _
              "GROUP BY [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " "
-        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.Ident, Q1,
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.Ident, sSQL,
                                                     GalmelioMais.Core.SQL.Parameter("IDEscola", IDEscola),
                                                     GalmelioMais.Core.SQL.Parameter("Pesquisa", Filtro))
         ' The table is wrapped in a new DataSet so callers get the same shape as the
@@ -317,8 +317,8 @@ Public Class Entidade
     Public Function DaDataSetListaPK_AlunosFiltroNumero(ByVal Procura As Integer, ByVal IDEscola As Integer) As DataSet
         Dim UtilS As New UtilService
         Dim IDINFO As String = UtilS.DaNomeBaseDados("SubSonicProviderIdentificacao")
-        Dim Q1 As String
-        Q1 = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " AS FK_Aluno " & _
+        Dim sSQL As String
+        sSQL = "SELECT [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " AS FK_Aluno " & _
              "FROM [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & " " & _
              "WHERE ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Fk_Escola & " = @IDEscola) " & _
              "AND (([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NumeroProcesso & " = @Procura) " & _
@@ -328,7 +328,7 @@ Public Class Entidade
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NFiscalPAI & " = @Procura) " & _
              "OR ([" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.NArquivoMorto & " = @ProcuraTexto)) " & _
              "GROUP BY [" & IDINFO & "].[dbo]." & DALIDENT.Tables.IdentAluno & "." & DALIDENT.IdentAluno.Columns.Pk_IdentAluno & " "
-        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.Ident, Q1,
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonicHelper.ConnString.SubsonicProviderHelpers.Ident, sSQL,
                                                    GalmelioMais.Core.SQL.Parameter("IDEscola", IDEscola),
                                                    GalmelioMais.Core.SQL.Parameter("Procura", Procura),
                                                    GalmelioMais.Core.SQL.Parameter("ProcuraTexto", Procura.ToString())
