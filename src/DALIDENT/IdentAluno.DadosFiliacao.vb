@@ -22,11 +22,11 @@ Partial Public Class IdentAluno
         Set(ByVal value As Boolean)
             ' The current value is read before either branch so that setting True can tell whether
             ' something is already stored.
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Codigo_Prof_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Codigo_Prof_Mae)
             ' Setting False always clears the column to null, whatever it held before.
             If Not value Then
                 SetColumnValue(Columns.Codigo_Prof_Mae, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' 0 is also what the Integer getters return for null, so marking a column present
                 ' this way changes HasValue but not the value callers read.
                 SetColumnValue(Columns.Codigo_Prof_Mae, 0)
@@ -59,10 +59,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("NElementosAgregado")> _
     Public Property NElementosAgregado() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NElementosAgregado)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NElementosAgregado)
             ' Null reads as 0, the same as a stored 0. Check NElementosAgregadoHasValue when "not
             ' filled in" and zero must be kept apart.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             ' Writing any Integer, 0 included, leaves the column non-null. Setting
@@ -77,12 +77,12 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.NElementosAgregado).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NElementosAgregado)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NElementosAgregado)
             If Not value Then
                 ' Clearing discards the stored count. Setting True afterwards restores 0, not the
                 ' old value.
                 SetColumnValue(Columns.NElementosAgregado, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.NElementosAgregado, 0)
             End If
         End Set
@@ -91,10 +91,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("NFiscal")> _
     Public Property NFiscal() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscal)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscal)
             ' A missing tax number reads as 0. Test NFiscalHasValue before treating 0 as a real
             ' number.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             ' Any assigned Integer, 0 included, is stored as a value rather than null.
@@ -108,10 +108,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscal).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscal)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscal)
             If Not value Then
                 SetColumnValue(Columns.NFiscal, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.NFiscal, 0)
             End If
         End Set
@@ -120,10 +120,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("NFiscalPAI")> _
     Public Property NFiscalPAI() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalPAI)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalPAI)
             ' Null reads as 0, as for NFiscal. NFiscalPAIHasValue tells an empty column from a
             ' stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.NFiscalPAI, value)
@@ -136,10 +136,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalPAI).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalPAI)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalPAI)
             If Not value Then
                 SetColumnValue(Columns.NFiscalPAI, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.NFiscalPAI, 0)
             End If
         End Set
@@ -148,10 +148,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("NFiscalMAE")> _
     Public Property NFiscalMAE() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalMAE)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalMAE)
             ' Null reads as 0, as for NFiscal. NFiscalMAEHasValue tells an empty column from a
             ' stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.NFiscalMAE, value)
@@ -164,10 +164,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalMAE).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalMAE)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NFiscalMAE)
             If Not value Then
                 SetColumnValue(Columns.NFiscalMAE, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.NFiscalMAE, 0)
             End If
         End Set
@@ -176,10 +176,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Nacionalidade_Pai")> _
     Public Property Id_Nacionalidade_Pai() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Pai)
             ' A null nationality key reads as 0. Code that looks the key up should test
             ' Id_Nacionalidade_PaiHasValue first, because 0 also comes back for null.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Nacionalidade_Pai, value)
@@ -192,10 +192,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Pai).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Pai)
             If Not value Then
                 SetColumnValue(Columns.Id_Nacionalidade_Pai, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Nacionalidade_Pai, 0)
             End If
         End Set
@@ -204,10 +204,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Nacionalidade_Mae")> _
     Public Property Id_Nacionalidade_Mae() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Mae)
             ' Null reads as 0, as for Id_Nacionalidade_Pai. Use Id_Nacionalidade_MaeHasValue
             ' before using the value as a key.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Nacionalidade_Mae, value)
@@ -220,10 +220,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Mae).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Nacionalidade_Mae)
             If Not value Then
                 SetColumnValue(Columns.Id_Nacionalidade_Mae, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Nacionalidade_Mae, 0)
             End If
         End Set
@@ -232,10 +232,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Freguesia_Residencia")> _
     Public Property Id_Freguesia_Residencia() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia)
             ' A null parish key reads as 0. Test Id_Freguesia_ResidenciaHasValue before looking
             ' the value up.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Freguesia_Residencia, value)
@@ -248,10 +248,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia)
             If Not value Then
                 SetColumnValue(Columns.Id_Freguesia_Residencia, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Freguesia_Residencia, 0)
             End If
         End Set
@@ -260,9 +260,9 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_SituacaoEmp_Pai")> _
     Public Property Id_SituacaoEmp_Pai() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Pai)
             ' Null reads as 0. Id_SituacaoEmp_PaiHasValue separates null from a stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_SituacaoEmp_Pai, value)
@@ -275,10 +275,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Pai).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Pai)
             If Not value Then
                 SetColumnValue(Columns.Id_SituacaoEmp_Pai, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_SituacaoEmp_Pai, 0)
             End If
         End Set
@@ -287,9 +287,9 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_SituacaoEmp_Mae")> _
     Public Property Id_SituacaoEmp_Mae() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Mae)
             ' Null reads as 0. Id_SituacaoEmp_MaeHasValue separates null from a stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_SituacaoEmp_Mae, value)
@@ -302,10 +302,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Mae).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_SituacaoEmp_Mae)
             If Not value Then
                 SetColumnValue(Columns.Id_SituacaoEmp_Mae, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_SituacaoEmp_Mae, 0)
             End If
         End Set
@@ -314,9 +314,9 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Naturalidade_Mae")> _
     Public Property Id_Naturalidade_Mae() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Mae)
             ' Null reads as 0. Id_Naturalidade_MaeHasValue separates null from a stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Naturalidade_Mae, value)
@@ -329,10 +329,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Mae).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Mae)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Mae)
             If Not value Then
                 SetColumnValue(Columns.Id_Naturalidade_Mae, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Naturalidade_Mae, 0)
             End If
         End Set
@@ -341,9 +341,9 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Naturalidade_Pai")> _
     Public Property Id_Naturalidade_Pai() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Pai)
             ' Null reads as 0. Id_Naturalidade_PaiHasValue separates null from a stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Naturalidade_Pai, value)
@@ -356,10 +356,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Pai).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Pai)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Naturalidade_Pai)
             If Not value Then
                 SetColumnValue(Columns.Id_Naturalidade_Pai, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Naturalidade_Pai, 0)
             End If
         End Set
@@ -368,10 +368,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Falecido_Pai")> _
     Public Property Falecido_Pai() As Boolean
         Get
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Pai)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Pai)
             ' Null reads as False, the same as a stored False. Falecido_PaiHasValue tells whether
             ' the column holds a value at all.
-            If Not a.HasValue Then Return False Else Return a.Value
+            If Not valueInDb.HasValue Then Return False Else Return valueInDb.Value
         End Get
         Set(ByVal value As Boolean)
             ' Assigning False stores False rather than null. Only Falecido_PaiHasValue = False
@@ -386,10 +386,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Pai).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Pai)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Pai)
             If Not value Then
                 SetColumnValue(Columns.Falecido_Pai, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Marking the flag present on a null column stores False, which matches what
                 ' Falecido_Pai already returned.
                 SetColumnValue(Columns.Falecido_Pai, False)
@@ -400,10 +400,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Falecido_Mae")> _
     Public Property Falecido_Mae() As Boolean
         Get
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Mae)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Mae)
             ' Null reads as False, the same as a stored False. Use Falecido_MaeHasValue to tell
             ' them apart.
-            If Not a.HasValue Then Return False Else Return a.Value
+            If Not valueInDb.HasValue Then Return False Else Return valueInDb.Value
         End Get
         Set(ByVal value As Boolean)
             SetColumnValue(Columns.Falecido_Mae, value)
@@ -416,10 +416,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Mae).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Mae)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Falecido_Mae)
             If Not value Then
                 SetColumnValue(Columns.Falecido_Mae, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Stores False, the getter's null default, so Falecido_Mae reads the same before
                 ' and after.
                 SetColumnValue(Columns.Falecido_Mae, False)
@@ -430,9 +430,9 @@ Partial Public Class IdentAluno
     <XmlAttribute("SubsidioEntidade")> _
     Public Property SubsidioEntidade() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SubsidioEntidade)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SubsidioEntidade)
             ' Null reads as 0. SubsidioEntidadeHasValue separates null from a stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.SubsidioEntidade, value)
@@ -445,10 +445,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.SubsidioEntidade).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SubsidioEntidade)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SubsidioEntidade)
             If Not value Then
                 SetColumnValue(Columns.SubsidioEntidade, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.SubsidioEntidade, 0)
             End If
         End Set
@@ -517,10 +517,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_TipoDocIdent")> _
     Public Property Id_TipoDocIdent() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_TipoDocIdent)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_TipoDocIdent)
             ' A null document-type key reads as 0. Test Id_TipoDocIdentHasValue before using it as
             ' a key.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_TipoDocIdent, value)
@@ -533,10 +533,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_TipoDocIdent).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_TipoDocIdent)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_TipoDocIdent)
             If Not value Then
                 SetColumnValue(Columns.Id_TipoDocIdent, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_TipoDocIdent, 0)
             End If
         End Set
@@ -565,10 +565,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("NumeroProcesso")> _
     Public Property NumeroProcesso() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroProcesso)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroProcesso)
             ' Null reads as 0. NumeroProcessoHasValue separates a missing process number from a
             ' stored 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.NumeroProcesso, value)
@@ -581,10 +581,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroProcesso).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroProcesso)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroProcesso)
             If Not value Then
                 SetColumnValue(Columns.NumeroProcesso, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.NumeroProcesso, 0)
             End If
         End Set
@@ -593,10 +593,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Fk_Escola")> _
     Public Property Fk_Escola() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
             ' A null school key reads as 0. Code that looks the school up should test
             ' Fk_EscolaHasValue first, since 0 is returned for a null column too.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Fk_Escola, value)
@@ -609,10 +609,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
             If Not value Then
                 SetColumnValue(Columns.Fk_Escola, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Marking the school present on a null column stores key 0, not a real school.
                 SetColumnValue(Columns.Fk_Escola, 0)
             End If
@@ -622,10 +622,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("BoletimVacinasActualizado")> _
     Public Property BoletimVacinasActualizado() As Boolean
         Get
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BoletimVacinasActualizado)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BoletimVacinasActualizado)
             ' Null reads as False, so "not recorded" and "not up to date" look the same here.
             ' BoletimVacinasActualizadoHasValue keeps them apart.
-            If Not a.HasValue Then Return False Else Return a.Value
+            If Not valueInDb.HasValue Then Return False Else Return valueInDb.Value
         End Get
         Set(ByVal value As Boolean)
             SetColumnValue(Columns.BoletimVacinasActualizado, value)
@@ -638,10 +638,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Boolean))(Columns.BoletimVacinasActualizado).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BoletimVacinasActualizado)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BoletimVacinasActualizado)
             If Not value Then
                 SetColumnValue(Columns.BoletimVacinasActualizado, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Stores False, the getter's null default, so BoletimVacinasActualizado reads the
                 ' same before and after.
                 SetColumnValue(Columns.BoletimVacinasActualizado, False)
@@ -652,16 +652,16 @@ Partial Public Class IdentAluno
     <XmlAttribute("DataProximaVacina")> _
     Public Property DataProximaVacina() As DateTime
         Get
-            Dim a As DateTime
-            Dim c As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataProximaVacina)
-            If Not c.HasValue Then
+            Dim result As DateTime
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataProximaVacina)
+            If Not valueInDb.HasValue Then
                 ' A null date reads as 1 January 1900. A stored 1900-01-01 and a null column look
                 ' the same here, so check DataProximaVacinaHasValue when the difference matters.
-                a = New DateTime(1900, 1, 1)
+                result = New DateTime(1900, 1, 1)
             Else
-                a = c.Value
+                result = valueInDb.Value
             End If
-            Return a
+            Return result
         End Get
         Set(ByVal value As DateTime)
             ' Any assignment makes the column non-null, including 1900-01-01 or DateTime.MinValue.
@@ -676,10 +676,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of DateTime))(Columns.DataProximaVacina).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataProximaVacina)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataProximaVacina)
             If Not value Then
                 SetColumnValue(Columns.DataProximaVacina, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Marking the date present on a null column stores the same 1900-01-01 the getter
                 ' already returned for null. DataProximaVacina reads the same before and after;
                 ' only the flag changes.
@@ -691,16 +691,16 @@ Partial Public Class IdentAluno
     <XmlAttribute("ValidadeDocIdent")> _
     Public Property ValidadeDocIdent() As DateTime
         Get
-            Dim a As DateTime
-            Dim c As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ValidadeDocIdent)
-            If Not c.HasValue Then
+            Dim result As DateTime
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ValidadeDocIdent)
+            If Not valueInDb.HasValue Then
                 ' Same 1900-01-01 default as DataProximaVacina. A null validity date cannot be
                 ' told apart from a stored 1900-01-01 without ValidadeDocIdentHasValue.
-                a = New DateTime(1900, 1, 1)
+                result = New DateTime(1900, 1, 1)
             Else
-                a = c.Value
+                result = valueInDb.Value
             End If
-            Return a
+            Return result
         End Get
         Set(ByVal value As DateTime)
             ' Writing a date here always leaves the column non-null. Clearing goes through
@@ -715,10 +715,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of DateTime))(Columns.ValidadeDocIdent).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ValidadeDocIdent)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ValidadeDocIdent)
             If Not value Then
                 SetColumnValue(Columns.ValidadeDocIdent, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Stores the same 1900-01-01 the getter returns for null, so ValidadeDocIdent
                 ' reads the same before and after.
                 SetColumnValue(Columns.ValidadeDocIdent, New DateTime(1900, 1, 1))
@@ -769,10 +769,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Id_Freguesia_Residencia_Antiga")> _
     Public Property Id_Freguesia_Residencia_Antiga() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia_Antiga)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia_Antiga)
             ' Null reads as 0. Id_Freguesia_Residencia_AntigaHasValue separates null from a stored
             ' 0.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Id_Freguesia_Residencia_Antiga, value)
@@ -785,10 +785,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia_Antiga).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia_Antiga)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Freguesia_Residencia_Antiga)
             If Not value Then
                 SetColumnValue(Columns.Id_Freguesia_Residencia_Antiga, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Freguesia_Residencia_Antiga, 0)
             End If
         End Set
@@ -797,10 +797,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Fk_Provincia")> _
     Public Property Fk_Provincia() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Provincia)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Provincia)
             ' A null province key reads as 0. Test Fk_ProvinciaHasValue before looking the value
             ' up.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Fk_Provincia, value)
@@ -813,10 +813,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Provincia).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Provincia)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Provincia)
             If Not value Then
                 SetColumnValue(Columns.Fk_Provincia, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Marking the province present on a null column stores key 0. A value already
                 ' present is left as it is.
                 SetColumnValue(Columns.Fk_Provincia, 0)
@@ -827,10 +827,10 @@ Partial Public Class IdentAluno
     <XmlAttribute("Fk_Municipio")> _
     Public Property Fk_Municipio() As Integer
         Get
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Municipio)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Municipio)
             ' A null municipality key reads as 0. Test Fk_MunicipioHasValue before looking the
             ' value up.
-            If Not a.HasValue Then Return 0 Else Return a.Value
+            If Not valueInDb.HasValue Then Return 0 Else Return valueInDb.Value
         End Get
         Set(ByVal value As Integer)
             SetColumnValue(Columns.Fk_Municipio, value)
@@ -843,10 +843,10 @@ Partial Public Class IdentAluno
             If GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Municipio).HasValue Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim a As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Municipio)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Municipio)
             If Not value Then
                 SetColumnValue(Columns.Fk_Municipio, Nothing)
-            ElseIf value And Not a.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Marking the municipality present on a null column stores key 0. A value already
                 ' present is left as it is.
                 SetColumnValue(Columns.Fk_Municipio, 0)
