@@ -287,11 +287,11 @@ Public Class BoletimVacina
         Get
             ' When the column is null, the getter returns Nothing as an Integer, which is 0. Null
             ' and a stored 0 therefore read the same; Id_AlunoHasValue tells them apart.
-            Dim i As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Aluno)
-            If IsNothing(i) Then
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Aluno)
+            If IsNothing(valueInDb) Then
                 Return Nothing
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Integer)
@@ -325,11 +325,11 @@ Public Class BoletimVacina
     <XmlAttribute("Id_Vacina")> _
     Public Property Id_Vacina() As Integer
         Get
-            Dim i As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Vacina)
-            If IsNothing(i) Then
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Vacina)
+            If IsNothing(valueInDb) Then
                 Return Nothing
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Integer)
@@ -446,11 +446,11 @@ Public Class BoletimVacina
     <XmlAttribute("Atrasada")> _
     Public Property Atrasada() As Boolean
         Get
-            Dim i As Boolean? = GetColumnValue(Of Boolean?)(Columns.Atrasada)
-            If IsNothing(i) Then
+            Dim valueInDb As Boolean? = GetColumnValue(Of Boolean?)(Columns.Atrasada)
+            If IsNothing(valueInDb) Then
                 Return False
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Boolean)
@@ -486,11 +486,11 @@ Public Class BoletimVacina
     <XmlAttribute("Terminada")> _
     Public Property Terminada() As Boolean
         Get
-            Dim i As Boolean? = GetColumnValue(Of Boolean?)(Columns.Terminada)
-            If IsNothing(i) Then
+            Dim valueInDb As Boolean? = GetColumnValue(Of Boolean?)(Columns.Terminada)
+            If IsNothing(valueInDb) Then
                 Return False
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Boolean)
@@ -526,11 +526,11 @@ Public Class BoletimVacina
     <XmlAttribute("Id_Utilizador")> _
     Public Property Id_Utilizador() As Integer
         Get
-            Dim i As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Utilizador)
-            If IsNothing(i) Then
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Utilizador)
+            If IsNothing(valueInDb) Then
                 Return Nothing
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Integer)
@@ -566,11 +566,11 @@ Public Class BoletimVacina
     <XmlAttribute("Id_Posto")> _
     Public Property Id_Posto() As Integer
         Get
-            Dim i As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Posto)
-            If IsNothing(i) Then
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Id_Posto)
+            If IsNothing(valueInDb) Then
                 Return Nothing
             Else
-                Return i
+                Return valueInDb
             End If
         End Get
         Set(ByVal value As Integer)
