@@ -28,12 +28,12 @@ Namespace DALGESTREC
             Set(ByVal value As Boolean)
                 ' The current value is read before branching so that setting True can leave an
                 ' existing value in place. Only the True branch uses it.
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Nacionalidade)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Nacionalidade)
                 If Not value Then
                     ' Setting False clears the column to a database null. The value property will
                     ' then read 0 until something is assigned.
                     SetColumnValue(Columns.Nacionalidade, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     ' Setting True on a null column stores 0 as a placeholder. On a column that
                     ' already holds a value it changes nothing. Example: null becomes 0, while a
                     ' stored 7 stays 7. So setting True never overwrites real data.
@@ -81,10 +81,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Distrito)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Distrito)
                 If Not value Then
                     SetColumnValue(Columns.Distrito, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Distrito, 0)
                 End If
             End Set
@@ -122,10 +122,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Concelho)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Concelho)
                 If Not value Then
                     SetColumnValue(Columns.Concelho, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Concelho, 0)
                 End If
             End Set
@@ -157,10 +157,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Freguesia)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Freguesia)
                 If Not value Then
                     SetColumnValue(Columns.Freguesia, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Freguesia, 0)
                 End If
             End Set
@@ -191,10 +191,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Provimento)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Provimento)
                 If Not value Then
                     SetColumnValue(Columns.Provimento, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Provimento, 0)
                 End If
             End Set
@@ -227,10 +227,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Escola)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Escola)
                 If Not value Then
                     SetColumnValue(Columns.Escola, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Escola, 0)
                 End If
             End Set
@@ -261,10 +261,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Situacao)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Situacao)
                 If Not value Then
                     SetColumnValue(Columns.Situacao, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Situacao, 0)
                 End If
             End Set
@@ -315,10 +315,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.SubstituicaoTemporaria)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.SubstituicaoTemporaria)
                 If Not value Then
                     SetColumnValue(Columns.SubstituicaoTemporaria, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     ' For Boolean columns the placeholder is False, not 0. This keeps the stored
                     ' value the same type as the Nullable(Of Boolean) the getters read.
                     SetColumnValue(Columns.SubstituicaoTemporaria, False)
@@ -366,10 +366,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ApoioEducativo)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ApoioEducativo)
                 If Not value Then
                     SetColumnValue(Columns.ApoioEducativo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ApoioEducativo, False)
                 End If
             End Set
@@ -407,10 +407,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.HorasLectivas)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.HorasLectivas)
                 If Not value Then
                     SetColumnValue(Columns.HorasLectivas, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.HorasLectivas, 0)
                 End If
             End Set
@@ -443,10 +443,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.HorasNLectivas)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.HorasNLectivas)
                 If Not value Then
                     SetColumnValue(Columns.HorasNLectivas, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.HorasNLectivas, 0)
                 End If
             End Set
@@ -479,10 +479,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscolaSituacao)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscolaSituacao)
                 If Not value Then
                     SetColumnValue(Columns.IDEscolaSituacao, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.IDEscolaSituacao, 0)
                 End If
             End Set
@@ -517,10 +517,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.DescontaSS)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.DescontaSS)
                 If Not value Then
                     SetColumnValue(Columns.DescontaSS, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.DescontaSS, False)
                 End If
             End Set
@@ -556,10 +556,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSS)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSS)
                 If Not value Then
                     SetColumnValue(Columns.TaxaSS, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.TaxaSS, 0)
                 End If
             End Set
@@ -592,10 +592,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BIVitalicio)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.BIVitalicio)
                 If Not value Then
                     SetColumnValue(Columns.BIVitalicio, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.BIVitalicio, False)
                 End If
             End Set
@@ -628,10 +628,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoCarreira)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoCarreira)
                 If Not value Then
                     SetColumnValue(Columns.TipoCarreira, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.TipoCarreira, 0)
                 End If
             End Set
@@ -664,10 +664,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.AbonadoNestaEscola)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.AbonadoNestaEscola)
                 If Not value Then
                     SetColumnValue(Columns.AbonadoNestaEscola, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.AbonadoNestaEscola, False)
                 End If
             End Set
@@ -699,10 +699,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoVencEscaloes)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoVencEscaloes)
                 If Not value Then
                     SetColumnValue(Columns.TipoVencEscaloes, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.TipoVencEscaloes, 0)
                 End If
             End Set
@@ -749,10 +749,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SegundoVinculo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.SegundoVinculo)
                 If Not value Then
                     SetColumnValue(Columns.SegundoVinculo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.SegundoVinculo, 0)
                 End If
             End Set
@@ -790,10 +790,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CLPre)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CLPre)
                 If Not value Then
                     SetColumnValue(Columns.CLPre, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CLPre, 0)
                 End If
             End Set
@@ -824,10 +824,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL1Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL1Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.CL1Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CL1Ciclo, 0)
                 End If
             End Set
@@ -858,10 +858,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL2Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL2Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.CL2Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CL2Ciclo, 0)
                 End If
             End Set
@@ -892,10 +892,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL3Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CL3Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.CL3Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CL3Ciclo, 0)
                 End If
             End Set
@@ -926,10 +926,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CLSec)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.CLSec)
                 If Not value Then
                     SetColumnValue(Columns.CLSec, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.CLSec, 0)
                 End If
             End Set
@@ -962,10 +962,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoADSE)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoADSE)
                 If Not value Then
                     SetColumnValue(Columns.TipoADSE, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.TipoADSE, 0)
                 End If
             End Set
@@ -1002,10 +1002,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioPre)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioPre)
                 If Not value Then
                     SetColumnValue(Columns.ApoioPre, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ApoioPre, 0)
                 End If
             End Set
@@ -1036,10 +1036,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio1Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio1Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.Apoio1Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Apoio1Ciclo, 0)
                 End If
             End Set
@@ -1070,10 +1070,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio2Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio2Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.Apoio2Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Apoio2Ciclo, 0)
                 End If
             End Set
@@ -1104,10 +1104,10 @@ Namespace DALGESTREC
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim col As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio3Ciclo)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Apoio3Ciclo)
                 If Not value Then
                     SetColumnValue(Columns.Apoio3Ciclo, Nothing)
-                ElseIf value And Not col.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Apoio3Ciclo, 0)
                 End If
             End Set
