@@ -23,18 +23,18 @@ Public Class PessoalCollection
         ' Walks backwards so removing an item does not shift the indexes still to be visited.
         For i As Integer = Me.Count - 1 To 0 Step -1
             Dim pn As Pessoal = Me(i)
-            For Each wt As Where In Me.wheres
+            For Each whereClause As Where In Me.wheres
                 Dim found As Boolean = False
-                Dim propInfo As System.Reflection.PropertyInfo = pn.[GetType]().GetProperty(wt.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = pn.[GetType]().GetProperty(whereClause.ColumnName)
                 If propInfo.CanRead Then
                     Dim val As Object = propInfo.GetValue(pn, Nothing)
                     ' Only Equals is applied; wheres with any other comparison never remove an
                     ' item.
-                    Select Case wt.Comparison
+                    Select Case whereClause.Comparison
                         Case SubSonic.Comparison.Equals
                             ' An item is removed as soon as one Equals condition fails; later
                             ' conditions are not checked.
-                            If Not Object.Equals(val, wt.ParameterValue) Then
+                            If Not Object.Equals(val, whereClause.ParameterValue) Then
                                 found = True
                             End If
                             Exit Select

@@ -18,20 +18,20 @@ Public Class EquivEscalaoSIGE3Collection
         ' visit unchanged. A forward loop would skip the item after each removal.
         For i As Integer = Me.Count - 1 To 0 Step -1
             Dim item As EquivEscalaoSIGE3 = Me(i)
-            For Each col As SubSonic.Where In Me.wheres
+            For Each whereClause As SubSonic.Where In Me.wheres
                 Dim removeItem As Boolean = False
                 ' The clause's column name is looked up as a property name on the record, so it
                 ' has to match a property of this class, ignoring case.
-                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.IgnoreCase Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
-                    Select Case col.Comparison
+                    Select Case whereClause.Comparison
                         Case Comparison.Equals
                             ' Object.Equals compares the type as well as the value. An Integer
                             ' property tested against a Long parameter of the same number counts
                             ' as unequal and removes the item. The Integer properties report null
                             ' as 0, so a clause whose value is Nothing removes every item.
-                            If Not Object.Equals(val, col.ParameterValue) Then
+                            If Not Object.Equals(val, whereClause.ParameterValue) Then
                                 removeItem = True
                             End If
                     End Select

@@ -26,22 +26,22 @@ Namespace DALIDENT
             Dim item As MotivoDisciplinar = Me(i)
             ' An item is kept only if it passes every criterion in wheres. With no criteria the
             ' collection is returned unchanged.
-            For Each test As SubSonic.Where In Me.wheres
+            For Each whereClause As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
                 ' The criterion's ColumnName must name a readable public property of
                 ' MotivoDisciplinar with the exact same case, because GetProperty is called
                 ' without binding flags.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
                 If (pi.CanRead) Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only Equals criteria are applied. Any other comparison leaves the item in
                     ' place.
-                    Select Case test.Comparison
+                    Select Case whereClause.Comparison
                         Case SubSonic.Comparison.Equals
                             ' Both values are boxed, so Equals also compares types: an Integer 3
                             ' does not equal a Long 3 or the string "3". The property value must
                             ' not be Nothing here.
-                            If Not val.Equals(test.ParameterValue) Then
+                            If Not val.Equals(whereClause.ParameterValue) Then
                                 remove = True
                             End If
                     End Select

@@ -23,14 +23,14 @@ Namespace DALIDENT
             Dim item As NotificacaoApagadaProfessorLog = Me(i)
             ' An item is kept only if every Equals criterion matches its property. Other
             ' comparisons never remove anything.
-            For Each test As SubSonic.Where In Me.wheres
+            For Each whereClause As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
                 If (pi.CanRead) Then
                     Dim val As Object = pi.GetValue(item, Nothing)
-                    Select Case test.Comparison
+                    Select Case whereClause.Comparison
                         Case SubSonic.Comparison.Equals
-                            If Not val.Equals(test.ParameterValue) Then
+                            If Not val.Equals(whereClause.ParameterValue) Then
                                 remove = True
                             End If
                     End Select

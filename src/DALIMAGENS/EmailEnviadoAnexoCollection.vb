@@ -28,25 +28,25 @@ Public Class EmailEnviadoAnexoCollection
 
             ' The conditions are combined with AND: the first failing one removes the item. Only
             ' Equals is checked, and any other comparison keeps the item.
-            For Each Value As SubSonic.Where In Me.wheres
+            For Each whereClause As SubSonic.Where In Me.wheres
 
                 Dim isDeleted As Boolean = False
 
                 ' ColumnName must name a public property of EmailEnviadoAnexo, matched
                 ' case-sensitively.
-                Dim property1 As Reflection.PropertyInfo = item.GetType().GetProperty(Value.ColumnName)
+                Dim property1 As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
 
 
                 If property1.CanRead Then
                     Dim val As Object = property1.GetValue(item, Nothing)
 
-                    Select Case Value.Comparison
+                    Select Case whereClause.Comparison
 
                         Case SubSonic.Comparison.Equals
 
                             ' Object.Equals needs the same boxed type, so Integer 5 does not equal
                             ' Long 5.
-                            If Not Object.Equals(val, Value.ParameterValue) Then
+                            If Not Object.Equals(val, whereClause.ParameterValue) Then
                                 isDeleted = True
                             End If
 

@@ -156,17 +156,17 @@ Private Sub New()
                 Dim item As Ident = Me(i)
                 ' Only Equals conditions can remove an item; any other comparison is skipped and
                 ' keeps the item.
-                For Each column In Me.wheres
+                For Each whereClause In Me.wheres
                     Dim remove As Boolean = False
                     ' The condition's column name must match a property name on Ident, since the
                     ' value is read by reflection.
-                    Dim propinfo = item.GetType().GetProperty(column.ColumnName)
+                    Dim propinfo = item.GetType().GetProperty(whereClause.ColumnName)
                     If propinfo.CanRead Then
                         Dim val As Object = propinfo.GetValue(item, Nothing)
 
-                        Select Case column.Comparison
+                        Select Case whereClause.Comparison
                             Case SubSonic.Comparison.Equals
-                                If Not [Object].Equals(val, column.ParameterValue) Then
+                                If Not [Object].Equals(val, whereClause.ParameterValue) Then
                                     remove = True
                                 End If
 

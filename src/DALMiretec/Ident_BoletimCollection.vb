@@ -21,20 +21,20 @@ Public Class Ident_BoletimCollection
         For i As Integer = Me.Count - 1 To 0 Step -1
             Dim item As Ident_Boletim = Me(i)
             ' Every condition must hold; an item is dropped as soon as one fails.
-            For Each column As Where In Me.wheres
+            For Each whereClause As Where In Me.wheres
                 Dim remove As Boolean = False
                 ' The column name must match a public property name exactly.
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(column.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     ' Only Equals conditions are applied; items facing any other comparison are
                     ' kept.
-                    Select Case column.Comparison
+                    Select Case whereClause.Comparison
 
                         Case Comparison.Equals
                             ' Boxed Equals also compares types, so an Integer value never equals a
                             ' Long parameter with the same number.
-                            If Not val.Equals(column.ParameterValue) Then
+                            If Not val.Equals(whereClause.ParameterValue) Then
                                 remove = True
                             End If
                     End Select
