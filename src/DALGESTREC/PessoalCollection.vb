@@ -22,12 +22,12 @@ Public Class PessoalCollection
     Public Function Filter() As PessoalCollection
         ' Walks backwards so removing an item does not shift the indexes still to be visited.
         For i As Integer = Me.Count - 1 To 0 Step -1
-            Dim pn As Pessoal = Me(i)
+            Dim item As Pessoal = Me(i)
             For Each whereClause As Where In Me.wheres
-                Dim found As Boolean = False
-                Dim propInfo As System.Reflection.PropertyInfo = pn.[GetType]().GetProperty(whereClause.ColumnName)
+                Dim remove As Boolean = False
+                Dim propInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(whereClause.ColumnName)
                 If propInfo.CanRead Then
-                    Dim val As Object = propInfo.GetValue(pn, Nothing)
+                    Dim val As Object = propInfo.GetValue(item, Nothing)
                     ' Only Equals is applied; wheres with any other comparison never remove an
                     ' item.
                     Select Case whereClause.Comparison
@@ -35,13 +35,13 @@ Public Class PessoalCollection
                             ' An item is removed as soon as one Equals condition fails; later
                             ' conditions are not checked.
                             If Not Object.Equals(val, whereClause.ParameterValue) Then
-                                found = True
+                                remove = True
                             End If
                             Exit Select
                     End Select
                 End If
-                If found Then
-                    Me.Remove(pn)
+                If remove Then
+                    Me.Remove(item)
                     Exit For
                 End If
             Next

@@ -30,15 +30,15 @@ Public Class EmailEnviadoAnexoCollection
             ' Equals is checked, and any other comparison keeps the item.
             For Each whereClause As SubSonic.Where In Me.wheres
 
-                Dim isDeleted As Boolean = False
+                Dim remove As Boolean = False
 
                 ' ColumnName must name a public property of EmailEnviadoAnexo, matched
                 ' case-sensitively.
-                Dim property1 As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
 
 
-                If property1.CanRead Then
-                    Dim val As Object = property1.GetValue(item, Nothing)
+                If prop.CanRead Then
+                    Dim val As Object = prop.GetValue(item, Nothing)
 
                     Select Case whereClause.Comparison
 
@@ -47,14 +47,14 @@ Public Class EmailEnviadoAnexoCollection
                             ' Object.Equals needs the same boxed type, so Integer 5 does not equal
                             ' Long 5.
                             If Not Object.Equals(val, whereClause.ParameterValue) Then
-                                isDeleted = True
+                                remove = True
                             End If
 
                     End Select
 
                 End If
 
-                If isDeleted Then
+                If remove Then
                     Me.Remove(item)
                     Exit For
                 End If
