@@ -20,7 +20,7 @@ Public Class DocumentosSumariosProfissionalCollection
             ' Each item is checked against every entry in wheres. The first one it fails removes
             ' it, so the conditions combine with AND.
             For Each where As Where In wheres
-                Dim isMatch As Boolean = False
+                Dim remove As Boolean = False
 
                 ' The property is found by the where's ColumnName, so that name must match a
                 ' property name on the item.
@@ -32,15 +32,14 @@ Public Class DocumentosSumariosProfissionalCollection
                         ' Only Equals is checked. A where with any other comparison never removes
                         ' an item.
                         Case Comparison.Equals
-                            ' Here isMatch means "fails the criterion": an item whose value
-                            ' differs from the parameter is removed.
+                            ' An item whose value differs from the parameter is removed.
                             If Not propValue.Equals(where.ParameterValue) Then
-                                isMatch = True
+                                remove = True
                             End If
                     End Select
                 End If
 
-                If isMatch Then
+                If remove Then
                     Me.Remove(item)
                     Exit For
                 End If

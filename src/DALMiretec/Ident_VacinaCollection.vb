@@ -29,18 +29,18 @@ Public Class Ident_VacinaCollection
         For i As Integer = Me.Count - 1 To 0 Step - 1
             Dim item As Ident_Vacina = Me(i)
             For Each condition As Where In wheres
-                Dim found As Boolean = False
+                Dim remove As Boolean = False
                 Dim prop As PropertyInfo = item.GetType.GetProperty(condition.ColumnName)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case condition.Comparison
                         Case SubSonic.Comparison.Equals
 							If Not System.Object.Equals(val, condition.ParameterValue) Then
-								found = True
+								remove = True
 							End If
                     End Select
                 End If
-                If found Then
+                If remove Then
                     Me.Remove(item)
                     ' The item has already been removed, so its remaining conditions are skipped.
                     Exit For
