@@ -45,8 +45,7 @@ Public Class Professor
 
         ' Teachers are read through the identification provider, not the main one.
         Dim dt = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProviderIdentificacao").DefaultConnectionString, Professor.qProf, SQL.Parameter("NIF", nif))
-        Dim id = dt.FirstCell(Of Integer)(0)
-        Return id
+        Return dt.FirstCell(Of Integer)(0)
     End Function
 
     Public Sub Snapshot(data As String)
