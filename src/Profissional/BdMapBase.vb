@@ -106,8 +106,8 @@ Public MustInherit Class BdMapBase
                 If k = "" Then Continue For
                 If Not k.Contains("=") Then Continue For
                 Dim key = Split(k, "=")(0)
-                Dim data2 = Split(k, "=")(1)
-                Dic(key) = data2
+                Dim value = Split(k, "=")(1)
+                Dic(key) = value
             Next
         End Try
         SaveToBd()
