@@ -29,7 +29,7 @@ Namespace DAL.Logs
         End Enum
 
         Sub New(ByVal utilizador As String, ByVal ip As String)
-            _utilizador = UtilService.BuildBySubSonic(utilizador, " r" & My.Application.Info.Version.Revision, CInt(LogHorario.CreatedByColumn.MaxLength))
+            _utilizador = UtilService.BuildBySubSonic(utilizador, " r" & My.Application.Info.Version.Revision, LogHorario.CreatedByColumn.MaxLength)
             _ip = ip
         End Sub
 
