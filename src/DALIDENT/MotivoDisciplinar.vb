@@ -157,21 +157,21 @@ End Class
 				tblSchema.SchemaName = "dbo"
 				
 				'-- PK_MotivoDisciplinar --'
-				Dim column As New TableSchema.TableColumn(tblSchema)
+				Dim colvarPK_MotivoDisciplinar As New TableSchema.TableColumn(tblSchema)
 				' Columns are added in a fixed order. The Column properties below read them by
 				' position 0 to 9, so inserting or reordering columns here shifts every one of
 				' them.
-				column.ColumnName = "PK_MotivoDisciplinar"
-				column.DataType = DbType.Int32
-				column.MaxLength = 0
+				colvarPK_MotivoDisciplinar.ColumnName = "PK_MotivoDisciplinar"
+				colvarPK_MotivoDisciplinar.DataType = DbType.Int32
+				colvarPK_MotivoDisciplinar.MaxLength = 0
 				' The database generates the key. Insert never sets it, while Update needs it to
 				' target the row.
-				column.AutoIncrement = true
-				column.IsNullable = false
-				column.IsPrimaryKey = true
-				column.IsForeignKey = false
-				column.IsReadOnly = false
-                tblSchema.Columns.Add(column)
+				colvarPK_MotivoDisciplinar.AutoIncrement = true
+				colvarPK_MotivoDisciplinar.IsNullable = false
+				colvarPK_MotivoDisciplinar.IsPrimaryKey = true
+				colvarPK_MotivoDisciplinar.IsForeignKey = false
+				colvarPK_MotivoDisciplinar.IsReadOnly = false
+                tblSchema.Columns.Add(colvarPK_MotivoDisciplinar)
 
                 '-- Codigo --'
                 Dim colvarCodigo As New TableSchema.TableColumn(tblSchema)
@@ -198,16 +198,16 @@ End Class
                 tblSchema.Columns.Add(colvarDescricao)
 
                 '-- FK_Escola --'
-                Dim Fk_Escola As New TableSchema.TableColumn(tblSchema)
-				Fk_Escola.ColumnName = "FK_Escola"
-				Fk_Escola.DataType = DbType.Int32
-				Fk_Escola.MaxLength = 0
-				Fk_Escola.AutoIncrement = false
-				Fk_Escola.IsNullable = true
-				Fk_Escola.IsPrimaryKey = false
-				Fk_Escola.IsForeignKey = false
-				Fk_Escola.IsReadOnly = false
-                tblSchema.Columns.Add(Fk_Escola)
+                Dim colvarFK_Escola As New TableSchema.TableColumn(tblSchema)
+				colvarFK_Escola.ColumnName = "FK_Escola"
+				colvarFK_Escola.DataType = DbType.Int32
+				colvarFK_Escola.MaxLength = 0
+				colvarFK_Escola.AutoIncrement = false
+				colvarFK_Escola.IsNullable = true
+				colvarFK_Escola.IsPrimaryKey = false
+				colvarFK_Escola.IsForeignKey = false
+				colvarFK_Escola.IsReadOnly = false
+                tblSchema.Columns.Add(colvarFK_Escola)
 
                 '-- CreatedOn --'
                 Dim colvarCreatedOn As New TableSchema.TableColumn(tblSchema)
