@@ -261,8 +261,8 @@ Public Class DossierPAP_AlunoProfissional
     <XmlIgnore()> _
     Public Property Fk_MatriculaAlunoPAPHasValue As Boolean
         Get
-            Dim x As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
-            If x Is Nothing Then
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
+            If valueInDb Is Nothing Then
                 Return False
             Else
                 Return True
@@ -271,10 +271,10 @@ Public Class DossierPAP_AlunoProfissional
         Set(ByVal value As Boolean)
             ' Setting False stores null. Setting True stores 0 only when the column is null, and
             ' leaves an existing value untouched.
-            Dim ret As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
+            Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_MatriculaAlunoPAP)
             If Not value Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoPAP, Nothing)
-            ElseIf value And (Not ret.HasValue) Then
+            ElseIf value And (Not valueInDb.HasValue) Then
                 SetColumnValue(Columns.Fk_MatriculaAlunoPAP, 0)
             End If
         End Set
@@ -301,8 +301,8 @@ Public Class DossierPAP_AlunoProfissional
     <XmlIgnore()> _
     Public Property DataHasValue As Boolean
         Get
-            Dim x As Date? = GetColumnValue(Of Date?)(Columns.Data)
-            If x Is Nothing Then
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.Data)
+            If valueInDb Is Nothing Then
                 Return False
             Else
                 Return True
@@ -311,10 +311,10 @@ Public Class DossierPAP_AlunoProfissional
         Set(ByVal value As Boolean)
             ' True on a null column stores 1900-01-01, the same value the getter returns for null.
             ' False stores null, and an existing date is left as it is.
-            Dim ret As Date? = GetColumnValue(Of Date?)(Columns.Data)
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.Data)
             If Not value Then
                 SetColumnValue(Columns.Data, Nothing)
-            ElseIf value And (Not ret.HasValue) Then
+            ElseIf value And (Not valueInDb.HasValue) Then
                 SetColumnValue(Columns.Data, New Date(1900, 1, 1))
             End If
         End Set
@@ -373,8 +373,8 @@ Public Class DossierPAP_AlunoProfissional
     <XmlIgnore()> _
     Public Property CreatedOnHasValue As Boolean
         Get
-            Dim x As Date? = GetColumnValue(Of Date?)(Columns.CreatedOn)
-            If x Is Nothing Then
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.CreatedOn)
+            If valueInDb Is Nothing Then
                 Return False
             Else
                 Return True
@@ -383,10 +383,10 @@ Public Class DossierPAP_AlunoProfissional
         Set(ByVal value As Boolean)
             ' Same rules as DataHasValue: False stores null, and True fills only a null column
             ' with 1900-01-01.
-            Dim ret As Date? = GetColumnValue(Of Date?)(Columns.CreatedOn)
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.CreatedOn)
             If Not value Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf value And (Not ret.HasValue) Then
+            ElseIf value And (Not valueInDb.HasValue) Then
                 SetColumnValue(Columns.CreatedOn, New Date(1900, 1, 1))
             End If
         End Set
@@ -423,8 +423,8 @@ Public Class DossierPAP_AlunoProfissional
     <XmlIgnore()> _
     Public Property ModifiedOnHasValue As Boolean
         Get
-            Dim x As Date? = GetColumnValue(Of Date?)(Columns.ModifiedOn)
-            If x Is Nothing Then
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.ModifiedOn)
+            If valueInDb Is Nothing Then
                 Return False
             Else
                 Return True
@@ -433,10 +433,10 @@ Public Class DossierPAP_AlunoProfissional
         Set(ByVal value As Boolean)
             ' Same rules as DataHasValue: False stores null, and True fills only a null column
             ' with 1900-01-01.
-            Dim ret As Date? = GetColumnValue(Of Date?)(Columns.ModifiedOn)
+            Dim valueInDb As Date? = GetColumnValue(Of Date?)(Columns.ModifiedOn)
             If Not value Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf value And (Not ret.HasValue) Then
+            ElseIf value And (Not valueInDb.HasValue) Then
                 SetColumnValue(Columns.ModifiedOn, New Date(1900, 1, 1))
             End If
         End Set
