@@ -15,23 +15,23 @@ Partial Public Class Pessoal
             ' True only when ApoioSec is not NULL. This is the only way to tell a missing value
             ' from a stored 0.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioSec)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioSec)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioSec)
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.ApoioSec)
             ' Setting False clears ApoioSec to NULL. Setting True writes 0 only when the column is
             ' currently NULL. An existing value is kept, so setting True never resets a stored
             ' number.
             If value = False Then
                 SetColumnValue(Columns.ApoioSec, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.ApoioSec, CType(0, Integer))
                 End If
             End If
@@ -46,14 +46,14 @@ Partial Public Class Pessoal
     Public Property InicioContrato() As DateTime
         Get
             Dim myReturn As DateTime
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
+            If Not valueInDb.HasValue Then
                 ' A NULL start date reads as 1 January 1900, so a stored 1900-01-01 and a missing
                 ' date look the same here. Check InicioContratoHasValue to tell them apart.
                 Return New DateTime(1900, 1, 1)
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -69,23 +69,23 @@ Partial Public Class Pessoal
         Get
             ' True only when the start date column is not NULL, whatever date it holds.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.InicioContrato)
             ' False writes NULL. True fills in 1900-01-01 only when the date is NULL, which
             ' matches what the getter already reports for NULL. An existing date is left
             ' unchanged.
             If value = False Then
                 SetColumnValue(Columns.InicioContrato, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.InicioContrato, CType(New DateTime(1900, 1, 1), DateTime))
                 End If
             End If
@@ -99,14 +99,14 @@ Partial Public Class Pessoal
     Public Property TermoContrato() As DateTime
         Get
             Dim myReturn As DateTime
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
+            If Not valueInDb.HasValue Then
                 ' A NULL end date reads as 1900-01-01. Compare with TermoContratoHasValue rather
                 ' than against this date to detect a missing end.
                 Return New DateTime(1900, 1, 1)
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -122,22 +122,22 @@ Partial Public Class Pessoal
         Get
             ' True only when the end date column is not NULL.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of DateTime)
-            __test = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
+            Dim valueInDb As Nullable(Of DateTime)
+            valueInDb = GetColumnValue(Of Nullable(Of DateTime))(Columns.TermoContrato)
             ' Same rules as for the start date: False clears the column, and True only seeds
             ' 1900-01-01 over NULL.
             If value = False Then
                 SetColumnValue(Columns.TermoContrato, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.TermoContrato, CType(New DateTime(1900, 1, 1), DateTime))
                 End If
             End If
@@ -164,14 +164,14 @@ Partial Public Class Pessoal
     Public Property IDNovaCategoriaME() As Integer
         Get
             Dim myReturn As Integer
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
+            If Not valueInDb.HasValue Then
                 ' A NULL category reads as 0, so "no category" and a stored id of 0 look alike.
                 ' IDNovaCategoriaMEHasValue tells them apart.
                 Return 0
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -186,22 +186,22 @@ Partial Public Class Pessoal
         Get
             ' True only when the category column is not NULL, including when it stores 0.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.IDNovaCategoriaME)
             ' False clears the column to NULL. True seeds 0 only when NULL, so an existing id is
             ' kept.
             If value = False Then
                 SetColumnValue(Columns.IDNovaCategoriaME, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.IDNovaCategoriaME, CType(0, Integer))
                 End If
             End If
@@ -215,15 +215,15 @@ Partial Public Class Pessoal
     Public Property VencBaseNovaCategoriaME() As Double
         Get
             Dim myReturn As Double
-            Dim __test As Nullable(Of Double)
-            __test = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of Double)
+            valueInDb = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
+            If Not valueInDb.HasValue Then
                 ' A NULL base salary reads as 0. For example, a row with no value and a row
                 ' storing 0.0 both return 0 here; only VencBaseNovaCategoriaMEHasValue differs,
                 ' False for the first and True for the second.
                 Return 0
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -238,22 +238,22 @@ Partial Public Class Pessoal
         Get
             ' True only when the base salary column is not NULL, including when it stores 0.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Double)
-            __test = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Double)
+            valueInDb = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Double)
-            __test = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
+            Dim valueInDb As Nullable(Of Double)
+            valueInDb = GetColumnValue(Of Nullable(Of Double))(Columns.VencBaseNovaCategoriaME)
             ' False clears the column to NULL. True seeds zero only over NULL, so an existing
             ' amount survives.
             If value = False Then
                 SetColumnValue(Columns.VencBaseNovaCategoriaME, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.VencBaseNovaCategoriaME, CType(0, Integer))
                 End If
             End If
@@ -267,14 +267,14 @@ Partial Public Class Pessoal
     Public Property TaxaSSAntiga() As Integer
         Get
             Dim myReturn As Integer
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
+            If Not valueInDb.HasValue Then
                 ' A NULL rate reads as 0, the same as a stored rate of 0. Use TaxaSSAntigaHasValue
                 ' when the difference matters.
                 Return 0
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -289,22 +289,22 @@ Partial Public Class Pessoal
         Get
             ' True only when the rate column is not NULL.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TaxaSSAntiga)
             ' False clears the rate to NULL. True writes 0 only when it is NULL and keeps any
             ' stored rate.
             If value = False Then
                 SetColumnValue(Columns.TaxaSSAntiga, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.TaxaSSAntiga, CType(0, Integer))
                 End If
             End If
@@ -318,13 +318,13 @@ Partial Public Class Pessoal
     Public Property TipoIdentificacao_Me() As Integer
         Get
             Dim myReturn As Integer
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
+            If Not valueInDb.HasValue Then
                 ' A NULL document type reads as 0, the same as a stored type of 0.
                 Return 0
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -340,22 +340,22 @@ Partial Public Class Pessoal
         Get
             ' True only when the document type column is not NULL.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Integer)
-            __test = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
+            Dim valueInDb As Nullable(Of Integer)
+            valueInDb = GetColumnValue(Of Nullable(Of Integer))(Columns.TipoIdentificacao_Me)
             ' False clears the type to NULL. True seeds 0 only when NULL and leaves a stored type
             ' unchanged.
             If value = False Then
                 SetColumnValue(Columns.TipoIdentificacao_Me, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.TipoIdentificacao_Me, CType(0, Integer))
                 End If
             End If
@@ -382,14 +382,14 @@ Partial Public Class Pessoal
     Public Property VencimentoPOPH() As Boolean
         Get
             Dim myReturn As Boolean
-            Dim __test As Nullable(Of Boolean)
-            __test = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
-            If Not __test.HasValue Then
+            Dim valueInDb As Nullable(Of Boolean)
+            valueInDb = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
+            If Not valueInDb.HasValue Then
                 ' A NULL flag reads as False, the same as a stored False. Use
                 ' VencimentoPOPHHasValue to tell them apart.
                 Return False
             Else
-                myReturn = __test.Value
+                myReturn = valueInDb.Value
             End If
             Return myReturn
         End Get
@@ -405,23 +405,23 @@ Partial Public Class Pessoal
         Get
             ' True only when the flag column is not NULL, whether it holds True or False.
             Dim myReturn As Boolean = False
-            Dim __test As Nullable(Of Boolean)
-            __test = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
-            If __test.HasValue Then
+            Dim valueInDb As Nullable(Of Boolean)
+            valueInDb = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
+            If valueInDb.HasValue Then
                 myReturn = True
             End If
             Return myReturn
         End Get
         Set(ByVal Value As Boolean)
-            Dim __test As Nullable(Of Boolean)
-            __test = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
+            Dim valueInDb As Nullable(Of Boolean)
+            valueInDb = GetColumnValue(Of Nullable(Of Boolean))(Columns.VencimentoPOPH)
             ' Setting this to False clears the column to NULL; it does not store the flag value
             ' False. Setting it to True only seeds False when the column is NULL. So setting
             ' VencimentoPOPHHasValue to True never turns the flag on.
             If value = False Then
                 SetColumnValue(Columns.VencimentoPOPH, Nothing)
             Else
-                If value = True And __test Is Nothing Then
+                If value = True And valueInDb Is Nothing Then
                     SetColumnValue(Columns.VencimentoPOPH, CType(False, Boolean))
                 End If
             End If

@@ -265,10 +265,10 @@ Public Class UtilVencimento
         Set(ByVal value As Boolean)
             ' Setting True keeps an existing value and only writes 0 when the column is null;
             ' setting False writes null.
-            Dim v As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Id_Funcionario)
+            Dim valueInDb As System.Nullable(Of Integer) = GetColumnValue(Of System.Nullable(Of Integer))(Columns.Id_Funcionario)
             If Not value Then
                 SetColumnValue(Columns.Id_Funcionario, Nothing)
-            ElseIf value And Not v.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Funcionario, 0)
             End If
         End Set
@@ -343,10 +343,10 @@ Public Class UtilVencimento
         Set(ByVal value As Boolean)
             ' Setting True on a null date stores 1900-01-01; an existing date is left unchanged.
             ' Setting False stores null.
-            Dim v As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaEntrada)
+            Dim valueInDb As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaEntrada)
             If Not value Then
                 SetColumnValue(Columns.UltimaEntrada, Nothing)
-            ElseIf value And Not v.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.UltimaEntrada, New Date(1900, 1, 1))
             End If
         End Set
@@ -377,10 +377,10 @@ Public Class UtilVencimento
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim v As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaSaida)
+            Dim valueInDb As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaSaida)
             If Not value Then
                 SetColumnValue(Columns.UltimaSaida, Nothing)
-            ElseIf value And Not v.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.UltimaSaida, New Date(1900, 1, 1))
             End If
         End Set
@@ -411,10 +411,10 @@ Public Class UtilVencimento
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim v As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaEntradaWeb)
+            Dim valueInDb As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaEntradaWeb)
             If Not value Then
                 SetColumnValue(Columns.UltimaEntradaWeb, Nothing)
-            ElseIf value And Not v.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.UltimaEntradaWeb, New Date(1900, 1, 1))
             End If
         End Set
@@ -445,10 +445,10 @@ Public Class UtilVencimento
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim v As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaSaidaWeb)
+            Dim valueInDb As System.Nullable(Of Date) = GetColumnValue(Of System.Nullable(Of Date))(Columns.UltimaSaidaWeb)
             If Not value Then
                 SetColumnValue(Columns.UltimaSaidaWeb, Nothing)
-            ElseIf value And Not v.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.UltimaSaidaWeb, New Date(1900, 1, 1))
             End If
         End Set
