@@ -228,10 +228,10 @@ Namespace DALIMAGENS
             Set(ByVal value As Boolean)
                 ' False stores NULL. True puts 0 in only when the column is NULL and leaves an
                 ' existing value unchanged.
-                Dim hasVal = GetColumnValue(Of Integer?)(Columns.Fk_EquipaPedagogicaActas)
+                Dim valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_EquipaPedagogicaActas)
                 If Not value Then
                     SetColumnValue(Columns.Fk_EquipaPedagogicaActas, Nothing)
-                ElseIf value And hasVal Is Nothing Then
+                ElseIf value And valueInDb Is Nothing Then
                     SetColumnValue(Columns.Fk_EquipaPedagogicaActas, 0)
                 End If
             End Set
@@ -295,10 +295,10 @@ Namespace DALIMAGENS
             End Get
             Set(ByVal value As Boolean)
                 ' False stores NULL. True writes 1 January 1900 only when the column is NULL.
-                Dim hasVal = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Dim valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And hasVal Is Nothing Then
+                ElseIf value And valueInDb Is Nothing Then
                     SetColumnValue(Columns.CreatedOn, New Date(1900, 1, 1))
                 End If
             End Set
@@ -342,10 +342,10 @@ Namespace DALIMAGENS
             End Get
             Set(ByVal value As Boolean)
                 ' False stores NULL. True writes 1 January 1900 only when the column is NULL.
-                Dim hasVal = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Dim valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And hasVal Is Nothing Then
+                ElseIf value And valueInDb Is Nothing Then
                     SetColumnValue(Columns.ModifiedOn, New Date(1900, 1, 1))
                 End If
             End Set

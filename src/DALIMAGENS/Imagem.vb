@@ -199,10 +199,10 @@ Namespace DALIMAGENS
             End Get
             Set(ByVal value As Boolean)
                 ' False stores NULL. True writes 0 only when the column is NULL.
-                Dim hasVal = GetColumnValue(Of Integer?)(Columns.Fk_Aluno)
+                Dim valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Aluno)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Aluno, Nothing)
-                ElseIf value And hasVal Is Nothing Then
+                ElseIf value And valueInDb Is Nothing Then
                     SetColumnValue(Columns.Fk_Aluno, 0)
                 End If
             End Set

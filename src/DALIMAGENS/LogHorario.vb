@@ -430,10 +430,10 @@ Public Class LogHorario
           ' False always writes NULL. True writes the 1900-01-01 sentinel only when the column is
           ' currently NULL, so an existing date is kept. After True on a NULL column, DataInicio
           ' returns 1900-01-01 either way, but the row now holds a real value.
-          Dim hasVal As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataInicio)
+          Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataInicio)
           If Not Value Then
             SetColumnValue(Columns.DataInicio, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.DataInicio, new DateTime(1900, 1, 1))
           End If
         End Set
@@ -464,10 +464,10 @@ Public Class LogHorario
           End If
         End Get
         Set(ByVal Value As Boolean)
-          Dim hasVal As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataTermo)
+          Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataTermo)
           If Not Value Then
             SetColumnValue(Columns.DataTermo, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.DataTermo, new DateTime(1900, 1, 1))
           End If
         End Set
@@ -502,10 +502,10 @@ Public Class LogHorario
         Set(ByVal Value As Boolean)
           ' True on a NULL column stores 0. False clears the column to NULL. True on a non-NULL
           ' column changes nothing.
-          Dim hasVal As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Aplicacao)
+          Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Aplicacao)
           If Not Value Then
             SetColumnValue(Columns.Aplicacao, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.Aplicacao, 0)
           End If
         End Set
@@ -572,10 +572,10 @@ Public Class LogHorario
           End If
         End Get
         Set(ByVal Value As Boolean)
-          Dim hasVal As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+          Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
           If Not Value Then
             SetColumnValue(Columns.CreatedOn, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.CreatedOn, new DateTime(1900, 1, 1))
           End If
         End Set
@@ -618,10 +618,10 @@ Public Class LogHorario
           End If
         End Get
         Set(ByVal Value As Boolean)
-          Dim hasVal As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+          Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
           If Not Value Then
             SetColumnValue(Columns.ModifiedOn, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.ModifiedOn, new DateTime(1900, 1, 1))
           End If
         End Set
@@ -666,10 +666,10 @@ Public Class LogHorario
         Set(ByVal Value As Boolean)
           ' The same rule as DataInicioHasValue applies. False clears DeletedOn to NULL, and True
           ' stores the sentinel only when it is currently NULL.
-          Dim hasVal As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DeletedOn)
+          Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DeletedOn)
           If Not Value Then
             SetColumnValue(Columns.DeletedOn, Nothing)
-          ElseIf Value = True And Not hasVal.HasValue Then
+          ElseIf Value = True And Not valueInDb.HasValue Then
             SetColumnValue(Columns.DeletedOn, new DateTime(1900, 1, 1))
           End If
         End Set
