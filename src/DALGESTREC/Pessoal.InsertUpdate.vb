@@ -32,7 +32,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.ApoioSec, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.ApoioSec, CType(0, Integer))
+                    SetColumnValue(Columns.ApoioSec, 0)
                 End If
             End If
         End Set
@@ -60,7 +60,7 @@ Partial Public Class Pessoal
         Set(ByVal Value As DateTime)
             ' This always stores the given date. There is no way to write NULL through this
             ' setter.
-            SetColumnValue(Columns.InicioContrato, CType(Value, DateTime))
+            SetColumnValue(Columns.InicioContrato, Value)
         End Set
     End Property
 
@@ -86,7 +86,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.InicioContrato, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.InicioContrato, CType(New DateTime(1900, 1, 1), DateTime))
+                    SetColumnValue(Columns.InicioContrato, New DateTime(1900, 1, 1))
                 End If
             End If
         End Set
@@ -113,7 +113,7 @@ Partial Public Class Pessoal
         Set(ByVal Value As DateTime)
             ' This always stores a value. NULL is written only through TermoContratoHasValue =
             ' False.
-            SetColumnValue(Columns.TermoContrato, CType(Value, DateTime))
+            SetColumnValue(Columns.TermoContrato, Value)
         End Set
     End Property
 
@@ -138,7 +138,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.TermoContrato, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.TermoContrato, CType(New DateTime(1900, 1, 1), DateTime))
+                    SetColumnValue(Columns.TermoContrato, New DateTime(1900, 1, 1))
                 End If
             End If
         End Set
@@ -177,7 +177,7 @@ Partial Public Class Pessoal
         End Get
         Set(ByVal Value As Integer)
             ' Always stores a number. Passing 0 stores 0, not NULL.
-            SetColumnValue(Columns.IDNovaCategoriaME, CType(Value, Integer))
+            SetColumnValue(Columns.IDNovaCategoriaME, Value)
         End Set
     End Property
 
@@ -202,7 +202,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.IDNovaCategoriaME, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.IDNovaCategoriaME, CType(0, Integer))
+                    SetColumnValue(Columns.IDNovaCategoriaME, 0)
                 End If
             End If
         End Set
@@ -229,7 +229,7 @@ Partial Public Class Pessoal
         End Get
         Set(ByVal Value As Double)
             ' Always stores the amount. A salary of 0 is stored as 0, not as NULL.
-            SetColumnValue(Columns.VencBaseNovaCategoriaME, CType(Value, Double))
+            SetColumnValue(Columns.VencBaseNovaCategoriaME, Value)
         End Set
     End Property
 
@@ -254,7 +254,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.VencBaseNovaCategoriaME, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.VencBaseNovaCategoriaME, CType(0, Integer))
+                    SetColumnValue(Columns.VencBaseNovaCategoriaME, 0)
                 End If
             End If
         End Set
@@ -280,7 +280,7 @@ Partial Public Class Pessoal
         End Get
         Set(ByVal Value As Integer)
             ' Always stores the rate. NULL is written only through TaxaSSAntigaHasValue = False.
-            SetColumnValue(Columns.TaxaSSAntiga, CType(Value, Integer))
+            SetColumnValue(Columns.TaxaSSAntiga, Value)
         End Set
     End Property
 
@@ -305,7 +305,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.TaxaSSAntiga, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.TaxaSSAntiga, CType(0, Integer))
+                    SetColumnValue(Columns.TaxaSSAntiga, 0)
                 End If
             End If
         End Set
@@ -331,7 +331,7 @@ Partial Public Class Pessoal
         Set(ByVal Value As Integer)
             ' Always stores the type. NULL is written only through TipoIdentificacao_MeHasValue =
             ' False.
-            SetColumnValue(Columns.TipoIdentificacao_Me, CType(Value, Integer))
+            SetColumnValue(Columns.TipoIdentificacao_Me, Value)
         End Set
     End Property
 
@@ -356,7 +356,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.TipoIdentificacao_Me, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.TipoIdentificacao_Me, CType(0, Integer))
+                    SetColumnValue(Columns.TipoIdentificacao_Me, 0)
                 End If
             End If
         End Set
@@ -396,7 +396,7 @@ Partial Public Class Pessoal
         Set(ByVal Value As Boolean)
             ' This always stores True or False. NULL can only be written through
             ' VencimentoPOPHHasValue = False.
-            SetColumnValue(Columns.VencimentoPOPH, CType(Value, Boolean))
+            SetColumnValue(Columns.VencimentoPOPH, Value)
         End Set
     End Property
 
@@ -422,7 +422,7 @@ Partial Public Class Pessoal
                 SetColumnValue(Columns.VencimentoPOPH, Nothing)
             Else
                 If value = True And valueInDb Is Nothing Then
-                    SetColumnValue(Columns.VencimentoPOPH, CType(False, Boolean))
+                    SetColumnValue(Columns.VencimentoPOPH, False)
                 End If
             End If
         End Set
