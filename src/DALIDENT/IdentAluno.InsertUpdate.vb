@@ -551,11 +551,11 @@ Partial Public Class IdentAluno
 			End If
 		End Get
 		Set(ByVal value As Boolean)
-			Dim typeHasValue As Boolean = GetColumnValue(Of DateTime?)(Columns.Macau_BIRValidade).HasValue
+			Dim hasValueInDb As Boolean = GetColumnValue(Of DateTime?)(Columns.Macau_BIRValidade).HasValue
 			' False clears the column to NULL, whatever date it held.
 			If Not value Then
 				SetColumnValue(Columns.Macau_BIRValidade, Nothing)
-			ElseIf value And Not typeHasValue Then
+			ElseIf value And Not hasValueInDb Then
 				SetColumnValue(Columns.Macau_BIRValidade, New DateTime(1900, 1, 1))
 			End If
 		End Set
@@ -603,11 +603,11 @@ Partial Public Class IdentAluno
 			End If
 		End Get
 		Set(ByVal value As Boolean)
-			Dim typeHasValue As Boolean = GetColumnValue(Of Boolean?)(Columns.AnonimizarIgefe).HasValue
+			Dim hasValueInDb As Boolean = GetColumnValue(Of Boolean?)(Columns.AnonimizarIgefe).HasValue
 			' False clears the column to NULL, whatever it held.
 			If Not value Then
 				SetColumnValue(Columns.AnonimizarIgefe, Nothing)
-			ElseIf value And Not typeHasValue Then
+			ElseIf value And Not hasValueInDb Then
 				SetColumnValue(Columns.AnonimizarIgefe, False)
 			End If
 		End Set
