@@ -458,10 +458,10 @@ Namespace DALIDENT
         <XmlAttribute("Fk_EmailEnviado")> _
         Public Property Fk_EmailEnviado() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -478,17 +478,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property Fk_EmailEnviadoHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_EmailEnviado)
                 If False = value Then
                     SetColumnValue(Columns.Fk_EmailEnviado, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.Fk_EmailEnviado, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.Fk_EmailEnviado, 0)
                 End If
             End Set
         End Property
@@ -510,10 +510,10 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Turma")> _
         Public Property Fk_Turma() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -529,17 +529,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property Fk_TurmaHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
                 If False = value Then
                     SetColumnValue(Columns.Fk_Turma, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.Fk_Turma, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.Fk_Turma, 0)
                 End If
             End Set
         End Property
@@ -550,10 +550,10 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Professor")> _
         Public Property Fk_Professor() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -566,17 +566,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property Fk_ProfessorHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
                 If False = value Then
                     SetColumnValue(Columns.Fk_Professor, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.Fk_Professor, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.Fk_Professor, 0)
                 End If
             End Set
         End Property
@@ -588,10 +588,10 @@ Namespace DALIDENT
         <XmlAttribute("NIFProfessor")> _
         Public Property NIFProfessor() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -604,17 +604,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property NIFProfessorHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.NIFProfessor)
                 If False = value Then
                     SetColumnValue(Columns.NIFProfessor, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.NIFProfessor, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.NIFProfessor, 0)
                 End If
             End Set
         End Property
@@ -626,10 +626,10 @@ Namespace DALIDENT
         <XmlAttribute("DataEnvio")> _
         Public Property DataEnvio() As DateTime
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return New DateTime(1900, 1, 1)
                 End If
@@ -646,17 +646,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property DataEnvioHasValue() As Boolean
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
-                Return convertedVal.HasValue
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.DataEnvio)
                 If False = value Then
                     SetColumnValue(Columns.DataEnvio, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.DataEnvio, New DateTime(1900, 1, 1))
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.DataEnvio, New DateTime(1900, 1, 1))
                 End If
             End Set
         End Property
@@ -718,10 +718,10 @@ Namespace DALIDENT
         <XmlAttribute("EnvioComSucesso")> _
         Public Property EnvioComSucesso() As Boolean
             Get
-                Dim convertedVal As Boolean?
-                convertedVal = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Boolean?
+                valueInDb = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return False
                 End If
@@ -737,17 +737,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property EnvioComSucessoHasValue() As Boolean
             Get
-                Dim convertedVal As Boolean?
-                convertedVal = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
-                Return convertedVal.HasValue
+                Dim valueInDb As Boolean?
+                valueInDb = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Boolean?
-                convertedVal = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
+                Dim valueInDb As Boolean?
+                valueInDb = GetColumnValue(Of Boolean?)(Columns.EnvioComSucesso)
                 If False = value Then
                     SetColumnValue(Columns.EnvioComSucesso, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.EnvioComSucesso, False)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.EnvioComSucesso, False)
                 End If
             End Set
         End Property
@@ -768,10 +768,10 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Utilizador")> _
         Public Property Fk_Utilizador() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -784,17 +784,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property Fk_UtilizadorHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_Utilizador)
                 If False = value Then
                     SetColumnValue(Columns.Fk_Utilizador, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.Fk_Utilizador, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.Fk_Utilizador, 0)
                 End If
             End Set
         End Property
@@ -826,10 +826,10 @@ Namespace DALIDENT
         <XmlAttribute("Fk_UtilizadorApagou")> _
         Public Property Fk_UtilizadorApagou() As Integer
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return 0
                 End If
@@ -842,17 +842,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property Fk_UtilizadorApagouHasValue() As Boolean
             Get
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
-                Return convertedVal.HasValue
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As Integer?
-                convertedVal = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
+                Dim valueInDb As Integer?
+                valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_UtilizadorApagou)
                 If False = value Then
                     SetColumnValue(Columns.Fk_UtilizadorApagou, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.Fk_UtilizadorApagou, 0)
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.Fk_UtilizadorApagou, 0)
                 End If
             End Set
         End Property
@@ -883,10 +883,10 @@ Namespace DALIDENT
         <XmlAttribute("CreatedOn")> _
         Public Property CreatedOn() As DateTime
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return New DateTime(1900, 1, 1)
                 End If
@@ -899,17 +899,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property CreatedOnHasValue() As Boolean
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
-                Return convertedVal.HasValue
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
                 If False = value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
         End Property
@@ -931,10 +931,10 @@ Namespace DALIDENT
         <XmlAttribute("ModifiedOn")> _
         Public Property ModifiedOn() As DateTime
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
-                If Not convertedVal Is Nothing Then
-                    Return convertedVal.Value
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                If Not valueInDb Is Nothing Then
+                    Return valueInDb.Value
                 Else
                     Return New DateTime(1900, 1, 1)
                 End If
@@ -947,17 +947,17 @@ Namespace DALIDENT
         <XmlIgnore()> _
         Public Property ModifiedOnHasValue() As Boolean
             Get
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
-                Return convertedVal.HasValue
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Return valueInDb.HasValue
             End Get
             Set(ByVal value As Boolean)
-                Dim convertedVal As DateTime?
-                convertedVal = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Dim valueInDb As DateTime?
+                valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
                 If False = value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
                 Else
-                    If value And Not convertedVal.HasValue Then SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
+                    If value And Not valueInDb.HasValue Then SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
         End Property

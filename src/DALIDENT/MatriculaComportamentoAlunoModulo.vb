@@ -381,7 +381,7 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Aluno)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Aluno)
                 ' False writes null to the column. True fills in 0 only when the column is
                 ' currently null, so it never overwrites a stored value. For example, if the
                 ' column holds 7 and the flag is set to True, it still holds 7.
@@ -390,7 +390,7 @@ Namespace DALIDENT
                 Else
                     ' In this branch value is already True, so only the null test decides whether
                     ' 0 is written.
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_Aluno, 0)
                     End If
                 End If
@@ -418,11 +418,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Matricula)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Matricula)
                 If value = False Then
                     SetColumnValue(Columns.Fk_Matricula, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_Matricula, 0)
                     End If
                 End If
@@ -451,11 +451,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Turma)
                 If value = False Then
                     SetColumnValue(Columns.Fk_Turma, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_Turma, 0)
                     End If
                 End If
@@ -484,11 +484,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Modulo)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Modulo)
                 If value = False Then
                     SetColumnValue(Columns.Fk_Modulo, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_Modulo, 0)
                     End If
                 End If
@@ -517,11 +517,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_Professor)
                 If value = False Then
                     SetColumnValue(Columns.Fk_Professor, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_Professor, 0)
                     End If
                 End If
@@ -550,11 +550,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Grau)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Grau)
                 If value = False Then
                     SetColumnValue(Columns.Grau, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Grau, 0)
                     End If
                 End If
@@ -583,11 +583,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.Data)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.Data)
                 If value = False Then
                     SetColumnValue(Columns.Data, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         ' Setting the flag for a null date stores 1900-01-01, the same value the
                         ' getter reports for null. Reading Data cannot show whether this happened;
                         ' DataHasValue will now be True.
@@ -648,11 +648,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.AnoLetivo)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.AnoLetivo)
                 If value = False Then
                     SetColumnValue(Columns.AnoLetivo, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.AnoLetivo, 0)
                     End If
                 End If
@@ -681,11 +681,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.AplicacaoOrigem)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.AplicacaoOrigem)
                 If value = False Then
                     SetColumnValue(Columns.AplicacaoOrigem, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.AplicacaoOrigem, 0)
                     End If
                 End If
@@ -714,11 +714,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_TabelaOrigem)
+                Dim valueInDb As Integer? = GetColumnValue(Of Integer?)(Columns.Fk_TabelaOrigem)
                 If value = False Then
                     SetColumnValue(Columns.Fk_TabelaOrigem, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         SetColumnValue(Columns.Fk_TabelaOrigem, 0)
                     End If
                 End If
@@ -747,11 +747,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
                 If value = False Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         ' Setting the flag stores 1900-01-01 only when CreatedOn is null. An
                         ' existing creation time is kept.
                         SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
@@ -792,11 +792,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
                 If value = False Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         ' Setting the flag stores 1900-01-01 only when ModifiedOn is null. An
                         ' existing value is kept.
                         SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
@@ -837,11 +837,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim dynamicColumnValue As DateTime? = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
+                Dim valueInDb As DateTime? = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
                 If value = False Then
                     SetColumnValue(Columns.DeletedOn, Nothing)
                 Else
-                    If value And Not dynamicColumnValue.HasValue Then
+                    If value And Not valueInDb.HasValue Then
                         ' Setting the flag for a null DeletedOn stores 1900-01-01. After that,
                         ' DeletedOnHasValue is True even though the date is the same placeholder
                         ' the getter shows for null.
