@@ -40,13 +40,13 @@ Namespace DALIDENT
 			Set 
 				' The current value is read first, so that setting True can keep whatever is
 				' already stored.
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_Comuna) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_Comuna) 
 				' False always clears the column to null, whatever it held. True only writes when
 				' the column is null, so an existing value survives. Example: with 12 stored,
 				' setting this to True leaves 12 in place.
 				If Not value 
 					SetColumnValue(Columns.Fk_Comuna, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					' This runs only when the column is null, so it writes 0. Afterwards Fk_Comuna
 					' still reads 0, but Fk_ComunaHasValue turns True and a save stores 0 instead
 					' of null.
@@ -75,10 +75,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaResidencia) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaResidencia) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaResidencia) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ProvinciaResidencia, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ProvinciaResidencia, 0) 
 				End If 
 			End Set 
@@ -101,10 +101,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioResidencia) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioResidencia) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioResidencia) 
 				If Not value 
 					SetColumnValue(Columns.Fk_MunicipioResidencia, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_MunicipioResidencia, 0) 
 				End If 
 			End Set 
@@ -127,10 +127,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaResidencia) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaResidencia) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaResidencia) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ComunaResidencia, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ComunaResidencia, 0) 
 				End If 
 			End Set 
@@ -216,10 +216,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.CreatedOn) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.CreatedOn) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.CreatedOn) 
 				If Not value 
 					SetColumnValue(Columns.CreatedOn, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					' Setting the flag on a null column stores 1 January 1900, the same value the
 					' getter already reported. The column stops being null, but the date it shows
 					' does not change.
@@ -261,10 +261,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.ModifiedOn) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.ModifiedOn) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.ModifiedOn) 
 				If Not value 
 					SetColumnValue(Columns.ModifiedOn, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1)) 
 				End If 
 			End Set 
@@ -301,11 +301,11 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DeletedOn) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DeletedOn) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DeletedOn) 
 				If Not value 
 					' Setting False clears the deletion stamp back to null.
 					SetColumnValue(Columns.DeletedOn, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.DeletedOn, New DateTime(1900, 1, 1)) 
 				End If 
 			End Set 
@@ -450,10 +450,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaPai) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaPai) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaPai) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ProvinciaPai, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ProvinciaPai, 0) 
 				End If 
 			End Set 
@@ -475,10 +475,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaMae) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaMae) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ProvinciaMae) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ProvinciaMae, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ProvinciaMae, 0) 
 				End If 
 			End Set 
@@ -500,10 +500,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioPai) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioPai) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioPai) 
 				If Not value 
 					SetColumnValue(Columns.Fk_MunicipioPai, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_MunicipioPai, 0) 
 				End If 
 			End Set 
@@ -525,10 +525,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioMae) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioMae) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_MunicipioMae) 
 				If Not value 
 					SetColumnValue(Columns.Fk_MunicipioMae, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_MunicipioMae, 0) 
 				End If 
 			End Set 
@@ -550,10 +550,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaPai) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaPai) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaPai) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ComunaPai, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ComunaPai, 0) 
 				End If 
 			End Set 
@@ -575,10 +575,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaMae) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaMae) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.Fk_ComunaMae) 
 				If Not value 
 					SetColumnValue(Columns.Fk_ComunaMae, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.Fk_ComunaMae, 0) 
 				End If 
 			End Set 
@@ -603,10 +603,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Pai) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Pai) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Pai) 
 				If Not value 
 					SetColumnValue(Columns.DataNascimento_Pai, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.DataNascimento_Pai, New DateTime(1900, 1, 1)) 
 				End If 
 			End Set 
@@ -630,10 +630,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Mae) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Mae) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of DateTime)) (Columns.DataNascimento_Mae) 
 				If Not value 
 					SetColumnValue(Columns.DataNascimento_Mae, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.DataNascimento_Mae, New DateTime(1900, 1, 1)) 
 				End If 
 			End Set 
@@ -706,10 +706,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocPai) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocPai) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocPai) 
 				If Not value 
 					SetColumnValue(Columns.IdTipoDocPai, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.IdTipoDocPai, 0) 
 				End If 
 			End Set 
@@ -732,10 +732,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocMae) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocMae) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Integer)) (Columns.IdTipoDocMae) 
 				If Not value 
 					SetColumnValue(Columns.IdTipoDocMae, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					SetColumnValue(Columns.IdTipoDocMae, 0) 
 				End If 
 			End Set 
@@ -805,10 +805,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.MaeAntigaAluna) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.MaeAntigaAluna) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.MaeAntigaAluna) 
 				If Not value 
 					SetColumnValue(Columns.MaeAntigaAluna, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					' Setting HasValue True on a null flag stores False, not True. The getter
 					' keeps returning False and only the null state changes.
 					SetColumnValue(Columns.MaeAntigaAluna, False) 
@@ -835,10 +835,10 @@ Namespace DALIDENT
 				Return Not GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.PaiAntigoAluno) Is Nothing 
 			End Get 
 			Set 
-				Dim tempObj = GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.PaiAntigoAluno) 
+				Dim valueInDb = GetColumnValue(Of System.Nullable(Of Boolean)) (Columns.PaiAntigoAluno) 
 				If Not value 
 					SetColumnValue(Columns.PaiAntigoAluno, Nothing) 
-				ElseIf value And tempObj Is Nothing 
+				ElseIf value And valueInDb Is Nothing 
 					' As with MaeAntigaAluna, turning the flag on for a null column stores False.
 					SetColumnValue(Columns.PaiAntigoAluno, False) 
 				End If 
