@@ -407,11 +407,11 @@ Namespace DALIDENT
         <XmlAttribute("Apagado")> _
         Public Property Apagado() As Boolean
             Get
-                Dim prop As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Apagado)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Apagado)
+                If Not valueInDb.HasValue Then
                     Return False
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Boolean)
@@ -432,11 +432,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Apagado)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Apagado)
                 ' Setting False writes NULL to the column.
                 If Not value Then
                     SetColumnValue(Columns.Apagado, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Apagado, False)
                 End If
             End Set
@@ -457,11 +457,11 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Escola")> _
         Public Property Fk_Escola() As Integer
             Get
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -478,10 +478,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Escola)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Escola, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     ' Marking the value present on a NULL column stores 0, matching what the
                     ' getter reports for NULL.
                     SetColumnValue(Columns.Fk_Escola, 0)
@@ -496,11 +496,11 @@ Namespace DALIDENT
         Public Property CreatedOn() As DateTime
             Get
                 Dim result As DateTime
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                If Not valueInDb.HasValue Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -518,10 +518,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(Columns.CreatedOn, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     ' Uses the same 1900-01-01 date the getter returns for NULL, so marking the
                     ' value present does not change what is read.
                     SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
@@ -544,11 +544,11 @@ Namespace DALIDENT
         Public Property ModifiedOn() As DateTime
             Get
                 Dim result As DateTime
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                If Not valueInDb.HasValue Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -566,10 +566,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(Columns.ModifiedOn, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -589,11 +589,11 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Pessoal")> _
         Public Property Fk_Pessoal() As Integer
             Get
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Pessoal)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Pessoal)
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -610,10 +610,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Pessoal)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_Pessoal)
                 If Not value Then
                     SetColumnValue(Columns.Fk_Pessoal, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.Fk_Pessoal, 0)
                 End If
             End Set
@@ -624,11 +624,11 @@ Namespace DALIDENT
         <XmlAttribute("ProfessorExternoEscola")> _
         Public Property ProfessorExternoEscola() As Boolean
             Get
-                Dim prop As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ProfessorExternoEscola)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ProfessorExternoEscola)
+                If Not valueInDb.HasValue Then
                     Return False
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Boolean)
@@ -645,10 +645,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ProfessorExternoEscola)
+                Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.ProfessorExternoEscola)
                 If Not value Then
                     SetColumnValue(Columns.ProfessorExternoEscola, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.ProfessorExternoEscola, False)
                 End If
             End Set
@@ -668,11 +668,11 @@ Namespace DALIDENT
         <XmlAttribute("NumeroDeProcesso")> _
         Public Property NumeroDeProcesso() As Integer
             Get
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroDeProcesso)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroDeProcesso)
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -689,10 +689,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroDeProcesso)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.NumeroDeProcesso)
                 If Not value Then
                     SetColumnValue(Columns.NumeroDeProcesso, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(Columns.NumeroDeProcesso, 0)
                 End If
             End Set

@@ -274,11 +274,11 @@ Public Class EquivEscalaoSIGE3Escalo
         Get
             ' A NULL column reads as 0, so 0 cannot be told apart from NULL here; use
             ' Fk_EquivEscalaoSIGE3HasValue for that.
-            Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_EquivEscalaoSIGE3)
-            If Not prop.HasValue Then
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Fk_EquivEscalaoSIGE3)
+            If Not valueInDb.HasValue Then
                 Return 0
             Else
-                Return prop.Value
+                Return valueInDb.Value
             End If
         End Get
         Set(ByVal value As Integer)
@@ -325,11 +325,11 @@ Public Class EquivEscalaoSIGE3Escalo
         Get
             ' NULL reads as 0, as with Fk_EquivEscalaoSIGE3; IDEscalaoSIGE3HasValue tells the two
             ' apart.
-            Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscalaoSIGE3)
-            If Not prop.HasValue Then
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscalaoSIGE3)
+            If Not valueInDb.HasValue Then
                 Return 0
             Else
-                Return prop.Value
+                Return valueInDb.Value
             End If
         End Get
         Set(ByVal value As Integer)
@@ -371,13 +371,13 @@ Public Class EquivEscalaoSIGE3Escalo
     Public Property CreatedOn() As DateTime
         Get
             Dim result As DateTime
-            Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.CreatedOn)
             ' NULL reads as 1 January 1900; CreatedOnHasValue tells a real value from this
             ' default.
-            If Not prop.HasValue Then
+            If Not valueInDb.HasValue Then
                 result = New DateTime(1900, 1, 1)
             Else
-                result = prop.Value
+                result = valueInDb.Value
             End If
             Return result
         End Get
@@ -422,13 +422,13 @@ Public Class EquivEscalaoSIGE3Escalo
     Public Property ModifiedOn() As DateTime
         Get
             Dim result As DateTime
-            Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.ModifiedOn)
             ' NULL reads as 1 January 1900, as with CreatedOn; ModifiedOnHasValue tells them
             ' apart.
-            If Not prop.HasValue Then
+            If Not valueInDb.HasValue Then
                 result = New DateTime(1900, 1, 1)
             Else
-                result = prop.Value
+                result = valueInDb.Value
             End If
             Return result
         End Get

@@ -222,11 +222,11 @@ Namespace DALIDENT
             Get
                 ' A NULL year reads as 0, so it cannot be told apart from a stored 0. Use
                 ' AnoLetivoHasValue to check for NULL.
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))("AnoLetivo")
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))("AnoLetivo")
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -246,11 +246,11 @@ Namespace DALIDENT
             Set(ByVal value As Boolean)
                 ' Setting False writes NULL. Setting True fills in 0 only when the column is NULL,
                 ' and an existing year is kept.
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))("AnoLetivo")
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))("AnoLetivo")
                 If (Not value) Then
                     SetColumnValue("AnoLetivo", Nothing)
                 Else
-                    If (value And (Not prop.HasValue)) Then
+                    If (value And (Not valueInDb.HasValue)) Then
                         SetColumnValue("AnoLetivo", 0)
                     End If
                 End If
@@ -273,11 +273,11 @@ Namespace DALIDENT
                 Dim result As Date
                 ' A NULL date reads as 1900-01-01, not as Date.MinValue. Use DiaHasValue to tell
                 ' NULL apart from a stored 1900-01-01.
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("Dia")
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("Dia")
+                If Not valueInDb.HasValue Then
                     result = New Date(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -298,11 +298,11 @@ Namespace DALIDENT
             Set(ByVal value As Boolean)
                 ' Setting False writes NULL. Setting True fills in 1900-01-01 only when the column
                 ' is NULL, and an existing date is kept.
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("Dia")
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("Dia")
                 If (Not value) Then
                     SetColumnValue("Dia", Nothing)
                 Else
-                    If (value And (Not prop.HasValue)) Then
+                    If (value And (Not valueInDb.HasValue)) Then
                         SetColumnValue("Dia", New Date(1900, 1, 1))
                     End If
                 End If
@@ -314,11 +314,11 @@ Namespace DALIDENT
             Get
                 Dim result As Date
                 ' As with Dia, a NULL value reads as 1900-01-01.
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("CreatedOn")
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("CreatedOn")
+                If Not valueInDb.HasValue Then
                     result = New Date(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -337,11 +337,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("CreatedOn")
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("CreatedOn")
                 If (Not value) Then
                     SetColumnValue("CreatedOn", Nothing)
                 Else
-                    If (value And (Not prop.HasValue)) Then
+                    If (value And (Not valueInDb.HasValue)) Then
                         SetColumnValue("CreatedOn", New Date(1900, 1, 1))
                     End If
                 End If
@@ -363,11 +363,11 @@ Namespace DALIDENT
             Get
                 Dim result As Date
                 ' As with Dia, a NULL value reads as 1900-01-01.
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("ModifiedOn")
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("ModifiedOn")
+                If Not valueInDb.HasValue Then
                     result = New Date(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -386,11 +386,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("ModifiedOn")
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("ModifiedOn")
                 If (Not value) Then
                     SetColumnValue("ModifiedOn", Nothing)
                 Else
-                    If (value And (Not prop.HasValue)) Then
+                    If (value And (Not valueInDb.HasValue)) Then
                         SetColumnValue("ModifiedOn", New Date(1900, 1, 1))
                     End If
                 End If
@@ -412,11 +412,11 @@ Namespace DALIDENT
             Get
                 Dim result As Date
                 ' As with Dia, a NULL value reads as 1900-01-01.
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("DeletedOn")
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("DeletedOn")
+                If Not valueInDb.HasValue Then
                     result = New Date(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -435,11 +435,11 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("DeletedOn")
+                Dim valueInDb As Nullable(Of Date) = GetColumnValue(Of Nullable(Of Date))("DeletedOn")
                 If (Not value) Then
                     SetColumnValue("DeletedOn", Nothing)
                 Else
-                    If (value And (Not prop.HasValue)) Then
+                    If (value And (Not valueInDb.HasValue)) Then
                         SetColumnValue("DeletedOn", New Date(1900, 1, 1))
                     End If
                 End If

@@ -208,11 +208,11 @@ Namespace DALIDENT
         <XmlAttribute("Fk_Aluno")> _
         Public Property Fk_Aluno() As Integer
             Get
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(LoginDoAluno.Columns.Fk_Aluno)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(LoginDoAluno.Columns.Fk_Aluno)
+                If Not valueInDb.HasValue Then
                     Return 0
                 Else
-                    Return prop.Value
+                    Return valueInDb.Value
                 End If
             End Get
             Set(ByVal value As Integer)
@@ -230,10 +230,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(LoginDoAluno.Columns.Fk_Aluno)
+                Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(LoginDoAluno.Columns.Fk_Aluno)
                 If Not value Then
                     SetColumnValue(LoginDoAluno.Columns.Fk_Aluno, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(LoginDoAluno.Columns.Fk_Aluno, 0)
                 End If
             End Set
@@ -263,11 +263,11 @@ Namespace DALIDENT
         Public Property CreatedOn() As DateTime
             Get
                 Dim result As DateTime
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.CreatedOn)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.CreatedOn)
+                If Not valueInDb.HasValue Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -286,10 +286,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.CreatedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.CreatedOn)
                 If Not value Then
                     SetColumnValue(LoginDoAluno.Columns.CreatedOn, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(LoginDoAluno.Columns.CreatedOn, New DateTime(1900, 1, 1))
                 End If
             End Set
@@ -309,11 +309,11 @@ Namespace DALIDENT
         Public Property ModifiedOn() As DateTime
             Get
                 Dim result As DateTime
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.ModifiedOn)
-                If Not prop.HasValue Then
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.ModifiedOn)
+                If Not valueInDb.HasValue Then
                     result = New DateTime(1900, 1, 1)
                 Else
-                    result = prop.Value
+                    result = valueInDb.Value
                 End If
                 Return result
             End Get
@@ -332,10 +332,10 @@ Namespace DALIDENT
                 End If
             End Get
             Set(ByVal value As Boolean)
-                Dim prop As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.ModifiedOn)
+                Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(LoginDoAluno.Columns.ModifiedOn)
                 If Not value Then
                     SetColumnValue(LoginDoAluno.Columns.ModifiedOn, Nothing)
-                ElseIf value And Not prop.HasValue Then
+                ElseIf value And Not valueInDb.HasValue Then
                     SetColumnValue(LoginDoAluno.Columns.ModifiedOn, New DateTime(1900, 1, 1))
                 End If
             End Set

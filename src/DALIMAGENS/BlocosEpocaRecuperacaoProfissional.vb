@@ -241,11 +241,11 @@ Namespace DALIMAGENS
 		Get
 			' A null foreign key reads as 0, so 0 and null look the same through this property.
 			' Fk_EpocaRecuperacaoHasValue tells them apart.
-			Dim prop As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.Fk_EpocaRecuperacao)
-			If Not prop.HasValue Then
+			Dim valueInDb As Global.System.Nullable(Of Integer) = GetColumnValue(Of Global.System.Nullable(Of Integer))(Columns.Fk_EpocaRecuperacao)
+			If Not valueInDb.HasValue Then
 				Return 0
 			Else
-				Return prop.Value
+				Return valueInDb.Value
 			End If
 		End Get
 		Set(value As Integer)
@@ -281,13 +281,13 @@ Namespace DALIMAGENS
 	Public Property CreatedOn As Date
 		Get
 			Dim result As Date
-			Dim prop As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.CreatedOn)
-			If Not prop.HasValue Then
+			Dim valueInDb As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.CreatedOn)
+			If Not valueInDb.HasValue Then
 				' Null reads as 1900-01-01 instead of throwing. CreatedOnHasValue tells a stored
 				' date from a null.
 				result = New Date(1900, 1, 1)
 			Else
-				result = prop.Value
+				result = valueInDb.Value
 			End If
 			Return result
 		End Get
@@ -325,11 +325,11 @@ Namespace DALIMAGENS
 	Public Property ModifiedOn As Date
 		Get
 			Dim result As Date
-			Dim prop As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.ModifiedOn)
-			If Not prop.HasValue Then
+			Dim valueInDb As Global.System.Nullable(Of Date) = GetColumnValue(Of Global.System.Nullable(Of Date))(Columns.ModifiedOn)
+			If Not valueInDb.HasValue Then
 				result = New Date(1900, 1, 1)
 			Else
-				result = prop.Value
+				result = valueInDb.Value
 			End If
 			Return result
 		End Get
