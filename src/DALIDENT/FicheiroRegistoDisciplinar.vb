@@ -257,11 +257,11 @@ Public Class FicheiroRegistoDisciplinar
         Set(ByVal value As Boolean)
             ' Setting False stores null. Setting True stores 0 only when the column is currently
             ' null, and leaves an existing value untouched.
-            Dim result As Integer?
-            result = GetColumnValue(Of Integer?)(Columns.Fk_RegistoDisciplinar)
+            Dim valueInDb As Integer?
+            valueInDb = GetColumnValue(Of Integer?)(Columns.Fk_RegistoDisciplinar)
             If (value = False) Then
                 SetColumnValue(Columns.Fk_RegistoDisciplinar, Nothing)
-            ElseIf (value = True) AndAlso (result Is Nothing) Then
+            ElseIf (value = True) AndAlso (valueInDb Is Nothing) Then
                 SetColumnValue(Columns.Fk_RegistoDisciplinar, 0)
             End If
         End Set
@@ -299,11 +299,11 @@ Public Class FicheiroRegistoDisciplinar
         Set(ByVal value As Boolean)
             ' Setting True on a null column stores 1 January 1900. From then on it reads back as a
             ' real date, and HasValue returns True.
-            Dim result As DateTime?
-            result = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
+            Dim valueInDb As DateTime?
+            valueInDb = GetColumnValue(Of DateTime?)(Columns.CreatedOn)
             If (value = False) Then
                 SetColumnValue(Columns.CreatedOn, Nothing)
-            ElseIf (value = True) AndAlso (result Is Nothing) Then
+            ElseIf (value = True) AndAlso (valueInDb Is Nothing) Then
                 SetColumnValue(Columns.CreatedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -337,11 +337,11 @@ Public Class FicheiroRegistoDisciplinar
             Return Not (GetColumnValue(Of DateTime?)(Columns.ModifiedOn) Is Nothing)
         End Get
         Set(ByVal value As Boolean)
-            Dim result As DateTime?
-            result = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
+            Dim valueInDb As DateTime?
+            valueInDb = GetColumnValue(Of DateTime?)(Columns.ModifiedOn)
             If (value = False) Then
                 SetColumnValue(Columns.ModifiedOn, Nothing)
-            ElseIf (value = True) AndAlso (result Is Nothing) Then
+            ElseIf (value = True) AndAlso (valueInDb Is Nothing) Then
                 SetColumnValue(Columns.ModifiedOn, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -375,11 +375,11 @@ Public Class FicheiroRegistoDisciplinar
             Return Not (GetColumnValue(Of DateTime?)(Columns.DeletedOn) Is Nothing)
         End Get
         Set(ByVal value As Boolean)
-            Dim result As DateTime?
-            result = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
+            Dim valueInDb As DateTime?
+            valueInDb = GetColumnValue(Of DateTime?)(Columns.DeletedOn)
             If (value = False) Then
                 SetColumnValue(Columns.DeletedOn, Nothing)
-            ElseIf (value = True) AndAlso (result Is Nothing) Then
+            ElseIf (value = True) AndAlso (valueInDb Is Nothing) Then
                 SetColumnValue(Columns.DeletedOn, New DateTime(1900, 1, 1))
             End If
         End Set
