@@ -71,7 +71,7 @@ Namespace Impressao
             Next
 
             Me.ProcessosDisciplinares = data
-            Me.HashIDAlunoNomeAluno(alunos)
+            Me.GetAlunosEnvolvidos(alunos)
 
         End Sub
 
@@ -111,7 +111,7 @@ Namespace Impressao
 
         End Sub
 
-        Private Sub HashIDAlunoNomeAluno(ByVal idsAlunos As IEnumerable(Of Integer))
+        Private Sub GetAlunosEnvolvidos(ByVal idsAlunos As IEnumerable(Of Integer))
             Me.AlunosEnvolvidos = DB.Select( _
                 IdentAluno.Columns.NumeroProcesso + " NumProcesso", _
                 IdentAluno.Columns.Nome _
