@@ -343,12 +343,12 @@ Namespace DAL.Logs
             Return data.Deserialize(Of T)()
         End Function
 
-        Private Function GetLogIDsFromLogAndArchivedLog(ByVal taskID As String) As List(Of Tuple(Of LogType, List(Of Integer)))
+        Private Function GetLogIDsFromLogAndArchivedLog(ByVal task As String) As List(Of Tuple(Of LogType, List(Of Integer)))
             Dim lstIDs As New List(Of Tuple(Of LogType, List(Of Integer)))
             ' The key is aliased "PK" to match the column name used by Distinct below. Rows come
             ' oldest first by CreatedOn.
             Using log As DataTable = BriteRix.DALIMAGENS.DB.Select("{0} PK".FormatWith(LogHorario.Columns.Pk_LogHorario)).From(LogHorario.Schema) _
-                                                .Where(LogHorario.Columns.Tipo).IsEqualTo(taskID) _
+                                                .Where(LogHorario.Columns.Tipo).IsEqualTo(task) _
                                                 .OrderAsc(LogHorario.Columns.CreatedOn) _
                                                 .ExecuteDataSet.Tables(0)
                 ' Every ID is tagged Archived, so the LogType.Log branches in the callers never
