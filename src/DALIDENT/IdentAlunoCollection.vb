@@ -27,10 +27,10 @@ Public Class IdentAlunoCollection
             For Each whereItem As Where In Me.wheres
 
                 Dim remove As Boolean = False
-                Dim col As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
 
-                If col.CanRead Then
-                    Dim value As Object = col.GetValue(item, Nothing)
+                If prop.CanRead Then
+                    Dim value As Object = prop.GetValue(item, Nothing)
 
                     If whereItem.Comparison = Comparison.Equals Then
                         If Not Object.Equals(value, whereItem.ParameterValue) Then
