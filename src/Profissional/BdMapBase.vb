@@ -48,9 +48,9 @@ Public MustInherit Class BdMapBase
             Dic = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
         Catch ex As Exception
             Dic = New Dictionary(Of String, String)
-            For Each k In dataStr.Split(";")
-                If k = "" Then Continue For
-                Dim par = Split(k, "=")
+            For Each entry In dataStr.Split(";")
+                If entry = "" Then Continue For
+                Dim par = Split(entry, "=")
                 Dim key = If(par.Count < 1, "", par(0))
                 Dim data = If(par.Count < 2, "", par(1))
                 Dic(key) = data
@@ -102,11 +102,11 @@ Public MustInherit Class BdMapBase
             Dic = GalmelioMais.Core.Extensions.WcfSerialization.Deserialize(Of Dictionary(Of String, String))(dataStr)
         Catch ex As Exception
             Dic = New Dictionary(Of String, String)
-            For Each k In dataStr.Split(";")
-                If k = "" Then Continue For
-                If Not k.Contains("=") Then Continue For
-                Dim key = Split(k, "=")(0)
-                Dim value = Split(k, "=")(1)
+            For Each entry In dataStr.Split(";")
+                If entry = "" Then Continue For
+                If Not entry.Contains("=") Then Continue For
+                Dim key = Split(entry, "=")(0)
+                Dim value = Split(entry, "=")(1)
                 Dic(key) = value
             Next
         End Try
