@@ -136,8 +136,7 @@ Namespace DAL.Logs
 
         Public Function GetLogDescription(ByVal task As String) As String
             ' The lookup is by Tipo, not by primary key.
-            Dim log As New LogHorario(LogHorario.Columns.Tipo, task)
-            Return log.Descricao
+            Return New LogHorario(LogHorario.Columns.Tipo, task).Descricao
         End Function
 
         Public Function GetLogWithDetails(ByVal task As String) As IEnumerable(Of LogHorarioItem)
@@ -298,8 +297,7 @@ Namespace DAL.Logs
                 tempFile = tempFile.Replace("\\", "\")
                 ' Any existing file with the same name in that folder is overwritten.
                 System.IO.File.WriteAllBytes(tempFile, file)
-                Dim data As String = System.IO.File.ReadAllText(tempFile)
-                Return data.Deserialize(Of DataTable)()
+                Return System.IO.File.ReadAllText(tempFile).Deserialize(Of DataTable)()
             Catch
                 Try
                     Return description.Deserialize(Of DataTable)()
