@@ -8,7 +8,7 @@ Namespace Profissional.Map
 ''' </summary>
 Public Class DistribuicaoModulo
 
-    Const qOferta As String = "select FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar, Codigo, PK_DistribuicaoModulo " &
+    Const qDistribuicoes As String = "select FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar, Codigo, PK_DistribuicaoModulo " &
                     "from C_DistribuicaoCurricular " &
                     "join M_OfertaCurricular on PK_DistribuicaoCurricular = FK_DistribuicaoCurricular " &
                     "join C_MatrizCurricular on FK_MatrizCurricular = PK_MatrizCurricular " &
@@ -21,7 +21,7 @@ Public Class DistribuicaoModulo
     Dim distribuicoes As New Dictionary(Of String, Integer)
 
     Public Sub New(anoLectivo As Integer)
-        Dim dt = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, qOferta, SQL.Parameter("anoLectivo", anoLectivo))
+        Dim dt = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, qDistribuicoes, SQL.Parameter("anoLectivo", anoLectivo))
 
         For Each dr As DataRow In dt.Rows
             Dim fkTurma = dr.Try(Of String)("Fk_Turma")

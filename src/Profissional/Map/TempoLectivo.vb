@@ -8,7 +8,7 @@ Namespace Profissional.Map
 ''' </summary>
 Public Class TempoLectivo
 
-    Const qOferta As String = "select distinct Tempo, PK_AnoLectivoTempoLectivo " &
+    Const qTempos As String = "select distinct Tempo, PK_AnoLectivoTempoLectivo " &
                     "from D_AnoLectivo " &
                     "join D_AnoLectivoTempoLectivoTurma on  PK_AnoLectivo = FK_AnoLectivo " &
                     "where Ano = @anoLectivo"
@@ -17,7 +17,7 @@ Public Class TempoLectivo
     Dim tempos As New Dictionary(Of String, Integer)
 
     Public Sub New(anoLectivo As Integer)
-        Dim dt = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, qOferta, SQL.Parameter("anoLectivo", anoLectivo))
+        Dim dt = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, qTempos, SQL.Parameter("anoLectivo", anoLectivo))
 
         For Each dr As DataRow In dt.Rows
             Dim tempo = dr.Try(Of String)("Tempo")
