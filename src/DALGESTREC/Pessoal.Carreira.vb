@@ -52,12 +52,12 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Double))(Columns.Num_Sindic).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Double) = GetColumnValue(Of Nullable(Of Double))(Columns.Num_Sindic)
+            Dim valueInDb As Nullable(Of Double) = GetColumnValue(Of Nullable(Of Double))(Columns.Num_Sindic)
             If Not value Then
                 ' Writing Nothing makes the column null again. Num_Sindic then reads 0, the same
                 ' as a stored 0.
                 SetColumnValue(Columns.Num_Sindic, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Num_Sindic, 0)
             End If
         End Set
@@ -91,11 +91,11 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.Datatc).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datatc)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datatc)
             If Not value Then
                 ' Writing Nothing makes the date null again; Datatc then reads 1 Jan 1900.
                 SetColumnValue(Columns.Datatc, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Filling a null date writes 1 Jan 1900, which the getter already returned. Reads
                 ' do not change, but the column stops being null.
                 SetColumnValue(Columns.Datatc, New DateTime(1900, 1, 1))
@@ -127,10 +127,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.Datasai).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datasai)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datasai)
             If Not value Then
                 SetColumnValue(Columns.Datasai, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Datasai, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -160,10 +160,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.Datainic).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datainic)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Datainic)
             If Not value Then
                 SetColumnValue(Columns.Datainic, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Datainic, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -253,10 +253,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_EstadoCivil).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_EstadoCivil)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_EstadoCivil)
             If Not value Then
                 SetColumnValue(Columns.Id_EstadoCivil, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Written only while the column is null, so an existing marital status id is kept.
                 SetColumnValue(Columns.Id_EstadoCivil, 0)
             End If
@@ -285,10 +285,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_CodPostal).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_CodPostal)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_CodPostal)
             If Not value Then
                 SetColumnValue(Columns.Id_CodPostal, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_CodPostal, 0)
             End If
         End Set
@@ -316,10 +316,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Arquivo).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Arquivo)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_Arquivo)
             If Not value Then
                 SetColumnValue(Columns.Id_Arquivo, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Id_Arquivo, 0)
             End If
         End Set
@@ -348,10 +348,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.Id_FuncResponsavel).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_FuncResponsavel)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Id_FuncResponsavel)
             If Not value Then
                 SetColumnValue(Columns.Id_FuncResponsavel, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Written only while the column is null, so an existing responsible employee id is
                 ' kept.
                 SetColumnValue(Columns.Id_FuncResponsavel, 0)
@@ -382,10 +382,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.Activo).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Activo)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Activo)
             If Not value Then
                 SetColumnValue(Columns.Activo, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Filling a null flag writes False, which the getter already returned, so reads do
                 ' not change but the column is now stored.
                 SetColumnValue(Columns.Activo, False)
@@ -426,10 +426,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceEscola).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceEscola)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceEscola)
             If Not value Then
                 SetColumnValue(Columns.PertenceEscola, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.PertenceEscola, False)
             End If
         End Set
@@ -458,10 +458,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceZona).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceZona)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.PertenceZona)
             If Not value Then
                 SetColumnValue(Columns.PertenceZona, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.PertenceZona, False)
             End If
         End Set
@@ -490,10 +490,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.Destacado).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Destacado)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Destacado)
             If Not value Then
                 SetColumnValue(Columns.Destacado, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Destacado, False)
             End If
         End Set
@@ -522,10 +522,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.Requisitado).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Requisitado)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Requisitado)
             If Not value Then
                 SetColumnValue(Columns.Requisitado, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Requisitado, False)
             End If
         End Set
@@ -575,10 +575,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.DataConcProf).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataConcProf)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataConcProf)
             If Not value Then
                 SetColumnValue(Columns.DataConcProf, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.DataConcProf, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -606,10 +606,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscalaoGrupo).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscalaoGrupo)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDEscalaoGrupo)
             If Not value Then
                 SetColumnValue(Columns.IDEscalaoGrupo, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.IDEscalaoGrupo, 0)
             End If
         End Set
@@ -649,10 +649,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.DataDR).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataDR)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataDR)
             If Not value Then
                 SetColumnValue(Columns.DataDR, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.DataDR, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -712,10 +712,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.Exoneracao).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Exoneracao)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Exoneracao)
             If Not value Then
                 SetColumnValue(Columns.Exoneracao, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Exoneracao, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -756,10 +756,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.AposentacaoData).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.AposentacaoData)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.AposentacaoData)
             If Not value Then
                 SetColumnValue(Columns.AposentacaoData, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.AposentacaoData, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -790,10 +790,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.LimiteIdade).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.LimiteIdade)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.LimiteIdade)
             If Not value Then
                 SetColumnValue(Columns.LimiteIdade, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.LimiteIdade, New DateTime(1900, 1, 1))
             End If
         End Set
@@ -824,10 +824,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.Falecimento).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Falecimento)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.Falecimento)
             If Not value Then
                 SetColumnValue(Columns.Falecimento, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 ' Written only while the column is null, so an existing death date is kept.
                 SetColumnValue(Columns.Falecimento, New DateTime(1900, 1, 1))
             End If
@@ -876,10 +876,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.IDGrauAcademico).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDGrauAcademico)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.IDGrauAcademico)
             If Not value Then
                 SetColumnValue(Columns.IDGrauAcademico, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.IDGrauAcademico, 0)
             End If
         End Set
@@ -907,10 +907,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Integer))(Columns.Vinculo).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Vinculo)
+            Dim valueInDb As Nullable(Of Integer) = GetColumnValue(Of Nullable(Of Integer))(Columns.Vinculo)
             If Not value Then
                 SetColumnValue(Columns.Vinculo, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Vinculo, 0)
             End If
         End Set
@@ -939,11 +939,11 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of Boolean))(Columns.Deleted).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Deleted)
+            Dim valueInDb As Nullable(Of Boolean) = GetColumnValue(Of Nullable(Of Boolean))(Columns.Deleted)
             If Not value Then
                 ' Clearing the flag to null still reads as not deleted through Deleted.
                 SetColumnValue(Columns.Deleted, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.Deleted, False)
             End If
         End Set
@@ -973,10 +973,10 @@ Partial Public Class Pessoal
             Return GetColumnValue(Of Nullable(Of DateTime))(Columns.DataEntradaEscola).HasValue
         End Get
         Set(value As Boolean)
-            Dim nullable As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataEntradaEscola)
+            Dim valueInDb As Nullable(Of DateTime) = GetColumnValue(Of Nullable(Of DateTime))(Columns.DataEntradaEscola)
             If Not value Then
                 SetColumnValue(Columns.DataEntradaEscola, Nothing)
-            ElseIf value And Not nullable.HasValue Then
+            ElseIf value And Not valueInDb.HasValue Then
                 SetColumnValue(Columns.DataEntradaEscola, New DateTime(1900, 1, 1))
             End If
         End Set
