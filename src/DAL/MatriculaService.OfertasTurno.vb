@@ -26,13 +26,13 @@ Namespace DAL
 
             ' Only statuses whose abbreviation is in LSit are returned. Each match gives one row,
             ' with ID from the primary key and Situacao from the abbreviation.
-            Dim datasetResutlados As DataSet = DB.Select(SituacaoMatricula.Columns.Pk_SituacaoMatricula, SituacaoMatricula.Columns.Abreviatura) _
+            Dim datasetResultados As DataSet = DB.Select(SituacaoMatricula.Columns.Pk_SituacaoMatricula, SituacaoMatricula.Columns.Abreviatura) _
                                     .From(SituacaoMatricula.Schema) _
                                     .Where(SituacaoMatricula.Columns.Abreviatura).In(LSit) _
                                     .ExecuteDataSet()
 
 
-            For Each linha As DataRow In datasetResutlados.Tables(0).Rows
+            For Each linha As DataRow In datasetResultados.Tables(0).Rows
                 Tabela.Rows.Add(CInt(linha.Item("Pk_SituacaoMatricula")), CStr(linha.Item("Abreviatura")))
                 Tabela.AcceptChanges()
             Next

@@ -400,7 +400,7 @@ Partial Public Class MatriculaService
     End Function
 
     Public Function DaListaDisciplinasPautaTurma(IDTurma As Integer, EntraFCT As Boolean) As List(Of String)
-        Dim lListaDesciplinasPauta As New List(Of String)
+        Dim lListaDisciplinasPauta As New List(Of String)
         Dim lServicoTurma As New TurmaService
         Dim lDtDados As New DataTable
 
@@ -410,15 +410,15 @@ Partial Public Class MatriculaService
             If EntraFCT Then
                 ' Each entry is the subject id, then #, then the short name; a null short name
                 ' leaves nothing after the #.
-                lListaDesciplinasPauta.Add(row("PK_Disciplina") & "#" & IIf(row("NomeAbreviado") Is DBNull.Value, "", row("NomeAbreviado")))
+                lListaDisciplinasPauta.Add(row("PK_Disciplina") & "#" & IIf(row("NomeAbreviado") Is DBNull.Value, "", row("NomeAbreviado")))
             Else
                 If CInt(row("PK_Disciplina")) <> 323 Then ' FORMAÇÃO CÍVICA E ESTUDO DO MEIO AMBIENTE
-                    lListaDesciplinasPauta.Add(row("PK_Disciplina") & "#" & IIf(row("NomeAbreviado") Is DBNull.Value, "", row("NomeAbreviado")))
+                    lListaDisciplinasPauta.Add(row("PK_Disciplina") & "#" & IIf(row("NomeAbreviado") Is DBNull.Value, "", row("NomeAbreviado")))
                 End If
             End If
         Next
 
-        Return lListaDesciplinasPauta
+        Return lListaDisciplinasPauta
     End Function
 
     Public Function DaListaValoresOfertaCurricular(IDTurma As Integer) As List(Of String)

@@ -179,7 +179,7 @@ Partial Public Class ModuloServiceNew
             Dim listaIdDistModulos1 As List(Of Integer) = dt.Distinct("Pk_DistribuicaoModulo").ToList
             Dim listaIDsDistModulosParaPesquisarNotas As New List(Of Integer)
             '#3 VERIFICAR SUMARIOS DADOS
-            For Each fkDisttrModulo As Integer In listaIdDistModulos1
+            For Each fkDistrModulo As Integer In listaIdDistModulos1
                 '#VERIFICAR QTD TEMPOS DIST MODULO, QTD TEMPOS SUMARIOS REGISTRADOS
                 Dim qtdTemposSumariosRegistrados As Integer = 0
                 Dim qtdTemposConfigDistModulo As Integer = 0
@@ -187,13 +187,13 @@ Partial Public Class ModuloServiceNew
                 ' is the same on each row and is just overwritten. For example, 30 configured
                 ' periods with shift rows of 18 and 12 gives 30 ≥ 30, so the module is queued for
                 ' the grade check.
-                Dim arrDrModulos As DataRow() = dt.Select("Pk_DistribuicaoModulo = " & fkDisttrModulo & "")
+                Dim arrDrModulos As DataRow() = dt.Select("Pk_DistribuicaoModulo = " & fkDistrModulo & "")
                 For Each drMod As DataRow In arrDrModulos
                     qtdTemposConfigDistModulo = drMod.Try("TemposConfig", 0)
                     qtdTemposSumariosRegistrados += drMod.Try("TemposSumario", 0)
                 Next
                 If qtdTemposSumariosRegistrados >= qtdTemposConfigDistModulo Then
-                    listaIDsDistModulosParaPesquisarNotas.Add(fkDisttrModulo)
+                    listaIDsDistModulosParaPesquisarNotas.Add(fkDistrModulo)
                 End If
             Next
 

@@ -178,10 +178,10 @@ Namespace DAL
 
             ' Probe: if looking up external ID 1 throws for any reason, the flag stays False and
             ' the server level is never read for any student.
-            Dim Utilizadar1Existe As Boolean = False
+            Dim Utilizador1Existe As Boolean = False
             Try
                 Dim Existe1 As Object = DaUtilizadorSige(webService, 1)
-                Utilizadar1Existe = True
+                Utilizador1Existe = True
             Catch ex As Exception
 
             End Try
@@ -292,7 +292,7 @@ Namespace DAL
                             ' from the server before saving and re-applied below, so the student
                             ' keeps it. This only runs if the external-ID probe at the start
                             ' succeeded.
-                            If (Not ExportarEscaloesSase And Utilizadar1Existe) Then
+                            If (Not ExportarEscaloesSase And Utilizador1Existe) Then
                                 Dim AlunoSige3 As Object = DaUtilizadorSige(webService, ExternalID)
                                 If (AlunoSige3 IsNot Nothing) Then IDEscalaoSige = AlunoSige3.Escalao.ID
                             End If
@@ -352,7 +352,7 @@ Namespace DAL
         Public Function CreateUser(url As String, PKTurma As Integer, PKALuno As Integer, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, AtualizarFoto As Boolean, ExportaHorarioAluno As Boolean, Utilizador As String, EnderecoIP As String, PBar As GalmelioMais.Core.[Shared].ProgressReporter) As Integer Implements ISige3Service.CreateUser
             Dim TurmaService As New TurmaService
             Dim UtilService As New UtilService
-            Dim MatricualaService As New MatriculaService
+            Dim ServicoMatricula As New MatriculaService
 
             Dim webService As New Sige3ws.SIGE3WebService()
             webService.Url = url
@@ -367,7 +367,7 @@ Namespace DAL
 
             Dim AlunosEnviados As Integer = 0
 
-            Dim IDMatricula = MatricualaService.DaIDMatriculaAluno(PKALuno, PKTurma)
+            Dim IDMatricula = ServicoMatricula.DaIDMatriculaAluno(PKALuno, PKTurma)
 
             ' Entrada no SIGE3 dos Áluno
 

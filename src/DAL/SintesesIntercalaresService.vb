@@ -231,18 +231,18 @@ Namespace DAL
             For Each FKLinhaMatricula As Integer In LFKLinhaMatricula
                 ' If several non-deleted summaries exist for the same line and moment, only the
                 ' first row is used.
-                Dim rowsSinteseIncalar As DataRow() = dtSinteseIntercalar.Select("FK_LinhaMatricula = " & FKLinhaMatricula & "")
+                Dim rowsSinteseIntercalar As DataRow() = dtSinteseIntercalar.Select("FK_LinhaMatricula = " & FKLinhaMatricula & "")
                 Dim dtoSintese = New DTOSinteseIntercalar(0, FKLinhaMatricula, "", "", "", New List(Of DTOSinteseIntercalarFalta), "")
-                If rowsSinteseIncalar Is Nothing OrElse rowsSinteseIncalar.Count = 0 Then
+                If rowsSinteseIntercalar Is Nothing OrElse rowsSinteseIntercalar.Count = 0 Then
                     ' SE NÃO HÁ SÍNTESE GRAVADA PARA O FKLINMACA DA GRID ENTAO.. ENTAO O MOMENTO DA SINTESE PARA A LINMAC É 00.00
                     ' O PROFESSOR PODE GRAVAR SÍNTESE INTERCALAR. => MOMENTO = ZERO; FKLINMAC
                 Else
-                    dtoSintese._PKSinteseIntercalar = rowsSinteseIncalar(0).Try("Pk_ProfessorSinteseIntercalar", 0)
-                    dtoSintese._Dificuldade = rowsSinteseIncalar(0).Try("Dificuldade", "")
-                    dtoSintese._Estrategia = rowsSinteseIncalar(0).Try("Estrategia", "")
-                    dtoSintese._Observacoes = rowsSinteseIncalar(0).Try("Observacoes", "")
+                    dtoSintese._PKSinteseIntercalar = rowsSinteseIntercalar(0).Try("Pk_ProfessorSinteseIntercalar", 0)
+                    dtoSintese._Dificuldade = rowsSinteseIntercalar(0).Try("Dificuldade", "")
+                    dtoSintese._Estrategia = rowsSinteseIntercalar(0).Try("Estrategia", "")
+                    dtoSintese._Observacoes = rowsSinteseIntercalar(0).Try("Observacoes", "")
                     ' A null ModifiedOn is shown as the 1900 default.
-                    dtoSintese._UltimaGravacao = rowsSinteseIncalar(0).Try("ModifiedOn", New Date(1900, 1, 1, 0, 0, 0)).To_ddmmyyyyhhmmss
+                    dtoSintese._UltimaGravacao = rowsSinteseIntercalar(0).Try("ModifiedOn", New Date(1900, 1, 1, 0, 0, 0)).To_ddmmyyyyhhmmss
                 End If
                 dtoSintese._RegistoFaltas = GetSinteseIntercalarFaltas(dtoSintese._PKSinteseIntercalar, FKLinhaMatricula, DataInicio, DataTermo)
 
@@ -486,8 +486,8 @@ Namespace DAL
                                        .ExecuteDataSet
 
 
-                For Each rowAvaldsisciplin As DataRow In _dtNew.Tables(0).Rows
-                    result.Add(New DTOAvaliacaoQualitativaIntercalar(0, rowAvaldsisciplin.Try("Pk_AvaliacaoQualitativa", 0), rowAvaldsisciplin.Try("Descricao", ""), False, False, False, False, TIPO_NR, TIPO_RPV, TIPO_R, TIPO_NO))
+                For Each rowAvalDisciplina As DataRow In _dtNew.Tables(0).Rows
+                    result.Add(New DTOAvaliacaoQualitativaIntercalar(0, rowAvalDisciplina.Try("Pk_AvaliacaoQualitativa", 0), rowAvalDisciplina.Try("Descricao", ""), False, False, False, False, TIPO_NR, TIPO_RPV, TIPO_R, TIPO_NO))
                 Next
 
             End If

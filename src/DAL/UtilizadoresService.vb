@@ -200,11 +200,11 @@ Public Class UtilizadoresService
             Dim enderecoIP As String = ""
             Dim DataEntrada As String = "--"
             Dim DataSaida As String = "--"
-            Dim IDutilizadore As Integer = 0
+            Dim IDUtilizador As Integer = 0
 
 
             If Not row.Item(ControloAcesso.Columns.Fk_Utilizador) Is DBNull.Value Then
-                IDutilizadore = row.Item(ControloAcesso.Columns.Fk_Utilizador)
+                IDUtilizador = row.Item(ControloAcesso.Columns.Fk_Utilizador)
             End If
             If Not row.Item(ControloAcesso.Columns.DataEntrada) Is DBNull.Value Then
                 DataEntrada = row.Item(ControloAcesso.Columns.DataEntrada)
@@ -220,10 +220,10 @@ Public Class UtilizadoresService
             End If
 
             Dim nome As String = ""
-            Dim rowsDT As DataRow() = dtn.Select("Fk_Utilizador = " & IDutilizadore)
+            Dim rowsDT As DataRow() = dtn.Select("Fk_Utilizador = " & IDUtilizador)
             If rowsDT.Length = 0 Then
                 ' ver se é professor
-                Dim Lig As LigacaoUtilizadorProfessor = listEEU.Find(Function(x) x.Fk_Utilizador = IDutilizadore And x.Fk_Utilizador <> 0)
+                Dim Lig As LigacaoUtilizadorProfessor = listEEU.Find(Function(x) x.Fk_Utilizador = IDUtilizador And x.Fk_Utilizador <> 0)
 
                 If Lig IsNot Nothing Then
                     'Prof
@@ -234,7 +234,7 @@ Public Class UtilizadoresService
                 nome = rowsDT.First.Try("Nome", "")
             End If
             If nome = "" Then
-                Dim U As System.Web.Security.MembershipUser = GalmelioMembership.GetUser(IDutilizadore)
+                Dim U As System.Web.Security.MembershipUser = GalmelioMembership.GetUser(IDUtilizador)
                 If U IsNot Nothing Then
                     nome = U.UserName
                 End If
@@ -242,7 +242,7 @@ Public Class UtilizadoresService
 
 
             Lista.Add(New BriteRix.DALDTOs.DTOControloAcesso(row.Item(ControloAcesso.Columns.Pk_ControloAcesso),
-                                                                          IDutilizadore,
+                                                                          IDUtilizador,
                                                                           TipoUtilizador,
                                                                           nome,
                                                                           enderecoIP,
