@@ -238,26 +238,26 @@ Namespace DAL
         ''' </summary>
         Public Function GravaProfessorTurnoDataSet(DSProfessorTurno As DataSet, IDOfertaCurricular As Integer, UtilizadorLOG As String) As Boolean
             Dim ServicoMatr As New MatriculaService
-            For Each DRRR As DataRow In DSProfessorTurno.Tables(0).Rows
-                If DRRR.RowState <> DataRowState.Deleted Then
+            For Each DR As DataRow In DSProfessorTurno.Tables(0).Rows
+                If DR.RowState <> DataRowState.Deleted Then
                     ' FK_OfertaTurno is rebuilt from the Turno number shown in the grid.
                     ' AcceptChanges keeps the row from counting as edited by this internal write.
-                    DRRR("FK_OfertaTurno") = ServicoMatr.DaIdOfertaTurno(IDOfertaCurricular, CInt(DRRR("Turno")))
-                    DRRR.AcceptChanges()
+                    DR("FK_OfertaTurno") = ServicoMatr.DaIdOfertaTurno(IDOfertaCurricular, CInt(DR("Turno")))
+                    DR.AcceptChanges()
                 End If
             Next
 
             Dim ListaDisc As New List(Of DTOProfessoresDaDisciplina)
             For Each DRA As DataRow In DSProfessorTurno.Tables(0).Rows
                 If DRA.RowState <> DataRowState.Deleted Then
-                    Dim MMMM As Nullable(Of Integer)
-                    MMMM = Nothing
+                    Dim IDProfessorSubstitui As Nullable(Of Integer)
+                    IDProfessorSubstitui = Nothing
                     ' A DBNull substitute becomes Nothing, which GravaProfessorTurno treats as no
                     ' substitute.
-                    If DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui) IsNot DBNull.Value Then MMMM = DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui)
+                    If DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui) IsNot DBNull.Value Then IDProfessorSubstitui = DRA.Item(ProfessorTurno.Columns.Fk_ProfessorSubstitui)
                     ' Inicio and Fim go through strings and UtilService.CDateMinha rather than
                     ' being cast straight to dates.
-                    ListaDisc.Add(New DTOProfessoresDaDisciplina(CDbl(DRA.Item(ProfessorTurno.Columns.Pk_ProfessorTurno)), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_OfertaTurno)), CInt(DRA("Turno")), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_Professor)), "", "", UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Inicio))), UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Fim))), CBool(DRA.Item(ProfessorTurno.Columns.Activo)), MMMM, Nothing, Nothing, Nothing))
+                    ListaDisc.Add(New DTOProfessoresDaDisciplina(CDbl(DRA.Item(ProfessorTurno.Columns.Pk_ProfessorTurno)), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_OfertaTurno)), CInt(DRA("Turno")), CDbl(DRA.Item(ProfessorTurno.Columns.Fk_Professor)), "", "", UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Inicio))), UtilService.CDateMinha(CStr(DRA.Item(ProfessorTurno.Columns.Fim))), CBool(DRA.Item(ProfessorTurno.Columns.Activo)), IDProfessorSubstitui, Nothing, Nothing, Nothing))
                 End If
             Next
             Return GravaProfessorTurno(ListaDisc, UtilizadorLOG)
@@ -284,24 +284,24 @@ Namespace DAL
 
             For Each SomeRow As DataRow In DS.Tables(0).Rows
 
-                Dim Nomee As String = ""
-                Dim Nomeee As String = ""
+                Dim NomeReduzido As String = ""
+                Dim NomeCompleto As String = ""
                 Dim IDProf As Integer = SomeRow.Try(Of Integer)(ProfessorTurno.Columns.Fk_Professor, 0)
                 ' A teacher missing from the lookup still yields a row, with blank names.
                 Dim ProfessorGRT As Professor = ListaProfessores.Find(Function(f) f.Pk_Professor = IDProf)
 
                 If ProfessorGRT IsNot Nothing Then
-                    Nomeee = ProfessorGRT.Nome
-                    Nomee = ProfessorGRT.NomeReduzido
+                    NomeCompleto = ProfessorGRT.Nome
+                    NomeReduzido = ProfessorGRT.NomeReduzido
                     ' Falls back to DaNomeReduzido here, whereas DaListaProfessores and
                     ' DaListaProfessoresAnoLectivo use DaPrimeiroUltimoNome.
-                    If Trim(Nomee) = "" Then Nomee = ServicoUtil.DaNomeReduzido(ProfessorGRT.Nome)
+                    If Trim(NomeReduzido) = "" Then NomeReduzido = ServicoUtil.DaNomeReduzido(ProfessorGRT.Nome)
                 End If
 
 
                 ' Null dates become 1900-01-01 and a null Activo becomes False.
                 Lista.Add(New DTOProfessoresDaDisciplina(SomeRow.Try(Of Integer)("Pk_ProfessorTurno", 0), SomeRow.Try(Of Integer)("Fk_OfertaTurno", 0), SomeRow.Try(Of Integer)("Numero", 0), SomeRow.Try(Of Integer)("FK_Professor", 0),
-                                                         Nomeee, Nomee, SomeRow.Try(Of DateTime)("Inicio", New Date(1900, 1, 1)).Date, SomeRow.Try(Of DateTime)("Fim", New Date(1900, 1, 1)).Date, SomeRow.Try(Of Boolean)("Activo", False), SomeRow.Try(Of Integer)("Fk_ProfessorSubstitui", 0),
+                                                         NomeCompleto, NomeReduzido, SomeRow.Try(Of DateTime)("Inicio", New Date(1900, 1, 1)).Date, SomeRow.Try(Of DateTime)("Fim", New Date(1900, 1, 1)).Date, SomeRow.Try(Of Boolean)("Activo", False), SomeRow.Try(Of Integer)("Fk_ProfessorSubstitui", 0),
                                                          SomeRow.Try(Of Integer)("Fk_OfertaProfessorSubstituido", 0), SomeRow.Try(Of DateTime)("DataAtribuicao", Nothing), SomeRow.Try(Of Integer)("Fk_MotivoSubstituicao", 0)))
 
             Next
