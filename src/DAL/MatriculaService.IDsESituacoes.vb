@@ -99,8 +99,7 @@ Namespace DAL
                 SQLPL = SQLPL & " WHERE (" & OfertaCurricular.Columns.Fk_Turma & " In " & UtilService.BuildIN(ListaT, "") & ") AND ((" & LinhaMatriculaModulo.Columns.Nota & " > @NotaMaximaNegativa) OR (" & LinhaMatriculaModulo.Columns.Fk_SituacaoModulo & " IN (4, 5))) "
             End If
 
-            Dim Tabela As DataTable = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQLPL, SQL.Parameter("NotaMaximaNegativa", NotaMaximaNegativa))
-            Return Tabela
+            Return SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQLPL, SQL.Parameter("NotaMaximaNegativa", NotaMaximaNegativa))
         End Function
 
         ''' <summary>

@@ -236,12 +236,10 @@ Partial Public Class ModuloServiceNew
     End Sub
 
     Public Function GetModulosPLNM_Periodos_CodInternos() As List(Of Integer)
-        Dim L As List(Of Integer) = {6310, 6311, 6312, 6313, 6314, 6315, 6316, 6317, 6318, 6943, 6944, 6945, 6946, 6947, 6948, 6949, 6950, 6951}.ToList
-        Return L
+        Return {6310, 6311, 6312, 6313, 6314, 6315, 6316, 6317, 6318, 6943, 6944, 6945, 6946, 6947, 6948, 6949, 6950, 6951}.ToList
     End Function
     Public Function GetModulosPLNM_Semestres_CodInternos() As List(Of Integer)
-        Dim L As List(Of Integer) = {6937, 6938, 6939, 6940, 6941, 6942}.ToList
-        Return L
+        Return {6937, 6938, 6939, 6940, 6941, 6942}.ToList
     End Function
     Public Function GetModulosPLNM_PeriodosSemestres_PKs(Semestres As Boolean) As List(Of Integer)
         Dim LCODI As New List(Of Integer)

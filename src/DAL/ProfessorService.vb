@@ -380,11 +380,8 @@ Namespace DAL
         ''' </summary>
         Public Function VerificaProfessorApagado(ByVal Professor As Integer) As DataSet
 
-            Dim CTRL As New DataSet
-            CTRL = DALIDENT.DB.Select(DALIDENT.Professor.Columns.Nome, DALIDENT.Professor.Columns.NomeReduzido, DALIDENT.Professor.Columns.NumeroContribuinte, DALIDENT.Professor.Columns.Fk_Escola, DALIDENT.Professor.Columns.Pk_Professor).
+            Return DALIDENT.DB.Select(DALIDENT.Professor.Columns.Nome, DALIDENT.Professor.Columns.NomeReduzido, DALIDENT.Professor.Columns.NumeroContribuinte, DALIDENT.Professor.Columns.Fk_Escola, DALIDENT.Professor.Columns.Pk_Professor).
                 From(DALIDENT.Professor.Schema).Where(DALIDENT.Professor.Columns.Pk_Professor).IsEqualTo(Professor).And(DALIDENT.Professor.Columns.Apagado).IsEqualTo(True).OrderAsc(DALIDENT.Professor.Columns.Nome).ExecuteDataSet()
-
-            Return CTRL
         End Function
         Public Function DaListaProfessoresAnoLectivo(ByVal AnoLectivo As Integer, ByVal IDEscola As Integer, ByVal SoExternos As Boolean) As DataTable
 

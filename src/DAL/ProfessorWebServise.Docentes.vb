@@ -441,9 +441,7 @@ Namespace DAL
 
             ' Holds Fk_EscolaAgrupamento values. With no active assignment the list is empty,
             ' unlike the offering lists above, which return -1.
-            Dim LPksEscolas As List(Of Integer) = dt1.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
-
-            Return LPksEscolas
+            Return dt1.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
         End Function
 
     End Class

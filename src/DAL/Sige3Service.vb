@@ -720,9 +720,7 @@ Namespace DAL
                 ListaEquivalencias.Add(New DTOEquivaEscalaoSIGE3(0, -1, "--", ListaEscaloesEBOLD_Escola_utilizados(I)))
             Next
 
-            Dim Equiv As New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, 0, "", 0, "", ListaEquivalencias)
-
-            Return Equiv
+            Return New DTOConfigEscalaoSIGE3(_PK_EscalaoSIGE, _PK_EscalaoSIGENormal, _Nome_EscalaoSIGENormal, 0, "", 0, "", ListaEquivalencias)
 
         End Function
         ''' <summary>

@@ -428,9 +428,7 @@ Namespace DAL
             End If
             Dim listAvalQuali As List(Of DTOAvaliacaoQualitativaIntercalar) = GetAvaliacaoSinteseGlobalIntercalar(_PKSinteseGlobalIntercalar, IdEscola)
 
-            Dim result As New DTOSinteseGlobalIntercalar(_PKSinteseGlobalIntercalar, _ObservacoesSinteseGlobalIntercalar, listAvalQuali, _DataUltimaGrav)
-
-            Return result
+            Return New DTOSinteseGlobalIntercalar(_PKSinteseGlobalIntercalar, _ObservacoesSinteseGlobalIntercalar, listAvalQuali, _DataUltimaGrav)
         End Function
         ''' <summary>
         ''' Returns the indicators saved for the summary with their chosen type. Only when none are
