@@ -238,7 +238,7 @@ Partial Public Class ProfessorService
             ' The duplicate check looks for a summary with the same class, subject, shift offer,
             ' lesson period, day, start hour and end hour. The teacher is not part of the match,
             ' so another teacher's summary for the same slot also counts as a duplicate.
-            Dim DtValida As DataTable = SQL.Q(CType(1, GalmelioMais.Core.[Shared].BdItem), DB.Select(ProfessorSumario.Columns.Pk_ProfessorSumario).From(ProfessorSumario.Schema).BuildSqlStatement _
+            Dim DtValida As DataTable = SQL.Q([Shared].BdItem.Principal, DB.Select(ProfessorSumario.Columns.Pk_ProfessorSumario).From(ProfessorSumario.Schema).BuildSqlStatement _
             & "WHERE (" & ProfessorSumario.Columns.Fk_Turma & " = @FK_Turma ) AND (" & ProfessorSumario.Columns.Fk_Disciplina &
             " = @FK_Disciplina ) AND (" & ProfessorSumario.Columns.Fk_OfertaTurno & " = @FK_OfertaTurno ) AND (" & ProfessorSumario.Columns.Fk_TempoLectivo & " = @FK_TempoLectivo ) AND (" & UtilService.SQLDateEqual(ProfessorSumario.Columns.DataSumario, DataSumario) & ") AND (" & ProfessorSumario.Columns.HoraInicio & " = @HoraInicio)AND (" & ProfessorSumario.Columns.HoraFim & " = @HoraFim) ", Parameter(Of Integer)("FK_Turma", FK_Turma), New Data.SqlClient.SqlParameter() {Parameter(Of Integer)("FK_Disciplina", FK_Disciplina),
                             Parameter(Of Integer)("FK_OfertaTurno", FK_OfertaTurno), Parameter(Of Integer)("FK_TempoLectivo", FK_TempoLectivo), Parameter(Of String)("HoraInicio", HoraInicio), Parameter(Of String)("HoraFim", HoraFim)})
