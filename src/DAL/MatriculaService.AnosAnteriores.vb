@@ -21,14 +21,14 @@ Namespace DAL
             ' Class year 14 checks no earlier years, year 15 checks 14 only, and every other year
             ' value checks both 14 and 15.
             Select Case Turma.Fk_Ano
-                Case 14
+                Case Ano._10ºAno
                     'Não se verificam os anos anteriores para o 4º ciclo
                     Return
-                Case 15
-                    ListaAnos.Add(14)
+                Case Ano._11ºAno
+                    ListaAnos.Add(Ano._10ºAno)
                 Case Else
-                    ListaAnos.Add(14)
-                    ListaAnos.Add(15)
+                    ListaAnos.Add(Ano._10ºAno)
+                    ListaAnos.Add(Ano._11ºAno)
             End Select
 
             'Percorre a lista dos anos e verifica a existência do aluno

@@ -305,17 +305,17 @@ Partial Public Class MatriculaService
             Dim FKAno As Integer = DataRows.Try(rowM, "FK_Ano", 0)
 
             Select Case FKAno
-                Case 14
+                Case Ano._10ºAno
                     If rowM("DataMatricula") IsNot DBNull.Value Then
                         ' The 1900 fallback is never used here because DBNull is checked first.
                         ' The text follows the current culture's short date format.
                         Data14 = DataRows.Try(Of Date)(rowM, "DataMatricula", #1/1/1900#).ToShortDateString
                     End If
-                Case 15
+                Case Ano._11ºAno
                     If rowM("DataMatricula") IsNot DBNull.Value Then
                         Data15 = DataRows.Try(Of Date)(rowM, "DataMatricula", #1/1/1900#).ToShortDateString
                     End If
-                Case 16
+                Case Ano._12ºAno
                     If rowM("DataMatricula") IsNot DBNull.Value Then
                         Data16 = DataRows.Try(Of Date)(rowM, "DataMatricula", #1/1/1900#).ToShortDateString
                     End If

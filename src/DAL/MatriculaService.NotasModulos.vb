@@ -138,7 +138,7 @@ Partial Public Class MatriculaService
                 ' two, and for 15 only one. Any other value keeps the requested line even when its
                 ' grade is 0.
                 Select Case CInt(DSNota.Tables(0).Rows(0).Item("FK_Ano"))
-                    Case 16
+                    Case Ano._12ºAno
                         ' An earlier enrolment must match the same NumeroOfertaCurso, school,
                         ' student and module, in the current AnoLectivo minus 1.
                         DSAnterior = DB.Select(LinhaMatricula.Columns.Pk_LinhaMatricula, LinhaMatriculaModulo.Columns.Nota) _
@@ -180,7 +180,7 @@ Partial Public Class MatriculaService
                             End If
 
                         End If
-                    Case 15
+                    Case Ano._11ºAno
 
                         DSAnterior = DB.Select(LinhaMatricula.Columns.Pk_LinhaMatricula, LinhaMatriculaModulo.Columns.Nota) _
                            .From(Matricula.Schema) _
@@ -200,7 +200,7 @@ Partial Public Class MatriculaService
                             _IDLinhaMatricula = CInt(DSAnterior.Tables(0).Rows(0).Item("Pk_LinhaMatricula"))
                         End If
 
-                    Case 14 ' 10 11 12 13 14
+                    Case Ano._10ºAno ' 10 11 12 13 14
                         ' anos intermédios?
                         ' não vai buscar
                 End Select

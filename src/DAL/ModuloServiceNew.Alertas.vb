@@ -61,9 +61,9 @@ Partial Public Class ModuloServiceNew
             '#4 PREPARAR DICIONARIO PARA OBTER DESCRICAO DO ANO
             Dim dicAno As New Dictionary(Of Integer, String)
             dicAno.Add(0, "")
-            dicAno.Add(14, "1(10)")
-            dicAno.Add(15, "2(11)")
-            dicAno.Add(16, "3(12)")
+            dicAno.Add(Ano._10ºAno, "1(10)")
+            dicAno.Add(Ano._11ºAno, "2(11)")
+            dicAno.Add(Ano._12ºAno, "3(12)")
 
             '#4 PREPARAR EMAILS PARA CADA PROFESSOR QUE TENHA TURMAS ONDE EXISTE ALUNOS SEM NA OU NF
             For Each FkProfDT As Integer In listaFKProfDT
@@ -231,9 +231,9 @@ Partial Public Class ModuloServiceNew
             '#6 PREPARAR DICIONARIO PARA OBTER DESCRICAO DO ANO
             Dim dicAno As New Dictionary(Of Integer, String)
             dicAno.Add(0, "")
-            dicAno.Add(14, "1(10)")
-            dicAno.Add(15, "2(11)")
-            dicAno.Add(16, "3(12)")
+            dicAno.Add(Ano._10ºAno, "1(10)")
+            dicAno.Add(Ano._11ºAno, "2(11)")
+            dicAno.Add(Ano._12ºAno, "3(12)")
 
             '#7 PREPARAR EMAILS PARA CADA PROFESSOR QUE TENHA TURMAS ONDE EXISTE ALUNOS SEM NA OU NF
             Dim dictMensagensParaEnviarPorEmailPorProfessor As New Dictionary(Of String, List(Of String))

@@ -122,9 +122,9 @@ Partial Public Class ModuloServiceNew
             ' FK_Ano values not listed here get an empty year label in the text.
             Dim dicAnos As New Dictionary(Of Integer, String)
             dicAnos.Add(0, "")
-            dicAnos.Add(14, "1(10)")
-            dicAnos.Add(15, "2(11)")
-            dicAnos.Add(16, "3(12)")
+            dicAnos.Add(Ano._10ºAno, "1(10)")
+            dicAnos.Add(Ano._11ºAno, "2(11)")
+            dicAnos.Add(Ano._12ºAno, "3(12)")
 
             Dim dicNewEmails As New Dictionary(Of String, List(Of String))
 

@@ -612,11 +612,11 @@ Partial Public Class ProfessorService
             ' Only Fk_Ano 14, 15 and 16 get a prefix. For example, Fk_Ano 15 with Designacao "B"
             ' gives "2(11) B", and any other year gives the bare designation.
             Select Case t.Fk_Ano
-                Case 14
+                Case Ano._10ºAno
                     pre = "1(10) "
-                Case 15
+                Case Ano._11ºAno
                     pre = "2(11) "
-                Case 16
+                Case Ano._12ºAno
                     pre = "3(12) "
             End Select
 

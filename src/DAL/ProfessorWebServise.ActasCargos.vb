@@ -192,11 +192,11 @@ Partial Public Class ProfessorWebServise
             ' Only year ids 14, 15 and 16 get a label. Any other id still adds an entry, but with
             ' an empty designation.
             Select Case CInt(Dr("IDAno"))
-                Case 14
+                Case Ano._10ºAno
                     designacaoTurma = "Dir. Turma (1(10) " & CStr(Dr("NomeTurma")) & ")"
-                Case 15
+                Case Ano._11ºAno
                     designacaoTurma = "Dir. Turma (2(11) " & CStr(Dr("NomeTurma")) & ")"
-                Case 16
+                Case Ano._12ºAno
                     designacaoTurma = "Dir. Turma (3(12) " & CStr(Dr("NomeTurma")) & ")"
             End Select
             listaret.Add(New DTOCargoProfessor(CInt(Dr("IDTurma")), 1, designacaoTurma))
