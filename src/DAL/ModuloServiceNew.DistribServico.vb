@@ -212,8 +212,8 @@ Partial Public Class ModuloServiceNew
                 Dim TotalHorasSCTP As Double = 0.0
                 ' All work-placement entries for the same class and professor are summed, then
                 ' added to the first matching row only.
-                For Each THRIF In (From i In LTotalHorasDadasFCTProfessor Where i.Item1 = IDTurma AndAlso i.Item2 = IDProfessor)
-                    TotalHorasSCTP += THRIF.Item3
+                For Each HorasFCT In (From i In LTotalHorasDadasFCTProfessor Where i.Item1 = IDTurma AndAlso i.Item2 = IDProfessor)
+                    TotalHorasSCTP += HorasFCT.Item3
                 Next
                 If TotalHorasSCTP <> 0 Then
                     LinhaFCT("Horas") = UtilService.Arredonda(LinhaFCT.Try("Horas", 0.0) + TotalHorasSCTP, 2)

@@ -202,12 +202,12 @@ Namespace DAL
                     ProfessorGRT.Fk_Professor = OProfessor.FK_Professor
                 Else
                     'VAMOS VERIFICAR SE HOUVE ALTERAÇÃO DE TURNO
-                    Dim OfertaTuO As New OfertaTurno(ProfessorGRT.Fk_OfertaTurno)
+                    Dim OfertaTurnoActual As New OfertaTurno(ProfessorGRT.Fk_OfertaTurno)
                     Dim NovaFkTurno As Integer = 0
                     ' The new shift is looked up inside the same OfertaCurricular. If no match is
                     ' found (result 0), the assignment keeps its current shift.
-                    If Not OfertaTuO.IsNew AndAlso OfertaTuO.Numero <> OProfessor.Turno Then
-                        NovaFkTurno = ServicoMatr.DaIdOfertaTurno(OfertaTuO.Fk_OfertaCurricular, OProfessor.Turno)
+                    If Not OfertaTurnoActual.IsNew AndAlso OfertaTurnoActual.Numero <> OProfessor.Turno Then
+                        NovaFkTurno = ServicoMatr.DaIdOfertaTurno(OfertaTurnoActual.Fk_OfertaCurricular, OProfessor.Turno)
                     End If
                     If NovaFkTurno > 0 AndAlso ProfessorGRT.Fk_OfertaTurno <> NovaFkTurno Then ProfessorGRT.Fk_OfertaTurno = NovaFkTurno
                 End If

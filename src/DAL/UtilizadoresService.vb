@@ -178,17 +178,17 @@ Public Class UtilizadoresService
         ' Selecionar todos os pks de utilizadores que correspondem a professores
         Dim Cole As New LigacaoUtilizadorProfessorCollection()
         Cole.Where(LigacaoUtilizadorProfessor.Columns.Fk_Utilizador, SubSonic.Comparison.In, Keys).Load()
-        Dim listEEU As List(Of LigacaoUtilizadorProfessor) = Cole.GetList()
+        Dim listLUP As List(Of LigacaoUtilizadorProfessor) = Cole.GetList()
 
-        Dim keysLUP As List(Of Integer) = (From x In listEEU Where x.Fk_Utilizador <> 0 Select x.Fk_Professor).Distinct.ToList()
+        Dim keysLUP As List(Of Integer) = (From x In listLUP Where x.Fk_Utilizador <> 0 Select x.Fk_Professor).Distinct.ToList()
         If keysLUP.Count = 0 Then
             keysLUP.Add(-1)
         End If
 
         ' obter os nomes
-        Dim ColEscola As New DALIDENT.ProfessorCollection
-        ColEscola.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, keysLUP).Load()
-        Dim SC As List(Of DALIDENT.Professor) = ColEscola.GetList
+        Dim ColNomesProf As New DALIDENT.ProfessorCollection
+        ColNomesProf.Where(Professor.Columns.Pk_Professor, SubSonic.Comparison.In, keysLUP).Load()
+        Dim lprof As List(Of DALIDENT.Professor) = ColNomesProf.GetList
 
         ' ir buscar os nomes e criar objetos
         Dim dtn As DataTable = SQL.Q(cnnStrUtilizadores, "SELECT * FROM NomesUtilizadores WHERE FK_Utilizador IN " & UtilService.BuildIN(Keys, ""), SQL.EmptyParam)
@@ -223,11 +223,11 @@ Public Class UtilizadoresService
             Dim rowsDT As DataRow() = dtn.Select("Fk_Utilizador = " & IDUtilizador)
             If rowsDT.Length = 0 Then
                 ' ver se é professor
-                Dim Lig As LigacaoUtilizadorProfessor = listEEU.Find(Function(x) x.Fk_Utilizador = IDUtilizador And x.Fk_Utilizador <> 0)
+                Dim Lig As LigacaoUtilizadorProfessor = listLUP.Find(Function(x) x.Fk_Utilizador = IDUtilizador And x.Fk_Utilizador <> 0)
 
                 If Lig IsNot Nothing Then
                     'Prof
-                    nome = SC.Find(Function(x) x.Pk_Professor = Lig.Fk_Professor).Nome
+                    nome = lprof.Find(Function(x) x.Pk_Professor = Lig.Fk_Professor).Nome
 
                 End If
             Else
