@@ -92,8 +92,7 @@ Partial Public Class ProfessorService
 
         _table.AcceptChanges()
 
-        Dim _temp = DaDadosSinteses(IDLinhaMatricula, IDProfessor)
-        For Each sintese In _temp
+        For Each sintese In DaDadosSinteses(IDLinhaMatricula, IDProfessor)
 
             ' The columns here are named Dificuldades..., unlike the entity's Dificuldade..., so
             ' anything bound to this table must use these names.

@@ -480,8 +480,7 @@ Partial Public Class ProfessorWebServise
 
         For Each oSumario In Lista
             ' A summary whose shift is missing from the map gets 0 as its module distribution.
-            Dim val = NovaDistribuicao.Try(oSumario.Fk_OfertaTurno, 0)
-            oSumario.Fk_DistribuicaoModulo = val
+            oSumario.Fk_DistribuicaoModulo = NovaDistribuicao.Try(oSumario.Fk_OfertaTurno, 0)
 
         Next
 
