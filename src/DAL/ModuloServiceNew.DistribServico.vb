@@ -281,9 +281,9 @@ Partial Public Class ModuloServiceNew
                 If ModuloDesignacao.EndsWith(".") Then ModuloDesignacao = Mid(ModuloDesignacao, 1, Len(ModuloDesignacao) - 1)
                 Dim ListaCodigos As List(Of String) = {MCModulo.Codigo}.ToList
 
-                Dim GC As New CursoService
+                Dim ServicoCurso As New CursoService
 
-                Dim PKDisciplina As Integer = GC.DaIDDisciplinaPelaOfertaCurricular(IDOfertaCurricular)
+                Dim PKDisciplina As Integer = ServicoCurso.DaIDDisciplinaPelaOfertaCurricular(IDOfertaCurricular)
 
                 ' For subject 631 only, the code is also tried with the "P" prefix toggled.
                 ' Replace removes every "P" in the code, not just a leading one.

@@ -91,29 +91,29 @@ Partial Public Class ProfessorWebServise
         AtaDirCurso.Save(UtilizadorLOG)
 
         'guarda lista de trabalhos 
-        Dim Aux As ActasDireccaoCursoOrdemTrabalho
+        Dim OrdemTrab As ActasDireccaoCursoOrdemTrabalho
         ' ListaOrdem and ListaOutros must not be Nothing. Each item is inserted or updated through
         ' its own key, and rows left out of the list are not deleted here.
         For Each Ordem In ListaOrdem
-            Aux = New ActasDireccaoCursoOrdemTrabalho(Ordem.PK_EquipaPedagogicaActasOrdemTrabalhos)
+            OrdemTrab = New ActasDireccaoCursoOrdemTrabalho(Ordem.PK_EquipaPedagogicaActasOrdemTrabalhos)
             ' The minute must be saved before this line, because a new minute only has its primary
             ' key after Save; moving this loop above the Save would link agenda items to the wrong
             ' key.
-            Aux.Fk_ActaDireccaoCurso = AtaDirCurso.Pk_ActaDireccaoCurso
-            Aux.OrdemTrabalhos = Ordem.Descricao
-            Aux.Save(UtilizadorLOG)
+            OrdemTrab.Fk_ActaDireccaoCurso = AtaDirCurso.Pk_ActaDireccaoCurso
+            OrdemTrab.OrdemTrabalhos = Ordem.Descricao
+            OrdemTrab.Save(UtilizadorLOG)
         Next
 
         'guarda lista de outros Elementos
-        Dim Aux1 As ActasDireccaoCursoOutrosElemento
-        For Each Aux2 In ListaOutros
-            Aux1 = New ActasDireccaoCursoOutrosElemento(Aux2.PK_EquipaPedagogicaActasOutrosElementos)
-            Aux1.Fk_ActaDireccaoCurso = AtaDirCurso.Pk_ActaDireccaoCurso
-            Aux1.Disciplina = Aux2.Disciplina
-            Aux1.Professor = Aux2.Professor
-            Aux1.Fk_Utilizador = Aux2.FK_Utilizador
-            Aux1.EMail = Aux2.EMail
-            Aux1.Save(UtilizadorLOG)
+        Dim OutroEl As ActasDireccaoCursoOutrosElemento
+        For Each Outro In ListaOutros
+            OutroEl = New ActasDireccaoCursoOutrosElemento(Outro.PK_EquipaPedagogicaActasOutrosElementos)
+            OutroEl.Fk_ActaDireccaoCurso = AtaDirCurso.Pk_ActaDireccaoCurso
+            OutroEl.Disciplina = Outro.Disciplina
+            OutroEl.Professor = Outro.Professor
+            OutroEl.Fk_Utilizador = Outro.FK_Utilizador
+            OutroEl.EMail = Outro.EMail
+            OutroEl.Save(UtilizadorLOG)
         Next
     End Sub
 
