@@ -116,12 +116,12 @@ Partial Public Class MatriculaService
     End Function
 
     ''' <summary>
-    ''' Builds one sheet line per student row collected from the offers. ListaOfertaCurrricular must
+    ''' Builds one sheet line per student row collected from the offers. ListaOfertaCurricular must
     ''' hold 30 entries, as padded by DaListaValoresOfertaCurricular, each a PK_OfertaCurricular
     ''' value or "0" for an empty column. An empty list throws at the first query. Ages are taken at
     ''' DataParaCalculoIdade.
     ''' </summary>
-    Public Function GeraPautaDaTurma(IDTurma As Integer, ListaOfertaCurrricular As List(Of String), DataParaCalculoIdade As DateTime) As List(Of DTOPautadaTurma)
+    Public Function GeraPautaDaTurma(IDTurma As Integer, ListaOfertaCurricular As List(Of String), DataParaCalculoIdade As DateTime) As List(Of DTOPautadaTurma)
         Dim lServicoTurma As New TurmaService
         Dim lListaPautaTurmaDisciplinas As New List(Of DTOPautadaTurma)
 
@@ -130,7 +130,7 @@ Partial Public Class MatriculaService
                     .From(Matricula.Schema) _
                     .InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn) _
                     .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
-                    .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurrricular(0)) _
+                    .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurricular(0)) _
                     .ExecuteDataSet()
 
         'guardar os alunos
@@ -150,14 +150,14 @@ Partial Public Class MatriculaService
         ' Starts at 1 because offer 0 was loaded above. Students already found in an earlier offer
         ' are left out, so a student enrolled in several offers is listed under the first offer
         ' that has them.
-        For i As Integer = 1 To ListaOfertaCurrricular.Count - 1
+        For i As Integer = 1 To ListaOfertaCurricular.Count - 1
 
             ' criar linha e guarda dados
             Dim dsDadosFCT As DataSet = DB.Select(LinhaMatricula.Columns.Pk_LinhaMatricula, LinhaMatricula.Columns.Fk_SituacaoMatricula, Matricula.Columns.Fk_Aluno, Matricula.Columns.Pk_Matricula, Matricula.Columns.NumeroOrdemTurma) _
                         .From(Matricula.Schema) _
                         .InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn) _
                         .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
-                        .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurrricular(i)) _
+                        .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurricular(i)) _
                         .And(Matricula.Columns.Fk_Aluno).NotIn(lAlunos) _
                         .ExecuteDataSet()
 
@@ -211,10 +211,10 @@ Partial Public Class MatriculaService
             ' Processo and age are turned back into integers with CInt after the split, so
             ' Processo must be numeric text.
             lStr = lEntidade.Processo & "," & row.Item("NumeroOrdemTurma") & "," & lNome & "," & lNomeAbreviado & "," & lIdade
-            For i As Integer = 0 To ListaOfertaCurrricular.Count - 1
+            For i As Integer = 0 To ListaOfertaCurricular.Count - 1
                 ' A placeholder column gets status 0 while a real offer with no line gets status
                 ' 1, so the two cases can be told apart on the sheet.
-                If ListaOfertaCurrricular(i) = "0" Then 'Se estiver colocada coluna de som à americana, então o SQlL não tem aquele IDOfertaDisciplina, para evitar que venha tudo, tem de se verificar que não se passou 0
+                If ListaOfertaCurricular(i) = "0" Then 'Se estiver colocada coluna de som à americana, então o SQlL não tem aquele IDOfertaDisciplina, para evitar que venha tudo, tem de se verificar que não se passou 0
                     'estao vazias aa disciplinas que nao tem, para alinhar com cabecalho
                     lStr = lStr & ",1,0" ' coloca-se uma coluna T,S com valores sem nada..(DEVOLVE EMPTY NOS OUTROS)
                 Else
@@ -228,7 +228,7 @@ Partial Public Class MatriculaService
                                 .From(Matricula.Schema) _
                                 .InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn) _
                                 .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
-                                .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurrricular(i)) _
+                                .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurricular(i)) _
                                 .And(LinhaMatricula.Columns.Fk_Matricula).IsEqualTo(row("Pk_Matricula")) _
                                 .OrderDesc(LinhaMatricula.Columns.Pk_LinhaMatricula) _
                                 .ExecuteDataSet()
@@ -254,8 +254,8 @@ Partial Public Class MatriculaService
             Next
 
             'FASEX
-            For iFase As Integer = 0 To ListaOfertaCurrricular.Count - 1
-                If ListaOfertaCurrricular(iFase) = "0" Then 'Se estiver colocada coluna de som à americana, então o SQlL não tem aquele IDOfertaDisciplina, para evitar que venha tudo, tem de se verificar que não se passou 0
+            For iFase As Integer = 0 To ListaOfertaCurricular.Count - 1
+                If ListaOfertaCurricular(iFase) = "0" Then 'Se estiver colocada coluna de som à americana, então o SQlL não tem aquele IDOfertaDisciplina, para evitar que venha tudo, tem de se verificar que não se passou 0
                     lStr = lStr & ",0#0"
                 Else
                     Dim dsDadosFCT_PlanoEstudo As DataSet = DB.Select(New Aggregate(LinhaMatricula.Pk_LinhaMatriculaColumn, "Pk_LinhaMatricula", AggregateFunction.GroupBy),
@@ -265,7 +265,7 @@ Partial Public Class MatriculaService
                                 .From(Matricula.Schema) _
                                 .InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn) _
                                 .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn) _
-                                .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurrricular(iFase)) _
+                                .Where(OfertaTurno.Columns.Fk_OfertaCurricular).IsEqualTo(ListaOfertaCurricular(iFase)) _
                                 .And(LinhaMatricula.Columns.Fk_Matricula).IsEqualTo(row("Pk_Matricula")) _
                                 .OrderDesc(LinhaMatricula.Columns.Pk_LinhaMatricula) _
                                 .ExecuteDataSet()
@@ -273,7 +273,7 @@ Partial Public Class MatriculaService
                     If dsDadosFCT_PlanoEstudo.Tables(0).Rows.Count = 0 Then
                         ' Here and in the placeholder branch, the part after # is 0 whenever there
                         ' is no enrolment line. A real line id appears only when a line was found.
-                        lStr = lStr & "," & ListaOfertaCurrricular(iFase) & "#0"
+                        lStr = lStr & "," & ListaOfertaCurricular(iFase) & "#0"
                     Else
                         Dim lListaEvitaDuplicados As New List(Of Integer)
                         ' Same ordering and duplicate rule as the T,S loop above, so the line id
@@ -281,7 +281,7 @@ Partial Public Class MatriculaService
                         ' there.
                         For Each rowLM As DataRow In dsDadosFCT_PlanoEstudo.Tables(0).Rows
                             If lListaEvitaDuplicados.Contains(rowLM("FK_Aluno")) = False Then
-                                lStr = lStr & "," & ListaOfertaCurrricular(iFase) & "#" & rowLM("Pk_LinhaMatricula")
+                                lStr = lStr & "," & ListaOfertaCurricular(iFase) & "#" & rowLM("Pk_LinhaMatricula")
                             End If
                             lListaEvitaDuplicados.Add(rowLM("FK_Aluno"))
                         Next
@@ -291,7 +291,7 @@ Partial Public Class MatriculaService
 
             ' The split must give exactly 95 fields. These are 0 Processo, 1 class number, 2 name,
             ' 3 short name and 4 age, then 5 to 64 for the thirty T,S pairs and 65 to 94 for the
-            ' thirty offer#line tokens. That holds only when ListaOfertaCurrricular has exactly 30
+            ' thirty offer#line tokens. That holds only when ListaOfertaCurricular has exactly 30
             ' entries. With fewer, result(k) throws; with more, T,S values slide into the OCLM
             ' positions.
             Dim result As String() = Split(lStr, ",")
@@ -342,12 +342,12 @@ Partial Public Class MatriculaService
         Return lListaPautaTurmaDisciplinas
     End Function
 
-    Public Function GeraPautaDaTurmaDataSet(IDTurma As Integer, ListaOfertaCurrricular As List(Of String), DataParaCalculoIdade As DateTime) As DataSet
+    Public Function GeraPautaDaTurmaDataSet(IDTurma As Integer, ListaOfertaCurricular As List(Of String), DataParaCalculoIdade As DateTime) As DataSet
         Dim lDTDados As New DataTable
         Dim lDs As New DataSet
         lDTDados = InicializaPautaTurmaDisciplinas()
 
-        Dim lListaPautaTurmaDisciplinas = GeraPautaDaTurma(IDTurma, ListaOfertaCurrricular, DataParaCalculoIdade)
+        Dim lListaPautaTurmaDisciplinas = GeraPautaDaTurma(IDTurma, ListaOfertaCurricular, DataParaCalculoIdade)
 
         For Each dto In lListaPautaTurmaDisciplinas
             ' Values are positional and must follow the column order of
