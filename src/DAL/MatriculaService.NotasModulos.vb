@@ -124,12 +124,12 @@ Partial Public Class MatriculaService
                 'Nota =0
 
                 ' Proxima Nota é de zero procura na turma anterior Disciplinar dode que veio por recuperação a mesma
-                Dim lANoLectivo As Integer
+                Dim lAnoLectivo As Integer
                 Dim lNumeroOfertaCurso As Integer
                 Dim lFK_Escola As Integer
                 Dim lFK_Aluno As Integer
 
-                lANoLectivo = CInt(DSNota.Tables(0).Rows(0).Item("AnoLectivo"))
+                lAnoLectivo = CInt(DSNota.Tables(0).Rows(0).Item("AnoLectivo"))
                 lNumeroOfertaCurso = CInt(DSNota.Tables(0).Rows(0).Item("NumeroOfertaCurso"))
                 lFK_Escola = CInt(DSNota.Tables(0).Rows(0).Item("FK_Escola"))
                 lFK_Aluno = CInt(DSNota.Tables(0).Rows(0).Item("FK_Aluno"))
@@ -148,7 +148,7 @@ Partial Public Class MatriculaService
                             .InnerJoin(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, LinhaMatriculaModulo.Fk_DistribuicaoModuloColumn) _
                             .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, DistribuicaoModulo.Fk_OfertaCurricularColumn) _
                             .InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn) _
-                            .Where(Turma.Columns.AnoLectivo).IsEqualTo(lANoLectivo - 1) _
+                            .Where(Turma.Columns.AnoLectivo).IsEqualTo(lAnoLectivo - 1) _
                             .And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(lNumeroOfertaCurso) _
                             .And(OfertaCurricular.Columns.Fk_Escola).IsEqualTo(lFK_Escola) _
                             .And(Matricula.Columns.Fk_Aluno).IsEqualTo(lFK_Aluno) _
@@ -169,7 +169,7 @@ Partial Public Class MatriculaService
                .InnerJoin(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, LinhaMatriculaModulo.Fk_DistribuicaoModuloColumn) _
                .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, DistribuicaoModulo.Fk_OfertaCurricularColumn) _
                .InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn) _
-               .Where(Turma.Columns.AnoLectivo).IsEqualTo(lANoLectivo - 2) _
+               .Where(Turma.Columns.AnoLectivo).IsEqualTo(lAnoLectivo - 2) _
                .And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(lNumeroOfertaCurso) _
                .And(OfertaCurricular.Columns.Fk_Escola).IsEqualTo(lFK_Escola) _
                .And(Matricula.Columns.Fk_Aluno).IsEqualTo(lFK_Aluno) _
@@ -189,7 +189,7 @@ Partial Public Class MatriculaService
                            .InnerJoin(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, LinhaMatriculaModulo.Fk_DistribuicaoModuloColumn) _
                            .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, DistribuicaoModulo.Fk_OfertaCurricularColumn) _
                            .InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn) _
-                           .Where(Turma.Columns.AnoLectivo).IsEqualTo(lANoLectivo - 1) _
+                           .Where(Turma.Columns.AnoLectivo).IsEqualTo(lAnoLectivo - 1) _
                            .And(Turma.Columns.NumeroOfertaCurso).IsEqualTo(lNumeroOfertaCurso) _
                            .And(OfertaCurricular.Columns.Fk_Escola).IsEqualTo(lFK_Escola) _
                            .And(Matricula.Columns.Fk_Aluno).IsEqualTo(lFK_Aluno) _

@@ -85,11 +85,11 @@ Namespace DAL
       op.ModulosNaoLecionados = config.ToJson()
       ' The user name is cut to its first 50 characters, both here and in the bulk update below.
       op.Save(Left(utilizador, 50))
-      Dim Updatedon As String = Now.ToString("yyyyMMdd HH:mm:ss.fff")
+      Dim UpdatedOn As String = Now.ToString("yyyyMMdd HH:mm:ss.fff")
       DB.Update(Of ProfessorTurno)() _
         .Set(ProfessorTurno.Columns.ModulosNaoLecionados).EqualTo(op.ModulosNaoLecionados) _
         .Set(ProfessorTurno.Columns.ModifiedBy).EqualTo(Left(utilizador, 50)) _
-        .Set(ProfessorTurno.Columns.ModifiedOn).EqualTo(Updatedon) _
+        .Set(ProfessorTurno.Columns.ModifiedOn).EqualTo(UpdatedOn) _
         .Where(ProfessorTurno.Columns.Pk_ProfessorTurno).IsNotEqualTo(op.Pk_ProfessorTurno) _
         .And(ProfessorTurno.Columns.Fk_OfertaTurno).IsEqualTo(op.Fk_OfertaTurno) _
         .And(ProfessorTurno.Columns.Fk_Professor).IsEqualTo(op.Fk_Professor) _

@@ -206,12 +206,12 @@ Public Class NotificacoesService
             If professor IsNot Nothing Then
 
                 Dim nomeProf As Professor = listaProf.Find(Function(x) x.NumeroContribuinte = professor)
-                Dim listaALunos As DataRow() = Nothing
+                Dim listaAlunos As DataRow() = Nothing
 
                 If usaGalmelioAlunos Then
                     ' Quotes are doubled so a NIF containing an apostrophe does not break the
                     ' DataTable filter expression.
-                    listaALunos = tableProfessorIDAluno.Select("NumeroContribuinte = '" & professor.Replace("'", "''") & "'")
+                    listaAlunos = tableProfessorIDAluno.Select("NumeroContribuinte = '" & professor.Replace("'", "''") & "'")
                 End If
 
                 Dim idPro As Integer = 0
@@ -225,12 +225,12 @@ Public Class NotificacoesService
                     nome = nomeProf.Nome
                 End If
 
-                If listaALunos IsNot Nothing Then
-                    If listaALunos.Count > 0 Then
+                If listaAlunos IsNot Nothing Then
+                    If listaAlunos.Count > 0 Then
                         ' If the NIF repeats in D_Professor, only the first matching row is used.
-                        idAluno = CInt(listaALunos(0).Item("PK_Professor"))
+                        idAluno = CInt(listaAlunos(0).Item("PK_Professor"))
                         If nome = "" Then
-                            nome = CStr(listaALunos(0).Item("Nome"))
+                            nome = CStr(listaAlunos(0).Item("Nome"))
                         End If
                     End If
                 End If

@@ -328,10 +328,10 @@ Partial Public Class ProfessorWebServise
         Dim ServiceTurma As New TurmaService
         Dim ServiceMatr As New MatriculaService
         Dim ListaRet As New List(Of DTOAlunosDaDisciplinaDoProfessor)
-        Dim ListaALunosDT As List(Of DTOListaAlunosDirectorTurma) = ServiceTurma.DaListaAlunosTurma(IDTurma)
+        Dim ListaAlunosDT As List(Of DTOListaAlunosDirectorTurma) = ServiceTurma.DaListaAlunosTurma(IDTurma)
         Dim Situacoes As Dictionary(Of Integer, String) = ServiceMatr.GetMatriculas_AM_TR_MT(IDTurma)
 
-        For Each Aluno In ListaALunosDT
+        For Each Aluno In ListaAlunosDT
             ' "X" is shown when GetMatriculas_AM_TR_MT has no situation for the enrolment.
             Dim Sit As String = "X"
             If Situacoes.ContainsKey(Aluno.IDMatricula) Then Sit = Situacoes(Aluno.IDMatricula)

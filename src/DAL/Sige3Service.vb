@@ -349,7 +349,7 @@ Namespace DAL
         ''' Single-student version. The level always comes from the enrolment, and the class name
         ''' comes from Turma.Designacao. It returns 1 when the student is sent and 0 otherwise.
         ''' </summary>
-        Public Function CreateUser(url As String, PKTurma As Integer, PKALuno As Integer, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, AtualizarFoto As Boolean, ExportaHorarioAluno As Boolean, Utilizador As String, EnderecoIP As String, PBar As GalmelioMais.Core.[Shared].ProgressReporter) As Integer Implements ISige3Service.CreateUser
+        Public Function CreateUser(url As String, PKTurma As Integer, PKAluno As Integer, IDEscola As Integer, AnoLectivo As Integer, DTOEquivEsc As DTOConfigEscalaoSIGE3, ExportarEscaloesSase As Boolean, ExportarAutorizacaoSaida As Boolean, AtualizarFoto As Boolean, ExportaHorarioAluno As Boolean, Utilizador As String, EnderecoIP As String, PBar As GalmelioMais.Core.[Shared].ProgressReporter) As Integer Implements ISige3Service.CreateUser
             Dim TurmaService As New TurmaService
             Dim UtilService As New UtilService
             Dim ServicoMatricula As New MatriculaService
@@ -367,7 +367,7 @@ Namespace DAL
 
             Dim AlunosEnviados As Integer = 0
 
-            Dim IDMatricula = ServicoMatricula.DaIDMatriculaAluno(PKALuno, PKTurma)
+            Dim IDMatricula = ServicoMatricula.DaIDMatriculaAluno(PKAluno, PKTurma)
 
             ' Entrada no SIGE3 dos Áluno
 
@@ -401,7 +401,7 @@ Namespace DAL
             Dim AlunoEDIT As DALIDENT.IdentAluno = Nothing
             ' The student must be in the class's student list; otherwise nothing is sent and 0 is
             ' returned.
-            If (PKALuno <> 0) Then AlunoEDIT = ListaIdentificacoes.Find(Function(V) V.Pk_IdentAluno = PKALuno)
+            If (PKAluno <> 0) Then AlunoEDIT = ListaIdentificacoes.Find(Function(V) V.Pk_IdentAluno = PKAluno)
 
 
             If (AlunoEDIT IsNot Nothing) Then
