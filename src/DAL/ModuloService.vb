@@ -172,7 +172,7 @@ Public Class ModuloService
 
     ''' <summary>The year of the course (1, 2, 3: FK_Ano 14 to 16) or, outside it, the school year number (FK_Ano less 4).</summary>
     Private Shared Function AnoDoCurso(ByVal FKAno As Integer) As Integer
-        Return If(FKAno >= 14 AndAlso FKAno <= 16, FKAno - 13, FKAno - 4)
+        Return If(FKAno >= Ano._10ºAno AndAlso FKAno <= Ano._12ºAno, FKAno - 13, FKAno - 4)
     End Function
 
     ''' <summary>The FK_Ano of the class in which the module line's module is given (0 when unknown).</summary>

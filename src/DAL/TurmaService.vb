@@ -31,7 +31,7 @@ Public Class TurmaService
         For Each r As DataRow In rows
             If r Is Nothing Then Continue For
             Dim fkAno As Integer = CInt(r(Turma.Columns.Fk_Ano))
-            Dim posicao As Integer = If(fkAno >= 14 AndAlso fkAno <= 16, fkAno - 14, CInt(r(Turma.Columns.AnoLectivo)) - primeiroAno)
+            Dim posicao As Integer = If(fkAno >= Ano._10ºAno AndAlso fkAno <= Ano._12ºAno, fkAno - Ano._10ºAno, CInt(r(Turma.Columns.AnoLectivo)) - primeiroAno)
             If posicao >= 0 AndAlso posicao <= 2 AndAlso res(posicao) = 0 Then res(posicao) = CInt(r(Turma.Columns.Pk_Turma))
         Next
         Return res
