@@ -352,8 +352,6 @@ Namespace DAL
         ''' abbreviation. In both queries only offers with a nonzero CargaHoraria count.
         ''' </summary>
         Function GetMatriculas_AM_TR_MT(ByVal IDTurma As Integer) As Dictionary(Of Int32, String)
-            'ALTERADO 2011.08.10 PARA O 406 / PEDIDO 819
-
             Dim ListaAbreviaturasPorMatricula As New Dictionary(Of Int32, String)
 
             '1)Vai buscar as matriculas que estao AM, TR ou MT e 

@@ -218,8 +218,6 @@ Partial Public Class ModuloServiceNew
 #Region "Métodos - 2018.10.04 - Alterações Técnico Desporto"
 
     ''' <summary>
-    ''' UC208888
-    ''' 
     ''' Remover das ofertas do Técnico Desporto os módulos que não devem ser verificados.
     ''' </summary>
     ''' <param name="Lista">Lista de Modulos a Verificar</param>
@@ -251,7 +249,6 @@ Partial Public Class ModuloServiceNew
     End Sub
 
     ''' <summary>
-    ''' UC211277 -
     ''' Marcar os módulos antigos como terminados no ano letivo 2019.
     ''' </summary>
     ''' <param name="Lista">Lista de Modulos a Verificar</param>
