@@ -77,13 +77,13 @@ Namespace DAL
                     vdata.AcceptChanges()
                 Next
             End If
-            For Each rcrs As DataRow In vdata.Tables(0).Rows
+            For Each row As DataRow In vdata.Tables(0).Rows
                 Dim vordem As Integer = 0
                 ' Order is read only for turma lists; professor lists keep 0 and are not sorted.
                 If Not SoDisciplinasProfessor Then
-                    vordem = DataRows.Try(rcrs, "Ordem", 0)
+                    vordem = DataRows.Try(row, "Ordem", 0)
                 End If
-                ListaDisciplinasProfessorMenu.Add(New DALDTOs.DTODisciplinasProfessorMenuSumariosWeb(DataRows.Try(rcrs, "IDDisciplina", 0), DataRows.Try(Of String)(rcrs, "Disciplina", ""), DataRows.Try(rcrs, "IDOfertaTurno", 0), DataRows.Try(Of String)(rcrs, "IDDisciplinaIDOfertaTurno", ""), IDTurma, vordem))
+                ListaDisciplinasProfessorMenu.Add(New DALDTOs.DTODisciplinasProfessorMenuSumariosWeb(DataRows.Try(row, "IDDisciplina", 0), DataRows.Try(Of String)(row, "Disciplina", ""), DataRows.Try(row, "IDOfertaTurno", 0), DataRows.Try(Of String)(row, "IDDisciplinaIDOfertaTurno", ""), IDTurma, vordem))
             Next
             'no caso das disciplans do professor, como se trata de uma turma global é so mostra-las pela ordem alfabética
             If Not SoDisciplinasProfessor Then
@@ -103,7 +103,7 @@ Namespace DAL
             'Não usar servico pois esta script já abrange as disciplinas que pertencem a um component de formação que tem disciplinas mas esta componente normalmente não está activa
             'Se usar o servico vo buscar só as activas (que nesse caso são eliminadas)
 
-            vData = DB.Select(New Aggregate(Disciplina.Pk_DisciplinaColumn, "IDDisciplina", AggregateFunction.GroupBy), New Aggregate(Disciplina.SiglaColumn, "IDDisciplinaIDOfertaTurno", AggregateFunction.GroupBy), New Aggregate(Disciplina.NomeExtensoColumn, "Disciplina", AggregateFunction.GroupBy), New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.GroupBy), New Aggregate(OfertaTurno.NumeroColumn, "NumeroTurno", AggregateFunction.GroupBy), New Aggregate(OfertaCurricular.OrdemColumn, "Ordem", AggregateFunction.GroupBy), New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy), New Aggregate(Disciplina.SiglaColumn, "Abreviatura", AggregateFunction.GroupBy)) _
+            vdata = DB.Select(New Aggregate(Disciplina.Pk_DisciplinaColumn, "IDDisciplina", AggregateFunction.GroupBy), New Aggregate(Disciplina.SiglaColumn, "IDDisciplinaIDOfertaTurno", AggregateFunction.GroupBy), New Aggregate(Disciplina.NomeExtensoColumn, "Disciplina", AggregateFunction.GroupBy), New Aggregate(OfertaTurno.Pk_OfertaTurnoColumn, "IDOfertaTurno", AggregateFunction.GroupBy), New Aggregate(OfertaTurno.NumeroColumn, "NumeroTurno", AggregateFunction.GroupBy), New Aggregate(OfertaCurricular.OrdemColumn, "Ordem", AggregateFunction.GroupBy), New Aggregate(OfertaCurricular.Fk_TurmaColumn, AggregateFunction.GroupBy), New Aggregate(Disciplina.SiglaColumn, "Abreviatura", AggregateFunction.GroupBy)) _
                            .From(ProfessorTurno.Schema) _
                            .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, ProfessorTurno.Fk_OfertaTurnoColumn) _
                            .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
@@ -118,27 +118,27 @@ Namespace DAL
 
             Dim i As Integer = 0
 
-            For Each rcrs As DataRow In vdata.Tables(0).Rows
+            For Each row As DataRow In vdata.Tables(0).Rows
                 ' disciplinas com Turno entao devem aparecer em cada Tt em separado
-                If ServicoCurso.VerificaDisciplinaTemTurno(CInt(rcrs("IDOfertaTurno"))) Then
+                If ServicoCurso.VerificaDisciplinaTemTurno(CInt(row("IDOfertaTurno"))) Then
                     ' Turn number 2 appends " (T2)".
-                    rcrs("Disciplina") = CStr(rcrs("Disciplina")) & " (" & "T" & CStr(rcrs("NumeroTurno")) & ")"
+                    row("Disciplina") = CStr(row("Disciplina")) & " (" & "T" & CStr(row("NumeroTurno")) & ")"
                     ' Disciplines with turns advance the counter by 2, others by 1. A discipline
                     ' without turns followed by one with two turns gets Ordem 1, 3 and 5. These
                     ' values replace the OfertaCurricular order returned by the query.
                     i = i + 2
                 Else
-                    rcrs("Disciplina") = CStr(rcrs("Disciplina"))
+                    row("Disciplina") = CStr(row("Disciplina"))
                     i = i + 1
                 End If
                 'neste caso so aparece uma disciplina com a casa dimensoes ade aulas que ela tenha no total das diferentes 
                 ' ofertasde Turno, programar breve se for um problema
-                rcrs("Ordem") = i
+                row("Ordem") = i
                 ' Overwrites the sigla that the query selected under this alias only to create the
                 ' column; discipline 12 in turn 40 gives "12#40".
-                rcrs("IDDisciplinaIDOfertaTurno") = CStr(rcrs("IDDisciplina")) & "#" & CStr(rcrs("IDOfertaTurno"))
+                row("IDDisciplinaIDOfertaTurno") = CStr(row("IDDisciplina")) & "#" & CStr(row("IDOfertaTurno"))
                 ' Accepting each row leaves the returned table with no pending changes.
-                rcrs.AcceptChanges()
+                row.AcceptChanges()
             Next
 
             Return vdata
@@ -166,10 +166,10 @@ Namespace DAL
                  .ExecuteDataSet()
 
 
-            For Each rcrs As DataRow In vdata.Tables(0).Rows
+            For Each row As DataRow In vdata.Tables(0).Rows
                 ' The group id goes in the slot the other lists use for
                 ' "IDDisciplina#IDOfertaTurno"; turn, turma and order are 0.
-                ListaDisciplinasProfessorMenu.Add(New DALDTOs.DTODisciplinasProfessorMenuSumariosWeb(CInt(rcrs("IDDisciplina")), CStr(rcrs("Disciplina")), 0, CStr(FKGrupoAulasConjuntas), 0, 0))
+                ListaDisciplinasProfessorMenu.Add(New DALDTOs.DTODisciplinasProfessorMenuSumariosWeb(CInt(row("IDDisciplina")), CStr(row("Disciplina")), 0, CStr(FKGrupoAulasConjuntas), 0, 0))
             Next
 
             Return ListaDisciplinasProfessorMenu
@@ -368,19 +368,19 @@ Namespace DAL
 
                 Dim lbdisciplinasFeitos As Dictionary(Of Integer, String) = UtilService.HashNomesDisciplinasProfissional(lista)
 
-                For Each rcrs As DataRow In sumariosDoDia.Rows
-                    Dim pFK_Disciplina As Integer = DataRows.Try(rcrs, "FK_Disciplina", 0)
+                For Each row As DataRow In sumariosDoDia.Rows
+                    Dim pFK_Disciplina As Integer = DataRows.Try(row, "FK_Disciplina", 0)
                     Dim vdisciplina As String = ""
                     ' On a miss TryGetValue sets vdisciplina to Nothing, so a clash with an
                     ' unnamed discipline yields Nothing rather than an empty string.
                     lbdisciplinasFeitos.TryGetValue(pFK_Disciplina, vdisciplina)
 
-                    If Not CInt(rcrs("FK_Disciplina")) = IDDisciplina Then
+                    If Not CInt(row("FK_Disciplina")) = IDDisciplina Then
                         'esta validação 
                         'se esta desciplina tem turno mas de turno diferente, vai verificar que o turno não pertence a um max de 2 turmas,
                         'senao for um conjunto de aulas teóricas a abranger TT turmas
                         If DisciplinaSumarioTemTurnos Then
-                            Dim pFK_OfertaTurno As Integer = DataRows.Try(rcrs, "FK_OfertaTurno", 0)
+                            Dim pFK_OfertaTurno As Integer = DataRows.Try(row, "FK_OfertaTurno", 0)
                             ' A row of another discipline is ignored only when its turn is set,
                             ' belongs to a discipline with turns, and shares no students with the
                             ' requested turn. Every other row counts as a clash.
@@ -388,7 +388,7 @@ Namespace DAL
                                 Continue For
                             End If
                         Else
-                            Dim pFK_OfertaTurno As Integer = DataRows.Try(rcrs, "FK_OfertaTurno", 0)
+                            Dim pFK_OfertaTurno As Integer = DataRows.Try(row, "FK_OfertaTurno", 0)
                             ' When the requested discipline has no turns, an other-discipline row
                             ' is ignored if its turn is set and shares no students with the
                             ' requested turn. Rows with turn 0 always clash.
@@ -402,7 +402,7 @@ Namespace DAL
                     Else
                         ' The same discipline clashes only in the same offer turn, so separate
                         ' turns of one discipline may share a slot.
-                        If CInt(rcrs("FK_OfertaTurno")) = IDOfertaTurno Then
+                        If CInt(row("FK_OfertaTurno")) = IDOfertaTurno Then
                             Result = vdisciplina
                         End If
                     End If
