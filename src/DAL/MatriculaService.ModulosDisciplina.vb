@@ -65,7 +65,7 @@ Partial Public Class MatriculaService
 
         For Each r As DataRow In dsMatriculaDisciplina.Tables(0).Rows
             Dim MinAno As Integer = 0
-            Dim temp = New Dictionary(Of Integer, Integer)
+            Dim AnosPorLinhaModulo = New Dictionary(Of Integer, Integer)
             ' In non-natural order Codigo holds DistribuicaoModulo.Ordem, so repeats are grouped
             ' by that order number, not by the module code. A single match means no repeat, and
             ' the row is kept.
@@ -80,10 +80,10 @@ Partial Public Class MatriculaService
                     If Ano > MinAno Then
                         MinAno = Ano
                     End If
-                    temp.Add(lin("PK_LinhaMatriculaModulo"), Ano)
+                    AnosPorLinhaModulo.Add(lin("PK_LinhaMatriculaModulo"), Ano)
                 Next
-                For Each k In temp.Keys
-                    If temp(k) <> MinAno Then
+                For Each k In AnosPorLinhaModulo.Keys
+                    If AnosPorLinhaModulo(k) <> MinAno Then
                         ' Keys added to ListaNaoRemover are deleted further down. Every row of a
                         ' group repeats this work, so a key can be queued more than once; the
                         ' later Select then simply finds nothing.
@@ -229,7 +229,7 @@ Partial Public Class MatriculaService
 
         For Each r As DataRow In dsMatriculaDisciplina.Tables(0).Rows
             Dim MinAno As Integer = 0
-            Dim temp = New Dictionary(Of Integer, Integer)
+            Dim AnosPorLinhaModulo = New Dictionary(Of Integer, Integer)
             Dim ExisteEmMaisDeUmaSerieNaLista As Boolean = False
             Dim todasAsLinhasDoModulo As DataRow() = Nothing
 
@@ -254,11 +254,11 @@ Partial Public Class MatriculaService
                     If Ano > MinAno Then
                         MinAno = Ano
                     End If
-                    temp.Add(lin("PK_LinhaMatriculaModulo"), Ano)
+                    AnosPorLinhaModulo.Add(lin("PK_LinhaMatriculaModulo"), Ano)
                 Next
 
-                For Each k In temp.Keys
-                    If temp(k) <> MinAno Then
+                For Each k In AnosPorLinhaModulo.Keys
+                    If AnosPorLinhaModulo(k) <> MinAno Then
                         ListaNaoRemover.Add(k)
                     End If
                 Next

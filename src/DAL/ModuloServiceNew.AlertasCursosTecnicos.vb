@@ -196,9 +196,9 @@ Partial Public Class ModuloServiceNew
             Next
 
             For Each key As String In dicNewEmails.Keys
-                Dim tmp As String() = Split(key, "##")
-                Dim idProf As Integer = tmp(0)
-                Dim emailProfessor As String = tmp(1)
+                Dim partes As String() = Split(key, "##")
+                Dim idProf As Integer = partes(0)
+                Dim emailProfessor As String = partes(1)
 
                 Dim texto As String = "Existe(m) módulos por avaliar: " & vbCrLf & String.Join(vbCrLf, dicNewEmails(key))
 

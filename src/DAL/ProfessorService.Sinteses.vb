@@ -361,14 +361,14 @@ Partial Public Class ProfessorService
 
             ' One extra query per saved evaluation resolves its type code. A type that is not
             ' found leaves all four flags false.
-            Dim _temp = DB.Select(
+            Dim _dsTipoAvaliacao = DB.Select(
                 ).From(TipoAvaliacaoQualitativa.Schema
                 ).Where(TipoAvaliacaoQualitativa.Columns.Pk_TipoAvaliacaoQualitativa
                 ).IsEqualTo(row.Item(EquipaPedagogicaSintesesAvaliacao.Columns.Fk_TipoAvaliacaoQualitativa)
                 ).ExecuteDataSet()
 
-            If _temp.Tables(0).Rows.Count <> 0 Then
-                Select Case CInt(_temp.Tables(0).Rows(0).Item(TipoAvaliacaoQualitativa.Columns.Tipo))
+            If _dsTipoAvaliacao.Tables(0).Rows.Count <> 0 Then
+                Select Case CInt(_dsTipoAvaliacao.Tables(0).Rows(0).Item(TipoAvaliacaoQualitativa.Columns.Tipo))
                     Case 1
                         _naoRevela = True
                     Case 2
