@@ -264,8 +264,8 @@ Partial Public Class ModuloServiceNew
             Exit Sub
         End If
 
-        For Each IDModeRemover As Integer In lModulosRemover
-            For Each linha As DTOModulosDisciplina In Lista.Where(Function(ByVal dtoR As DTOModulosDisciplina) dtoR.FK_ModuloCurricular = IDModeRemover)
+        For Each IDModuloRemover As Integer In lModulosRemover
+            For Each linha As DTOModulosDisciplina In Lista.Where(Function(ByVal dtoR As DTOModulosDisciplina) dtoR.FK_ModuloCurricular = IDModuloRemover)
                 ' Entries are changed in place rather than removed. Setting a property does not
                 ' alter the list, so enumerating it while doing so is allowed.
                 linha._AnoLetivoFimModulo = 2019
