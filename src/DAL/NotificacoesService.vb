@@ -12,11 +12,11 @@ Public Class NotificacoesService
     Public Function DaListaNotificacoesDoProfessor(ByVal idProfessorProf As Integer) As List(Of DTONotificacaoProfessor)
         Dim result As New List(Of DTONotificacaoProfessor)
 
-        ' Despite the name, this holds notifications addressed to this teacher. The received
+        ' Holds notifications addressed to this teacher. The received
         ' groups below draw from it.
-        Dim listaNotificacaoProfessorEnviadas As List(Of NotificacaoProfessor) = New DALIDENT.NotificacaoProfessorCollection().Where(DALIDENT.NotificacaoProfessor.Columns.Fk_ProfessorDestinatarioProfissional, idProfessorProf).Load().GetList()
+        Dim listaNotificacaoProfessorRecebidas As List(Of NotificacaoProfessor) = New DALIDENT.NotificacaoProfessorCollection().Where(DALIDENT.NotificacaoProfessor.Columns.Fk_ProfessorDestinatarioProfissional, idProfessorProf).Load().GetList()
         ' Holds notifications this teacher sent. The sent groups below draw from it.
-        Dim listaNotificacaoProfessorRecebidas As List(Of NotificacaoProfessor) = New DALIDENT.NotificacaoProfessorCollection().Where(DALIDENT.NotificacaoProfessor.Columns.Fk_ProfessorProfissional, idProfessorProf).Load().GetList()
+        Dim listaNotificacaoProfessorEnviadas As List(Of NotificacaoProfessor) = New DALIDENT.NotificacaoProfessorCollection().Where(DALIDENT.NotificacaoProfessor.Columns.Fk_ProfessorProfissional, idProfessorProf).Load().GetList()
 
         ' Each distinct date and sender pair among notifications the recipient has not deleted
         ' becomes one group, newest first.
@@ -35,9 +35,9 @@ Public Class NotificacoesService
             If fkProfessorProfissional <> 0 Then 'Se foi enviada a uma areaAcademica
                 ' Matching is by calendar day, so rows with a time part on the same day fall into
                 ' the same group.
-                listaNotificacoesRecebidas = listaNotificacaoProfessorEnviadas.FindAll(Function(x) x.Fk_ProfessorProfissional = fkProfessorProfissional And x.Data.Date = data.Date And x.ApagadoDestinatario = False)
+                listaNotificacoesRecebidas = listaNotificacaoProfessorRecebidas.FindAll(Function(x) x.Fk_ProfessorProfissional = fkProfessorProfissional And x.Data.Date = data.Date And x.ApagadoDestinatario = False)
             Else 'Se foi enviada ao ID_Aluno
-                listaNotificacoesRecebidas = listaNotificacaoProfessorEnviadas.FindAll(Function(x) x.Fk_ProfessorAlunos = idProfessorAlunos And x.Data.Date = data.Date And x.ApagadoDestinatario = False)
+                listaNotificacoesRecebidas = listaNotificacaoProfessorRecebidas.FindAll(Function(x) x.Fk_ProfessorAlunos = idProfessorAlunos And x.Data.Date = data.Date And x.ApagadoDestinatario = False)
             End If
 
             Dim listaNotificacaoDTO As New List(Of DTONotificacoes)
@@ -61,9 +61,9 @@ Public Class NotificacoesService
             Dim listaNotificacoesEnviadas As List(Of NotificacaoProfessor) = New List(Of NotificacaoProfessor)
 
             If fkProfessorProfissional <> 0 Then 'Se foi enviada a uma areaAcademica
-                listaNotificacoesEnviadas = listaNotificacaoProfessorRecebidas.FindAll(Function(x) x.Fk_ProfessorDestinatarioProfissional = fkProfessorProfissional And x.Data.Date = data.Date And x.Apagado = False)
+                listaNotificacoesEnviadas = listaNotificacaoProfessorEnviadas.FindAll(Function(x) x.Fk_ProfessorDestinatarioProfissional = fkProfessorProfissional And x.Data.Date = data.Date And x.Apagado = False)
             Else 'Se foi enviada ao ID_Aluno
-                listaNotificacoesEnviadas = listaNotificacaoProfessorRecebidas.FindAll(Function(x) x.Fk_ProfessorDestinatarioAlunos = idProfessorDestinatarioAlunos And x.Data.Date = data.Date And x.Apagado = False)
+                listaNotificacoesEnviadas = listaNotificacaoProfessorEnviadas.FindAll(Function(x) x.Fk_ProfessorDestinatarioAlunos = idProfessorDestinatarioAlunos And x.Data.Date = data.Date And x.Apagado = False)
             End If
 
             Dim listaNotificacaoDTO As New List(Of DTONotificacoes)
