@@ -64,7 +64,7 @@ Partial Public Class MatriculaService
         Dim ListaNaoRemover As New List(Of Integer)
 
         For Each r As DataRow In dsMatriculaDisciplina.Tables(0).Rows
-            Dim MinAno As Integer = 0
+            Dim MaxAno As Integer = 0
             Dim AnosPorLinhaModulo = New Dictionary(Of Integer, Integer)
             ' In non-natural order Codigo holds DistribuicaoModulo.Ordem, so repeats are grouped
             ' by that order number, not by the module code. A single match means no repeat, and
@@ -73,17 +73,17 @@ Partial Public Class MatriculaService
 
                 For Each lin As DataRow In dsMatriculaDisciplina.Tables(0).Select("Codigo = '" & r("Codigo") & "'")
                     Dim Ano = s.DaIDAnoDoModulo(lin("PK_LinhaMatriculaModulo"))
-                    ' MinAno ends up holding the largest year returned by DaIDAnoDoModulo, so only
+                    ' MaxAno ends up holding the largest year returned by DaIDAnoDoModulo, so only
                     ' rows of the latest year survive. For example, a Codigo found on rows of
                     ' years 1 and 2 keeps the year-2 row, and the year-1 row is queued for
                     ' deletion.
-                    If Ano > MinAno Then
-                        MinAno = Ano
+                    If Ano > MaxAno Then
+                        MaxAno = Ano
                     End If
                     AnosPorLinhaModulo.Add(lin("PK_LinhaMatriculaModulo"), Ano)
                 Next
                 For Each k In AnosPorLinhaModulo.Keys
-                    If AnosPorLinhaModulo(k) <> MinAno Then
+                    If AnosPorLinhaModulo(k) <> MaxAno Then
                         ' Keys added to ListaNaoRemover are deleted further down. Every row of a
                         ' group repeats this work, so a key can be queued more than once; the
                         ' later Select then simply finds nothing.
@@ -228,7 +228,7 @@ Partial Public Class MatriculaService
         Dim ListaNaoRemover As New List(Of Integer)
 
         For Each r As DataRow In dsMatriculaDisciplina.Tables(0).Rows
-            Dim MinAno As Integer = 0
+            Dim MaxAno As Integer = 0
             Dim AnosPorLinhaModulo = New Dictionary(Of Integer, Integer)
             Dim ExisteEmMaisDeUmaSerieNaLista As Boolean = False
             Dim todasAsLinhasDoModulo As DataRow() = Nothing
@@ -251,14 +251,14 @@ Partial Public Class MatriculaService
 
                 For Each lin As DataRow In todasAsLinhasDoModulo
                     Dim Ano = s.DaIDAnoDoModulo(lin("PK_LinhaMatriculaModulo"))
-                    If Ano > MinAno Then
-                        MinAno = Ano
+                    If Ano > MaxAno Then
+                        MaxAno = Ano
                     End If
                     AnosPorLinhaModulo.Add(lin("PK_LinhaMatriculaModulo"), Ano)
                 Next
 
                 For Each k In AnosPorLinhaModulo.Keys
-                    If AnosPorLinhaModulo(k) <> MinAno Then
+                    If AnosPorLinhaModulo(k) <> MaxAno Then
                         ListaNaoRemover.Add(k)
                     End If
                 Next
