@@ -771,9 +771,9 @@ Namespace DAL
 
             Dim NumOferCur As Integer = TT.NumeroOfertaCurso
             Dim FKAnoTurma As Integer = TT.Fk_Ano
-            ' AnoLectivoAnterior holds this class's own year. The previous year and previous
+            ' AnoLectivoTurma holds this class's own year. The previous year and previous
             ' FK_Ano are formed by subtracting 1 in the parameters below.
-            Dim AnoLectivoAnterior As Integer = TT.AnoLectivo
+            Dim AnoLectivoTurma As Integer = TT.AnoLectivo
 
             Dim SQL As String = "SELECT DISTINCT M_Matricula.PK_Matricula, M_Matricula.FK_Aluno, M_Turma.AnoLectivo, M_Turma.FK_Ano, M_Turma.NumeroOfertaCurso, M_Matricula.AgrupadorDeMatricula "
             SQL &= "From M_Matricula INNER JOIN "
@@ -785,7 +785,7 @@ Namespace DAL
             SQL &= "WHERE (M_Turma.AnoLectivo = @AnoLet) AND (M_Turma.FK_Ano = @FKAno) AND (FK_Aluno = @FKAluno) AND (NumeroOfertaCurso = @NTurma) AND (ISNULL(M_Matricula.AgrupadorDeMatricula, '') <> '') "
 
 
-            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("AnoLet", AnoLectivoAnterior - 1), _
+            Dim DT As DataTable = Q([Shared].BdItem.Principal, SQL, Parameter("AnoLet", AnoLectivoTurma - 1), _
                                     Parameter("FKAno", FKAnoTurma - 1), _
                                     Parameter("FKAluno", FKAluno), Parameter("NTurma", NumOferCur))
 
