@@ -277,10 +277,10 @@ Namespace DAL
         ''' </summary>
         Public Function DaListaIDMatriculasSemDataContrato(ByVal IDTurma As Integer, ByVal IDMatricula As Integer) As List(Of Integer)
             Dim retList As New List(Of Integer)
-            Dim dt As DataSet
-            dt = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(DALEntities.Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy)).From(DALEntities.Turma.Schema).InnerJoin(DALEntities.OfertaCurricular.Fk_TurmaColumn, DALEntities.Turma.Pk_TurmaColumn).InnerJoin(DALEntities.OfertaTurno.Fk_OfertaCurricularColumn, DALEntities.OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, DALEntities.OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(DALEntities.Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(DALEntities.Matricula.Columns.Pk_Matricula).IsNotEqualTo(IDMatricula).And(DALEntities.Turma.Columns.Pk_Turma).IsEqualTo(IDTurma).And(DALEntities.Matricula.Columns.DataInicioContrato).IsNull.ExecuteDataSet()
+            Dim ds As DataSet
+            ds = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(DALEntities.Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy)).From(DALEntities.Turma.Schema).InnerJoin(DALEntities.OfertaCurricular.Fk_TurmaColumn, DALEntities.Turma.Pk_TurmaColumn).InnerJoin(DALEntities.OfertaTurno.Fk_OfertaCurricularColumn, DALEntities.OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, DALEntities.OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(DALEntities.Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(DALEntities.Matricula.Columns.Pk_Matricula).IsNotEqualTo(IDMatricula).And(DALEntities.Turma.Columns.Pk_Turma).IsEqualTo(IDTurma).And(DALEntities.Matricula.Columns.DataInicioContrato).IsNull.ExecuteDataSet()
 
-            For Each row As DataRow In dt.Tables(0).Rows
+            For Each row As DataRow In ds.Tables(0).Rows
                 ' The grouping already gives one row per (class, enrolment). The Contains check
                 ' keeps the result free of repeats in query order.
                 If Not retList.Contains(CInt(row("IDMatricula"))) Then

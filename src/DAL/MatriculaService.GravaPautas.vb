@@ -250,12 +250,12 @@ Partial Public Class MatriculaService
 
     Public Function DaDadosMatriculaAluno(ByVal PK_Aluno As Integer, ByVal AnoLectivo As Integer, ByVal IDTurma As Integer) As List(Of Integer)
         DaDadosMatriculaAluno = New List(Of Integer)
-        Dim dt As New DataSet
+        Dim ds As New DataSet
 
         ' GROUP BY collapses the per-subject lines into one row per enrolment and course. Only the
         ' first row, the newest DataMatricula, is used.
-        dt = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy), New Aggregate(MatrizCurricular.Fk_CursoColumn, "IDCurso", AggregateFunction.GroupBy), New Aggregate(Matricula.Fk_AlunoColumn, AggregateFunction.GroupBy), New Aggregate(Turma.AnoLectivoColumn, AggregateFunction.GroupBy), New Aggregate(Matricula.DataMatriculaColumn, AggregateFunction.GroupBy)).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn).InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(Matricula.Columns.Fk_Aluno).IsEqualTo(PK_Aluno).And(Turma.Columns.Pk_Turma).IsEqualTo(IDTurma).And(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).OrderDesc(Matricula.Columns.DataMatricula).ExecuteDataSet
-        For Each row As DataRow In dt.Tables(0).Rows
+        ds = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy), New Aggregate(MatrizCurricular.Fk_CursoColumn, "IDCurso", AggregateFunction.GroupBy), New Aggregate(Matricula.Fk_AlunoColumn, AggregateFunction.GroupBy), New Aggregate(Turma.AnoLectivoColumn, AggregateFunction.GroupBy), New Aggregate(Matricula.DataMatriculaColumn, AggregateFunction.GroupBy)).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn).InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(Matricula.Columns.Fk_Aluno).IsEqualTo(PK_Aluno).And(Turma.Columns.Pk_Turma).IsEqualTo(IDTurma).And(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo).OrderDesc(Matricula.Columns.DataMatricula).ExecuteDataSet
+        For Each row As DataRow In ds.Tables(0).Rows
             DaDadosMatriculaAluno.Add(row.Item("IDTurma"))
             DaDadosMatriculaAluno.Add(row.Item("IDMatricula"))
             DaDadosMatriculaAluno.Add(row.Item("IDCurso"))
@@ -265,11 +265,11 @@ Partial Public Class MatriculaService
         ' Fallback: the latest enrolment in any class with a year up to AnoLectivo, ordered by
         ' year and then by date. The result is [IDTurma, IDMatricula, IDCurso], or an empty list.
         If DaDadosMatriculaAluno.Count = 0 Then
-            dt = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy), New Aggregate(MatrizCurricular.Fk_CursoColumn, "IDCurso", AggregateFunction.GroupBy), New Aggregate(Matricula.Fk_AlunoColumn, AggregateFunction.GroupBy), New Aggregate(Turma.AnoLectivoColumn, AggregateFunction.GroupBy), New Aggregate(Matricula.DataMatriculaColumn, AggregateFunction.GroupBy)).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn).InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(Matricula.Columns.Fk_Aluno).IsEqualTo(PK_Aluno).And(Turma.Columns.AnoLectivo).IsLessThanOrEqualTo(AnoLectivo).OrderDesc(Turma.Columns.AnoLectivo).OrderDesc(Matricula.Columns.DataMatricula).ExecuteDataSet
-            If dt.Tables(0).Rows.Count Then
-                DaDadosMatriculaAluno.Add(dt.Tables(0).Rows(0).Item("IDTurma"))
-                DaDadosMatriculaAluno.Add(dt.Tables(0).Rows(0).Item("IDMatricula"))
-                DaDadosMatriculaAluno.Add(dt.Tables(0).Rows(0).Item("IDCurso"))
+            ds = DB.Select(New Aggregate(Turma.Pk_TurmaColumn, "IDTurma", AggregateFunction.GroupBy), New Aggregate(Matricula.Pk_MatriculaColumn, "IDMatricula", AggregateFunction.GroupBy), New Aggregate(MatrizCurricular.Fk_CursoColumn, "IDCurso", AggregateFunction.GroupBy), New Aggregate(Matricula.Fk_AlunoColumn, AggregateFunction.GroupBy), New Aggregate(Turma.AnoLectivoColumn, AggregateFunction.GroupBy), New Aggregate(Matricula.DataMatriculaColumn, AggregateFunction.GroupBy)).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn).InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn).InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).Where(Matricula.Columns.Fk_Aluno).IsEqualTo(PK_Aluno).And(Turma.Columns.AnoLectivo).IsLessThanOrEqualTo(AnoLectivo).OrderDesc(Turma.Columns.AnoLectivo).OrderDesc(Matricula.Columns.DataMatricula).ExecuteDataSet
+            If ds.Tables(0).Rows.Count Then
+                DaDadosMatriculaAluno.Add(ds.Tables(0).Rows(0).Item("IDTurma"))
+                DaDadosMatriculaAluno.Add(ds.Tables(0).Rows(0).Item("IDMatricula"))
+                DaDadosMatriculaAluno.Add(ds.Tables(0).Rows(0).Item("IDCurso"))
             End If
         End If
 
@@ -278,22 +278,22 @@ Partial Public Class MatriculaService
         DaIDSituacaoMatricula = 0
         ' Like lets Tipo contain SQL wildcards. When several rows match, the last one returned
         ' wins; when none match, the result is 0.
-        Dim dt As DataSet = DB.Select(SituacaoMatricula.Columns.Pk_SituacaoMatricula).From(SituacaoMatricula.Schema).InnerJoin(SituacaoMatriculaNivelEnsino.Fk_SituacaoMatriculaColumn, SituacaoMatricula.Pk_SituacaoMatriculaColumn).Where(SituacaoMatriculaNivelEnsino.Columns.Fk_NivelEnsino).IsEqualTo(NivelEnsino).And(SituacaoMatricula.Columns.Abreviatura).Like(Tipo).ExecuteDataSet
-        For Each row As DataRow In dt.Tables(0).Rows
+        Dim ds As DataSet = DB.Select(SituacaoMatricula.Columns.Pk_SituacaoMatricula).From(SituacaoMatricula.Schema).InnerJoin(SituacaoMatriculaNivelEnsino.Fk_SituacaoMatriculaColumn, SituacaoMatricula.Pk_SituacaoMatriculaColumn).Where(SituacaoMatriculaNivelEnsino.Columns.Fk_NivelEnsino).IsEqualTo(NivelEnsino).And(SituacaoMatricula.Columns.Abreviatura).Like(Tipo).ExecuteDataSet
+        For Each row As DataRow In ds.Tables(0).Rows
             DaIDSituacaoMatricula = row(SituacaoMatricula.Columns.Pk_SituacaoMatricula)
         Next
     End Function
 
 
     Private Function DaMaiorOrdemModulo3Anos(ByVal IDOfertaCurricular As Integer, ByVal IDModulo As Integer) As Integer
-        Dim dt As DataSet
+        Dim ds As DataSet
         DaMaiorOrdemModulo3Anos = 0
         ' This finds the highest Ordem of the module across the offers of the same school whose
         ' class shares NumeroOfertaCurso with the given offer's class. It sorts descending, so row
         ' 0 holds the maximum, and the result is 0 when no rows match.
-        dt = DB.Select(New Aggregate(DistribuicaoModulo.OrdemColumn, "OrdemModulo", AggregateFunction.Max), New Aggregate(DistribuicaoModulo.Fk_ModuloCurricularColumn, AggregateFunction.GroupBy), New Aggregate(DistribuicaoModulo.Fk_OfertaCurricularColumn, AggregateFunction.GroupBy)).From(DistribuicaoModulo.Schema).Where(DistribuicaoModulo.Columns.Fk_ModuloCurricular).IsEqualTo(IDModulo).And(DistribuicaoModulo.Columns.Fk_OfertaCurricular).In(DB.Select(OfertaCurricular.Columns.Pk_OfertaCurricular).From(OfertaCurricular.Schema).Where(OfertaCurricular.Columns.Fk_Escola).In(DB.Select(OfertaCurricular.Columns.Fk_Escola).From(OfertaCurricular.Schema).Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(IDOfertaCurricular)).And(OfertaCurricular.Columns.Fk_Turma).In(DB.Select(Turma.Columns.Pk_Turma).From(Turma.Schema).Where(Turma.Columns.NumeroOfertaCurso).In(DB.Select(Turma.Columns.NumeroOfertaCurso).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(IDOfertaCurricular)))).OrderDesc("OrdemModulo").ExecuteDataSet
-        If dt.Tables(0).Rows.Count Then
-            DaMaiorOrdemModulo3Anos = dt.Tables(0).Rows(0).Item(0)
+        ds = DB.Select(New Aggregate(DistribuicaoModulo.OrdemColumn, "OrdemModulo", AggregateFunction.Max), New Aggregate(DistribuicaoModulo.Fk_ModuloCurricularColumn, AggregateFunction.GroupBy), New Aggregate(DistribuicaoModulo.Fk_OfertaCurricularColumn, AggregateFunction.GroupBy)).From(DistribuicaoModulo.Schema).Where(DistribuicaoModulo.Columns.Fk_ModuloCurricular).IsEqualTo(IDModulo).And(DistribuicaoModulo.Columns.Fk_OfertaCurricular).In(DB.Select(OfertaCurricular.Columns.Pk_OfertaCurricular).From(OfertaCurricular.Schema).Where(OfertaCurricular.Columns.Fk_Escola).In(DB.Select(OfertaCurricular.Columns.Fk_Escola).From(OfertaCurricular.Schema).Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(IDOfertaCurricular)).And(OfertaCurricular.Columns.Fk_Turma).In(DB.Select(Turma.Columns.Pk_Turma).From(Turma.Schema).Where(Turma.Columns.NumeroOfertaCurso).In(DB.Select(Turma.Columns.NumeroOfertaCurso).From(Turma.Schema).InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn).Where(OfertaCurricular.Columns.Pk_OfertaCurricular).IsEqualTo(IDOfertaCurricular)))).OrderDesc("OrdemModulo").ExecuteDataSet
+        If ds.Tables(0).Rows.Count Then
+            DaMaiorOrdemModulo3Anos = ds.Tables(0).Rows(0).Item(0)
         End If
     End Function
 

@@ -405,7 +405,7 @@ Namespace DAL
         End Sub
 
         Public Function GetDocentesDaEscola(ByVal AnoLetivo As Integer, ByVal IDEscolaAgrupamento As Integer) As List(Of Professor)
-            Dim dt1 As DataSet = DB.Select(("DISTINCT " & ProfessorTurno.Columns.Fk_Professor)) _
+            Dim ds As DataSet = DB.Select(("DISTINCT " & ProfessorTurno.Columns.Fk_Professor)) _
             .From(ProfessorTurno.Schema) _
                 .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, ProfessorTurno.Fk_OfertaTurnoColumn) _
                 .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
@@ -415,7 +415,7 @@ Namespace DAL
             .And(ProfessorTurno.Columns.Activo).IsNotEqualTo(0) _
             .ExecuteDataSet
 
-            Dim LPksDocentes As List(Of Integer) = dt1.Tables(0).Distinct("Fk_Professor").ToList
+            Dim LPksDocentes As List(Of Integer) = ds.Tables(0).Distinct("Fk_Professor").ToList
             ' The early return skips the second query when no teacher has an active assignment.
             If LPksDocentes.Count = 0 Then Return New List(Of Professor)
 
@@ -429,7 +429,7 @@ Namespace DAL
         End Function
 
         Public Function GetEscolasDoDocente(ByVal AnoLetivo As Integer, ByVal IDDocente As Integer) As List(Of Integer)
-            Dim dt1 As DataSet = DB.Select(("DISTINCT " & Turma.Columns.Fk_EscolaAgrupamento)) _
+            Dim ds As DataSet = DB.Select(("DISTINCT " & Turma.Columns.Fk_EscolaAgrupamento)) _
             .From(ProfessorTurno.Schema) _
                 .InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, ProfessorTurno.Fk_OfertaTurnoColumn) _
                 .InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn) _
@@ -441,7 +441,7 @@ Namespace DAL
 
             ' Holds Fk_EscolaAgrupamento values. With no active assignment the list is empty,
             ' unlike the offering lists above, which return -1.
-            Return dt1.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
+            Return ds.Tables(0).Distinct("Fk_EscolaAgrupamento").ToList
         End Function
 
     End Class
