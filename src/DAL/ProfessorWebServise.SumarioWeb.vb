@@ -38,10 +38,10 @@ Partial Public Class ProfessorWebServise
              TempoTipoFaltum.Columns.HoraTermo & " = @HoraTermo "
             }) & ")"
 
-        Dim drFaltas As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strSQL, SQL.Parameter("HoraInicio", HoraInicio), SQL.Parameter("HoraTermo", HoraTermo))
+        Dim dtFaltas As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strSQL, SQL.Parameter("HoraInicio", HoraInicio), SQL.Parameter("HoraTermo", HoraTermo))
         ' Distinct slot-record IDs are gathered so the recovered absences can be fetched in one
         ' call instead of once per student.
-        Dim ListaIDTipoFaltas = drFaltas.Distinct(TempoTipoFaltum.Columns.Pk_TempoTipoFalta)
+        Dim ListaIDTipoFaltas = dtFaltas.Distinct(TempoTipoFaltum.Columns.Pk_TempoTipoFalta)
         Dim ListaFaltasRecuperadas = srvMatricula.GetFaltasJaRecuperadas(ListaIDTipoFaltas)
         For Each AD In ListaA
 
@@ -56,7 +56,7 @@ Partial Public Class ProfessorWebServise
 
             ' Rows are matched to the student by enrolment line. A student with no rows keeps
             ' every flag at 0 and an absence-line ID of 0.
-            For Each AllRows In drFaltas.Select(LinhaMatriculaFaltum.Columns.Fk_LinhaMatricula & " = " & AD.IDLinhaMatricula)
+            For Each AllRows In dtFaltas.Select(LinhaMatriculaFaltum.Columns.Fk_LinhaMatricula & " = " & AD.IDLinhaMatricula)
 
                 ' With several rows, the ID from the last row read is kept. Each row here comes
                 ' from a join, so every slot record of the same absence line repeats that line's
