@@ -56,14 +56,14 @@ Partial Public Class ProfessorWebServise
 
             ' Rows are matched to the student by enrolment line. A student with no rows keeps
             ' every flag at 0 and an absence-line ID of 0.
-            For Each AllRows In dtFaltas.Select(LinhaMatriculaFaltum.Columns.Fk_LinhaMatricula & " = " & AD.IDLinhaMatricula)
+            For Each rowFalta In dtFaltas.Select(LinhaMatriculaFaltum.Columns.Fk_LinhaMatricula & " = " & AD.IDLinhaMatricula)
 
                 ' With several rows, the ID from the last row read is kept. Each row here comes
                 ' from a join, so every slot record of the same absence line repeats that line's
                 ' ID.
-                IDLinhaFalta = AllRows.Try(LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta, 0)
+                IDLinhaFalta = rowFalta.Try(LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta, 0)
 
-                Dim IDTipoFalta = AllRows.Try(TempoTipoFaltum.Columns.Pk_TempoTipoFalta, 0)
+                Dim IDTipoFalta = rowFalta.Try(TempoTipoFaltum.Columns.Pk_TempoTipoFalta, 0)
                 ' One recovered slot record is enough to mark the whole entry as recovered.
                 If ListaFaltasRecuperadas.Contains(IDTipoFalta) Then
                     FaltaRecuperada = True
@@ -71,7 +71,7 @@ Partial Public Class ProfessorWebServise
 
                 ' Each type present becomes a flag of 1. Types outside the five listed are
                 ' ignored.
-                Select Case CInt(AllRows("Fk_TipoFalta"))
+                Select Case CInt(rowFalta("Fk_TipoFalta"))
 
                     Case TipoFaltaEnum.Injustificada
                         Falta_Injustificada = 1
