@@ -158,9 +158,7 @@ Namespace DAL
 
             For Each Data As DataRowView In Dv
 
-                Dim DTO As New DTOProfessores(Data("Nome"), "", "", "", 0, Data("ID"), "", "0", "", "", False)
-
-                Lista.Add(DTO)
+                Lista.Add(New DTOProfessores(Data("Nome"), "", "", "", 0, Data("ID"), "", "0", "", "", False))
 
             Next
             Return Lista

@@ -87,8 +87,7 @@ Partial Public Class ProfessorWebServise
 
             Next
 
-            Dim NF As New DALDTOs.DTOFaltasAlunoParaSumario(IDLinhaFalta, AD.IDLinhaMatricula, AD.FK_Aluno, AD.NomeAluno, AD.Processo, AD.NumOrdem, Falta_Injustificada, Falta_Justificada, Falta_Material, Falta_Disciplinar, Falta_Pontualidade, FaltaRecuperada)
-            Lista.Add(NF)
+            Lista.Add(New DALDTOs.DTOFaltasAlunoParaSumario(IDLinhaFalta, AD.IDLinhaMatricula, AD.FK_Aluno, AD.NomeAluno, AD.Processo, AD.NumOrdem, Falta_Injustificada, Falta_Justificada, Falta_Material, Falta_Disciplinar, Falta_Pontualidade, FaltaRecuperada))
         Next
 
         Return Lista
