@@ -176,10 +176,10 @@ Partial Public Class ModuloServiceNew
             End If
             ' Each distinct distribution module is checked once, even when it has rows for several
             ' shifts.
-            Dim listaIdDistModulos1 As List(Of Integer) = dt.Distinct("Pk_DistribuicaoModulo").ToList
+            Dim listaIdDistModulos As List(Of Integer) = dt.Distinct("Pk_DistribuicaoModulo").ToList
             Dim listaIDsDistModulosParaPesquisarNotas As New List(Of Integer)
             '#3 VERIFICAR SUMARIOS DADOS
-            For Each fkDistrModulo As Integer In listaIdDistModulos1
+            For Each fkDistrModulo As Integer In listaIdDistModulos
                 '#VERIFICAR QTD TEMPOS DIST MODULO, QTD TEMPOS SUMARIOS REGISTRADOS
                 Dim qtdTemposSumariosRegistrados As Integer = 0
                 Dim qtdTemposConfigDistModulo As Integer = 0
