@@ -22,7 +22,7 @@ Friend Class Prof_2012306
         CriaCampo("SubsonicProvider", "Observacoes3Periodo", "P_ProfessorSinteses", "VARCHAR(5000) NULL", "''")
 
         'Configuracao Para Reports
-        CriaCampo("SubsonicProvider", "TextoInicialCertidaoHabilitacoes", "D_Configuracao", "VARCHAR(255) NULL", CStr("'" & vbTab & "Para os devidos efeitos e a pedido do interessado, certifica-se que'"))
+        CriaCampo("SubsonicProvider", "TextoInicialCertidaoHabilitacoes", "D_Configuracao", "VARCHAR(255) NULL", "'" & vbTab & "Para os devidos efeitos e a pedido do interessado, certifica-se que'")
 
         ' The BIT default is passed as the number 1. Text defaults, like the one above, carry
         ' their own quotes and a leading tab (vbTab).
