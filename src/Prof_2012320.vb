@@ -76,10 +76,10 @@ Friend Class Prof_2012320
         ' GROUP BY only collapses repeated keys; the check below needs no more than the row count.
         dataQuery = dataQuery & "GROUP BY PK_Curso"
 
-        Dim dt02 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, dataQuery, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, dataQuery, SQL.EmptyParam)
 
         'Se existe, não cria e sai sem alterar nada.
-        If dt02.Rows.Count <> 0 Then Exit Sub
+        If dt.Rows.Count <> 0 Then Exit Sub
 
         ' Nota: No array de disciplinas, criar com o PK da disciplina e o respectivo nivel ensino
         ' CodigosInternosModulos - Optativos: Criar PK unico de -88888 à -100000

@@ -79,12 +79,12 @@ Friend Class Prof_2012330
         strSql += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         strSql += "GROUP BY PK_Curso"
 
-        Dim Temp As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
 
         ' Any matching row counts as the course already being there, and then nothing is written.
         ' The match is on the exact Nome text, so editing the name makes a rerun insert a second
         ' course instead of skipping.
-        If Temp.Rows.Count <> 0 Then Exit Sub
+        If dt.Rows.Count <> 0 Then Exit Sub
 
         ' Each entry is a '#'-separated string: the discipline key, its position 1 to 20, then
         ' three more fields passed on as written. The key must be the number used with Modulos.Add
@@ -398,11 +398,11 @@ Friend Class Prof_2012330
         strSql += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         strSql += "GROUP BY PK_Curso"
 
-        Dim Temp As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
 
         ' An existing course with this exact name and settings ends the method with nothing
         ' written; renaming the Nome text defeats this check.
-        If Temp.Rows.Count <> 0 Then Exit Sub
+        If dt.Rows.Count <> 0 Then Exit Sub
 
         Disciplinas.Add("578#1#320##13")
         DisciplinasSeriacao.Add(1)
@@ -675,11 +675,11 @@ Friend Class Prof_2012330
         strSql += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         strSql += "GROUP BY PK_Curso"
 
-        Dim Temp As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
 
         ' An existing course with this exact name and settings ends the method with nothing
         ' written.
-        If Temp.Rows.Count <> 0 Then Exit Sub
+        If dt.Rows.Count <> 0 Then Exit Sub
 
         Disciplinas.Add("578#1#320##13")
         DisciplinasSeriacao.Add(1)
@@ -947,11 +947,11 @@ Friend Class Prof_2012330
         strSql += "WHERE (Nome = '" & Nome & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         strSql += "GROUP BY PK_Curso"
 
-        Dim Temp As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
 
         ' An existing course with this exact name and settings ends the method with nothing
         ' written.
-        If Temp.Rows.Count <> 0 Then Exit Sub
+        If dt.Rows.Count <> 0 Then Exit Sub
 
         Disciplinas.Add("578#1#320##13")
         DisciplinasSeriacao.Add(1)

@@ -69,10 +69,10 @@ Class Prof_2012335
         SQL &= "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
         ' GROUP BY collapses repeated rows. Only whether any row exists is used.
         SQL &= "GROUP BY PK_Curso"
-        Dim DbCurso As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
+        Dim dt As DataTable = GalmelioMais.Core.SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, SQL, GalmelioMais.Core.SQL.EmptyParam)
         ' The course exists only if the creation below completes, so a run that exited early
         ' will try again next time.
-        If DbCurso.Rows.Count = 0 Then
+        If dt.Rows.Count = 0 Then
             'MÓDULO 1
             List_Disciplinas.Add("578#1#320##13")
             ' Each subject string starts with the same number that keys its module list in

@@ -110,10 +110,10 @@ Friend Class Prof_2012529
         strSql &= "GROUP BY PK_Curso"
         ' An empty result is the only path that creates anything. Any existing row skips the whole
         ' method body.
-        Dim Ds As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
         '############################################################################
 
-        If (Ds.Rows.Count = 0) Then
+        If (dt.Rows.Count = 0) Then
 
             '########################## A Não Corrigir ######################################
             'Criação Do Curso E Disciplinas Respectivas
@@ -423,10 +423,10 @@ Friend Class Prof_2012529
         ' never match each other's row.
         strSql &= "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & FK_SistemaEnsino & ") AND (FK_NivelEnsino = " & FK_NivelEnsino & ") "
         strSql &= "GROUP BY PK_Curso"
-        Dim Ds As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
         '############################################################################
 
-        If (Ds.Rows.Count = 0) Then
+        If (dt.Rows.Count = 0) Then
 
             '########################## A Não Corrigir ######################################
             'Criação Do Curso E Disciplinas Respectivas
