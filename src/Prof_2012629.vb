@@ -127,7 +127,7 @@ Friend Class Prof_2012629
 
         ' SQL.Q is called with SQL.EmptyParam, so the query carries no parameters and every value
         ' is already part of StrSQL.
-        Dim dt2 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
                                            StrSQL, _
                                            SQL.EmptyParam)
 
@@ -136,7 +136,7 @@ Friend Class Prof_2012629
         ' lets this update run a second time without duplicating the course. The match needs all
         ' five values, so changing any of the constants above hides a course created by an earlier
         ' run from this check, and a rerun would then create a second one.
-        If dt2.Rows.Count <> 0 Then
+        If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
 
@@ -636,7 +636,7 @@ Friend Class Prof_2012629
         StrSQL += "WHERE (Nome = '" & NomeDoNovoCurso & "') AND (AnoInicial = " & AnoDeEscolaridade & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         StrSQL += "GROUP BY PK_Curso"
 
-        Dim dt2 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
                                            StrSQL, _
                                            SQL.EmptyParam)
 
@@ -644,7 +644,7 @@ Friend Class Prof_2012629
         ' write. CriaNovoCurso and the UPDATE below run as two separate statements. If an earlier
         ' run created the course but never reached the UPDATE, this check still finds the course
         ' and returns, so a rerun does not go back and set the UFCD codes.
-        If dt2.Rows.Count <> 0 Then
+        If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
 
@@ -1100,7 +1100,7 @@ Friend Class Prof_2012629
         StrSQL += "WHERE (Nome = '" & NomeDoNovoCurso & "') AND (AnoInicial = " & AnoDeEscolaridade & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & PKSistemaEnsino & ") AND (FK_NivelEnsino = " & PKNivelEnsino & ") "
         StrSQL += "GROUP BY PK_Curso"
 
-        Dim dt2 As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
+        Dim dt As DataTable = SQL.Q(DataService.GetInstance(NomeProvider).DefaultConnectionString, _
                                            StrSQL, _
                                            SQL.EmptyParam)
 
@@ -1108,7 +1108,7 @@ Friend Class Prof_2012629
         ' four are the same 10, 3, 2 and 5 in all of them. So the hotel maintenance course never
         ' matches the CAD/CAM or accommodation course, and each of the three is guarded on its
         ' own.
-        If dt2.Rows.Count <> 0 Then
+        If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
 
