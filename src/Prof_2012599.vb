@@ -25,8 +25,8 @@ Friend Class Prof_2012599
 
         ' Matches the course's internal code with either sign, so a course stored as 90016 or
         ' -90016 is handled the same way.
-        Dim c = "SELECT PK_Curso FROM C_Curso WHERE (CodigoInternoCurso in (90016,-90016))"
-        Dim dt = SQL.Q([Shared].BdItem.SubSonicProvider, c, SQL.EmptyParam)
+        Dim strSql = "SELECT PK_Curso FROM C_Curso WHERE (CodigoInternoCurso in (90016,-90016))"
+        Dim dt = SQL.Q([Shared].BdItem.SubSonicProvider, strSql, SQL.EmptyParam)
         ' If no course matches, the loop does not run and the step changes nothing.
         For Each r As DataRow In dt.Rows
             Dim pkCurso = r.[Try]("PK_Curso", 0)
