@@ -52,9 +52,9 @@ Friend Class Prof_2012496
         Dim SistemaEnsino As Integer = 2
         Dim NivelEnsino As Integer = 5
         Dim Disciplinas As List(Of String) = New List(Of String)
-        Dim Telecurso As List(Of Integer) = New List(Of Integer)
-        Dim Dici As Dictionary(Of Integer, List(Of Integer)) = New Dictionary(Of Integer, List(Of Integer))
-        Dim Turma As Integer = 0
+        Dim Modulos As List(Of Integer) = New List(Of Integer)
+        Dim ModulosDisciplinas As Dictionary(Of Integer, List(Of Integer)) = New Dictionary(Of Integer, List(Of Integer))
+        Dim PKCurso As Integer = 0
         ' These discipline and module lookups run before the existence check, so they happen even
         ' when the course already exists. The three module keys that follow are used only by
         ' discipline 323.
@@ -80,16 +80,16 @@ Friend Class Prof_2012496
             " AND (FK_NivelEnsino = " & NivelEnsino & ") " +
             "GROUP BY PK_Curso"
 
-        Dim dtMax As DataTable = SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, query, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, query, SQL.EmptyParam)
 
         ' Any match ends the step, so running it again does not duplicate the course.
-        If dtMax.Rows.Count <> 0 Then
+        If dt.Rows.Count <> 0 Then
             Exit Sub
         End If
 
         ' 2º Ano
         Disciplinas.Add("578#1#320##13")
-        With Telecurso
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -100,14 +100,14 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        Dici.Add(578, Telecurso)
+        ModulosDisciplinas.Add(578, Modulos)
 
 
         Disciplinas.Add("399#2#220#21#13")
         ' Each discipline needs a fresh list. Reusing the previous one would add these modules to
         ' the list already stored under the earlier key.
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             ' Literal values go into the list as they are, while other disciplines resolve their
             ' modules through DaIDModuloPeloCodigoInterno.
             .Add(89)
@@ -120,11 +120,11 @@ Friend Class Prof_2012496
             .Add(96)
             .Add(97)
         End With
-        Dici.Add(399, Telecurso)
+        ModulosDisciplinas.Add(399, Modulos)
 
         Disciplinas.Add("331#3#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -135,11 +135,11 @@ Friend Class Prof_2012496
             .Add(105)
             .Add(106)
         End With
-        Dici.Add(331, Telecurso)
+        ModulosDisciplinas.Add(331, Modulos)
 
         Disciplinas.Add("274#4#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -150,11 +150,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        Dici.Add(274, Telecurso)
+        ModulosDisciplinas.Add(274, Modulos)
 
         Disciplinas.Add("17#5#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -165,11 +165,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
-        Dici.Add(17, Telecurso)
+        ModulosDisciplinas.Add(17, Modulos)
 
         Disciplinas.Add("401#6#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -177,11 +177,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        Dici.Add(401, Telecurso)
+        ModulosDisciplinas.Add(401, Modulos)
 
         Disciplinas.Add("333#7#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -189,11 +189,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
-        Dici.Add(333, Telecurso)
+        ModulosDisciplinas.Add(333, Modulos)
 
         Disciplinas.Add("275#8#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -201,11 +201,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        Dici.Add(275, Telecurso)
+        ModulosDisciplinas.Add(275, Modulos)
 
         Disciplinas.Add("20#9#220#21#13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -213,11 +213,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
-        Dici.Add(20, Telecurso)
+        ModulosDisciplinas.Add(20, Modulos)
 
         Disciplinas.Add("63#10#220##13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -225,11 +225,11 @@ Friend Class Prof_2012496
             .Add(111)
             .Add(112)
         End With
-        Dici.Add(63, Telecurso)
+        ModulosDisciplinas.Add(63, Modulos)
 
         Disciplinas.Add("810#11#100##13")
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -237,11 +237,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
-        Dici.Add(810, Telecurso)
+        ModulosDisciplinas.Add(810, Modulos)
 
         Disciplinas.Add("241#12#140##13") 'ACCPEI
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             ' A List keeps insertion order, so these modules are passed on in exactly the order
             ' written.
             .Add(113)
@@ -261,11 +261,11 @@ Friend Class Prof_2012496
             .Add(128)
             .Add(125)
         End With
-        Dici.Add(241, Telecurso)
+        ModulosDisciplinas.Add(241, Modulos)
 
         Disciplinas.Add("316#13#200##6") 'Prática embebida
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -294,11 +294,11 @@ Friend Class Prof_2012496
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        Dici.Add(316, Telecurso)
+        ModulosDisciplinas.Add(316, Modulos)
 
         Disciplinas.Add("461#14#300##6") 'APPRENDIZAGENS_INTEGRADAS
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -316,7 +316,7 @@ Friend Class Prof_2012496
             .Add(34)
             .Add(35)
         End With
-        Dici.Add(461, Telecurso)
+        ModulosDisciplinas.Add(461, Modulos)
 
         ' Área de formação geral essencial e Prova de aptidão profissional
         '**************************************
@@ -326,36 +326,36 @@ Friend Class Prof_2012496
         ' step before CriaNovoCurso, so no course is created and the existence check lets the next
         ' run try again. These entries carry an empty module list.
         Disciplinas.Add(PKCEF & "#16#0##14")
-        Telecurso = New List(Of Integer)
-        Dici.Add(PKCEF, Telecurso)
+        Modulos = New List(Of Integer)
+        ModulosDisciplinas.Add(PKCEF, Modulos)
         ' Destinada à Prova de aptidão profissional
         If PKDFC = 0 Then Exit Sub
         Disciplinas.Add(PKDFC & "#17#0##14")
-        Telecurso = New List(Of Integer)
-        Dici.Add(PKDFC, Telecurso)
+        Modulos = New List(Of Integer)
+        ModulosDisciplinas.Add(PKDFC, Modulos)
         If PKPAP = 0 Then Exit Sub
         Disciplinas.Add(PKPAP & "#18#0##14")
-        Telecurso = New List(Of Integer)
-        Dici.Add(PKPAP, Telecurso)
+        Modulos = New List(Of Integer)
+        ModulosDisciplinas.Add(PKPAP, Modulos)
         ' Prova de aptidão profissional
         If PKAptidaoProfissional = 0 Then Exit Sub
         Disciplinas.Add(PKAptidaoProfissional & "#19#0##14")
-        Telecurso = New List(Of Integer)
-        Dici.Add(PKAptidaoProfissional, Telecurso)
+        Modulos = New List(Of Integer)
+        ModulosDisciplinas.Add(PKAptidaoProfissional, Modulos)
 
         ' Discipline 323 takes the three 00862 module keys looked up at the top.
         Disciplinas.Add("323#20#600##14") 'PAP
-        Telecurso = New List(Of Integer)
-        With Telecurso
+        Modulos = New List(Of Integer)
+        With Modulos
             .Add(PKUfcd00862AulasNaoAssiduasAplicacaoPratica1)
             .Add(PKUfcd00862AulasNaoAssiduasAplicacaoPratica2)
             .Add(PKUfcd00862AulasNaoAssiduasAplicacaoPratica3)
         End With
-        Dici.Add(323, Telecurso)
+        ModulosDisciplinas.Add(323, Modulos)
 
         ' The returned value is the new course's PK_Curso and keys the UPDATE below, so that
         ' UPDATE has to follow this call.
-        Turma = Actualizacoes_Funcoes.CriaNovoCurso(
+        PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(
             NomeProvider,
             1,
             NomeNovoCurso,
@@ -364,7 +364,7 @@ Friend Class Prof_2012496
             SistemaEnsino,
             NivelEnsino,
             Disciplinas,
-            Dici,
+            ModulosDisciplinas,
             CodigoReferenciaUFCD,
             "Portaria nº 74-A/2013 de 15 de Agosto",
             "V_2012496")
@@ -376,7 +376,7 @@ Friend Class Prof_2012496
                 ", CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "'" +
                 ", CursoOficial = 1" +
                 ", CodigoInternoCurso = " & CodigoInternoNovoCurso & "" +
-                " WHERE (PK_Curso = " & Turma & ")"
+                " WHERE (PK_Curso = " & PKCurso & ")"
 
         SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, query, SQL.EmptyParam)
 
