@@ -60,7 +60,7 @@ Friend Class Prof_2012304
         Dim DiciplinasPeriodos As New Dictionary(Of Integer, List(Of Integer))
         ' Despite its name, this receives the PK returned by CriaNovoCurso, which the final UPDATE
         ' uses as PK_Curso.
-        Dim PKNovaDisciplina As Integer = 0
+        Dim PKCurso As Integer = 0
 
         'Variaveis do curso
         Dim NomeCurso As String = "Técnico de Mecatrónica Automóvel (A Partir De 2015/2016)"
@@ -380,12 +380,12 @@ Friend Class Prof_2012304
 
 
         ' Cria o Curso e devolve o ID do curso criado 
-        PKNovaDisciplina = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, _
+        PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, _
                                    NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, DisciplinasAtribuir, DiciplinasPeriodos, CInt("523206"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012304")
 
         'Atualiza o Curso Com o PKAreaFormacaoUFCD, PKreferenciaUFCD, CodInterno
 
-        sql_Q_Verifica = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKNovaDisciplina & ")"
+        sql_Q_Verifica = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         ' The UPDATE writes AreaFormacaoUFCD and CodigoReferenciaUFCD as quoted text and
         ' CodigoInternoCurso as a number, for example '525', '525089' and 90046. The existence
         ' check does not look at these columns. If CriaNovoCurso succeeds but this statement

@@ -329,11 +329,11 @@ Class Prof_2012335
 
 
             'CRIA NOVO CURSO(Instituição Mãe)
-            Dim CodigoDeZeroPorqueNaoQuerDarAopcao_ConverterTurmasViaDisciplinas_PoisAInstituicaoMaeNaoTemTurmas As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, List_Disciplinas, Dic_Modulos, CInt("522309"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012335")
+            Dim PKCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, List_Disciplinas, Dic_Modulos, CInt("522309"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012335")
 
 
             'ATUALIZA REFERÊNCIA DAS UFCD E DOS CÓDIGOS DE AREA DE FORMAÇÃO
-            SQLComm = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & CodigoDeZeroPorqueNaoQuerDarAopcao_ConverterTurmasViaDisciplinas_PoisAInstituicaoMaeNaoTemTurmas & ")"
+            SQLComm = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
             ' This runs only right after creation. AreaFormacaoUFCD and CodigoReferenciaUFCD
             ' are written as quoted text, so 522 becomes '522', while CodigoInternoCurso is
             ' written as the number 90062. The WHERE clause uses the value returned by

@@ -20,7 +20,7 @@ Class Prof_2012373
         Dim modulos As New List(Of Integer)
         Dim dicionarioModulos As New Dictionary(Of Integer, List(Of Integer))
 
-        Dim pk_AF As Integer = 0
+        Dim PKCurso As Integer = 0
         Dim NomeCurso As String = "Técnico de Informática - Sistemas (A Partir De 2015/2016)"
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
@@ -309,10 +309,10 @@ Class Prof_2012373
         dicionarioModulos.Add(323, modulos)
 
         ' The returned key is needed by the UPDATE below, so the tagging can only follow creation.
-        pk_AF = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, dicionarioModulos, 481039, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012373")
+        PKCurso = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, dicionarioModulos, 481039, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012373")
         ' The UFCD codes are written quoted and CodigoInternoCurso unquoted; all three are
         ' integers, so the concatenated text holds digits only.
-        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pk_AF & ")"
+        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSQL, SQL.EmptyParam)
     End Sub
 

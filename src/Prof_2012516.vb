@@ -375,7 +375,7 @@ Class Prof_2012516
 
         ' The returned value is the new course's key, not a subject key. It is used as PK_Curso in
         ' the UPDATE below.
-        Dim DisciplinaID As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider,
+        Dim PKCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider,
                                                     1,
                                                     NomeNovoCurso,
                                                     AnoInicial,
@@ -392,7 +392,7 @@ Class Prof_2012516
         ' AreaFormacaoUFCD = '861', CodigoReferenciaUFCD = '861363', CursoOficial = 1 and
         ' CodigoInternoCurso = 90106. The first two are written as quoted text; the internal code
         ' is written as a number.
-        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & DisciplinaID & ")"
+        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strSQL, SQL.EmptyParam)
 
     End Sub

@@ -46,7 +46,7 @@ Friend Class Prof_2012521
         Dim Str_ListaDisc As New List(Of String)
         Dim Int_ListaUFCDs As New List(Of Integer)
         Dim NovasUFCDsPorModulo As New Dictionary(Of Integer, List(Of Integer))
-        Dim CodigoCursoMAI As Integer
+        Dim PKCurso As Integer
         Dim NomeCurso As String = "Técnico de Produção Aeronáutica - Processos Especiais (A Partir De 2017/2018)"
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
@@ -360,7 +360,7 @@ Friend Class Prof_2012521
         NovasUFCDsPorModulo.Add(323, Int_ListaUFCDs)
 
         ' The value returned is the new course's PK, which the UPDATE below depends on.
-        CodigoCursoMAI = CriaNovoCurso(NomeProvider, _
+        PKCurso = CriaNovoCurso(NomeProvider, _
                                        1, _
                                        NomeCurso, _
                                        AnoInicial, _
@@ -373,7 +373,7 @@ Friend Class Prof_2012521
                                        "Portaria nº 74-A/2013 de 15 de Agosto", _
                                        Me._LogVersao)
         'Marcar o curso como oficial.
-        strSql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & CodigoCursoMAI & ")"
+        strSql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         ' This is reached only when every lookup above succeeded and the course was just created.
         SQL.X(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)
 

@@ -76,7 +76,7 @@ Friend Class Prof_2012529
         Dim PKModulosDisciplina As Dictionary(Of Integer, List(Of Integer))
         ' Receives the PK_Curso returned by CriaNovoCurso. That key is the target of the tagging
         ' UPDATE.
-        Dim DireccaoTecnica As Integer = 0
+        Dim PKCurso As Integer = 0
 
         Dim NomeCurso As String = "Interpretação e Animação Circenses (A Partir De 2017/2018)"
         Dim AnoInicial As Integer = 10
@@ -363,7 +363,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(323, PKModulosPorDisciplina)
 
             '########################## A Não Corrigir ######################################
-            DireccaoTecnica = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
             'Acrescenta a UFCD
             strSql = "UPDATE C_Curso SET " & _
@@ -371,7 +371,7 @@ Friend Class Prof_2012529
                   "CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', " & _
                   "CursoOficial = 1, " & _
                   "CodigoInternoCurso = " & CodigoInternoNovoCurso & " " & _
-                    "WHERE (PK_Curso = " & DireccaoTecnica & ")"
+                    "WHERE (PK_Curso = " & PKCurso & ")"
             ' AreaFormacaoUFCD and CodigoReferenciaUFCD are written as quoted text, while
             ' CodigoInternoCurso is unquoted. With 212, 212001 and 90115 this yields
             ' "AreaFormacaoUFCD = '212', CodigoReferenciaUFCD = '212001', CursoOficial = 1,
@@ -394,7 +394,7 @@ Friend Class Prof_2012529
         Dim cursos As List(Of String)
         Dim PKModulosPorDisciplina As List(Of Integer)
         Dim PKModulosDisciplina As Dictionary(Of Integer, List(Of Integer))
-        Dim DireccaoTecnica As Integer = 0
+        Dim PKCurso As Integer = 0
 
         ' Together with the four values below, this name is the lookup key for the existence
         ' check. Renaming it on a later run would create a duplicate course.
@@ -652,7 +652,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(323, PKModulosPorDisciplina)
 
             '########################## A Não Corrigir ######################################
-            DireccaoTecnica = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
             'Acrescenta a UFCD
             strSql = "UPDATE C_Curso SET " & _
@@ -660,7 +660,7 @@ Friend Class Prof_2012529
                   "CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', " & _
                   "CursoOficial = 1, " & _
                   "CodigoInternoCurso = " & CodigoInternoNovoCurso & " " & _
-                    "WHERE (PK_Curso = " & DireccaoTecnica & ")"
+                    "WHERE (PK_Curso = " & PKCurso & ")"
             ' Runs only after CriaNovoCurso has returned the new key. If the course already
             ' existed, these tags are never rewritten.
             SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSql, SQL.EmptyParam)

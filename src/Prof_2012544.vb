@@ -54,7 +54,7 @@ Friend Class Prof_2012544
         ' These five values both define the existence check below and are passed to CriaNovoCurso.
         ' Change them in one place only and the check misses the course, so each run creates
         ' another copy.
-        Dim modelo As Integer = 0, Nome As String = "Técnico de Multimédia (A Partir De 2020/2021)", AnoInicial As Integer = 10, duracao As Integer = 3, pkSistemaEnsino As Integer = 2, pkNivelEnsino As Integer = 5
+        Dim PKCurso As Integer = 0, Nome As String = "Técnico de Multimédia (A Partir De 2020/2021)", AnoInicial As Integer = 10, duracao As Integer = 3, pkSistemaEnsino As Integer = 2, pkNivelEnsino As Integer = 5
         Dim StrSql As String = ""
         ' Each call looks up a subject key by a negative code. The results are checked for 0
         ' before use further down.
@@ -364,11 +364,11 @@ Friend Class Prof_2012544
 
         ' CriaNovoCurso returns the new course's key, and the UPDATE below targets that key. If no
         ' row has that key, the UPDATE changes nothing.
-        modelo = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, InfoAnos, IDsDisciplinas, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, InfoAnos, IDsDisciplinas, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         ' With the values from ChildRun this sets AreaFormacaoUFCD = '213', CodigoReferenciaUFCD =
         ' '213006' and CodigoInternoCurso = 90123. The two integers are written as quoted text.
-        StrSql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & modelo & ")"
+        StrSql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, StrSql, SQL.EmptyParam)
 
     End Sub

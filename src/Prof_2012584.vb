@@ -66,7 +66,7 @@ Friend Class Prof_2012584
         ' entry.
         Dim _Modulos As New Dictionary(Of Integer, List(Of Integer))
 
-        Dim pkCursoCopy = 0
+        Dim PKCurso = 0
         Dim _NomeCurso = "Técnico de Agência de Viagens e Transportes (A Partir De 2020/2021)"
         Dim _AnoInicial As Integer = 10
         Dim _Duracao As Integer = 3
@@ -422,9 +422,9 @@ Friend Class Prof_2012584
         End With
         _Modulos.Add(323, _ListaMod)
 
-        ' Returns the new course's key, which the UPDATE below targets. pkCursoCopy is still 0 on
+        ' Returns the new course's key, which the UPDATE below targets. PKCurso is still 0 on
         ' every earlier return, and none of those returns reaches the UPDATE.
-        pkCursoCopy = CriaNovoCurso(NomeProvider,
+        PKCurso = CriaNovoCurso(NomeProvider,
                                     1,
                                     _NomeCurso,
                                     _AnoInicial,
@@ -439,7 +439,7 @@ Friend Class Prof_2012584
 
         ' Atualizamos o AreaFOrmacao UFCD
         strSql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" &
-                CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCursoCopy & ")"
+                CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
 
         ' With the arguments from ChildRun, the row gets AreaFormacaoUFCD '812',
         ' CodigoReferenciaUFCD '812187', CursoOficial 1 and CodigoInternoCurso 90128. The first

@@ -44,7 +44,7 @@ Class Prof_2012668
         Dim _UFCDList As New List(Of String)
         Dim _ComponentesList As New List(Of Integer)
         Dim _DicComponentes As New Dictionary(Of Integer, List(Of Integer))
-        Dim _CursoExistente As Integer = 0
+        Dim PKCurso As Integer = 0
         Dim strSQL As String = ""
 
         Dim _NomeCurso As String = "Técnico/a Instalador/a de Sistemas Eólicos (A Partir De 2024/2025)"
@@ -445,14 +445,14 @@ Class Prof_2012668
         End With
         _DicComponentes.Add(323, _ComponentesList)
 
-        ' _CursoExistente now holds the value CriaNovoCurso returns, and the UPDATE below targets
+        ' PKCurso now holds the value CriaNovoCurso returns, and the UPDATE below targets
         ' that PK. CodigoReferenciaUFCD is passed here and written again by the UPDATE.
-        _CursoExistente = CriaNovoCurso(NomeProvider, 1, _NomeCurso, _AnoInicial, _Duracao, _FK_SistemaEnsino, _FK_NivelEnsino, _UFCDList, _DicComponentes, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        PKCurso = CriaNovoCurso(NomeProvider, 1, _NomeCurso, _AnoInicial, _Duracao, _FK_SistemaEnsino, _FK_NivelEnsino, _UFCDList, _DicComponentes, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         ' The area and reference code are written as quoted text, while CodigoInternoCurso is
         ' written as a number. With the values from ChildRun this gives AreaFormacaoUFCD = '522',
         ' CodigoReferenciaUFCD = '522213', CursoOficial = 1 and CodigoInternoCurso = 90142.
-        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & _CursoExistente & ")"
+        strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"
         SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, strSQL, SQL.EmptyParam)
     End Sub
 End Class
