@@ -46,10 +46,10 @@ Class Prof_2012302
         'com base nos ficheiros do Porto associar módulos ao curso
         'criar os planos disciplina estáveis e correspondencia com grelha curricular
 
-        Dim GrelhaCurricularArray As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         ' Each key must equal the first '#' field of one grid entry. Dictionary.Add throws
         ' ArgumentException on a repeated key, so two subjects must never share a key.
-        Dim GrupoHorarioDictionary As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         ' This variable is given a fresh list before each subject. The dictionary keeps the list
         ' reference, so adding to an old list would change a subject already stored.
         Dim GrupoHorarioArray As New List(Of Integer)
@@ -98,7 +98,7 @@ Class Prof_2012302
             'OLD = 662
 
 
-            GrelhaCurricularArray.Add("578#1#320##13")
+            Disciplinas.Add("578#1#320##13")
             ' Group ids 1 to 12 are fixed ids written as they are, unlike the lists that are
             ' resolved through internal codes.
             GrupoHorarioArray.Add(1)
@@ -113,11 +113,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(10)
             GrupoHorarioArray.Add(11)
             GrupoHorarioArray.Add(12)
-            GrupoHorarioDictionary.Add(578, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(578, GrupoHorarioArray)
 
             'Sociedade, Tecnologia e Ciência
             'OLD = 162
-            GrelhaCurricularArray.Add("399#2#220#21#13")
+            Disciplinas.Add("399#2#220#21#13")
             ' Grid entries use '#' fields. The first field is the dictionary key and the second is
             ' the running position, 2 here and up to 20.
             GrupoHorarioArray = New List(Of Integer)
@@ -130,11 +130,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(95)
             GrupoHorarioArray.Add(96)
             GrupoHorarioArray.Add(97)
-            GrupoHorarioDictionary.Add(399, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(399, GrupoHorarioArray)
 
             'PT
             'OLD = 156
-            GrelhaCurricularArray.Add("331#3#220#21#13")
+            Disciplinas.Add("331#3#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(98)
             GrupoHorarioArray.Add(99)
@@ -145,12 +145,12 @@ Class Prof_2012302
             GrupoHorarioArray.Add(104)
             GrupoHorarioArray.Add(105)
             GrupoHorarioArray.Add(106)
-            GrupoHorarioDictionary.Add(331, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(331, GrupoHorarioArray)
 
 
             'PA
             'OLD = 154
-            GrelhaCurricularArray.Add("17#4#220#21#13")
+            Disciplinas.Add("17#4#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             ' Each internal code is resolved to a module id at run time. The list keeps the order
             ' of these calls.
@@ -163,11 +163,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-            GrupoHorarioDictionary.Add(17, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(17, GrupoHorarioArray)
 
             'Produção Animal
             'OLD = 192
-            GrelhaCurricularArray.Add("274#5#220#21#13")
+            Disciplinas.Add("274#5#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
@@ -178,11 +178,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-            GrupoHorarioDictionary.Add(274, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(274, GrupoHorarioArray)
 
             'Administração e Contabilidade
             'OLD = 302 (Fica criada aqui mas leva outro valor)
-            GrelhaCurricularArray.Add("401#6#220#21#13")
+            Disciplinas.Add("401#6#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
@@ -190,11 +190,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-            GrupoHorarioDictionary.Add(401, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(401, GrupoHorarioArray)
 
             'Apoio ao Comércio
             'OLD = 301
-            GrelhaCurricularArray.Add("333#7#220#21#13")
+            Disciplinas.Add("333#7#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
@@ -202,11 +202,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-            GrupoHorarioDictionary.Add(333, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(333, GrupoHorarioArray)
 
             'Tecnologias da Informação e Comunicação Aplicadas ao Escritório
             'OLD = 20
-            GrelhaCurricularArray.Add("20#8#220#21#13")
+            Disciplinas.Add("20#8#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
@@ -214,11 +214,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-            GrupoHorarioDictionary.Add(20, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(20, GrupoHorarioArray)
 
             'Outros Conteúdos
             'OLD = 258
-            GrelhaCurricularArray.Add("275#9#220#21#13")
+            Disciplinas.Add("275#9#220#21#13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
@@ -226,11 +226,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-            GrupoHorarioDictionary.Add(275, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(275, GrupoHorarioArray)
 
             'FOrmação em Contexto de Trabalho
             'OLD = 169
-            GrelhaCurricularArray.Add("63#10#220##13")
+            Disciplinas.Add("63#10#220##13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(107)
             GrupoHorarioArray.Add(108)
@@ -238,11 +238,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(110)
             GrupoHorarioArray.Add(111)
             GrupoHorarioArray.Add(112)
-            GrupoHorarioDictionary.Add(63, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(63, GrupoHorarioArray)
 
             'Atividades Técnicas
             'OLD = 162
-            GrelhaCurricularArray.Add("810#11#100##13")
+            Disciplinas.Add("810#11#100##13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
@@ -250,11 +250,11 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-            GrupoHorarioDictionary.Add(810, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(810, GrupoHorarioArray)
 
             'Português
             'OLD = 4616
-            GrelhaCurricularArray.Add("241#12#140##13")
+            Disciplinas.Add("241#12#140##13")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(113)
             GrupoHorarioArray.Add(114)
@@ -273,13 +273,13 @@ Class Prof_2012302
             GrupoHorarioArray.Add(128)
             ' 125 is placed after 128, and the list keeps that order.
             GrupoHorarioArray.Add(125) 'Religiao
-            GrupoHorarioDictionary.Add(241, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(241, GrupoHorarioArray)
 
 
 
             'Inglês
             'OLD = 63
-            GrelhaCurricularArray.Add("81#13#150##6")
+            Disciplinas.Add("81#13#150##6")
             GrupoHorarioArray = New List(Of Integer)
             ' Raw ids are stored as they are, with no lookup.
             GrupoHorarioArray.Add(1954) 'Professor Inglês 1 ano, Inglês de Continuação 10ano
@@ -290,10 +290,10 @@ Class Prof_2012302
             GrupoHorarioArray.Add(1959) 'Professor Inglês 3 ano
             GrupoHorarioArray.Add(1960) 'Professor Inglês de Continuação 10ano, Professor Inglês 1 ano
             GrupoHorarioArray.Add(1961) 'Professor Inglês de Continuação 11ano, Professor Inglês 2 ano
-            GrupoHorarioDictionary.Add(81, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(81, GrupoHorarioArray)
 
             'Matemática
-            GrelhaCurricularArray.Add("316#14#150##6")
+            Disciplinas.Add("316#14#150##6")
             GrupoHorarioArray = New List(Of Integer)
             ' The ids for 2904 to 2906 and 4875 to 4898 are added in the written order, 24 in all.
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) 'Matemática
@@ -331,10 +331,10 @@ Class Prof_2012302
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896)) 'Matemática - Produção Vegetal
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897)) 'Matemática I - Produção Vegetal
             GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898)) 'Matemática II - Produção Vegetal
-            GrupoHorarioDictionary.Add(316, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(316, GrupoHorarioArray)
 
             'História (EsApoio)
-            GrelhaCurricularArray.Add("461#15#200##6")
+            Disciplinas.Add("461#15#200##6")
             GrupoHorarioArray = New List(Of Integer)
             GrupoHorarioArray.Add(20) 'Historia A
             GrupoHorarioArray.Add(21) 'Historia B
@@ -352,16 +352,16 @@ Class Prof_2012302
             GrupoHorarioArray.Add(33) 'Ingles 11
             GrupoHorarioArray.Add(34) 'Ingles 12
             GrupoHorarioArray.Add(35) 'psicologia B
-            GrupoHorarioDictionary.Add(461, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(461, GrupoHorarioArray)
 
             ' Leaving here happens before CriaNovoCurso, so no course is written. The existence
             ' check still finds nothing, so a later run tries again in full.
             If PK_GrupoHorario1 = 0 Then Exit Sub 'só para ter a certeza
 
             'Formação Cientifica Lacuna (Matemática Aplicada, EsApoio)
-            GrelhaCurricularArray.Add("" & PK_GrupoHorario1 & "#16#0##14")
+            Disciplinas.Add("" & PK_GrupoHorario1 & "#16#0##14")
             ' These grid entries get an empty module list rather than no dictionary entry.
-            GrupoHorarioDictionary.Add(PK_GrupoHorario1, New List(Of Integer))
+            ModulosPorDisciplina.Add(PK_GrupoHorario1, New List(Of Integer))
 
 
             ' The same rule applies to each group lookup. Any zero stops the whole creation, even
@@ -369,38 +369,38 @@ Class Prof_2012302
             If PK_GrupoHorario2 = 0 Then Exit Sub
 
             'Área de Integração LacunaQF
-            GrelhaCurricularArray.Add("" & PK_GrupoHorario2 & "#17#0##14")
-            GrupoHorarioDictionary.Add(PK_GrupoHorario2, New List(Of Integer))
+            Disciplinas.Add("" & PK_GrupoHorario2 & "#17#0##14")
+            ModulosPorDisciplina.Add(PK_GrupoHorario2, New List(Of Integer))
 
 
             If PK_GrupoHorario3 = 0 Then Exit Sub
 
             'Área de Integração
-            GrelhaCurricularArray.Add("" & PK_GrupoHorario3 & "#18#0##14")
-            GrupoHorarioDictionary.Add(PK_GrupoHorario3, New List(Of Integer))
+            Disciplinas.Add("" & PK_GrupoHorario3 & "#18#0##14")
+            ModulosPorDisciplina.Add(PK_GrupoHorario3, New List(Of Integer))
 
 
             If PK_GrupoHorario4 = 0 Then Exit Sub
 
             'Informática LacunaQF
-            GrelhaCurricularArray.Add("" & PK_GrupoHorario4 & "#19#0##14")
-            GrupoHorarioDictionary.Add(PK_GrupoHorario4, New List(Of Integer))
+            Disciplinas.Add("" & PK_GrupoHorario4 & "#19#0##14")
+            ModulosPorDisciplina.Add(PK_GrupoHorario4, New List(Of Integer))
 
 
             'Tecnologias da Informação e Comunicação (Módulo Horário ICA 2015)
             'FA da disciplina 00323 no ficheiro MISI, com o módulo de 6,0,220 pois é de 240horas
-            GrelhaCurricularArray.Add("323#20#600##14")
+            Disciplinas.Add("323#20#600##14")
             ' The three TIC module ids are resolved at the start of the method.
             GrupoHorarioArray = New List(Of Integer)
 
             GrupoHorarioArray.Add(PK_ModuloTICHorario1)
             GrupoHorarioArray.Add(PK_ModuloTICHorario2)
             GrupoHorarioArray.Add(PK_ModuloTICHorario3)
-            GrupoHorarioDictionary.Add(323, GrupoHorarioArray)
+            ModulosPorDisciplina.Add(323, GrupoHorarioArray)
 
             ' The returned key is the only link to the new course used by the update below. The
             ' grid list and dictionary must stay matched, one key per entry.
-            PK_Curso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, GrelhaCurricularArray, GrupoHorarioDictionary, CInt("621202"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012302")
+            PK_Curso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, ModulosPorDisciplina, CInt("621202"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012302")
 
             ' The UFCD values are stored as quoted text, and the internal code as a number. This
             ' update runs only in the creation branch, so an existing course is not changed on a

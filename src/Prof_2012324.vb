@@ -37,13 +37,13 @@ Friend Class Prof_2012324
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoVitivinicola(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
         ' Each entry is a '#'-separated string. The first field is the subject key and must match
-        ' that subject's key in _Aulas. The second field is a running position, 1 to 20 in the
+        ' that subject's key in _ModulosPorDisciplina. The second field is a running position, 1 to 20 in the
         ' order added.
         Dim _Disciplinas As New List(Of String)
         Dim _Modulos As New List(Of Integer)
         ' Each subject key may appear only once. Dictionary.Add throws on a duplicate, so if an
         ' equivalence key matched one of the fixed keys, the step would fail there.
-        Dim _Aulas As New Dictionary(Of Integer, List(Of Integer))
+        Dim _ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim pkDirTurma As Integer = 0
         Dim NomeNovoCurso As String = "Técnico Vitivinícola (A Partir De 2015/2016)"
         ' With a starting year of 10 and a duration of 3, the course covers years 10, 11 and 12.
@@ -89,19 +89,19 @@ Friend Class Prof_2012324
         _Disciplinas.Add("578#1#320##13")
         ' These module lists are literal keys used as they are. The lists built with
         ' DaIDModuloPeloCodigoInterno instead resolve internal module codes when the step runs.
-        _Aulas.Add(578, New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12})
+        _ModulosPorDisciplina.Add(578, New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12})
 
         ' Top Modulos Ciências(A partir de 2015/2016)
         _Disciplinas.Add("399" & "#2#220#21#13")
-        _Aulas.Add(399, New List(Of Integer) From {89, 90, 91, 92, 93, 94, 95, 96, 97})
+        _ModulosPorDisciplina.Add(399, New List(Of Integer) From {89, 90, 91, 92, 93, 94, 95, 96, 97})
 
         ' Desenho(A Partir De 2015/2016)
         _Disciplinas.Add("331#3#220#21#13")
-        _Aulas.Add(331, New List(Of Integer) From {98, 99, 100, 101, 102, 103, 104, 105, 106})
+        _ModulosPorDisciplina.Add(331, New List(Of Integer) From {98, 99, 100, 101, 102, 103, 104, 105, 106})
 
         ' Física E Química(A Partir De 2015/2016)
         _Disciplinas.Add("274#4#220#21#13")
-        _Aulas.Add(274, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(274, New List(Of Integer) From {
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012),
@@ -115,7 +115,7 @@ Friend Class Prof_2012324
 
         ' Informática A(A Partir De 2015/2016)
         _Disciplinas.Add("17#5#220#21#13")
-        _Aulas.Add(17, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(17, New List(Of Integer) From {
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003),
@@ -129,7 +129,7 @@ Friend Class Prof_2012324
 
         ' Projeto (A Partir De 2015/2016)
         _Disciplinas.Add("401#6#220#21#13")
-        _Aulas.Add(401, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(401, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327),
@@ -140,7 +140,7 @@ Friend Class Prof_2012324
 
         ' Português (A Partir De 2015/2016)
         _Disciplinas.Add("333#7#220#21#13")
-        _Aulas.Add(333, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(333, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333),
@@ -151,7 +151,7 @@ Friend Class Prof_2012324
 
         ' Viticultura (A Partir De 2015/2016)
         _Disciplinas.Add("275#8#220#21#13")
-        _Aulas.Add(275, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(275, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345),
@@ -162,7 +162,7 @@ Friend Class Prof_2012324
 
         ' Ecologia (A Partir De 2015/2016)
         _Disciplinas.Add("20#9#220#21#13")
-        _Aulas.Add(20, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(20, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339),
@@ -173,11 +173,11 @@ Friend Class Prof_2012324
 
         ' Ed. Física
         _Disciplinas.Add("63#10#220##13")
-        _Aulas.Add(63, New List(Of Integer) From {107, 108, 109, 110, 111, 112})
+        _ModulosPorDisciplina.Add(63, New List(Of Integer) From {107, 108, 109, 110, 111, 112})
 
         ' FCT
         _Disciplinas.Add("810#11#100##13")
-        _Aulas.Add(810, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(810, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931),
@@ -190,15 +190,15 @@ Friend Class Prof_2012324
         ' 2ºAno === Disciplina Equivalência ( Respetiva fórmula = -999972 )"
         _Disciplinas.Add("241#12#140##13")
         ' Modules are stored in the order listed here.
-        _Aulas.Add(241, New List(Of Integer) From {113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125})
+        _ModulosPorDisciplina.Add(241, New List(Of Integer) From {113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125})
 
         ' === Disciplina de Equivalência === Disciplina de Equivalência ( Respetiva fórmula = -999964 )
         _Disciplinas.Add("81#13#150##6")
-        _Aulas.Add(81, New List(Of Integer) From {1954, 1955, 1956, 1957, 1958, 1959, 1960, 1961})
+        _ModulosPorDisciplina.Add(81, New List(Of Integer) From {1954, 1955, 1956, 1957, 1958, 1959, 1960, 1961})
 
         ' Português (A Partir De 2015/2016)
         _Disciplinas.Add("316#14#150##6")
-        _Aulas.Add(316, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(316, New List(Of Integer) From {
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905),
                            Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906),
@@ -230,7 +230,7 @@ Friend Class Prof_2012324
 
         ' === Disciplina de Equivalência === Disciplina de Equivalência ( Respetiva fórmula = -999964 )
         _Disciplinas.Add("461#15#200##6")
-        _Aulas.Add(461, New List(Of Integer) From {
+        _ModulosPorDisciplina.Add(461, New List(Of Integer) From {
                             20,
                             21,
                             22,
@@ -259,7 +259,7 @@ Friend Class Prof_2012324
         _Disciplinas.Add(pkDisciplinaEquivalenciaPrincipal & "#16#0##14")
         ' Equivalence subjects get an empty module list but still need a dictionary entry to pair
         ' with their '#' string.
-        _Aulas.Add(pkDisciplinaEquivalenciaPrincipal, New List(Of Integer) From {})
+        _ModulosPorDisciplina.Add(pkDisciplinaEquivalenciaPrincipal, New List(Of Integer) From {})
 
         If pkDisciplinaEquivalencia10o = 0 Then
             ' Não existe por isso exit
@@ -267,7 +267,7 @@ Friend Class Prof_2012324
         End If
         ' === Disciplina de Equivalência === Disciplina de Equivalência ( Respetiva fórmula = -999992 )
         _Disciplinas.Add(pkDisciplinaEquivalencia10o & "#17#0##14")
-        _Aulas.Add(pkDisciplinaEquivalencia10o, New List(Of Integer) From {})
+        _ModulosPorDisciplina.Add(pkDisciplinaEquivalencia10o, New List(Of Integer) From {})
 
         If pkDisciplinaEquivalencia11o = 0 Then
             ' Não existe por isso exit
@@ -275,7 +275,7 @@ Friend Class Prof_2012324
         End If
         '' === Disciplina de Equivalência === Disciplina de Equivalência ( Respetiva fórmula = -999993 )
         _Disciplinas.Add(pkDisciplinaEquivalencia11o & "#18#0##14")
-        _Aulas.Add(pkDisciplinaEquivalencia11o, New List(Of Integer) From {})
+        _ModulosPorDisciplina.Add(pkDisciplinaEquivalencia11o, New List(Of Integer) From {})
 
         If pkDisciplinaEquivalencia12o = 0 Then
             ' Não existe por isso exit
@@ -284,18 +284,18 @@ Friend Class Prof_2012324
 
         ' === Disciplina de Equivalência === Disciplina de Equivalência ( Respetiva fórmula = -999994 )
         _Disciplinas.Add(pkDisciplinaEquivalencia12o & "#19#0##14")
-        _Aulas.Add(pkDisciplinaEquivalencia12o, New List(Of Integer) From {})
+        _ModulosPorDisciplina.Add(pkDisciplinaEquivalencia12o, New List(Of Integer) From {})
 
         ' Já não existe esta nomeclatura.
         ' === Laboratório de Biologia e Geologia (A Partir De 2015/2016) === Disciplina de Equivalência ( Respetiva fórmula = -999767 )
         _Disciplinas.Add("323#20#600##14")
         ' These three module keys are not checked for zero, unlike the equivalence subject keys
         ' above.
-        _Aulas.Add(323, New List(Of Integer) From {pkModuloAlteracoesClimáticas, pkModuloAnalisesQuimicas, pkModuloMaquinasEquipamentos})
+        _ModulosPorDisciplina.Add(323, New List(Of Integer) From {pkModuloAlteracoesClimáticas, pkModuloAnalisesQuimicas, pkModuloMaquinasEquipamentos})
 
         ' The returned course key is the only link to the UPDATE below. The "V_2012324" tag
         ' carries the same number as Version().
-        Dim pkCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, pkSistemaEnsino, pkNivelEnsino, _Disciplinas, _Aulas, "621313", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012324")
+        Dim pkCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, pkSistemaEnsino, pkNivelEnsino, _Disciplinas, _ModulosPorDisciplina, "621313", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012324")
 
         ' Update 
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCurso & ")"

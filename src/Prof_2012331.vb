@@ -39,9 +39,9 @@ Class Prof_2012331
     ''' another course.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoSoldadura(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
-        Dim lstCargas As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim lstModulos As New List(Of Integer)
-        Dim dic As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim fkGrupo As Integer = 0
 
         Dim NomeCurso As String = "Técnico de Soldadura (A Partir De 2015/2016)"
@@ -94,7 +94,7 @@ Class Prof_2012331
         ' Each entry is fields joined by '#'. The first field is the subject key and must equal
         ' the dictionary key that holds that subject's modules, and the second is its position, 1
         ' to 20. The third is the load. The fourth is blank in some entries and 21 in others.
-        lstCargas.Add("578#1#320##13")
+        Disciplinas.Add("578#1#320##13")
         With lstModulos
             ' Literal numbers are passed as module keys without a lookup. The blocks that call
             ' DaIDModuloPeloCodigoInterno resolve an internal code first.
@@ -113,9 +113,9 @@ Class Prof_2012331
         End With
         ' Dictionary.Add throws on a duplicate key, so each subject key may appear only once in
         ' this method.
-        dic.Add(578, lstModulos)
+        ModulosPorDisciplina.Add(578, lstModulos)
 
-        lstCargas.Add("399#2#220#21#13")
+        Disciplinas.Add("399#2#220#21#13")
         ' A new list is needed for each subject. The dictionary keeps a reference to the list, so
         ' refilling the same list would give every subject the same modules.
         lstModulos = New List(Of Integer)
@@ -131,9 +131,9 @@ Class Prof_2012331
             .Add(96)
             .Add(97)
         End With
-        dic.Add(399, lstModulos)
+        ModulosPorDisciplina.Add(399, lstModulos)
 
-        lstCargas.Add("331#3#220#21#13")
+        Disciplinas.Add("331#3#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(98)
@@ -146,9 +146,9 @@ Class Prof_2012331
             .Add(105)
             .Add(106)
         End With
-        dic.Add(331, lstModulos)
+        ModulosPorDisciplina.Add(331, lstModulos)
 
-        lstCargas.Add("274#4#220#21#13")
+        Disciplinas.Add("274#4#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             ' If an internal code is not found, whatever the lookup returns is added as is. No
@@ -163,9 +163,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(5017))
             .Add(DaIDModuloPeloCodigoInterno(5018))
         End With
-        dic.Add(274, lstModulos)
+        ModulosPorDisciplina.Add(274, lstModulos)
 
-        lstCargas.Add("17#5#220#21#13")
+        Disciplinas.Add("17#5#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5001))
@@ -178,8 +178,8 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(5008))
             .Add(DaIDModuloPeloCodigoInterno(5009))
         End With
-        dic.Add(17, lstModulos)
-        lstCargas.Add("401#6#220#21#13")
+        ModulosPorDisciplina.Add(17, lstModulos)
+        Disciplinas.Add("401#6#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4325))
@@ -189,8 +189,8 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4329))
             .Add(DaIDModuloPeloCodigoInterno(4330))
         End With
-        dic.Add(401, lstModulos)
-        lstCargas.Add("333#7#220#21#13")
+        ModulosPorDisciplina.Add(401, lstModulos)
+        Disciplinas.Add("333#7#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4331))
@@ -200,9 +200,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4335))
             .Add(DaIDModuloPeloCodigoInterno(4336))
         End With
-        dic.Add(333, lstModulos)
+        ModulosPorDisciplina.Add(333, lstModulos)
 
-        lstCargas.Add("275#8#220#21#13")
+        Disciplinas.Add("275#8#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4343))
@@ -212,9 +212,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4347))
             .Add(DaIDModuloPeloCodigoInterno(4348))
         End With
-        dic.Add(275, lstModulos)
+        ModulosPorDisciplina.Add(275, lstModulos)
 
-        lstCargas.Add("20#9#220#21#13")
+        Disciplinas.Add("20#9#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4337))
@@ -224,9 +224,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4341))
             .Add(DaIDModuloPeloCodigoInterno(4342))
         End With
-        dic.Add(20, lstModulos)
+        ModulosPorDisciplina.Add(20, lstModulos)
 
-        lstCargas.Add("63#10#220##13")
+        Disciplinas.Add("63#10#220##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(107)
@@ -236,9 +236,9 @@ Class Prof_2012331
             .Add(111)
             .Add(112)
         End With
-        dic.Add(63, lstModulos)
+        ModulosPorDisciplina.Add(63, lstModulos)
 
-        lstCargas.Add("810#11#100##13")
+        Disciplinas.Add("810#11#100##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(2929))
@@ -248,9 +248,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(2933))
             .Add(DaIDModuloPeloCodigoInterno(2934))
         End With
-        dic.Add(810, lstModulos)
+        ModulosPorDisciplina.Add(810, lstModulos)
 
-        lstCargas.Add("241#12#140##13")
+        Disciplinas.Add("241#12#140##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(113)
@@ -271,10 +271,10 @@ Class Prof_2012331
             .Add(128)
             .Add(125)
         End With
-        dic.Add(241, lstModulos)
+        ModulosPorDisciplina.Add(241, lstModulos)
 
         ' From position 13 onward the last field is 6 instead of 13. Positions 16 to 20 use 14.
-        lstCargas.Add("316#13#100##6")
+        Disciplinas.Add("316#13#100##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(2904))
@@ -306,9 +306,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4898))
 
         End With
-        dic.Add(316, lstModulos)
+        ModulosPorDisciplina.Add(316, lstModulos)
 
-        lstCargas.Add("354#14#200##6")
+        Disciplinas.Add("354#14#200##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(1929))
@@ -319,9 +319,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(1934))
             .Add(DaIDModuloPeloCodigoInterno(1935))
         End With
-        dic.Add(354, lstModulos)
+        ModulosPorDisciplina.Add(354, lstModulos)
 
-        lstCargas.Add("461#15#200##6")
+        Disciplinas.Add("461#15#200##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(20)
@@ -341,34 +341,34 @@ Class Prof_2012331
             .Add(34)
             .Add(35)
         End With
-        dic.Add(461, lstModulos)
+        ModulosPorDisciplina.Add(461, lstModulos)
 
         ' If a placeholder subject is not found, the method stops here. The course is not created
         ' and its codes are not set. The next run tries again, because the existence check still
         ' finds no course. Each later subject is added only when all the earlier ones were found.
         If pkDisciplinaConcurso = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaConcurso & "#16#0##14")
+        Disciplinas.Add(pkDisciplinaConcurso & "#16#0##14")
         ' These subjects have load 0 and an empty module list. The key is the primary key returned
         ' by the lookup, not the negative code.
-        dic.Add(pkDisciplinaConcurso, New List(Of Integer))
+        ModulosPorDisciplina.Add(pkDisciplinaConcurso, New List(Of Integer))
 
         If pkDisciplinaProfTecnica1 = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaProfTecnica1 & "#17#0##14")
-        dic.Add(pkDisciplinaProfTecnica1, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaProfTecnica1 & "#17#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaProfTecnica1, New List(Of Integer))
 
         If pkDisciplinaProfTecnica2 = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaProfTecnica2 & "#18#0##14")
-        dic.Add(pkDisciplinaProfTecnica2, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaProfTecnica2 & "#18#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaProfTecnica2, New List(Of Integer))
 
         If pkDisciplinaAEE = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaAEE & "#19#0##14")
-        dic.Add(pkDisciplinaAEE, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaAEE & "#19#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaAEE, New List(Of Integer))
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         ''''''''Formação Em Contexto de Trabalho
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'Treino Vocional
-        lstCargas.Add("323#20#600##14")
+        Disciplinas.Add("323#20#600##14")
         lstModulos = New List(Of Integer)
         With lstModulos
             ' All three practical modules were resolved near the top of the method. They are the
@@ -379,11 +379,11 @@ Class Prof_2012331
         End With
         ' In this course the third fields add up to 320 + 8×220 + 220 + 100 + 140 + 100 + 200 +
         ' 200 + 600 = 3640.
-        dic.Add(323, lstModulos)
+        ModulosPorDisciplina.Add(323, lstModulos)
 
         ' The text "521323" must match the CodigoReferenciaUFCD passed in by ChildRun. "V_2012331"
         ' is Version without the dot.
-        Dim pkCurso As Integer = CriaNovoCurso(NomeProvider, 1, NomeCurso, anoLectivoInicial, Duracao, fkSistemaEnsino, fkNivelEnsino, lstCargas, dic, "521323", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012331")
+        Dim pkCurso As Integer = CriaNovoCurso(NomeProvider, 1, NomeCurso, anoLectivoInicial, Duracao, fkSistemaEnsino, fkNivelEnsino, Disciplinas, ModulosPorDisciplina, "521323", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012331")
 
         ' The area and reference codes are written as quoted text, for example '521'.
         ' CodigoInternoCurso is written unquoted. CursoOficial = 1 marks the course as official.
@@ -396,9 +396,9 @@ Class Prof_2012331
     ''' change to the shared subjects 1 to 12 or 16 to 20 has to be made in both methods.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoAnimacaoTurismo(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
-        Dim lstCargas As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim lstModulos As New List(Of Integer)
-        Dim dic As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim fkGrupo As Integer = 0
 
         ' The existence check matches on this exact name. Changing it, even by one accent, means
@@ -447,7 +447,7 @@ Class Prof_2012331
 
         ' Positions 1 to 12 are the same as in the welding course, with the same loads and
         ' modules.
-        lstCargas.Add("578#1#320##13")
+        Disciplinas.Add("578#1#320##13")
         With lstModulos
             .Add(1)
             .Add(2)
@@ -462,9 +462,9 @@ Class Prof_2012331
             .Add(11)
             .Add(12)
         End With
-        dic.Add(578, lstModulos)
+        ModulosPorDisciplina.Add(578, lstModulos)
 
-        lstCargas.Add("399#2#220#21#13")
+        Disciplinas.Add("399#2#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(89)
@@ -477,9 +477,9 @@ Class Prof_2012331
             .Add(96)
             .Add(97)
         End With
-        dic.Add(399, lstModulos)
+        ModulosPorDisciplina.Add(399, lstModulos)
 
-        lstCargas.Add("331#3#220#21#13")
+        Disciplinas.Add("331#3#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(98)
@@ -492,9 +492,9 @@ Class Prof_2012331
             .Add(105)
             .Add(106)
         End With
-        dic.Add(331, lstModulos)
+        ModulosPorDisciplina.Add(331, lstModulos)
 
-        lstCargas.Add("274#4#220#21#13")
+        Disciplinas.Add("274#4#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5010))
@@ -507,9 +507,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(5017))
             .Add(DaIDModuloPeloCodigoInterno(5018))
         End With
-        dic.Add(274, lstModulos)
+        ModulosPorDisciplina.Add(274, lstModulos)
 
-        lstCargas.Add("17#5#220#21#13")
+        Disciplinas.Add("17#5#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5001))
@@ -522,8 +522,8 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(5008))
             .Add(DaIDModuloPeloCodigoInterno(5009))
         End With
-        dic.Add(17, lstModulos)
-        lstCargas.Add("401#6#220#21#13")
+        ModulosPorDisciplina.Add(17, lstModulos)
+        Disciplinas.Add("401#6#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4325))
@@ -533,8 +533,8 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4329))
             .Add(DaIDModuloPeloCodigoInterno(4330))
         End With
-        dic.Add(401, lstModulos)
-        lstCargas.Add("333#7#220#21#13")
+        ModulosPorDisciplina.Add(401, lstModulos)
+        Disciplinas.Add("333#7#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4331))
@@ -544,9 +544,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4335))
             .Add(DaIDModuloPeloCodigoInterno(4336))
         End With
-        dic.Add(333, lstModulos)
+        ModulosPorDisciplina.Add(333, lstModulos)
 
-        lstCargas.Add("275#8#220#21#13")
+        Disciplinas.Add("275#8#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4343))
@@ -556,9 +556,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4347))
             .Add(DaIDModuloPeloCodigoInterno(4348))
         End With
-        dic.Add(275, lstModulos)
+        ModulosPorDisciplina.Add(275, lstModulos)
 
-        lstCargas.Add("20#9#220#21#13")
+        Disciplinas.Add("20#9#220#21#13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4337))
@@ -568,9 +568,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(4341))
             .Add(DaIDModuloPeloCodigoInterno(4342))
         End With
-        dic.Add(20, lstModulos)
+        ModulosPorDisciplina.Add(20, lstModulos)
 
-        lstCargas.Add("63#10#220##13")
+        Disciplinas.Add("63#10#220##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(107)
@@ -580,9 +580,9 @@ Class Prof_2012331
             .Add(111)
             .Add(112)
         End With
-        dic.Add(63, lstModulos)
+        ModulosPorDisciplina.Add(63, lstModulos)
 
-        lstCargas.Add("810#11#100##13")
+        Disciplinas.Add("810#11#100##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(2929))
@@ -592,9 +592,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(2933))
             .Add(DaIDModuloPeloCodigoInterno(2934))
         End With
-        dic.Add(810, lstModulos)
+        ModulosPorDisciplina.Add(810, lstModulos)
 
-        lstCargas.Add("241#12#140##13")
+        Disciplinas.Add("241#12#140##13")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(113)
@@ -614,11 +614,11 @@ Class Prof_2012331
             .Add(128)
             .Add(125)
         End With
-        dic.Add(241, lstModulos)
+        ModulosPorDisciplina.Add(241, lstModulos)
 
         ' These three technical subjects replace 316, 354 and 461 of the welding course. Here 461
         ' has load 100 instead of 200.
-        lstCargas.Add("376#13#200##6")
+        Disciplinas.Add("376#13#200##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5019))
@@ -634,9 +634,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(1944))
             .Add(DaIDModuloPeloCodigoInterno(5148))
         End With
-        dic.Add(376, lstModulos)
+        ModulosPorDisciplina.Add(376, lstModulos)
 
-        lstCargas.Add("345#14#200##6")
+        Disciplinas.Add("345#14#200##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(3954))
@@ -649,9 +649,9 @@ Class Prof_2012331
             .Add(DaIDModuloPeloCodigoInterno(3961))
             .Add(DaIDModuloPeloCodigoInterno(3962))
         End With
-        dic.Add(345, lstModulos)
+        ModulosPorDisciplina.Add(345, lstModulos)
 
-        lstCargas.Add("461#15#100##6")
+        Disciplinas.Add("461#15#100##6")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(20)
@@ -671,31 +671,31 @@ Class Prof_2012331
             .Add(34)
             .Add(35)
         End With
-        dic.Add(461, lstModulos)
+        ModulosPorDisciplina.Add(461, lstModulos)
 
         ' As in the welding course, a missing placeholder subject ends the method without creating
         ' the course.
         If pkDisciplinaConcurso = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaConcurso & "#16#0##14")
-        dic.Add(pkDisciplinaConcurso, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaConcurso & "#16#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaConcurso, New List(Of Integer))
 
         If pkDisciplinaProfTecnica1 = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaProfTecnica1 & "#17#0##14")
-        dic.Add(pkDisciplinaProfTecnica1, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaProfTecnica1 & "#17#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaProfTecnica1, New List(Of Integer))
 
         If pkDisciplinaProfTecnica2 = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaProfTecnica2 & "#18#0##14")
-        dic.Add(pkDisciplinaProfTecnica2, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaProfTecnica2 & "#18#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaProfTecnica2, New List(Of Integer))
 
         If pkDisciplinaAEE = 0 Then Exit Sub
-        lstCargas.Add(pkDisciplinaAEE & "#19#0##14")
-        dic.Add(pkDisciplinaAEE, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaAEE & "#19#0##14")
+        ModulosPorDisciplina.Add(pkDisciplinaAEE, New List(Of Integer))
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         ''''''''Formação Em Contexto de Trabalho
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'Treino Vocional
-        lstCargas.Add("323#20#600##14")
+        Disciplinas.Add("323#20#600##14")
         lstModulos = New List(Of Integer)
         With lstModulos
             .Add(pkModuloPratica1)
@@ -704,10 +704,10 @@ Class Prof_2012331
         End With
         ' Here the third fields add up to 320 + 8×220 + 220 + 100 + 140 + 200 + 200 + 100 + 600 =
         ' 3640, the same total as the welding course.
-        dic.Add(323, lstModulos)
+        ModulosPorDisciplina.Add(323, lstModulos)
 
         ' The text "8121010" must match the CodigoReferenciaUFCD passed in by ChildRun.
-        Dim pkCurso As Integer = CriaNovoCurso(NomeProvider, 1, NomeCurso, anoLectivoInicial, Duracao, fkSistemaEnsino, fkNivelEnsino, lstCargas, dic, "8121010", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012331")
+        Dim pkCurso As Integer = CriaNovoCurso(NomeProvider, 1, NomeCurso, anoLectivoInicial, Duracao, fkSistemaEnsino, fkNivelEnsino, Disciplinas, ModulosPorDisciplina, "8121010", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012331")
 
         LinhaSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & pkCurso & ")"
         SQL.X(DataService.GetInstance(NomeProvider).DefaultConnectionString, LinhaSQL, SQL.EmptyParam)

@@ -16,7 +16,7 @@ Class Prof_2012373
     End Sub
 
     Private Sub CriaNovoCursoTecnicoInformaticaSistemas(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
-        Dim cursos As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim modulos As New List(Of Integer)
         Dim dicionarioModulos As New Dictionary(Of Integer, List(Of Integer))
 
@@ -51,7 +51,7 @@ Class Prof_2012373
 
         ' Each entry is #-separated; its first field must equal the key added to dicionarioModulos
         ' for it, and the second field is a running position, 1 to 19 in order.
-        cursos.Add("578#1#320##13")
+        Disciplinas.Add("578#1#320##13")
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(6086))
             .Add(DaIDModuloPeloCodigoInterno(6087))
@@ -67,7 +67,7 @@ Class Prof_2012373
         ' course.
         dicionarioModulos.Add(578, modulos)
 
-        cursos.Add("399#2#220#21#13")
+        Disciplinas.Add("399#2#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(89)
@@ -82,7 +82,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(399, modulos)
 
-        cursos.Add("331#3#220#21#13")
+        Disciplinas.Add("331#3#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(98)
@@ -97,7 +97,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(331, modulos)
 
-        cursos.Add("274#4#220#21#13")
+        Disciplinas.Add("274#4#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(5010))
@@ -112,7 +112,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(274, modulos)
 
-        cursos.Add("17#5#220#21#13")
+        Disciplinas.Add("17#5#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(5001))
@@ -127,7 +127,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(17, modulos)
 
-        cursos.Add("401#6#220#21#13")
+        Disciplinas.Add("401#6#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(4325))
@@ -139,7 +139,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(401, modulos)
 
-        cursos.Add("333#7#220#21#13")
+        Disciplinas.Add("333#7#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(4331))
@@ -151,7 +151,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(333, modulos)
 
-        cursos.Add("275#8#220#21#13")
+        Disciplinas.Add("275#8#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(4343))
@@ -163,7 +163,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(275, modulos)
 
-        cursos.Add("20#9#220#21#13")
+        Disciplinas.Add("20#9#220#21#13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(4337))
@@ -175,7 +175,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(20, modulos)
 
-        cursos.Add("63#10#220##13")
+        Disciplinas.Add("63#10#220##13")
         modulos = New List(Of Integer)
         With modulos
             .Add(107)
@@ -187,7 +187,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(63, modulos)
 
-        cursos.Add("810#11#100##13")
+        Disciplinas.Add("810#11#100##13")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(2929))
@@ -199,7 +199,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(810, modulos)
 
-        cursos.Add("241#12#140##13")
+        Disciplinas.Add("241#12#140##13")
         modulos = New List(Of Integer)
         With modulos
             .Add(113)
@@ -223,7 +223,7 @@ Class Prof_2012373
         dicionarioModulos.Add(241, modulos)
 
 
-        cursos.Add("316#13#200##6")
+        Disciplinas.Add("316#13#200##6")
         modulos = New List(Of Integer)
         With modulos
             .Add(DaIDModuloPeloCodigoInterno(2904))
@@ -256,7 +256,7 @@ Class Prof_2012373
         End With
         dicionarioModulos.Add(316, modulos)
 
-        cursos.Add("461#14#300##6")
+        Disciplinas.Add("461#14#300##6")
         modulos = New List(Of Integer)
         With modulos
             .Add(20)
@@ -282,24 +282,24 @@ Class Prof_2012373
         ' course stays absent, so the existence check will not block a later attempt.
         If PKBaseFormato_Identificador_UFCD = 0 Then Exit Sub
         ' Base subjects carry no modules, so an empty list is stored for them.
-        cursos.Add(PKBaseFormato_Identificador_UFCD & "#15#0##14")
+        Disciplinas.Add(PKBaseFormato_Identificador_UFCD & "#15#0##14")
         dicionarioModulos.Add(PKBaseFormato_Identificador_UFCD, New List(Of Integer))
 
         If PKBaseFormato_Matematica_Aplicada_As_Tecnicas = 0 Then Exit Sub
-        cursos.Add(PKBaseFormato_Matematica_Aplicada_As_Tecnicas & "#16#0##14")
+        Disciplinas.Add(PKBaseFormato_Matematica_Aplicada_As_Tecnicas & "#16#0##14")
         dicionarioModulos.Add(PKBaseFormato_Matematica_Aplicada_As_Tecnicas, New List(Of Integer))
 
         If PKBaseFormato_Portugues_Espanhol = 0 Then Exit Sub
-        cursos.Add(PKBaseFormato_Portugues_Espanhol & "#17#0##14")
+        Disciplinas.Add(PKBaseFormato_Portugues_Espanhol & "#17#0##14")
         dicionarioModulos.Add(PKBaseFormato_Portugues_Espanhol, New List(Of Integer))
 
         If PKBaseFormato_Circuitos_Electricos_Eletrónica_Digital = 0 Then Exit Sub
-        cursos.Add(PKBaseFormato_Circuitos_Electricos_Eletrónica_Digital & "#18#0##14")
+        Disciplinas.Add(PKBaseFormato_Circuitos_Electricos_Eletrónica_Digital & "#18#0##14")
         dicionarioModulos.Add(PKBaseFormato_Circuitos_Electricos_Eletrónica_Digital, New List(Of Integer))
 
 
         ' Subject 323 holds the three modules looked up at the start of the method.
-        cursos.Add("323#19#600##14")
+        Disciplinas.Add("323#19#600##14")
         modulos = New List(Of Integer)
         With modulos
             .Add(pkMacro1)
@@ -309,7 +309,7 @@ Class Prof_2012373
         dicionarioModulos.Add(323, modulos)
 
         ' The returned key is needed by the UPDATE below, so the tagging can only follow creation.
-        PKCurso = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, dicionarioModulos, 481039, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012373")
+        PKCurso = CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, dicionarioModulos, 481039, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012373")
         ' The UFCD codes are written quoted and CodigoInternoCurso unquoted; all three are
         ' integers, so the concatenated text holds digits only.
         strSQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & PKCurso & ")"

@@ -19,15 +19,15 @@ Friend Class Prof_2012379
     End Sub
 
     ''' <summary>
-    ''' This builds two structures. Cursos is the ordered list of subject entries, and
-    ''' Disciplinas maps each subject key to its module IDs. Both are then passed to
+    ''' This builds two structures. Disciplinas is the ordered list of subject entries, and
+    ''' ModulosPorDisciplina maps each subject key to its module IDs. Both are then passed to
     ''' CriaNovoCurso. Nothing is built or written when a matching course already exists.
     ''' </summary>
     Private Sub CriaNovoCursoProgramadorInformatico(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
 
-        Dim Cursos As List(Of String) = New List(Of String)
+        Dim Disciplinas As List(Of String) = New List(Of String)
         Dim Modulos As List(Of Integer) = New List(Of Integer)
-        Dim Disciplinas As Dictionary(Of Integer, List(Of Integer)) = New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As Dictionary(Of Integer, List(Of Integer)) = New Dictionary(Of Integer, List(Of Integer))
 
 
         Dim PK_CursoExistente As Integer = 0
@@ -67,10 +67,10 @@ Friend Class Prof_2012379
         ' The whole build runs only when no course matched, so running this step again adds
         ' nothing.
         If dt_Busca.Rows.Count = 0 Then
-            ' Each Cursos entry is a '#'-separated string. Its first field is the same key
-            ' used in Disciplinas, and its second field runs 1 to 19 in the order the entries
+            ' Each Disciplinas entry is a '#'-separated string. Its first field is the same key
+            ' used in ModulosPorDisciplina, and its second field runs 1 to 19 in the order the entries
             ' are added. Keep both in step when inserting or removing a subject.
-            Cursos.Add("578#1#320##13")
+            Disciplinas.Add("578#1#320##13")
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
@@ -84,11 +84,11 @@ Friend Class Prof_2012379
             End With
             ' Dictionary.Add throws on a duplicate key, so every subject key, including the
             ' four looked up by code, must be distinct.
-            Disciplinas.Add(578, Modulos)
+            ModulosPorDisciplina.Add(578, Modulos)
 
 
-            Cursos.Add("399#2#220#21#13")
-            ' Each subject needs a new list, because Disciplinas keeps a reference to the list
+            Disciplinas.Add("399#2#220#21#13")
+            ' Each subject needs a new list, because ModulosPorDisciplina keeps a reference to the list
             ' and not a copy. Clearing and reusing one list would change the modules of
             ' subjects already added.
             Modulos = New List(Of Integer)
@@ -103,9 +103,9 @@ Friend Class Prof_2012379
                 .Add(96)
                 .Add(97)
             End With
-            Disciplinas.Add(399, Modulos)
+            ModulosPorDisciplina.Add(399, Modulos)
 
-            Cursos.Add("331#3#220#21#13")
+            Disciplinas.Add("331#3#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(98)
@@ -118,9 +118,9 @@ Friend Class Prof_2012379
                 .Add(105)
                 .Add(106)
             End With
-            Disciplinas.Add(331, Modulos)
+            ModulosPorDisciplina.Add(331, Modulos)
 
-            Cursos.Add("274#4#220#21#13")
+            Disciplinas.Add("274#4#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -133,9 +133,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
             End With
-            Disciplinas.Add(274, Modulos)
+            ModulosPorDisciplina.Add(274, Modulos)
 
-            Cursos.Add("17#5#220#21#13")
+            Disciplinas.Add("17#5#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -148,9 +148,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
             End With
-            Disciplinas.Add(17, Modulos)
+            ModulosPorDisciplina.Add(17, Modulos)
 
-            Cursos.Add("401#6#220#21#13")
+            Disciplinas.Add("401#6#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -160,9 +160,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
             End With
-            Disciplinas.Add(401, Modulos)
+            ModulosPorDisciplina.Add(401, Modulos)
 
-            Cursos.Add("333#7#220#21#13")
+            Disciplinas.Add("333#7#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -172,9 +172,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
             End With
-            Disciplinas.Add(333, Modulos)
+            ModulosPorDisciplina.Add(333, Modulos)
 
-            Cursos.Add("275#8#220#21#13")
+            Disciplinas.Add("275#8#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -184,9 +184,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
             End With
-            Disciplinas.Add(275, Modulos)
+            ModulosPorDisciplina.Add(275, Modulos)
 
-            Cursos.Add("20#9#220#21#13")
+            Disciplinas.Add("20#9#220#21#13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -196,9 +196,9 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
             End With
-            Disciplinas.Add(20, Modulos)
+            ModulosPorDisciplina.Add(20, Modulos)
 
-            Cursos.Add("63#10#220##13")
+            Disciplinas.Add("63#10#220##13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(107)
@@ -208,9 +208,9 @@ Friend Class Prof_2012379
                 .Add(111)
                 .Add(112)
             End With
-            Disciplinas.Add(63, Modulos)
+            ModulosPorDisciplina.Add(63, Modulos)
 
-            Cursos.Add("810#11#100##13")
+            Disciplinas.Add("810#11#100##13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -220,10 +220,10 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
             End With
-            Disciplinas.Add(810, Modulos)
+            ModulosPorDisciplina.Add(810, Modulos)
 
 
-            Cursos.Add("241#12#140##13")
+            Disciplinas.Add("241#12#140##13")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(113)
@@ -243,9 +243,9 @@ Friend Class Prof_2012379
                 .Add(128)
                 .Add(125)
             End With
-            Disciplinas.Add(241, Modulos)
+            ModulosPorDisciplina.Add(241, Modulos)
 
-            Cursos.Add("316#13#200##6")
+            Disciplinas.Add("316#13#200##6")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -277,10 +277,10 @@ Friend Class Prof_2012379
                 .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
 
             End With
-            Disciplinas.Add(316, Modulos)
+            ModulosPorDisciplina.Add(316, Modulos)
 
 
-            Cursos.Add("461#14#300##6")
+            Disciplinas.Add("461#14#300##6")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(20)
@@ -301,7 +301,7 @@ Friend Class Prof_2012379
                 .Add(35)
 
             End With
-            Disciplinas.Add(461, Modulos)
+            ModulosPorDisciplina.Add(461, Modulos)
 
             ' All four disciplines found by negative code must exist. If any lookup returns 0,
             ' the method leaves before CriaNovoCurso, so no partial course is written and a
@@ -310,44 +310,44 @@ Friend Class Prof_2012379
                 Exit Sub
             Else
                 ' Subjects with no modules still need an entry with an empty list, so that
-                ' every Cursos key has a matching Disciplinas key.
-                Cursos.Add(DiscPorep & "#15#0##14")
-                Disciplinas.Add(DiscPorep, New List(Of Integer))
+                ' every Disciplinas key has a matching ModulosPorDisciplina key.
+                Disciplinas.Add(DiscPorep & "#15#0##14")
+                ModulosPorDisciplina.Add(DiscPorep, New List(Of Integer))
             End If
 
             If DiscPeple = 0 Then
                 Exit Sub
             Else
-                Cursos.Add(DiscPeple & "#16#0##14")
-                Disciplinas.Add(DiscPeple, New List(Of Integer))
+                Disciplinas.Add(DiscPeple & "#16#0##14")
+                ModulosPorDisciplina.Add(DiscPeple, New List(Of Integer))
             End If
 
             If DiscPfctc = 0 Then
                 Exit Sub
             Else
-                Cursos.Add(DiscPfctc & "#17#0##14")
-                Disciplinas.Add(DiscPfctc, New List(Of Integer))
+                Disciplinas.Add(DiscPfctc & "#17#0##14")
+                ModulosPorDisciplina.Add(DiscPfctc, New List(Of Integer))
             End If
 
             If DiscPett = 0 Then
                 Exit Sub
             Else
-                Cursos.Add(DiscPett & "#18#0##14")
-                Disciplinas.Add(DiscPett, New List(Of Integer))
+                Disciplinas.Add(DiscPett & "#18#0##14")
+                ModulosPorDisciplina.Add(DiscPett, New List(Of Integer))
             End If
 
-            Cursos.Add("323#19#600##14")
+            Disciplinas.Add("323#19#600##14")
             Modulos = New List(Of Integer)
             With Modulos
                 .Add(ModProgInf1)
                 .Add(ModProgInf2)
                 .Add(ModProgInf3)
             End With
-            Disciplinas.Add(323, Modulos)
+            ModulosPorDisciplina.Add(323, Modulos)
 
 
             ' The returned key is needed by the UPDATE below to find the row just created.
-            Dim pkCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, curso_Nome, curso_AnoInicial, duracao, FK_SistemaEnsino, FK_NivelEnsino, Cursos, Disciplinas, 481040, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012379")
+            Dim pkCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, curso_Nome, curso_AnoInicial, duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, ModulosPorDisciplina, 481040, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012379")
             ' CriaNovoCurso does not set these columns, so they are written afterwards on the
             ' new row. The two area/reference codes are stored as quoted text, for example
             ' AreaFormacaoUFCD = '481', while CodigoInternoCurso is written as a number.

@@ -31,7 +31,7 @@ Friend Class Prof_2012381
       Dim l_ListaAreaCurso As New List(Of Integer)
       ' Dictionary.Add throws on a repeated key. Each discipline code, including the four
       ' looked-up keys and 323, may appear only once in this method.
-      Dim l_CursoAreaCurso As New Dictionary(Of Integer, List(Of Integer)) 'Guarda o codigo da disciplina e os PK das competencias
+      Dim CompetenciasPorDisciplina As New Dictionary(Of Integer, List(Of Integer)) 'Guarda o codigo da disciplina e os PK das competencias
 
       Dim CodigoGrupoRecorrencia As Integer = 0
 
@@ -99,7 +99,7 @@ Friend Class Prof_2012381
       ' The dictionary keeps a reference to this list, not a copy, so every later discipline
       ' must start with a New List. Otherwise its modules would be appended to this
       ' discipline's entry as well.
-      l_CursoAreaCurso.Add(578, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(578, l_ListaAreaCurso)
       '--------------->FIM DA DISCIPLINA
 
       '  --> disciplina: Cidadania Pessoa, Direitos e Deveres Humanos
@@ -116,7 +116,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(95)
       l_ListaAreaCurso.Add(96)
       l_ListaAreaCurso.Add(97)
-      l_CursoAreaCurso.Add(399, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(399, l_ListaAreaCurso)
       'AEC'S: OFERTA COMPLEMENTAR
       ls_ListaDisciplinas.Add("331#3#220#21#13")
       l_ListaAreaCurso = New List(Of Integer)
@@ -129,7 +129,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(104)
       l_ListaAreaCurso.Add(105)
       l_ListaAreaCurso.Add(106)
-      l_CursoAreaCurso.Add(331, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(331, l_ListaAreaCurso)
       '  --> disciplina: Língua Inglesa
       ls_ListaDisciplinas.Add("274#4#220#21#13") '
       l_ListaAreaCurso = New List(Of Integer)
@@ -151,7 +151,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
       'EM CONTEXTO DE TRABALHO
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-      l_CursoAreaCurso.Add(274, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(274, l_ListaAreaCurso)
 
       '  --> disciplina: FRANCÊS
       ls_ListaDisciplinas.Add("17#5#220#21#13") '
@@ -174,7 +174,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
       'FRANCÊS OBR 09 - FRENCH EM CONTEXTO DE TRABALHO
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-      l_CursoAreaCurso.Add(17, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(17, l_ListaAreaCurso)
 
       '  --> disciplina: (10.º ANO) SABER SER/SABER ESTAR
       ls_ListaDisciplinas.Add("401#6#220#21#13") '
@@ -191,7 +191,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
       '  É Só Preciso Controlar a Raiva - Equilíbrio Emocional
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-      l_CursoAreaCurso.Add(401, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(401, l_ListaAreaCurso)
 
       '  --> disciplina: (11.º ANO) SABER SER/SABER ESTAR
       ls_ListaDisciplinas.Add("333#7#220#21#13") '
@@ -208,7 +208,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
       '  Vem Ajudar-me com Isto - Lidar com Conflitos na Organização
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-      l_CursoAreaCurso.Add(333, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(333, l_ListaAreaCurso)
 
       '  --> disciplina: (12.º ANO) SABER SER/SABER ESTAR
       ls_ListaDisciplinas.Add("275#8#220#21#13") '
@@ -225,7 +225,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
       '  Partilhar Conhecimentos é Crescer - Transmitir Competências
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-      l_CursoAreaCurso.Add(275, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(275, l_ListaAreaCurso)
 
       '  --> disciplina: (10.º ANO) TIC - TECNOLOGIAS DE INFORMAÇAO E COMUNICAÇÃO
       ls_ListaDisciplinas.Add("20#9#220#21#13") '
@@ -242,7 +242,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
       '  Iniciação ao Cálculo
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-      l_CursoAreaCurso.Add(20, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(20, l_ListaAreaCurso)
 
       '  --> disciplina: MATEMÁTICA PARA CIENCIAS SOCIAIS
       ls_ListaDisciplinas.Add("63#10#220##13") '
@@ -259,7 +259,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(111)
       'Problemas de otimização  
       l_ListaAreaCurso.Add(112)
-      l_CursoAreaCurso.Add(63, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(63, l_ListaAreaCurso)
 
       '  --> disciplina: (11.º ANO) PARA SEMPRE DE BICICLETA
       ls_ListaDisciplinas.Add("810#11#100##13") '
@@ -276,7 +276,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
       '  Bicicleta - Lazer, Recreação e Desporto
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-      l_CursoAreaCurso.Add(810, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(810, l_ListaAreaCurso)
 
       '  --> disciplina: Introdução à Economia
       ls_ListaDisciplinas.Add("241#12#140##13") '
@@ -298,7 +298,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(128)
       ' Entries stay in the order added, so 125 comes after 128 in this discipline's list.
       l_ListaAreaCurso.Add(125)
-      l_CursoAreaCurso.Add(241, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(241, l_ListaAreaCurso)
 
       ' --> disciplina: Atividades Física e Desportivas
       ls_ListaDisciplinas.Add("234#13#200##6")
@@ -319,7 +319,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(42)
       '  Dança
       l_ListaAreaCurso.Add(43)
-      l_CursoAreaCurso.Add(234, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(234, l_ListaAreaCurso)
 
       ' --> disciplina: Metodologia para Projeto
       ls_ListaDisciplinas.Add("634#14#200##6")
@@ -340,7 +340,7 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1952))
       '  Sustentação e sistematização do trabalho desenvolvido
       l_ListaAreaCurso.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1953))
-      l_CursoAreaCurso.Add(634, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(634, l_ListaAreaCurso)
 
 
       ' --> disciplina: SER PARA SER - PORTUGUES
@@ -379,7 +379,7 @@ Friend Class Prof_2012381
       ' Extensões do texto 3(perfil b)
       l_ListaAreaCurso.Add(35)
 
-      l_CursoAreaCurso.Add(461, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(461, l_ListaAreaCurso)
 
 
       '   ---------------------------------- ESTÁGIO 1 -------------------------------------------------
@@ -392,14 +392,14 @@ Friend Class Prof_2012381
       l_ListaAreaCurso = New List(Of Integer)
       ' An empty list is still added so the discipline has an entry in the map like every other
       ' one.
-      l_CursoAreaCurso.Add(PK_ExP, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(PK_ExP, l_ListaAreaCurso)
 
       If PK_OPortugues = 0 Then
          Exit Sub
       End If
       ls_ListaDisciplinas.Add(PK_OPortugues & "#17#0##14") '  
       l_ListaAreaCurso = New List(Of Integer)
-      l_CursoAreaCurso.Add(PK_OPortugues, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(PK_OPortugues, l_ListaAreaCurso)
 
 
       If PK_OLinguaeLiteraturas = 0 Then
@@ -407,14 +407,14 @@ Friend Class Prof_2012381
       End If
       ls_ListaDisciplinas.Add(PK_OLinguaeLiteraturas & "#18#0##14") '  
       l_ListaAreaCurso = New List(Of Integer)
-      l_CursoAreaCurso.Add(PK_OLinguaeLiteraturas, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(PK_OLinguaeLiteraturas, l_ListaAreaCurso)
 
       If PK_Matematica = 0 Then
          Exit Sub
       End If
       ls_ListaDisciplinas.Add(PK_Matematica & "#19#0##14") '  
       l_ListaAreaCurso = New List(Of Integer)
-      l_CursoAreaCurso.Add(PK_Matematica, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(PK_Matematica, l_ListaAreaCurso)
 
 
       ' --------------------------------------------------------------------------------------------------
@@ -428,10 +428,10 @@ Friend Class Prof_2012381
       l_ListaAreaCurso.Add(ModuloPK_Estagio1)
       l_ListaAreaCurso.Add(ModuloPK_Estagio2)
       l_ListaAreaCurso.Add(ModuloPK_Estagio3)
-      l_CursoAreaCurso.Add(323, l_ListaAreaCurso)
+      CompetenciasPorDisciplina.Add(323, l_ListaAreaCurso)
       '----------------------------------------------------------------------------------------------------
 
-      Dim NovoCursoPK As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ls_ListaDisciplinas, l_CursoAreaCurso, 8111006, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012381")
+      Dim NovoCursoPK As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ls_ListaDisciplinas, CompetenciasPorDisciplina, 8111006, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012381")
 
       'Atualiza as UFCDS do cursos
       strSQL = "UPDATE C_Curso SET " &

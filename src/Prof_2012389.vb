@@ -29,9 +29,9 @@ Friend Class Prof_2012389
                                                     CodigoReferenciaUFCD As Integer)
 
 
-        Dim Classificacao As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim Modulos As New List(Of Integer)
-        Dim Componentes As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim FK_PlanoCurso As Integer = 0
 
         Dim NomeNovoCurso As String = "Técnico de Controlo de Qualidade Alimentar (A Partir De 2015/2016)"
@@ -86,7 +86,7 @@ Friend Class Prof_2012389
         'Comps--------------------------------------------
 
         'Estágio Nacional ID 578
-        Classificacao.Add("578#1#320##13")
+        Disciplinas.Add("578#1#320##13")
         ' The first subject fills the list declared at the top. Every later subject starts its own
         ' list.
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
@@ -100,9 +100,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         ' Dictionary.Add throws on a duplicate key, so no two subjects may share an ID. A regional
         ' lookup that returns one of the fixed IDs here would also throw.
-        Componentes.Add(578, Modulos)
+        ModulosPorDisciplina.Add(578, Modulos)
         'Português ID 399 (Sociocultural)
-        Classificacao.Add("399#2#220#21#13")
+        Disciplinas.Add("399#2#220#21#13")
         ' A fresh list is needed for each subject because the dictionary keeps a reference to the
         ' list. Clearing and reusing one list would also change the entries already added.
         Modulos = New List(Of Integer)
@@ -117,9 +117,9 @@ Friend Class Prof_2012389
         Modulos.Add(95)
         Modulos.Add(96)
         Modulos.Add(97)
-        Componentes.Add(399, Modulos)
+        ModulosPorDisciplina.Add(399, Modulos)
         'Matemática Aplicada ID 331
-        Classificacao.Add("331#3#220#21#13")
+        Disciplinas.Add("331#3#220#21#13")
         Modulos = New List(Of Integer)
         Modulos.Add(98)
         Modulos.Add(99)
@@ -130,11 +130,11 @@ Friend Class Prof_2012389
         Modulos.Add(104)
         Modulos.Add(105)
         Modulos.Add(106)
-        Componentes.Add(331, Modulos)
+        ModulosPorDisciplina.Add(331, Modulos)
 
         'Cienctfica
         'GESTÃO DOS RESÍDUOS Times New Roman 10 ID 274
-        Classificacao.Add("274#4#220#21#13")
+        Disciplinas.Add("274#4#220#21#13")
         Modulos = New List(Of Integer)
         'Modulos
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -146,9 +146,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-        Componentes.Add(274, Modulos)
+        ModulosPorDisciplina.Add(274, Modulos)
         'ELECTROTÉCNICA Times New Roman 10 ID 17
-        Classificacao.Add("17#5#220#21#13")
+        Disciplinas.Add("17#5#220#21#13")
         Modulos = New List(Of Integer)
         'Modulos
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -160,11 +160,11 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-        Componentes.Add(17, Modulos)
+        ModulosPorDisciplina.Add(17, Modulos)
 
         'Tecnologica
         'ID 401
-        Classificacao.Add("401#6#220#21#13")
+        Disciplinas.Add("401#6#220#21#13")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
@@ -172,9 +172,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-        Componentes.Add(401, Modulos)
+        ModulosPorDisciplina.Add(401, Modulos)
         'ID 333
-        Classificacao.Add("333#7#220#21#13")
+        Disciplinas.Add("333#7#220#21#13")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
@@ -182,9 +182,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-        Componentes.Add(333, Modulos)
+        ModulosPorDisciplina.Add(333, Modulos)
         'ID 275
-        Classificacao.Add("275#8#220#21#13")
+        Disciplinas.Add("275#8#220#21#13")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
@@ -192,9 +192,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-        Componentes.Add(275, Modulos)
+        ModulosPorDisciplina.Add(275, Modulos)
         'ID 20
-        Classificacao.Add("20#9#220#21#13")
+        Disciplinas.Add("20#9#220#21#13")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
@@ -202,11 +202,11 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-        Componentes.Add(20, Modulos)
+        ModulosPorDisciplina.Add(20, Modulos)
 
         'E.Fisica
         'Educação Física  ID 63
-        Classificacao.Add("63#10#220##13")
+        Disciplinas.Add("63#10#220##13")
         Modulos = New List(Of Integer)
         Modulos.Add(107)
         Modulos.Add(108)
@@ -214,9 +214,9 @@ Friend Class Prof_2012389
         Modulos.Add(110)
         Modulos.Add(111)
         Modulos.Add(112)
-        Componentes.Add(63, Modulos)
+        ModulosPorDisciplina.Add(63, Modulos)
         'Estágio Curricular ID 810
-        Classificacao.Add("810#11#100##13")
+        Disciplinas.Add("810#11#100##13")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
@@ -224,9 +224,9 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-        Componentes.Add(810, Modulos)
+        ModulosPorDisciplina.Add(810, Modulos)
         'FQE ID 241
-        Classificacao.Add("241#12#140##13")
+        Disciplinas.Add("241#12#140##13")
         Modulos = New List(Of Integer)
         Modulos.Add(113)
         Modulos.Add(114)
@@ -245,11 +245,11 @@ Friend Class Prof_2012389
         Modulos.Add(127)
         Modulos.Add(128)
         Modulos.Add(125)
-        Componentes.Add(241, Modulos)
+        ModulosPorDisciplina.Add(241, Modulos)
 
         'Projeto
         'Projeto ID 81
-        Classificacao.Add("81#13#150##6")
+        Disciplinas.Add("81#13#150##6")
         Modulos = New List(Of Integer)
         Modulos.Add(1954)
         Modulos.Add(1955)
@@ -259,11 +259,11 @@ Friend Class Prof_2012389
         Modulos.Add(1959)
         Modulos.Add(1960)
         Modulos.Add(1961)
-        Componentes.Add(81, Modulos)
+        ModulosPorDisciplina.Add(81, Modulos)
 
         'PAP
         'PROVA DE APTIDÃO PROFISSIONAL (PAP) ID 641
-        Classificacao.Add("641#14#150##6")
+        Disciplinas.Add("641#14#150##6")
         Modulos = New List(Of Integer)
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5110))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5111))
@@ -279,11 +279,11 @@ Friend Class Prof_2012389
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5121))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5122))
         Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5123))
-        Componentes.Add(641, Modulos)
+        ModulosPorDisciplina.Add(641, Modulos)
 
         'Quimica
         'QUÍMICA ID 461
-        Classificacao.Add("461#15#200##6")
+        Disciplinas.Add("461#15#200##6")
         Modulos = New List(Of Integer)
         'Modulos
         ' SEM Caracterizção do técnico
@@ -303,54 +303,54 @@ Friend Class Prof_2012389
         Modulos.Add(33)
         Modulos.Add(34)
         Modulos.Add(35)
-        Componentes.Add(461, Modulos)
+        ModulosPorDisciplina.Add(461, Modulos)
 
         '----Disciplina de Formação Sociocultural Regioanl ID
         If FK_ComponenteFormacao_Sociocultural <> 0 Then
-            Classificacao.Add(FK_ComponenteFormacao_Sociocultural & "#16#0##14")
-            Componentes.Add(FK_ComponenteFormacao_Sociocultural, New List(Of Integer))
+            Disciplinas.Add(FK_ComponenteFormacao_Sociocultural & "#16#0##14")
+            ModulosPorDisciplina.Add(FK_ComponenteFormacao_Sociocultural, New List(Of Integer))
         Else
             Return
         End If
 
         '----Disciplina de Formação Cíentifica Regional ID 
         If FK_ComponenteFormacao_Cientifica <> 0 Then
-            Classificacao.Add(FK_ComponenteFormacao_Cientifica & "#17#0##14")
-            Componentes.Add(FK_ComponenteFormacao_Cientifica, New List(Of Integer))
+            Disciplinas.Add(FK_ComponenteFormacao_Cientifica & "#17#0##14")
+            ModulosPorDisciplina.Add(FK_ComponenteFormacao_Cientifica, New List(Of Integer))
         Else
             Return
         End If
 
         '----Disciplina de Formação Técnica Regional ID 
         If FK_ComponenteFormacao_Tecnica <> 0 Then
-            Classificacao.Add(FK_ComponenteFormacao_Tecnica & "#18#0##14")
-            Componentes.Add(FK_ComponenteFormacao_Tecnica, New List(Of Integer))
+            Disciplinas.Add(FK_ComponenteFormacao_Tecnica & "#18#0##14")
+            ModulosPorDisciplina.Add(FK_ComponenteFormacao_Tecnica, New List(Of Integer))
         Else
             Return
         End If
 
         '----Disciplina de Educação Física ID 
         If FK_ComponenteFormacao_EducacaoFisica <> 0 Then
-            Classificacao.Add(FK_ComponenteFormacao_EducacaoFisica & "#19#0##14")
-            Componentes.Add(FK_ComponenteFormacao_EducacaoFisica, New List(Of Integer))
+            Disciplinas.Add(FK_ComponenteFormacao_EducacaoFisica & "#19#0##14")
+            ModulosPorDisciplina.Add(FK_ComponenteFormacao_EducacaoFisica, New List(Of Integer))
         Else
             Return
         End If
 
         'DMFCT ID 323
-        Classificacao.Add("323#20#600##14")
+        Disciplinas.Add("323#20#600##14")
         Modulos = New List(Of Integer)
         ' These three modules come from the lookups made at the start. Unlike the regional
         ' components, they are not checked for zero.
         Modulos.Add(FK_DisciplinaModularFormacao_Sociocultural)
         Modulos.Add(FK_DisciplinaModularFormacao_Cientifica)
         Modulos.Add(FK_DisciplinaModularFormacao_Tecnica)
-        Componentes.Add(323, Modulos)
+        ModulosPorDisciplina.Add(323, Modulos)
 
         ' The literal 541097 has the same value that ChildRun passes as CodigoReferenciaUFCD. If
         ' one changes, the other must change to match. "V_2012389" uses the same digits as
         ' Version.
-        Dim PkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, AnoFinal, FK_SistemaEnsino, FK_NivelEnsino, Classificacao, Componentes, 541097, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012389")
+        Dim PkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, AnoFinal, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, ModulosPorDisciplina, 541097, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012389")
 
         ' This runs only after the course has been created, and it uses the key returned for it.
         ' The two UFCD values are written as quoted text, while CodigoInternoCurso is written as a

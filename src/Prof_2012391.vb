@@ -28,11 +28,11 @@ Friend Class Prof_2012391
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoComunicacaoServicoDigital(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
 
-        Dim ListaClasses As New List(Of String)
+        Dim ListaDisciplinas As New List(Of String)
         Dim ListaDisciplinas_ID As New List(Of Integer)
-        ' Key is the class ID, which is also the first field of the matching ListaClasses entry.
-        ' Dictionary.Add throws on a repeated key, so no class may appear twice.
-        Dim ListaDisciplinas As New Dictionary(Of Integer, List(Of Integer))
+        ' Key is the subject ID, which is also the first field of the matching ListaDisciplinas entry.
+        ' Dictionary.Add throws on a repeated key, so no subject may appear twice.
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
 
         Dim Curso_ID As Integer = 0
         Dim NovoCurso As String = "Técnico/a de Planeamento Industrial de Metalurgia e Metalomecânica (A Partir De 2015/2016)"
@@ -75,7 +75,7 @@ Friend Class Prof_2012391
         'REGRA----> Lista de Classes
         'strClasses(i) = "ID_CLASSE_INTERNO#ORDEM#Nº_Tempos_Semanais#Nº_Tempos_Docente#Nº_max_Tempos_Seguidos#Nº_max_tempos_Seguidos_Área"
 
-        ListaClasses.Add("578#1#320##13")
+        ListaDisciplinas.Add("578#1#320##13")
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
@@ -87,9 +87,9 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        ListaDisciplinas.Add(578, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(578, ListaDisciplinas_ID)
 
-        ListaClasses.Add("399#2#220#21#13")
+        ListaDisciplinas.Add("399#2#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             ' Literal values go into the list as they are, without a DaIDModuloPeloCodigoInterno
@@ -104,10 +104,10 @@ Friend Class Prof_2012391
             .Add(96)
             .Add(97)
         End With
-        ListaDisciplinas.Add(399, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(399, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("331#3#220#21#13")
+        ListaDisciplinas.Add("331#3#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(98)
@@ -120,9 +120,9 @@ Friend Class Prof_2012391
             .Add(105)
             .Add(106)
         End With
-        ListaDisciplinas.Add(331, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(331, ListaDisciplinas_ID)
 
-        ListaClasses.Add("274#4#220#21#13")
+        ListaDisciplinas.Add("274#4#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -135,10 +135,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ListaDisciplinas.Add(274, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(274, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("17#5#220#21#13")
+        ListaDisciplinas.Add("17#5#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -153,10 +153,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
-        ListaDisciplinas.Add(17, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(17, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("401#6#220#21#13")
+        ListaDisciplinas.Add("401#6#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -166,10 +166,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ListaDisciplinas.Add(401, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(401, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("333#7#220#21#13")
+        ListaDisciplinas.Add("333#7#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -179,10 +179,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
-        ListaDisciplinas.Add(333, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(333, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("275#8#220#21#13")
+        ListaDisciplinas.Add("275#8#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -192,10 +192,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ListaDisciplinas.Add(275, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(275, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("20#9#220#21#13")
+        ListaDisciplinas.Add("20#9#220#21#13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -205,10 +205,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
-        ListaDisciplinas.Add(20, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(20, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("63#10#220##13")
+        ListaDisciplinas.Add("63#10#220##13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(107)
@@ -218,9 +218,9 @@ Friend Class Prof_2012391
             .Add(111)
             .Add(112)
         End With
-        ListaDisciplinas.Add(63, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(63, ListaDisciplinas_ID)
 
-        ListaClasses.Add("810#11#100##13")
+        ListaDisciplinas.Add("810#11#100##13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -230,9 +230,9 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
-        ListaDisciplinas.Add(810, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(810, ListaDisciplinas_ID)
 
-        ListaClasses.Add("241#12#140##13")
+        ListaDisciplinas.Add("241#12#140##13")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(113)
@@ -252,9 +252,9 @@ Friend Class Prof_2012391
             .Add(128)
             .Add(125)
         End With
-        ListaDisciplinas.Add(241, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(241, ListaDisciplinas_ID)
 
-        ListaClasses.Add("316#13#100##6")
+        ListaDisciplinas.Add("316#13#100##6")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -285,10 +285,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        ListaDisciplinas.Add(316, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(316, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("354#14#200##6")
+        ListaDisciplinas.Add("354#14#200##6")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929))
@@ -299,10 +299,10 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        ListaDisciplinas.Add(354, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(354, ListaDisciplinas_ID)
 
 
-        ListaClasses.Add("461#15#300##6")
+        ListaDisciplinas.Add("461#15#300##6")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(20)
@@ -322,42 +322,42 @@ Friend Class Prof_2012391
             .Add(34)
             .Add(35)
         End With
-        ListaDisciplinas.Add(461, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(461, ListaDisciplinas_ID)
 
         ' Stopping here discards everything built so far. No course is created and the UPDATE
         ' below does not run.
         If Area_Cientifica_ME = 0 Then Exit Sub
         ' The four subjects from the ME codes take orders 16 to 19, with 0 in the third field and
         ' an empty module list.
-        ListaClasses.Add(Area_Cientifica_ME & "#16#0##14")
-        ListaDisciplinas.Add(Area_Cientifica_ME, New List(Of Integer))
+        ListaDisciplinas.Add(Area_Cientifica_ME & "#16#0##14")
+        ModulosPorDisciplina.Add(Area_Cientifica_ME, New List(Of Integer))
 
 
         If Area_Tecnica_ME = 0 Then Exit Sub
-        ListaClasses.Add(Area_Tecnica_ME & "#17#0##14")
-        ListaDisciplinas.Add(Area_Tecnica_ME, New List(Of Integer))
+        ListaDisciplinas.Add(Area_Tecnica_ME & "#17#0##14")
+        ModulosPorDisciplina.Add(Area_Tecnica_ME, New List(Of Integer))
 
 
         If PFC_OFC_ME = 0 Then Exit Sub
-        ListaClasses.Add(PFC_OFC_ME & "#18#0##14")
-        ListaDisciplinas.Add(PFC_OFC_ME, New List(Of Integer))
+        ListaDisciplinas.Add(PFC_OFC_ME & "#18#0##14")
+        ModulosPorDisciplina.Add(PFC_OFC_ME, New List(Of Integer))
 
         If Prova_Aptidao_ME = 0 Then Exit Sub
-        ListaClasses.Add(Prova_Aptidao_ME & "#19#0##14")
-        ListaDisciplinas.Add(Prova_Aptidao_ME, New List(Of Integer))
+        ListaDisciplinas.Add(Prova_Aptidao_ME & "#19#0##14")
+        ModulosPorDisciplina.Add(Prova_Aptidao_ME, New List(Of Integer))
 
         ' Order 20 holds only the three modules resolved at the start of the method.
-        ListaClasses.Add("323#20#600##14")
+        ListaDisciplinas.Add("323#20#600##14")
         ListaDisciplinas_ID = New List(Of Integer)
         With ListaDisciplinas_ID
             .Add(PRA_M55_ID)
             .Add(PRC_M52_ID)
             .Add(PRC_M64_ID)
         End With
-        ListaDisciplinas.Add(323, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(323, ListaDisciplinas_ID)
 
         ' CodigoReferenciaUFCD is passed here and also written again by the UPDATE below.
-        Curso_ID = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ListaClasses, ListaDisciplinas, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012391")
+        Curso_ID = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ListaDisciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012391")
 
         ' With the ChildRun arguments this sets AreaFormacaoUFCD = '521', CodigoReferenciaUFCD =
         ' '521053' and CodigoInternoCurso = 90090 on the row whose ID CriaNovoCurso returned.

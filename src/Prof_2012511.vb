@@ -39,18 +39,18 @@ Friend Class Prof_2012511
 
 
     ''' <summary>
-    ''' Builds one entry in Ano1 per subject and a matching module list in ModulosAno, creates
+    ''' Builds one entry in Disciplinas per subject and a matching module list in ModulosPorDisciplina, creates
     ''' the course, then marks it as official with its UFCD codes. Nothing is written until
     ''' CriaNovoCurso, so an early exit leaves the database unchanged.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoAudioVisuais(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
         ' Despite its name, this list collects every entry of the course, including those
         ' added after the Ano 2 comment; they differ in the last field (13, 6 or 14).
-        Dim Ano1 As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim Modulos As New List(Of Integer)
-        ' Keyed by the number in the first '#' field of each Ano1 entry. Dictionary.Add throws
+        ' Keyed by the number in the first '#' field of each Disciplinas entry. Dictionary.Add throws
         ' on a repeated key, so each subject may appear only once in the course.
-        Dim ModulosAno As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim pkCursoNovo As Integer = 0
 
         Dim NomeCursoNovo As String = "Técnico de Audiovisuais (A Partir De 2016/2017)"
@@ -90,8 +90,8 @@ Friend Class Prof_2012511
 
         ''Cria novo curso Profissional
         'Ano 1
-        Ano1.Add("578#1#320##13")
-        With ModulosAno
+        Disciplinas.Add("578#1#320##13")
+        With ModulosPorDisciplina
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -105,8 +105,8 @@ Friend Class Prof_2012511
             ' with a new list before adding modules.
             .Add(578, Modulos)
         End With
-        Ano1.Add("399#2#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("399#2#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             ' These ids are added as given, not resolved through DaIDModuloPeloCodigoInterno,
             ' so they must already be the stored module ids.
@@ -121,8 +121,8 @@ Friend Class Prof_2012511
             Modulos.Add(97)
             .Add(399, Modulos)
         End With
-        Ano1.Add("331#3#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("331#3#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(98)
             Modulos.Add(99)
@@ -135,8 +135,8 @@ Friend Class Prof_2012511
             Modulos.Add(106)
             .Add(331, Modulos)
         End With
-        Ano1.Add("274#4#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("274#4#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
@@ -149,8 +149,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
             .Add(274, Modulos)
         End With
-        Ano1.Add("17#5#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("17#5#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
@@ -163,8 +163,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
             .Add(17, Modulos)
         End With
-        Ano1.Add("401#6#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("401#6#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
@@ -174,8 +174,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
             .Add(401, Modulos)
         End With
-        Ano1.Add("333#7#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("333#7#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
@@ -185,8 +185,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
             .Add(333, Modulos)
         End With
-        Ano1.Add("275#8#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("275#8#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
@@ -196,8 +196,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
             .Add(275, Modulos)
         End With
-        Ano1.Add("20#9#220#21#13")
-        With ModulosAno
+        Disciplinas.Add("20#9#220#21#13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
@@ -207,8 +207,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
             .Add(20, Modulos)
         End With
-        Ano1.Add("63#10#220##13")
-        With ModulosAno
+        Disciplinas.Add("63#10#220##13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(107)
             Modulos.Add(108)
@@ -218,8 +218,8 @@ Friend Class Prof_2012511
             Modulos.Add(112)
             .Add(63, Modulos)
         End With
-        Ano1.Add("810#11#100##13")
-        With ModulosAno
+        Disciplinas.Add("810#11#100##13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
@@ -229,8 +229,8 @@ Friend Class Prof_2012511
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
             .Add(810, Modulos)
         End With
-        Ano1.Add("241#12#140##13")
-        With ModulosAno
+        Disciplinas.Add("241#12#140##13")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             Modulos.Add(113)
             Modulos.Add(114)
@@ -252,8 +252,8 @@ Friend Class Prof_2012511
         End With
         ''Ano 2
 
-        Ano1.Add("376#13#200##6")
-        With ModulosAno
+        Disciplinas.Add("376#13#200##6")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
 
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5019))
@@ -270,8 +270,8 @@ Friend Class Prof_2012511
             .Add(376, Modulos)
         End With
 
-        Ano1.Add("461#14#200##6")
-        With ModulosAno
+        Disciplinas.Add("461#14#200##6")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
             ' Literal ids again, used without a lookup.
             Modulos.Add(20)
@@ -293,8 +293,8 @@ Friend Class Prof_2012511
             .Add(461, Modulos)
         End With
 
-        Ano1.Add("314#15#100##6")
-        With ModulosAno
+        Disciplinas.Add("314#15#100##6")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
 
             Modulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -317,24 +317,24 @@ Friend Class Prof_2012511
         ' check above lets a later run try again.
         If pkDisciplinaCienciasVidaTerra = 0 Then Exit Sub
         ' These subjects are added with an empty module list.
-        Ano1.Add(pkDisciplinaCienciasVidaTerra & "#16#0##14") ''Ciências da Vida e da Terra
-        ModulosAno.Add(pkDisciplinaCienciasVidaTerra, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaCienciasVidaTerra & "#16#0##14") ''Ciências da Vida e da Terra
+        ModulosPorDisciplina.Add(pkDisciplinaCienciasVidaTerra, New List(Of Integer))
 
         If pkDisciplinaComunicacaoExpressaoLinguaPortuguesa = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa & "#17#0##14") ''Comunicação e Expressão em Língua Portuguesa
-        ModulosAno.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa & "#17#0##14") ''Comunicação e Expressão em Língua Portuguesa
+        ModulosPorDisciplina.Add(pkDisciplinaComunicacaoExpressaoLinguaPortuguesa, New List(Of Integer))
 
         If pkDisciplinaAreaVocacional = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaAreaVocacional & "#18#0##14") ''Área Vocacional
-        ModulosAno.Add(pkDisciplinaAreaVocacional, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaAreaVocacional & "#18#0##14") ''Área Vocacional
+        ModulosPorDisciplina.Add(pkDisciplinaAreaVocacional, New List(Of Integer))
 
         If pkDisciplinaPraticaSimuladaSimulativa = 0 Then Exit Sub
-        Ano1.Add(pkDisciplinaPraticaSimuladaSimulativa & "#19#0##14") ''Prática Simulada ou Simulativa
-        ModulosAno.Add(pkDisciplinaPraticaSimuladaSimulativa, New List(Of Integer))
+        Disciplinas.Add(pkDisciplinaPraticaSimuladaSimulativa & "#19#0##14") ''Prática Simulada ou Simulativa
+        ModulosPorDisciplina.Add(pkDisciplinaPraticaSimuladaSimulativa, New List(Of Integer))
 
         ' The modules for this subject are the three looked up at the top of the method.
-        Ano1.Add("323#20#600##14")
-        With ModulosAno
+        Disciplinas.Add("323#20#600##14")
+        With ModulosPorDisciplina
             Modulos = New List(Of Integer)
 
             Modulos.Add(pkDisciplinaNarrativa)
@@ -347,7 +347,7 @@ Friend Class Prof_2012511
 
         ' CriaNovoCurso receives only the reference code. The area, the official flag and the
         ' internal code are set by the UPDATE that follows, which needs the returned key.
-        pkCursoNovo = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCursoNovo, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, Ano1, ModulosAno, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+        pkCursoNovo = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCursoNovo, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
         ' AreaFormacaoUFCD and CodigoReferenciaUFCD are written as quoted text, and
         ' CodigoInternoCurso as a bare number. The condition matches on pkCursoNovo, so only

@@ -46,15 +46,15 @@ Implements IUpdateBD
 
     ''' <summary>
     ''' Builds two parallel collections and hands them to CriaNovoCurso. Each string in
-    ''' ListaNiveisInstrucao has five '#'-separated fields: the first is the key of its module list
-    ''' in ListaModulosNiveisInstrucao, and the second is a running number from 1 to 20. Nothing is
+    ''' ListaDisciplinas has five '#'-separated fields: the first is the key of its module list
+    ''' in ModulosPorDisciplina, and the second is a running number from 1 to 20. Nothing is
     ''' written to the database until CriaNovoCurso.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoAuxiliarFarmacia(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
 
-        Dim ListaNiveisInstrucao As New List(Of String)
+        Dim ListaDisciplinas As New List(Of String)
         Dim ListaModulos As New List(Of Integer)
-        Dim ListaModulosNiveisInstrucao As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim UFCDAdd As Integer = 0
 
         ' These five values both find an existing course in the check below and create the new
@@ -97,7 +97,7 @@ Implements IUpdateBD
         '####################################################################################
         '### Adiciona Niveis de Instrucao
         '####################################################################################
-        ListaNiveisInstrucao.Add("578#1#320##13")
+        ListaDisciplinas.Add("578#1#320##13")
 
         '##### TECNICO DE INFORMÁTICA ACOLHIMENTO #####
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))            '10      
@@ -115,10 +115,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))            '11 - Pro     
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))            '12 - Pro         
         '########
-        ListaModulosNiveisInstrucao.Add(578, ListaModulos)
+        ModulosPorDisciplina.Add(578, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("399#2#220#21#13")
+        ListaDisciplinas.Add("399#2#220#21#13")
 
         '##### TECNICO DE COMUNICAÇÃO GRÁFICA #####
         ListaModulos = New List(Of Integer)
@@ -135,10 +135,10 @@ Implements IUpdateBD
         ListaModulos.Add(96)        '12 - 2 antigo/capi
         ListaModulos.Add(97)        '12 - Prof     
         '########
-        ListaModulosNiveisInstrucao.Add(399, ListaModulos)
+        ModulosPorDisciplina.Add(399, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("331#3#220#21#13")
+        ListaDisciplinas.Add("331#3#220#21#13")
 
         '##### TECNICO DE SECRET.E GESTAO ADM.HOSPITALAR (A Partir De 2011/2012) #####
         ListaModulos = New List(Of Integer)
@@ -153,10 +153,10 @@ Implements IUpdateBD
         ListaModulos.Add(105)        '12 - 2 antigo/capi
         ListaModulos.Add(106)        '12 - 3  
         '########
-        ListaModulosNiveisInstrucao.Add(331, ListaModulos)
+        ModulosPorDisciplina.Add(331, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("274#4#220#21#13")
+        ListaDisciplinas.Add("274#4#220#21#13")
         '##### TECNICO DE ELECTRONICA, AUTOMACAO E COMANDO (A PARTIR DE 2014/2015) #####
         ListaModulos = New List(Of Integer)
 
@@ -170,10 +170,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))          '12 - 2
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))          '12 - 3
         '########
-        ListaModulosNiveisInstrucao.Add(274, ListaModulos)
+        ModulosPorDisciplina.Add(274, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("17#5#220#21#13")
+        ListaDisciplinas.Add("17#5#220#21#13")
         '##### TECNICO DE ELECTRONICA, AUTOMACAO E COMANDO (A PARTIR DE 2007/2008) #####
         ListaModulos = New List(Of Integer)
 
@@ -187,10 +187,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))          '12 - 2
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))          '12 - 3
         '########
-        ListaModulosNiveisInstrucao.Add(17, ListaModulos)
+        ModulosPorDisciplina.Add(17, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("401#6#220#21#13")
+        ListaDisciplinas.Add("401#6#220#21#13")
         '##### TECNICO DE MONTAGEM, MANUTENÇÃO E REPARAÇÃO DE COMPUTADORES #####
         ListaModulos = New List(Of Integer)
 
@@ -201,10 +201,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))        'M118 - Mont, Manut Rep Computadores - Periféricos - 11 - 2
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))        'M119 - Mont, Manut Rep Computadores - Programação e Rede Computadores - 11- 2
         '########
-        ListaModulosNiveisInstrucao.Add(401, ListaModulos)
+        ModulosPorDisciplina.Add(401, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("333#7#220#21#13")
+        ListaDisciplinas.Add("333#7#220#21#13")
         '##### TECNICO DE MONTAGEM, MANUTENÇÃO E REPARAÇÃO DE COMPUTADORES (A Partir de 2008/2009) #####
         ListaModulos = New List(Of Integer)
 
@@ -215,10 +215,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))              'M118 - Mont, Manut Rep Computadores - Periféricos - 11 - 2
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))              'M119 - Mont, Manut Rep Computadores - Programação e Rede Computadores - 11- 2
         '########
-        ListaModulosNiveisInstrucao.Add(333, ListaModulos)
+        ModulosPorDisciplina.Add(333, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("275#8#220#21#13")
+        ListaDisciplinas.Add("275#8#220#21#13")
         '##### TECNICO DE MANUTENCAO INDUSTRIAL ELECTROMECANICA (A partir de 2012/2013) #####
         ListaModulos = New List(Of Integer)
 
@@ -229,10 +229,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))          '12 - 1
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))          '12 - 2
         '########
-        ListaModulosNiveisInstrucao.Add(275, ListaModulos)
+        ModulosPorDisciplina.Add(275, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("20#9#220#21#13")
+        ListaDisciplinas.Add("20#9#220#21#13")
         '##### TECNICO DE MANUTENCAO INDUSTRIAL ELECTROMECANICA (A partir de 2006/2007) #####
         ListaModulos = New List(Of Integer)
 
@@ -243,10 +243,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))          '12 - 1
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))          '12 - 2
         '########
-        ListaModulosNiveisInstrucao.Add(20, ListaModulos)
+        ModulosPorDisciplina.Add(20, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("63#10#220##13")
+        ListaDisciplinas.Add("63#10#220##13")
         '##### TECNICO DE DESENHO DE ARTES GRAFICAS #####
         ListaModulos = New List(Of Integer)
 
@@ -257,10 +257,10 @@ Implements IUpdateBD
         ListaModulos.Add(111)            '12 - 2
         ListaModulos.Add(112)            '12 - 3
 
-        ListaModulosNiveisInstrucao.Add(63, ListaModulos)
+        ModulosPorDisciplina.Add(63, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("810#11#100##13")
+        ListaDisciplinas.Add("810#11#100##13")
 
         ' A new list is needed for each entry because the dictionary keeps the list reference.
         ' Clearing and reusing one list would change every entry already added.
@@ -273,10 +273,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))                 '805    
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))                 '806         
 
-        ListaModulosNiveisInstrucao.Add(810, ListaModulos)
+        ModulosPorDisciplina.Add(810, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("241#12#140##13")
+        ListaDisciplinas.Add("241#12#140##13")
 
         ListaModulos = New List(Of Integer)
 
@@ -298,10 +298,10 @@ Implements IUpdateBD
         ' The list order is kept exactly as written, 125 after 128.
         ListaModulos.Add(125)
 
-        ListaModulosNiveisInstrucao.Add(241, ListaModulos)
+        ModulosPorDisciplina.Add(241, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("83#13#150##6")
+        ListaDisciplinas.Add("83#13#150##6")
         '##### TECNICO DE REAPARATICAO DO AUTOMOVEL (RECONVERSAO) #####
         ListaModulos = New List(Of Integer)
 
@@ -314,10 +314,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1927))                   '12      
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1928))                   '12      
         '########
-        ListaModulosNiveisInstrucao.Add(83, ListaModulos)
+        ModulosPorDisciplina.Add(83, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("316#14#200##6")
+        ListaDisciplinas.Add("316#14#200##6")
         '##### TECNICO DO DESIGN DA IMAGEM DE ANIMACAO DIGITAL (A partir de 2010/2011) #####
         ListaModulos = New List(Of Integer)
 
@@ -351,10 +351,10 @@ Implements IUpdateBD
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))           'M2478 - PROFISSIONALIZAÇÃO
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))           'PPPDIA - Modelagem
         '########
-        ListaModulosNiveisInstrucao.Add(316, ListaModulos)
+        ModulosPorDisciplina.Add(316, ListaModulos)
         '####################################################################################
 
-        ListaNiveisInstrucao.Add("461#15#100##6")
+        ListaDisciplinas.Add("461#15#100##6")
         '##### CURSO DE PREPARAÇÃO PARA PROFISSÕES RECONVERSÃO DE LEGIONELA (Recorrente) (Carga Horária - 100H) #####
         ListaModulos = New List(Of Integer)
 
@@ -376,7 +376,7 @@ Implements IUpdateBD
         ListaModulos.Add(34)
         ListaModulos.Add(35)
 
-        ListaModulosNiveisInstrucao.Add(461, ListaModulos)
+        ModulosPorDisciplina.Add(461, ListaModulos)
         '####################################################################################
 
         '####################################################################################
@@ -385,29 +385,29 @@ Implements IUpdateBD
         If Pkdisciplina_Mat = 0 Then Exit Sub
         ' The entry is built at run time from the subject key and continues the running second
         ' field after the fifteen literal entries. For example, a key of 42 gives "42#16#0##14".
-        ListaNiveisInstrucao.Add(Pkdisciplina_Mat & "#16#0##14")
+        ListaDisciplinas.Add(Pkdisciplina_Mat & "#16#0##14")
         ' The dictionary key must match the first field of the string just added. Dictionary.Add
         ' throws on a duplicate key, so a subject key equal to one of the literal keys (578, 399,
         ' 331 and so on) would abort the step with an exception.
-        ListaModulosNiveisInstrucao.Add(Pkdisciplina_Mat, New List(Of Integer))
+        ModulosPorDisciplina.Add(Pkdisciplina_Mat, New List(Of Integer))
 
         ' Each zero check returns before CriaNovoCurso runs. One missing subject therefore means
         ' no course and no UPDATE, and a later run will try again because the existence check
         ' still finds nothing.
         If Pkdisciplina_PT = 0 Then Exit Sub
-        ListaNiveisInstrucao.Add(Pkdisciplina_PT & "#17#0##14")
-        ListaModulosNiveisInstrucao.Add(Pkdisciplina_PT, New List(Of Integer))
+        ListaDisciplinas.Add(Pkdisciplina_PT & "#17#0##14")
+        ModulosPorDisciplina.Add(Pkdisciplina_PT, New List(Of Integer))
 
         If Pkdisciplina_Art = 0 Then Exit Sub
-        ListaNiveisInstrucao.Add(Pkdisciplina_Art & "#18#0##14")
-        ListaModulosNiveisInstrucao.Add(Pkdisciplina_Art, New List(Of Integer))
+        ListaDisciplinas.Add(Pkdisciplina_Art & "#18#0##14")
+        ModulosPorDisciplina.Add(Pkdisciplina_Art, New List(Of Integer))
 
         If Pkdisciplina_TecInformacao = 0 Then Exit Sub
-        ListaNiveisInstrucao.Add(Pkdisciplina_TecInformacao & "#19#0##14")
-        ListaModulosNiveisInstrucao.Add(Pkdisciplina_TecInformacao, New List(Of Integer))
+        ListaDisciplinas.Add(Pkdisciplina_TecInformacao & "#19#0##14")
+        ModulosPorDisciplina.Add(Pkdisciplina_TecInformacao, New List(Of Integer))
 
         '####################################################################################
-        ListaNiveisInstrucao.Add("323#20#600##14")
+        ListaDisciplinas.Add("323#20#600##14")
         '##### CURSO DE QUALIFICAÇÃO INICIAL (Cod. 886000) UFCD (CAP-C-009) #####
         ListaModulos = New List(Of Integer)
 
@@ -416,10 +416,10 @@ Implements IUpdateBD
         ListaModulos.Add(PKModuloTIAcolhimento_12_Aux)
 
         ' Last entry, number 20. Its modules are the three resolved at the top of the method.
-        ListaModulosNiveisInstrucao.Add(323, ListaModulos)
+        ModulosPorDisciplina.Add(323, ListaModulos)
         '####################################################################################
 
-        Dim PKCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, Duracao, FKSistemaEnsino, FKNivelEnsino, ListaNiveisInstrucao, ListaModulosNiveisInstrucao, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+        Dim PKCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, Duracao, FKSistemaEnsino, FKNivelEnsino, ListaDisciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
         ' This must run after CriaNovoCurso because it needs the new PKCurso. With the arguments
         ' from ChildRun it sets AreaFormacaoUFCD = '727', CodigoReferenciaUFCD = '727366',

@@ -71,7 +71,7 @@ Friend Class Prof_2012529
     ''' </summary>
     Private Sub CriaNovoCursoInterpretacaoAnimacaoCircense(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
 
-        Dim cursos As List(Of String)
+        Dim Disciplinas As List(Of String)
         Dim PKModulosPorDisciplina As List(Of Integer)
         Dim PKModulosDisciplina As Dictionary(Of Integer, List(Of Integer))
         ' Receives the PK_Curso returned by CriaNovoCurso. That key is the target of the tagging
@@ -117,10 +117,10 @@ Friend Class Prof_2012529
 
             '########################## A Não Corrigir ######################################
             'Criação Do Curso E Disciplinas Respectivas
-            cursos = New List(Of String)
+            Disciplinas = New List(Of String)
 
             'Cursos
-            cursos.Add("578" & "#" & 1 & "#" & 320 & "##" & 13)       'Técnico(a) De Apoio Ao Círculo
+            Disciplinas.Add("578" & "#" & 1 & "#" & 320 & "##" & 13)       'Técnico(a) De Apoio Ao Círculo
 
             '_____________Disciplinas________________
             ' Técnico(A) De Apoio Ao Círculo 
@@ -139,12 +139,12 @@ Friend Class Prof_2012529
             ' discipline below assigns a new List instead of clearing and refilling the previous
             ' one, which would change entries already added.
             PKModulosDisciplina = New Dictionary(Of Integer, List(Of Integer))
-            ' Each key must equal the first "#" field of the matching cursos entry. Dictionary.Add
+            ' Each key must equal the first "#" field of the matching Disciplinas entry. Dictionary.Add
             ' throws on a duplicate key, so a discipline code may appear only once per course.
             PKModulosDisciplina.Add(578, PKModulosPorDisciplina)
             ' *********** **************************
             'Direccao Tecnica
-            cursos.Add("399" & "#" & 2 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("399" & "#" & 2 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Tecnica
             PKModulosPorDisciplina = New List(Of Integer) From {
                     89, 90, 91, 92, 93, 94, 95, 96, 97
@@ -152,7 +152,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(399, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 1
-            cursos.Add("331" & "#" & 3 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("331" & "#" & 3 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 1
             PKModulosPorDisciplina = New List(Of Integer) From {
                     98, 99, 100, 101, 102, 103, 104, 105, 106
@@ -160,7 +160,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(331, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 2
-            cursos.Add("274" & "#" & 4 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("274" & "#" & 4 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 2
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010),
@@ -175,11 +175,11 @@ Friend Class Prof_2012529
                 }
             PKModulosDisciplina.Add(274, PKModulosPorDisciplina)
 
-            ' Each cursos entry is fields joined by "#". The second field is a running position, 1
+            ' Each Disciplinas entry is fields joined by "#". The second field is a running position, 1
             ' to 20 with no gaps in this course. "##" leaves the fourth field empty. For example
             ' "17#5#220#21#13" fills all five fields, while "578#1#320##13" leaves field four
             ' blank.
-            cursos.Add("17" & "#" & 5 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("17" & "#" & 5 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 3
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001),
@@ -195,7 +195,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(17, PKModulosPorDisciplina)
             '---------------------------------------------
             'Direccao Técnica Vertente 4
-            cursos.Add("401" & "#" & 6 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("401" & "#" & 6 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 4
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325),
@@ -208,7 +208,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(401, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 5
-            cursos.Add("333" & "#" & 7 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("333" & "#" & 7 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 5
             PKModulosPorDisciplina = New List(Of Integer) From {
                    Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331),
@@ -221,7 +221,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(333, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 6
-            cursos.Add("275" & "#" & 8 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("275" & "#" & 8 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 6
             PKModulosPorDisciplina = New List(Of Integer) From {
                    Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343),
@@ -234,7 +234,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(275, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 7
-            cursos.Add("20" & "#" & 9 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("20" & "#" & 9 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 7
             PKModulosPorDisciplina = New List(Of Integer) From {
                   Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337),
@@ -248,7 +248,7 @@ Friend Class Prof_2012529
             '############################################################################
 
             '- Mestres do Comércio e da Hospitalidade
-            cursos.Add("63" & "#" & 10 & "#" & 220 & "##" & 13)       ' Mestres do Comércio e da Hospitalidade
+            Disciplinas.Add("63" & "#" & 10 & "#" & 220 & "##" & 13)       ' Mestres do Comércio e da Hospitalidade
             '___________Disciplinas________________
             ' Mestres do Comércio e da Hospitalidade
             PKModulosPorDisciplina = New List(Of Integer) From {
@@ -260,7 +260,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(63, PKModulosPorDisciplina)
 
             'Orientador(a) Para Actividades De Tempos Livres
-            cursos.Add("810" & "#" & 11 & "#" & 100 & "##" & 13)       '' Orientador(a) Para Actividades De Tempos Livres
+            Disciplinas.Add("810" & "#" & 11 & "#" & 100 & "##" & 13)       '' Orientador(a) Para Actividades De Tempos Livres
             '___________Disciplinas________________
             ' Orientador(a) Para Actividades De Tempos Livres
             PKModulosPorDisciplina = New List(Of Integer) From {
@@ -271,7 +271,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(810, PKModulosPorDisciplina)
 
             'AJUDANTE DE ACÇÃO DIRECTA 
-            cursos.Add("241" & "#" & 12 & "#" & 140 & "##" & 13)             'Ajudante de Acção Directa
+            Disciplinas.Add("241" & "#" & 12 & "#" & 140 & "##" & 13)             'Ajudante de Acção Directa
             'Ajudante de Acção Directa 
             PKModulosPorDisciplina = New List(Of Integer) From {
                     113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125
@@ -282,7 +282,7 @@ Friend Class Prof_2012529
             ' PÓS-SECUNDÁRIO
 
             'Málhas Pedagógicas de Teatro HTP
-            cursos.Add("376" & "#" & 13 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("376" & "#" & 13 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
             'Teatro HTP
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5019), _
@@ -295,7 +295,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(376, PKModulosPorDisciplina)
 
             'Criar Espectáculos Circenses
-            cursos.Add("870" & "#" & 14 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("870" & "#" & 14 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
             'Criar Espectáculos Circenses
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5029), Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5030), _
@@ -306,7 +306,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(870, PKModulosPorDisciplina)
 
             ' CURSO DE TEATRO - 4 
-            cursos.Add("228" & "#" & 15 & "#" & 100 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("228" & "#" & 15 & "#" & 100 & "##" & 6)        ' Formador(a) Ocupacional
             'CURSO DE TEATRO
             PKModulosPorDisciplina = New List(Of Integer)
             ' These modules must be created before the lookups in the next list. Each fifth
@@ -329,28 +329,28 @@ Friend Class Prof_2012529
             ' is written. The four curricular modules created above remain in place, and the next
             ' run finds no course and reaches this point again.
             If (pkDisciplinaEstetica = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaEstetica & "#" & 16 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaEstetica & "#" & 16 & "#" & 0 & "##" & 14)
             ' Transversal disciplines carry an empty module list rather than no entry, so every
-            ' cursos line has a dictionary key.
+            ' Disciplinas line has a dictionary key.
             PKModulosDisciplina.Add(pkDisciplinaEstetica, New List(Of Integer))
 
             ' Each check runs only after the previous discipline was added. The positions stay 16
             ' to 19 in sequence whenever the course is created at all.
             If (pkDisciplinaTIC = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaTIC & "#" & 17 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaTIC & "#" & 17 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaTIC, New List(Of Integer))
 
             If (pkDisciplinaProteccao = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaProteccao & "#" & 18 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaProteccao & "#" & 18 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaProteccao, New List(Of Integer))
 
             If (pkDisciplinaSegHigSaude = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaSegHigSaude & "#" & 19 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaSegHigSaude & "#" & 19 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaSegHigSaude, New List(Of Integer))
 
             ' Position 20 closes the sequence. Its three modules are the transversal ones resolved
             ' at the top of the method.
-            cursos.Add("323" & "#" & 20 & "#" & 600 & "##" & 14)
+            Disciplinas.Add("323" & "#" & 20 & "#" & 600 & "##" & 14)
             'UFCD Transversal Empreendedorismo
             'UFCD Transversal Plano de Carreira
             'UFCD Transversal Gestão
@@ -363,7 +363,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(323, PKModulosPorDisciplina)
 
             '########################## A Não Corrigir ######################################
-            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
             'Acrescenta a UFCD
             strSql = "UPDATE C_Curso SET " & _
@@ -391,7 +391,7 @@ Friend Class Prof_2012529
     ''' </summary>
     Private Sub CriaNovoCursoCenografiaFigurinosAderecos(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
 
-        Dim cursos As List(Of String)
+        Dim Disciplinas As List(Of String)
         Dim PKModulosPorDisciplina As List(Of Integer)
         Dim PKModulosDisciplina As Dictionary(Of Integer, List(Of Integer))
         Dim PKCurso As Integer = 0
@@ -430,10 +430,10 @@ Friend Class Prof_2012529
 
             '########################## A Não Corrigir ######################################
             'Criação Do Curso E Disciplinas Respectivas
-            cursos = New List(Of String)
+            Disciplinas = New List(Of String)
 
             'Cursos
-            cursos.Add("578" & "#" & 1 & "#" & 320 & "##" & 13)       'Técnico(a) De Apoio Ao Círculo
+            Disciplinas.Add("578" & "#" & 1 & "#" & 320 & "##" & 13)       'Técnico(a) De Apoio Ao Círculo
 
             '_____________Disciplinas________________
             ' Técnico(A) De Apoio Ao Círculo 
@@ -454,7 +454,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(578, PKModulosPorDisciplina)
             ' *********** **************************
             'Direccao Tecnica
-            cursos.Add("399" & "#" & 2 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("399" & "#" & 2 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Tecnica
             PKModulosPorDisciplina = New List(Of Integer) From {
                     89, 90, 91, 92, 93, 94, 95, 96, 97
@@ -462,7 +462,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(399, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 1
-            cursos.Add("331" & "#" & 3 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("331" & "#" & 3 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 1
             PKModulosPorDisciplina = New List(Of Integer) From {
                     98, 99, 100, 101, 102, 103, 104, 105, 106
@@ -470,7 +470,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(331, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 2
-            cursos.Add("274" & "#" & 4 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("274" & "#" & 4 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 2
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010),
@@ -486,7 +486,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(274, PKModulosPorDisciplina)
 
             ' The first "#" field, 17, must equal the dictionary key added after its module list.
-            cursos.Add("17" & "#" & 5 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("17" & "#" & 5 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 3
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001),
@@ -502,7 +502,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(17, PKModulosPorDisciplina)
             '---------------------------------------------
             'Direccao Técnica Vertente 4
-            cursos.Add("401" & "#" & 6 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("401" & "#" & 6 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 4
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325),
@@ -515,7 +515,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(401, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 5
-            cursos.Add("333" & "#" & 7 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("333" & "#" & 7 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 5
             PKModulosPorDisciplina = New List(Of Integer) From {
                    Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331),
@@ -528,7 +528,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(333, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 6
-            cursos.Add("275" & "#" & 8 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("275" & "#" & 8 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 6
             PKModulosPorDisciplina = New List(Of Integer) From {
                    Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343),
@@ -541,7 +541,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(275, PKModulosPorDisciplina)
 
             'Direccao Técnica Vertente 7
-            cursos.Add("20" & "#" & 9 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
+            Disciplinas.Add("20" & "#" & 9 & "#" & 220 & "#" & 21 & "#" & 13)         'Direção Técnica
             'Direccao Técnica Vertente 7
             PKModulosPorDisciplina = New List(Of Integer) From {
                   Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337),
@@ -555,7 +555,7 @@ Friend Class Prof_2012529
             '############################################################################
 
             '- Mestres do Comércio e da Hospitalidade
-            cursos.Add("63" & "#" & 10 & "#" & 220 & "##" & 13)       ' Mestres do Comércio e da Hospitalidade
+            Disciplinas.Add("63" & "#" & 10 & "#" & 220 & "##" & 13)       ' Mestres do Comércio e da Hospitalidade
             '___________Disciplinas________________
             ' Mestres do Comércio e da Hospitalidade
             PKModulosPorDisciplina = New List(Of Integer) From {
@@ -564,7 +564,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(63, PKModulosPorDisciplina)
 
             'Orientador(a) Para Actividades De Tempos Livres
-            cursos.Add("810" & "#" & 11 & "#" & 100 & "##" & 13)       '' Orientador(a) Para Actividades De Tempos Livres
+            Disciplinas.Add("810" & "#" & 11 & "#" & 100 & "##" & 13)       '' Orientador(a) Para Actividades De Tempos Livres
             '___________Disciplinas________________
             ' Orientador(a) Para Actividades De Tempos Livres
             PKModulosPorDisciplina = New List(Of Integer) From {
@@ -575,7 +575,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(810, PKModulosPorDisciplina)
 
             'AJUDANTE DE ACÇÃO DIRECTA 
-            cursos.Add("241" & "#" & 12 & "#" & 140 & "##" & 13)             'Ajudante de Acção Directa
+            Disciplinas.Add("241" & "#" & 12 & "#" & 140 & "##" & 13)             'Ajudante de Acção Directa
             'Ajudante de Acção Directa 
             PKModulosPorDisciplina = New List(Of Integer) From {
                     113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125
@@ -585,7 +585,7 @@ Friend Class Prof_2012529
             ' PÓS-SECUNDÁRIO
 
             'Málhas Pedagógicas de Teatro HTP
-            cursos.Add("376" & "#" & 13 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("376" & "#" & 13 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
             'Teatro HTP
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5019), _
@@ -598,7 +598,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(376, PKModulosPorDisciplina)
 
             'Criar Espectáculos Circenses
-            cursos.Add("354" & "#" & 14 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("354" & "#" & 14 & "#" & 200 & "##" & 6)        ' Formador(a) Ocupacional
             'Criar Espectáculos Circenses
             PKModulosPorDisciplina = New List(Of Integer) From {
                     Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929), Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1930), _
@@ -611,7 +611,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(354, PKModulosPorDisciplina)
 
             ' DESIGN DE PAIXÃO
-            cursos.Add("461" & "#" & 15 & "#" & 100 & "##" & 6)        ' Formador(a) Ocupacional
+            Disciplinas.Add("461" & "#" & 15 & "#" & 100 & "##" & 6)        ' Formador(a) Ocupacional
             'Design de Paixão
             PKModulosPorDisciplina = New List(Of Integer) From {
                     20, 21, 22, 23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33, 34, 35
@@ -623,24 +623,24 @@ Friend Class Prof_2012529
             ' As in the other course, a transversal discipline that resolves to 0 ends the method
             ' before any course row is written. The next run tries again.
             If (pkDisciplinaEstetica = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaEstetica & "#" & 16 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaEstetica & "#" & 16 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaEstetica, New List(Of Integer))
 
             If (pkDisciplinaTIC = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaTIC & "#" & 17 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaTIC & "#" & 17 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaTIC, New List(Of Integer))
 
             If (pkDisciplinaProteccao = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaProteccao & "#" & 18 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaProteccao & "#" & 18 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaProteccao, New List(Of Integer))
 
             If (pkDisciplinaSegHigSaude = 0) Then Exit Sub
-            cursos.Add(pkDisciplinaSegHigSaude & "#" & 19 & "#" & 0 & "##" & 14)
+            Disciplinas.Add(pkDisciplinaSegHigSaude & "#" & 19 & "#" & 0 & "##" & 14)
             PKModulosDisciplina.Add(pkDisciplinaSegHigSaude, New List(Of Integer))
 
             ' Position 20 with discipline 323 is shared by both courses. Its three modules are
             ' resolved before the existence check.
-            cursos.Add("323" & "#" & 20 & "#" & 600 & "##" & 14)
+            Disciplinas.Add("323" & "#" & 20 & "#" & 600 & "##" & 14)
             'UFCD Transversal Empreendedorismo
             'UFCD Transversal Plano de Carreira
             'UFCD Transversal Gestão
@@ -652,7 +652,7 @@ Friend Class Prof_2012529
             PKModulosDisciplina.Add(323, PKModulosPorDisciplina)
 
             '########################## A Não Corrigir ######################################
-            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, cursos, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+            PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, PKModulosDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
             'Acrescenta a UFCD
             strSql = "UPDATE C_Curso SET " & _

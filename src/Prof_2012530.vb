@@ -52,7 +52,7 @@ Friend Class Prof_2012530
         ' Maps each discipline key to its module IDs. The key must match the first field of that
         ' discipline's entry in listaDisciplinas, whose second field is its position, running 1 to
         ' 20 in insertion order.
-        Dim listaPeriodos As New Dictionary(Of Integer, List(Of Integer))
+        Dim modulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim i = 0
 
         Dim nomeNovoCurso As String = "Técnico de Desenho Gráfico 3D (A Partir De 2017/2018)"
@@ -105,10 +105,10 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        listaPeriodos.Add(578, listaModulos)
+        modulosPorDisciplina.Add(578, listaModulos)
 
         listaDisciplinas.Add("399#2#220#21#13")
-        ' A new list is created for each discipline because listaPeriodos keeps a reference to the
+        ' A new list is created for each discipline because modulosPorDisciplina keeps a reference to the
         ' previous one, so clearing and reusing it would empty the modules already stored.
         listaModulos = New List(Of Integer)
         With listaModulos
@@ -122,7 +122,7 @@ Friend Class Prof_2012530
             .Add(96)
             .Add(97)
         End With
-        listaPeriodos.Add(399, listaModulos)
+        modulosPorDisciplina.Add(399, listaModulos)
 
 
         listaDisciplinas.Add("331#3#220#21#13")
@@ -138,7 +138,7 @@ Friend Class Prof_2012530
             .Add(105)
             .Add(106)
         End With
-        listaPeriodos.Add(331, listaModulos)
+        modulosPorDisciplina.Add(331, listaModulos)
 
 
         listaDisciplinas.Add("274#4#220#21#13")
@@ -154,7 +154,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        listaPeriodos.Add(274, listaModulos)
+        modulosPorDisciplina.Add(274, listaModulos)
 
 
         listaDisciplinas.Add("17#5#220#21#13")
@@ -170,7 +170,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
-        listaPeriodos.Add(17, listaModulos)
+        modulosPorDisciplina.Add(17, listaModulos)
 
         listaDisciplinas.Add("401#6#220#21#13")
         listaModulos = New List(Of Integer)
@@ -182,7 +182,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        listaPeriodos.Add(401, listaModulos)
+        modulosPorDisciplina.Add(401, listaModulos)
 
         listaDisciplinas.Add("333#7#220#21#13")
         listaModulos = New List(Of Integer)
@@ -194,7 +194,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
-        listaPeriodos.Add(333, listaModulos)
+        modulosPorDisciplina.Add(333, listaModulos)
 
         listaDisciplinas.Add("275#8#220#21#13")
         listaModulos = New List(Of Integer)
@@ -206,7 +206,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        listaPeriodos.Add(275, listaModulos)
+        modulosPorDisciplina.Add(275, listaModulos)
 
         listaDisciplinas.Add("20#9#220#21#13")
         listaModulos = New List(Of Integer)
@@ -218,7 +218,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
-        listaPeriodos.Add(20, listaModulos)
+        modulosPorDisciplina.Add(20, listaModulos)
 
 
         listaDisciplinas.Add("63#10#220##13")
@@ -231,7 +231,7 @@ Friend Class Prof_2012530
             .Add(111)
             .Add(112)
         End With
-        listaPeriodos.Add(63, listaModulos)
+        modulosPorDisciplina.Add(63, listaModulos)
 
 
         listaDisciplinas.Add("810#11#100##13")
@@ -244,7 +244,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
-        listaPeriodos.Add(810, listaModulos)
+        modulosPorDisciplina.Add(810, listaModulos)
 
 
         listaDisciplinas.Add("241#12#140##13")
@@ -267,7 +267,7 @@ Friend Class Prof_2012530
             .Add(128)
             .Add(125)
         End With
-        listaPeriodos.Add(241, listaModulos)
+        modulosPorDisciplina.Add(241, listaModulos)
 
 
         listaDisciplinas.Add("354#13#200##6")
@@ -281,7 +281,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        listaPeriodos.Add(354, listaModulos)
+        modulosPorDisciplina.Add(354, listaModulos)
 
 
         listaDisciplinas.Add("376#14#200##6")
@@ -298,7 +298,7 @@ Friend Class Prof_2012530
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1944))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5148))
         End With
-        listaPeriodos.Add(376, listaModulos)
+        modulosPorDisciplina.Add(376, listaModulos)
 
 
         listaDisciplinas.Add("461#15#100##6")
@@ -321,7 +321,7 @@ Friend Class Prof_2012530
             .Add(34)
             .Add(35)
         End With
-        listaPeriodos.Add(461, listaModulos)
+        modulosPorDisciplina.Add(461, listaModulos)
 
 
         ' A missing generic discipline stops the method before anything is written, so no course
@@ -332,19 +332,19 @@ Friend Class Prof_2012530
         listaDisciplinas.Add(FK_DisciplinaFormacao & "#16#0##14")
         ' Dictionary.Add throws on a duplicate key, so each looked-up discipline key must differ
         ' from every other key added here.
-        listaPeriodos.Add(FK_DisciplinaFormacao, New List(Of Integer))
+        modulosPorDisciplina.Add(FK_DisciplinaFormacao, New List(Of Integer))
 
         If FK_DisciplinaFormacao0910 = 0 Then Exit Sub
         listaDisciplinas.Add(FK_DisciplinaFormacao0910 & "#17#0##14")
-        listaPeriodos.Add(FK_DisciplinaFormacao0910, New List(Of Integer))
+        modulosPorDisciplina.Add(FK_DisciplinaFormacao0910, New List(Of Integer))
 
         If FK_DisciplinaFormacao1113 = 0 Then Exit Sub
         listaDisciplinas.Add(FK_DisciplinaFormacao1113 & "#18#0##14")
-        listaPeriodos.Add(FK_DisciplinaFormacao1113, New List(Of Integer))
+        modulosPorDisciplina.Add(FK_DisciplinaFormacao1113, New List(Of Integer))
 
         If FK_FormacaoTecnicaEspecifica = 0 Then Exit Sub
         listaDisciplinas.Add(FK_FormacaoTecnicaEspecifica & "#19#0##14")
-        listaPeriodos.Add(FK_FormacaoTecnicaEspecifica, New List(Of Integer))
+        modulosPorDisciplina.Add(FK_FormacaoTecnicaEspecifica, New List(Of Integer))
 
 
         listaDisciplinas.Add("323#20#600##14")
@@ -354,12 +354,12 @@ Friend Class Prof_2012530
             .Add(FK_ModLivre25)
             .Add(FK_ModLivre26)
         End With
-        listaPeriodos.Add(323, listaModulos)
+        modulosPorDisciplina.Add(323, listaModulos)
 
 
         ' Returns the new course's PK, which the UPDATE below targets. The reference code is
         ' passed here and also written again by that UPDATE.
-        pkNovoCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeNovoCurso, anoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, listaDisciplinas, listaPeriodos, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+        pkNovoCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeNovoCurso, anoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, listaDisciplinas, modulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
         ' With the values from ChildRun this sets AreaFormacaoUFCD = '213', CodigoReferenciaUFCD =
         ' '213375' and CodigoInternoCurso = 90117. The first two are written as quoted text, the

@@ -48,9 +48,9 @@ Friend Class Prof_2012544
     End Sub
 
     Private Sub CriaNovoCursoTecnicoMultimedia(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
-        Dim InfoAnos As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim IDsModulos As New List(Of Integer)
-        Dim IDsDisciplinas As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         ' These five values both define the existence check below and are passed to CriaNovoCurso.
         ' Change them in one place only and the check misses the course, so each run creates
         ' another copy.
@@ -81,10 +81,10 @@ Friend Class Prof_2012544
             Exit Sub
         End If
 
-        'Preenche InfoAnos(0,1,2,3,4...). Cada elemento do array vai ser uma disciplina
+        'Preenche Disciplinas(0,1,2,3,4...). Cada elemento do array vai ser uma disciplina
 
         'MATEMÁTICAS PARA ESTUDOS SUPERIORES
-        InfoAnos.Add("578#1#320##13")
+        Disciplinas.Add("578#1#320##13")
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086)) '(Tema 1)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087)) '(Tema 2)
@@ -98,10 +98,10 @@ Friend Class Prof_2012544
         End With
         ' Dictionary.Add throws on a duplicate key, so every subject key, including the looked-up
         ' PAP, PCE, OIT and IPRO keys, must differ from the others.
-        IDsDisciplinas.Add(578, IDsModulos)
+        ModulosPorDisciplina.Add(578, IDsModulos)
 
         'GEOMETRIA DESCRITIVA A
-        InfoAnos.Add("399#2#220#21#13")
+        Disciplinas.Add("399#2#220#21#13")
         ' A new list is needed for each subject, because the dictionary keeps a reference to the
         ' list object. Adding to the previous list would put these modules under the previous
         ' subject.
@@ -119,10 +119,10 @@ Friend Class Prof_2012544
             .Add(96) '(Tema 8)
             .Add(97) '(Tema 9)
         End With
-        IDsDisciplinas.Add(399, IDsModulos)
+        ModulosPorDisciplina.Add(399, IDsModulos)
 
         'DESENHO
-        InfoAnos.Add("331#3#220#21#13")
+        Disciplinas.Add("331#3#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(98) '(Tema 1)
@@ -135,10 +135,10 @@ Friend Class Prof_2012544
             .Add(105) '(Tema 8)
             .Add(106) '(Tema 9)
         End With
-        IDsDisciplinas.Add(331, IDsModulos)
+        ModulosPorDisciplina.Add(331, IDsModulos)
 
         'FÍSICA & QUÍMICA
-        InfoAnos.Add("274#4#220#21#13")
+        Disciplinas.Add("274#4#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010)) '(Tema 1)
@@ -151,10 +151,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017)) '(Tema 8)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018)) '(Tema 9)
         End With
-        IDsDisciplinas.Add(274, IDsModulos)
+        ModulosPorDisciplina.Add(274, IDsModulos)
 
         'MATEMÁTICA
-        InfoAnos.Add("17#5#220#21#13")
+        Disciplinas.Add("17#5#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001)) '(Tema 1)
@@ -167,10 +167,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008)) '(Tema 8)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009)) '(Tema 9)
         End With
-        IDsDisciplinas.Add(17, IDsModulos)
+        ModulosPorDisciplina.Add(17, IDsModulos)
 
         'INGLÊS
-        InfoAnos.Add("401#6#220#21#13")
+        Disciplinas.Add("401#6#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325)) '(Tema 1)
@@ -180,10 +180,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329)) '(Tema 5)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330)) '(Tema 6)
         End With
-        IDsDisciplinas.Add(401, IDsModulos)
+        ModulosPorDisciplina.Add(401, IDsModulos)
 
         'PRODUÇÃO ATIVIDADES DIGITAIS
-        InfoAnos.Add("333#7#220#21#13")
+        Disciplinas.Add("333#7#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331)) '(Tema 1)
@@ -193,10 +193,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335)) '(Tema 5)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336)) '(Tema 6)
         End With
-        IDsDisciplinas.Add(333, IDsModulos)
+        ModulosPorDisciplina.Add(333, IDsModulos)
 
         'PRÁTICAS ADITIVAS DIGITAIS
-        InfoAnos.Add("275#8#220#21#13")
+        Disciplinas.Add("275#8#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343)) '(Tema 1)
@@ -206,10 +206,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347)) '(Tema 5)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348)) '(Tema 6)
         End With
-        IDsDisciplinas.Add(275, IDsModulos)
+        ModulosPorDisciplina.Add(275, IDsModulos)
 
         'PROCESSOS INFOGRÁFICOS
-        InfoAnos.Add("20#9#220#21#13")
+        Disciplinas.Add("20#9#220#21#13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337)) '(Tema 1)
@@ -219,10 +219,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341)) '(Tema 5)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342)) '(Tema 6)
         End With
-        IDsDisciplinas.Add(20, IDsModulos)
+        ModulosPorDisciplina.Add(20, IDsModulos)
 
         'INFORMAÇÃO
-        InfoAnos.Add("63#10#220##13")
+        Disciplinas.Add("63#10#220##13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(107) '(Tema 1)
@@ -232,10 +232,10 @@ Friend Class Prof_2012544
             .Add(111) '(Tema 5)
             .Add(112) '(Tema 6)
         End With
-        IDsDisciplinas.Add(63, IDsModulos)
+        ModulosPorDisciplina.Add(63, IDsModulos)
 
         'ENSINO RECORRENTE ESTÉTICÓ
-        InfoAnos.Add("810#11#100##13")
+        Disciplinas.Add("810#11#100##13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929)) '(Tema 1)
@@ -245,10 +245,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933)) '(Tema 5)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934)) '(Tema 6)
         End With
-        IDsDisciplinas.Add(810, IDsModulos)
+        ModulosPorDisciplina.Add(810, IDsModulos)
 
         'PROJETO ATIVIDADES MULTIMÉDIA
-        InfoAnos.Add("241#12#140##13")
+        Disciplinas.Add("241#12#140##13")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             ' List keeps the order of adding, so module 125 is passed after 128.
@@ -269,10 +269,10 @@ Friend Class Prof_2012544
             .Add(128)
             .Add(125)
         End With
-        IDsDisciplinas.Add(241, IDsModulos)
+        ModulosPorDisciplina.Add(241, IDsModulos)
 
         'EMPREENDIMENTO EMPRESARIAL
-        InfoAnos.Add("376#13#200##6")
+        Disciplinas.Add("376#13#200##6")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5019)) '(Tema 1)
@@ -286,10 +286,10 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1944)) '(Tema 9)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5148)) '(Tema 10)
         End With
-        IDsDisciplinas.Add(376, IDsModulos)
+        ModulosPorDisciplina.Add(376, IDsModulos)
 
         'APTIDÃO DIGITAL - OP 11
-        InfoAnos.Add("461#14#200##6")
+        Disciplinas.Add("461#14#200##6")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(20) '(Tema 1)
@@ -309,10 +309,10 @@ Friend Class Prof_2012544
             .Add(34) '(Tema 15)
             .Add(35) '(Tema 16)
         End With
-        IDsDisciplinas.Add(461, IDsModulos)
+        ModulosPorDisciplina.Add(461, IDsModulos)
 
         'PSICOLOGIA
-        InfoAnos.Add("314#15#100##6")
+        Disciplinas.Add("314#15#100##6")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) '(Tema 1)
@@ -329,42 +329,42 @@ Friend Class Prof_2012544
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883)) '(Tema 12)
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884)) '(Tema 13)
         End With
-        IDsDisciplinas.Add(314, IDsModulos)
+        ModulosPorDisciplina.Add(314, IDsModulos)
 
         'PAP
         If pkPAP = 0 Then Exit Sub
         ' The order field continues at 16 after the fifteen fixed subjects above.
-        InfoAnos.Add(pkPAP & "#16#0##14")
-        IDsDisciplinas.Add(pkPAP, New List(Of Integer)) 'Sem módulos
+        Disciplinas.Add(pkPAP & "#16#0##14")
+        ModulosPorDisciplina.Add(pkPAP, New List(Of Integer)) 'Sem módulos
 
         'PCE
         If pkPCE = 0 Then Exit Sub
-        InfoAnos.Add(pkPCE & "#17#0##14")
-        IDsDisciplinas.Add(pkPCE, New List(Of Integer)) 'Disciplina sem Referencial
+        Disciplinas.Add(pkPCE & "#17#0##14")
+        ModulosPorDisciplina.Add(pkPCE, New List(Of Integer)) 'Disciplina sem Referencial
 
         'OIT
         If pkOIT = 0 Then Exit Sub
-        InfoAnos.Add(pkOIT & "#18#0##14")
-        IDsDisciplinas.Add(pkOIT, New List(Of Integer)) 'Disciplina sem Referencial
+        Disciplinas.Add(pkOIT & "#18#0##14")
+        ModulosPorDisciplina.Add(pkOIT, New List(Of Integer)) 'Disciplina sem Referencial
 
         'IPRO
         If pkIPRO = 0 Then Exit Sub
-        InfoAnos.Add(pkIPRO & "#19#0##14")
-        IDsDisciplinas.Add(pkIPRO, New List(Of Integer)) 'Disciplina sem Referencial
+        Disciplinas.Add(pkIPRO & "#19#0##14")
+        ModulosPorDisciplina.Add(pkIPRO, New List(Of Integer)) 'Disciplina sem Referencial
 
         ' Subject 323 gets only the three integration modules looked up at the start.
-        InfoAnos.Add("323#20#600##14")
+        Disciplinas.Add("323#20#600##14")
         IDsModulos = New List(Of Integer)
         With IDsModulos
             .Add(pkFORIntegracao_Op1)
             .Add(pkFORIntegracao_Op2)
             .Add(pkFORIntegracaoLOC_Med_Sup)
         End With
-        IDsDisciplinas.Add(323, IDsModulos)
+        ModulosPorDisciplina.Add(323, IDsModulos)
 
         ' CriaNovoCurso returns the new course's key, and the UPDATE below targets that key. If no
         ' row has that key, the UPDATE changes nothing.
-        PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, InfoAnos, IDsDisciplinas, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, Nome, AnoInicial, duracao, pkSistemaEnsino, pkNivelEnsino, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         ' With the values from ChildRun this sets AreaFormacaoUFCD = '213', CodigoReferenciaUFCD =
         ' '213006' and CodigoInternoCurso = 90123. The two integers are written as quoted text.

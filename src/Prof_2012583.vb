@@ -52,7 +52,7 @@ Friend Class Prof_2012583
         ' One '#'-separated entry per discipline, with five fields each. The first field is always
         ' the discipline ID that also keys _disciplinaIDs, and the second runs from 1 to 20 in the
         ' order the entries are added. Both collections go to CriaNovoCurso together.
-        Dim listOfString As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim listOfint As New List(Of Int32)
         ' Keyed by discipline ID. Add throws ArgumentException on a repeated key, so no discipline
         ' may appear twice in one course. That includes the IDs returned further down by
@@ -96,7 +96,7 @@ Friend Class Prof_2012583
 
         'ANO Letivo - Añte-Pre-Escolar (578) 
         '*disciplina Básica (1292**) -> 578 (48 mod) - 300 horas
-        listOfString.Add("578#1#320##13") '2021
+        Disciplinas.Add("578#1#320##13") '2021
         ' These are module IDs added directly, with no lookup by internal code, so modules with
         ' exactly these IDs must already exist.
         With listOfint
@@ -118,7 +118,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(578, listOfint)
 
         ' 1ºano -> Disciplinas Gerais: Técnicas de Ouvido Básico (1377**) (100 périodos * 1,20 = 120,0 aulas de 50 minutos * 168 horas)
-        listOfString.Add("401#2#220#21#13") '2021
+        Disciplinas.Add("401#2#220#21#13") '2021
         ' A fresh list is needed for each discipline because the dictionary keeps a reference to
         ' the list object. Clearing and refilling the same list would also change every entry
         ' already added.
@@ -134,7 +134,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(401, listOfint)
         'Disciplinas Gerais: Técnicas de Leitura à Primeira Vista (1375**) (33 periodos *1,20 = 100 aulas de 50 minutos)
-        listOfString.Add("333#3#220#21#13")   '2021
+        Disciplinas.Add("333#3#220#21#13")   '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -147,7 +147,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(333, listOfint)
         'Disciplinas Gerais: Miniétodo de Treino Tonal de Ouvido (1374**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
-        listOfString.Add("275#4#220#21#13") '2021
+        Disciplinas.Add("275#4#220#21#13") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -160,7 +160,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(275, listOfint)
         'Disciplinas Gerais: Miniétodo de Treino Modal de Ouvido (1373**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
-        listOfString.Add("20#5#220#21#13") '2021
+        Disciplinas.Add("20#5#220#21#13") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -174,7 +174,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(20, listOfint)
 
         '2ºano-> Disciplinas Gerais: Técnicas de Ouvido Intermédia (1378**) (100 périodos * 1,20 = 120,0 aulas de 50 minutos * 168 horas)
-        listOfString.Add("399#6#220#21#13")  '2021
+        Disciplinas.Add("399#6#220#21#13")  '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -190,7 +190,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(399, listOfint)
         'Disciplinas Gerais: Técnicas de Leitura à Primeira Vista Intermédia (1376**) (33 periodos *1,20 = 100 aulas de 50 minutos)
-        listOfString.Add("331#7#220#21#13")    '2021
+        Disciplinas.Add("331#7#220#21#13")    '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -207,7 +207,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(331, listOfint)
         'Disciplinas Gerais: Miniétodo de Treino Tonal de Ouvido Intermédio (1374**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
-        listOfString.Add("274#8#220#21#13") '2021
+        Disciplinas.Add("274#8#220#21#13") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -226,7 +226,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(274, listOfint)
         'Disciplinas Gerais: Miniétodo de Treino Modal de Ouvido Intermédio (1373**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
-        listOfString.Add("17#9#220#21#13") '2021
+        Disciplinas.Add("17#9#220#21#13") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -244,7 +244,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(17, listOfint)
 
         '3ºano-> Disciplinas SLE: CODA BÁSICO ouvido 1ºano (1922**) (50,00 * 126 hr )
-        listOfString.Add("63#10#220##13") '2021
+        Disciplinas.Add("63#10#220##13") '2021
         listOfint = New List(Of Integer)
         With listOfint
 
@@ -257,7 +257,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(63, listOfint)
         'Disciplinas SLE: Prática Analítica I  (2061) (116,00 * 92,40 hr) Actualiza descriçao
-        listOfString.Add("241#11#140##13") '2021
+        Disciplinas.Add("241#11#140##13") '2021
         listOfint = New List(Of Integer)
         With listOfint
 
@@ -280,7 +280,7 @@ Friend Class Prof_2012583
         End With
         _disciplinaIDs.Add(241, listOfint)
         'Formação para o Trabalho: 1ª Fase FAT para Menores do ensino especialidade (6003**) ( 1 semana a tempo inteiro )
-        listOfString.Add("810#12#100##13") '2021
+        Disciplinas.Add("810#12#100##13") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -295,7 +295,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(810, listOfint)
 
         '3ºano->Disciplinas SLE: Prática Analítica Prática Combinada I (2062) (116,00 * 27,30 hr ) - ACTUALIZA DESCRIÇAO
-        listOfString.Add("376#13#200##6") '2021
+        Disciplinas.Add("376#13#200##6") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -313,7 +313,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(376, listOfint)
 
         '3ºano->Disciplinas SLE: HISTÓRIA DA MÚSICA ATÉ AO BARROCO (928*)  (50,00 * 37,80 hr)
-        listOfString.Add("876#14#150##6") '2021
+        Disciplinas.Add("876#14#150##6") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -330,7 +330,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(876, listOfint)
 
         '3ºano->Disciplinas SLE: ACUSTICA MUSICAL (930*)  (50,00 * 100 hr)
-        listOfString.Add("877#15#150##14") '2021
+        Disciplinas.Add("877#15#150##14") '2021
 
 
         listOfint = New List(Of Integer)
@@ -360,7 +360,7 @@ Friend Class Prof_2012583
             fkdisciplinaAHF = Actualizacoes_Funcoes.CriaNovaDisciplina("Instrumento - Jazz", "Inst. Jz", "")
         End If
         ' The ID is built into the entry text so that the first field matches the key added below.
-        listOfString.Add(fkdisciplinaAHF & "#16#300##14") '2021
+        Disciplinas.Add(fkdisciplinaAHF & "#16#300##14") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -380,7 +380,7 @@ Friend Class Prof_2012583
         If fkdisciplinaAHF = 0 Then
             fkdisciplinaAHF = Actualizacoes_Funcoes.CriaNovaDisciplina("Combo", "Combo", "")
         End If
-        listOfString.Add(fkdisciplinaAHF & "#17#230##14") '2021
+        Disciplinas.Add(fkdisciplinaAHF & "#17#230##14") '2021
         listOfint = New List(Of Integer)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -400,7 +400,7 @@ Friend Class Prof_2012583
         If fkdisciplinaAHF = 0 Then
             fkdisciplinaAHF = Actualizacoes_Funcoes.CriaNovaDisciplina("Orquestra de Jazz e Naipe", "O.J.N.", "")
         End If
-        listOfString.Add(fkdisciplinaAHF & "#18#350##14") '2021
+        Disciplinas.Add(fkdisciplinaAHF & "#18#350##14") '2021
 
         listOfint = New List(Of Integer)
 
@@ -477,7 +477,7 @@ Friend Class Prof_2012583
         If fkdisciplinaAHF = 0 Then
             fkdisciplinaAHF = Actualizacoes_Funcoes.CriaNovaDisciplina("Técnicas de Improvisação", "T. Imp.", "")
         End If
-        listOfString.Add(fkdisciplinaAHF & "#19#300##14") '2021
+        Disciplinas.Add(fkdisciplinaAHF & "#19#300##14") '2021
 
         listOfint = New List(Of Integer)
 
@@ -537,7 +537,7 @@ Friend Class Prof_2012583
         _disciplinaIDs.Add(fkdisciplinaAHF, listOfint)
 
         '3ºano-> Disciplinas Gerais: Projecto Instrumental (1384) (2020)
-        listOfString.Add("323#20#420##14") ' 2021
+        Disciplinas.Add("323#20#420##14") ' 2021
         listOfint = New List(Of Int32)
         With listOfint
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
@@ -550,7 +550,7 @@ Friend Class Prof_2012583
 
         ' Receives both the entry strings and the module lists. CodigoReferenciaUFCD is passed
         ' here and is also written by the UPDATE that follows.
-        Dim NewCursoID As Integer = CriaNovoCurso(NomeProvider, 1, _NomeNovoCurso, _AnoCurso, _duracao, _SistemaEnsino, _NivelEnsino, listOfString, _disciplinaIDs, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", Me._LogVersao)
+        Dim NewCursoID As Integer = CriaNovoCurso(NomeProvider, 1, _NomeNovoCurso, _AnoCurso, _duracao, _SistemaEnsino, _NivelEnsino, Disciplinas, _disciplinaIDs, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", Me._LogVersao)
 
         ' The two UFCD values are written as quoted text, while the internal code and the key are
         ' bare numbers. With the call in ChildRun, this sets AreaFormacaoUFCD = '0',

@@ -63,9 +63,9 @@ Friend Class Prof_2012670
     End Sub
 
     Private Sub CriaNovoCursoTecnicoProdAeroNautMaqCNC(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
-        Dim Modulos As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim DisciplinasEstruturaCurricular As New List(Of Integer)
-        Dim TodosModulos As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
         'variaveis que identificam o curso
@@ -114,7 +114,7 @@ Friend Class Prof_2012670
 
         'MODULOS
         'ano 1
-        Modulos.Add("578" & "#1" & "#320" & "##13")
+        Disciplinas.Add("578" & "#1" & "#320" & "##13")
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
@@ -128,9 +128,9 @@ Friend Class Prof_2012670
         End With
         ' Dictionary.Add throws when the key is already present, so each leading number may be
         ' used only once per course.
-        TodosModulos.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("399" & "#2" & "#220" & "#21" & "#13")
+        Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list is needed for each key because the dictionary keeps a reference to the
         ' list. Refilling the previous list would also change the modules already stored under
         ' 578.
@@ -148,9 +148,9 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        TodosModulos.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("331" & "#3" & "#220" & "#21" & "#13")
+        Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(98)
@@ -172,9 +172,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        TodosModulos.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("274" & "#4" & "#220" & "#21" & "#13")
+        Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -187,9 +187,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        TodosModulos.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("17" & "#5" & "#220" & "#21" & "#13")
+        Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -204,9 +204,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        TodosModulos.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("401" & "#6" & "#220" & "#21" & "#13")
+        Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -216,9 +216,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        TodosModulos.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("333" & "#7" & "#220" & "#21" & "#13")
+        Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -234,9 +234,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        TodosModulos.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("275" & "#8" & "#220" & "#21" & "#13")
+        Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -246,9 +246,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        TodosModulos.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("20" & "#9" & "#220" & "#21" & "#13")
+        Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -264,10 +264,10 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        TodosModulos.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
 
         ' This entry and the next three have four fields, with the empty field before 13.
-        Modulos.Add("63" & "#10" & "#220" & "##13")
+        Disciplinas.Add("63" & "#10" & "#220" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(107)
@@ -277,9 +277,9 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        TodosModulos.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("241" & "#11" & "#140" & "##13")
+        Disciplinas.Add("241" & "#11" & "#140" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(113)
@@ -304,9 +304,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        TodosModulos.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("810" & "#12" & "#100" & "##13")
+        Disciplinas.Add("810" & "#12" & "#100" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -324,10 +324,10 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        TodosModulos.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
 
         ' From this entry on, the last field is 6 instead of 13.
-        Modulos.Add("354" & "#13" & "#200" & "##6")
+        Disciplinas.Add("354" & "#13" & "#200" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929))
@@ -338,11 +338,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        TodosModulos.Add(354, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(354, DisciplinasEstruturaCurricular)
 
         ' The same 461 list appears in the other two courses, but there the third field is 300
         ' instead of 200.
-        Modulos.Add("461" & "#14" & "#200" & "##6")
+        Disciplinas.Add("461" & "#14" & "#200" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(20)
@@ -388,11 +388,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        TodosModulos.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
 
         ' Only this course has a fifteenth entry. The other two courses go from 14 directly to
         ' the placeholder entries numbered 16.
-        Modulos.Add("314" & "#15" & "#100" & "##6")
+        Disciplinas.Add("314" & "#15" & "#100" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -409,7 +409,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884))
         End With
-        TodosModulos.Add(314, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(314, DisciplinasEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -421,35 +421,35 @@ Friend Class Prof_2012670
         ' Placeholder entries carry an empty list: they add a line to the plan without any
         ' modules. Their key is the looked-up PK, so it must differ from every leading number
         ' used above, or Dictionary.Add throws.
-        Modulos.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
 
         'estagio
         If PKDisciplinaFicticiaEstagio = 0 Then
             Exit Sub
         End If
         ' Same pattern as the entry above, numbered 17.
-        Modulos.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
 
         'local especifico de estagio
         If PKDisciplinaFicticiaLocalEspecifico = 0 Then
             Exit Sub
         End If
         ' Same pattern, numbered 18.
-        Modulos.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
 
         'inscricao
         If PKDisciplinaFicticiaInscricao = 0 Then
             Exit Sub
         End If
         ' Same pattern, numbered 19. This is the last placeholder before the final entry.
-        Modulos.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
 
         'Prova de Avaliacao Final
-        Modulos.Add("323" & "#20" & "#600" & "##14")
+        Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' The final entry, key 323, holds the three IDs resolved at the top of the method, in
         ' the order FCTT, PAP, IHSFS.
         DisciplinasEstruturaCurricular = New List(Of Integer)
@@ -460,10 +460,10 @@ Friend Class Prof_2012670
         End With
         ' This is the last key added before CriaNovoCurso receives both collections. Its
         ' leading number 323 is fixed, unlike the placeholder keys, which come from lookups.
-        TodosModulos.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
-        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Modulos, TodosModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         'actualizar o novo curso com o Código Interno + Código UFCD
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', " &
@@ -484,9 +484,9 @@ Friend Class Prof_2012670
     ''' list, entry 14 has 300 in the third field instead of 200, and there is no entry 15.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoProdAeroNautMontEstrut(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
-        Dim Modulos As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim DisciplinasEstruturaCurricular As New List(Of Integer)
-        Dim TodosModulos As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
         'variaveis que identificam o curso
@@ -532,7 +532,7 @@ Friend Class Prof_2012670
 
         'MODULOS
         'ano 1
-        Modulos.Add("578" & "#1" & "#320" & "##13")
+        Disciplinas.Add("578" & "#1" & "#320" & "##13")
         ' This is the list created at declaration. Every later key gets a new list so that the
         ' stored lists stay separate.
         With DisciplinasEstruturaCurricular
@@ -546,11 +546,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        ' Every leading number in Modulos must be added as a key exactly once, or
+        ' Every leading number in Disciplinas must be added as a key exactly once, or
         ' Dictionary.Add throws.
-        TodosModulos.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("399" & "#2" & "#220" & "#21" & "#13")
+        Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list for each key, because the dictionary holds a reference to each list.
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
@@ -565,9 +565,9 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        TodosModulos.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("331" & "#3" & "#220" & "#21" & "#13")
+        Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(98)
@@ -587,9 +587,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        TodosModulos.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("274" & "#4" & "#220" & "#21" & "#13")
+        Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -602,9 +602,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        TodosModulos.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("17" & "#5" & "#220" & "#21" & "#13")
+        Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -619,9 +619,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        TodosModulos.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("401" & "#6" & "#220" & "#21" & "#13")
+        Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -631,9 +631,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        TodosModulos.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("333" & "#7" & "#220" & "#21" & "#13")
+        Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -649,9 +649,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        TodosModulos.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("275" & "#8" & "#220" & "#21" & "#13")
+        Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -661,9 +661,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        TodosModulos.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("20" & "#9" & "#220" & "#21" & "#13")
+        Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -679,9 +679,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        TodosModulos.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("63" & "#10" & "#220" & "##13")
+        Disciplinas.Add("63" & "#10" & "#220" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(107)
@@ -691,9 +691,9 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        TodosModulos.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("241" & "#11" & "#140" & "##13")
+        Disciplinas.Add("241" & "#11" & "#140" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(113)
@@ -719,9 +719,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        TodosModulos.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("810" & "#12" & "#100" & "##13")
+        Disciplinas.Add("810" & "#12" & "#100" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -739,11 +739,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        TodosModulos.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
 
         ' The 316 list begins with the same thirteen codes as the 314 list of the CNC course
         ' and continues up to 4898.
-        Modulos.Add("316" & "#13" & "#200" & "##6")
+        Disciplinas.Add("316" & "#13" & "#200" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -774,11 +774,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        TodosModulos.Add(316, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(316, DisciplinasEstruturaCurricular)
 
         ' Same modules as entry 14 of the CNC course, with 300 in the third field instead of
         ' 200.
-        Modulos.Add("461" & "#14" & "#300" & "##6")
+        Disciplinas.Add("461" & "#14" & "#300" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(20)
@@ -824,7 +824,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        TodosModulos.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -833,33 +833,33 @@ Friend Class Prof_2012670
             Exit Sub
         End If
         ' The numbering goes from 14 to 16 here, because this course has no entry 15.
-        Modulos.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
+        Disciplinas.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
         ' The key is the looked-up PK and must not equal any leading number used above.
-        TodosModulos.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
 
         'estagio
         If PKDisciplinaFicticiaEstagio = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
 
         'local especifico de estagio
         If PKDisciplinaFicticiaLocalEspecifico = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
 
         'inscricao
         If PKDisciplinaFicticiaInscricao = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
 
         'Prova de Avaliacao Final
-        Modulos.Add("323" & "#20" & "#600" & "##14")
+        Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' Key 323 receives FCTT, PAP and IHSFS, resolved at the top of the method.
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
@@ -867,10 +867,10 @@ Friend Class Prof_2012670
             .Add(PAP)
             .Add(IHSFS)
         End With
-        TodosModulos.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
-        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Modulos, TodosModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         'actualizar o novo curso com o Código Interno + Código UFCD
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', " &
@@ -888,9 +888,9 @@ Friend Class Prof_2012670
     ''' missing placeholder discipline stops the method before anything is written.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoMecatronicaMotociclos(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
-        Dim Modulos As New List(Of String)
+        Dim Disciplinas As New List(Of String)
         Dim DisciplinasEstruturaCurricular As New List(Of Integer)
-        Dim TodosModulos As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
         'variaveis que identificam o curso
@@ -936,7 +936,7 @@ Friend Class Prof_2012670
 
         'MODULOS
         'ano 1
-        Modulos.Add("578" & "#1" & "#320" & "##13")
+        Disciplinas.Add("578" & "#1" & "#320" & "##13")
         ' The first list is the one created at declaration; every later key gets a new list.
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
@@ -949,9 +949,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        TodosModulos.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("399" & "#2" & "#220" & "#21" & "#13")
+        Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list for each key, because the dictionary keeps a reference to each list.
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
@@ -966,9 +966,9 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        TodosModulos.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("331" & "#3" & "#220" & "#21" & "#13")
+        Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(98)
@@ -988,9 +988,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        TodosModulos.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("274" & "#4" & "#220" & "#21" & "#13")
+        Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -1003,9 +1003,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        TodosModulos.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("17" & "#5" & "#220" & "#21" & "#13")
+        Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -1020,9 +1020,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        TodosModulos.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("401" & "#6" & "#220" & "#21" & "#13")
+        Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -1032,9 +1032,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        TodosModulos.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("333" & "#7" & "#220" & "#21" & "#13")
+        Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -1050,9 +1050,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        TodosModulos.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("275" & "#8" & "#220" & "#21" & "#13")
+        Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -1062,9 +1062,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        TodosModulos.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("20" & "#9" & "#220" & "#21" & "#13")
+        Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -1080,9 +1080,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        TodosModulos.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("63" & "#10" & "#220" & "##13")
+        Disciplinas.Add("63" & "#10" & "#220" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(107)
@@ -1092,9 +1092,9 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        TodosModulos.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("241" & "#11" & "#140" & "##13")
+        Disciplinas.Add("241" & "#11" & "#140" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(113)
@@ -1119,9 +1119,9 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        TodosModulos.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
 
-        Modulos.Add("810" & "#12" & "#100" & "##13")
+        Disciplinas.Add("810" & "#12" & "#100" & "##13")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -1139,10 +1139,10 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        TodosModulos.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
 
         ' Same 316 list as the structure assembly course, up to 4898.
-        Modulos.Add("316" & "#13" & "#200" & "##6")
+        Disciplinas.Add("316" & "#13" & "#200" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -1173,11 +1173,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        TodosModulos.Add(316, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(316, DisciplinasEstruturaCurricular)
 
         ' The third field is 300 here, matching the structure assembly course and not the CNC
         ' one.
-        Modulos.Add("461" & "#14" & "#300" & "##6")
+        Disciplinas.Add("461" & "#14" & "#300" & "##6")
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
             .Add(20)
@@ -1223,7 +1223,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        TodosModulos.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -1232,33 +1232,33 @@ Friend Class Prof_2012670
             Exit Sub
         End If
         ' The numbering goes from 14 to 16, because this course has no entry 15.
-        Modulos.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
+        Disciplinas.Add(PKDisciplinaFicticiaLocal & "#16" & "#0" & "##14")
         ' The key is the looked-up PK and must not equal any leading number used above.
-        TodosModulos.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocal, New List(Of Integer))
 
         'estagio
         If PKDisciplinaFicticiaEstagio = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaEstagio & "#17" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaEstagio, New List(Of Integer))
 
         'local especifico de estagio
         If PKDisciplinaFicticiaLocalEspecifico = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaLocalEspecifico & "#18" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaLocalEspecifico, New List(Of Integer))
 
         'inscricao
         If PKDisciplinaFicticiaInscricao = 0 Then
             Exit Sub
         End If
-        Modulos.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
-        TodosModulos.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
+        Disciplinas.Add(PKDisciplinaFicticiaInscricao & "#19" & "#0" & "##14")
+        ModulosPorDisciplina.Add(PKDisciplinaFicticiaInscricao, New List(Of Integer))
 
         'Prova de Avaliacao Final
-        Modulos.Add("323" & "#20" & "#600" & "##14")
+        Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' Key 323 receives the three IDs resolved at the top of the method.
         DisciplinasEstruturaCurricular = New List(Of Integer)
         With DisciplinasEstruturaCurricular
@@ -1266,10 +1266,10 @@ Friend Class Prof_2012670
             .Add(PAP)
             .Add(IHSFS)
         End With
-        TodosModulos.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
-        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Modulos, TodosModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         'actualizar o novo curso com o Código Interno + Código UFCD
         SQL = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', " &
