@@ -64,7 +64,7 @@ Friend Class Prof_2012670
 
     Private Sub CriaNovoCursoTecnicoProdAeroNautMaqCNC(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
         Dim Disciplinas As New List(Of String)
-        Dim DisciplinasEstruturaCurricular As New List(Of Integer)
+        Dim ModulosEstruturaCurricular As New List(Of Integer)
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
@@ -115,7 +115,7 @@ Friend Class Prof_2012670
         'MODULOS
         'ano 1
         Disciplinas.Add("578" & "#1" & "#320" & "##13")
-        With DisciplinasEstruturaCurricular
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -128,14 +128,14 @@ Friend Class Prof_2012670
         End With
         ' Dictionary.Add throws when the key is already present, so each leading number may be
         ' used only once per course.
-        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, ModulosEstruturaCurricular)
 
         Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list is needed for each key because the dictionary keeps a reference to the
         ' list. Refilling the previous list would also change the modules already stored under
         ' 578.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             ' Literal values go in as they are. The entries around them are instead looked up
             ' by internal code through DaIDModuloPeloCodigoInterno.
             .Add(89)
@@ -148,11 +148,11 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, ModulosEstruturaCurricular)
 
         Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(98)
             .Add(99)
             .Add(100)
@@ -172,11 +172,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, ModulosEstruturaCurricular)
 
         Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -187,11 +187,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, ModulosEstruturaCurricular)
 
         Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -204,11 +204,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, ModulosEstruturaCurricular)
 
         Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -216,11 +216,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, ModulosEstruturaCurricular)
 
         Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -234,11 +234,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, ModulosEstruturaCurricular)
 
         Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -246,11 +246,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, ModulosEstruturaCurricular)
 
         Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -264,12 +264,12 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, ModulosEstruturaCurricular)
 
         ' This entry and the next three have four fields, with the empty field before 13.
         Disciplinas.Add("63" & "#10" & "#220" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(107)
             .Add(108)
             .Add(109)
@@ -277,11 +277,11 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, ModulosEstruturaCurricular)
 
         Disciplinas.Add("241" & "#11" & "#140" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(113)
             .Add(114)
             .Add(115)
@@ -304,11 +304,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, ModulosEstruturaCurricular)
 
         Disciplinas.Add("810" & "#12" & "#100" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -324,12 +324,12 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, ModulosEstruturaCurricular)
 
         ' From this entry on, the last field is 6 instead of 13.
         Disciplinas.Add("354" & "#13" & "#200" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1931))
@@ -338,13 +338,13 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        ModulosPorDisciplina.Add(354, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(354, ModulosEstruturaCurricular)
 
         ' The same 461 list appears in the other two courses, but there the third field is 300
         ' instead of 200.
         Disciplinas.Add("461" & "#14" & "#200" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(20)
             .Add(21)
             .Add(22)
@@ -388,13 +388,13 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, ModulosEstruturaCurricular)
 
         ' Only this course has a fifteenth entry. The other two courses go from 14 directly to
         ' the placeholder entries numbered 16.
         Disciplinas.Add("314" & "#15" & "#100" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -409,7 +409,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884))
         End With
-        ModulosPorDisciplina.Add(314, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(314, ModulosEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -452,15 +452,15 @@ Friend Class Prof_2012670
         Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' The final entry, key 323, holds the three IDs resolved at the top of the method, in
         ' the order FCTT, PAP, IHSFS.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(FCTT)
             .Add(PAP)
             .Add(IHSFS)
         End With
         ' This is the last key added before CriaNovoCurso receives both collections. Its
         ' leading number 323 is fixed, unlike the placeholder keys, which come from lookups.
-        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, ModulosEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
         Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
@@ -485,7 +485,7 @@ Friend Class Prof_2012670
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoProdAeroNautMontEstrut(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
         Dim Disciplinas As New List(Of String)
-        Dim DisciplinasEstruturaCurricular As New List(Of Integer)
+        Dim ModulosEstruturaCurricular As New List(Of Integer)
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
@@ -535,7 +535,7 @@ Friend Class Prof_2012670
         Disciplinas.Add("578" & "#1" & "#320" & "##13")
         ' This is the list created at declaration. Every later key gets a new list so that the
         ' stored lists stay separate.
-        With DisciplinasEstruturaCurricular
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -548,12 +548,12 @@ Friend Class Prof_2012670
         End With
         ' Every leading number in Disciplinas must be added as a key exactly once, or
         ' Dictionary.Add throws.
-        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, ModulosEstruturaCurricular)
 
         Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list for each key, because the dictionary holds a reference to each list.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             ' Literal IDs are passed as they are, not resolved through an internal code.
             .Add(89)
             .Add(90)
@@ -565,11 +565,11 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, ModulosEstruturaCurricular)
 
         Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(98)
             .Add(99)
             .Add(100)
@@ -587,11 +587,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, ModulosEstruturaCurricular)
 
         Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -602,11 +602,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, ModulosEstruturaCurricular)
 
         Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -619,11 +619,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, ModulosEstruturaCurricular)
 
         Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -631,11 +631,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, ModulosEstruturaCurricular)
 
         Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -649,11 +649,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, ModulosEstruturaCurricular)
 
         Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -661,11 +661,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, ModulosEstruturaCurricular)
 
         Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -679,11 +679,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, ModulosEstruturaCurricular)
 
         Disciplinas.Add("63" & "#10" & "#220" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(107)
             .Add(108)
             .Add(109)
@@ -691,11 +691,11 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, ModulosEstruturaCurricular)
 
         Disciplinas.Add("241" & "#11" & "#140" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(113)
             .Add(114)
             .Add(115)
@@ -719,11 +719,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, ModulosEstruturaCurricular)
 
         Disciplinas.Add("810" & "#12" & "#100" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -739,13 +739,13 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, ModulosEstruturaCurricular)
 
         ' The 316 list begins with the same thirteen codes as the 314 list of the CNC course
         ' and continues up to 4898.
         Disciplinas.Add("316" & "#13" & "#200" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -774,13 +774,13 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        ModulosPorDisciplina.Add(316, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(316, ModulosEstruturaCurricular)
 
         ' Same modules as entry 14 of the CNC course, with 300 in the third field instead of
         ' 200.
         Disciplinas.Add("461" & "#14" & "#300" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(20)
             .Add(21)
             .Add(22)
@@ -824,7 +824,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, ModulosEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -861,13 +861,13 @@ Friend Class Prof_2012670
         'Prova de Avaliacao Final
         Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' Key 323 receives FCTT, PAP and IHSFS, resolved at the top of the method.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(FCTT)
             .Add(PAP)
             .Add(IHSFS)
         End With
-        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, ModulosEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
         Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
@@ -889,7 +889,7 @@ Friend Class Prof_2012670
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoMecatronicaMotociclos(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
         Dim Disciplinas As New List(Of String)
-        Dim DisciplinasEstruturaCurricular As New List(Of Integer)
+        Dim ModulosEstruturaCurricular As New List(Of Integer)
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim Existe As Integer = 0
 
@@ -938,7 +938,7 @@ Friend Class Prof_2012670
         'ano 1
         Disciplinas.Add("578" & "#1" & "#320" & "##13")
         ' The first list is the one created at declaration; every later key gets a new list.
-        With DisciplinasEstruturaCurricular
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -949,12 +949,12 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        ModulosPorDisciplina.Add(578, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(578, ModulosEstruturaCurricular)
 
         Disciplinas.Add("399" & "#2" & "#220" & "#21" & "#13")
         ' A new list for each key, because the dictionary keeps a reference to each list.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             ' Literal IDs are passed as they are, not resolved through an internal code.
             .Add(89)
             .Add(90)
@@ -966,11 +966,11 @@ Friend Class Prof_2012670
             .Add(96)
             .Add(97)
         End With
-        ModulosPorDisciplina.Add(399, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(399, ModulosEstruturaCurricular)
 
         Disciplinas.Add("331" & "#3" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(98)
             .Add(99)
             .Add(100)
@@ -988,11 +988,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6416))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
         End With
-        ModulosPorDisciplina.Add(331, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(331, ModulosEstruturaCurricular)
 
         Disciplinas.Add("274" & "#4" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -1003,11 +1003,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ModulosPorDisciplina.Add(274, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(274, ModulosEstruturaCurricular)
 
         Disciplinas.Add("17" & "#5" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -1020,11 +1020,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        ModulosPorDisciplina.Add(17, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(17, ModulosEstruturaCurricular)
 
         Disciplinas.Add("401" & "#6" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -1032,11 +1032,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ModulosPorDisciplina.Add(401, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(401, ModulosEstruturaCurricular)
 
         Disciplinas.Add("333" & "#7" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -1050,11 +1050,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6422))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
         End With
-        ModulosPorDisciplina.Add(333, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(333, ModulosEstruturaCurricular)
 
         Disciplinas.Add("275" & "#8" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -1062,11 +1062,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ModulosPorDisciplina.Add(275, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(275, ModulosEstruturaCurricular)
 
         Disciplinas.Add("20" & "#9" & "#220" & "#21" & "#13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -1080,11 +1080,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        ModulosPorDisciplina.Add(20, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(20, ModulosEstruturaCurricular)
 
         Disciplinas.Add("63" & "#10" & "#220" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(107)
             .Add(108)
             .Add(109)
@@ -1092,11 +1092,11 @@ Friend Class Prof_2012670
             .Add(111)
             .Add(112)
         End With
-        ModulosPorDisciplina.Add(63, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(63, ModulosEstruturaCurricular)
 
         Disciplinas.Add("241" & "#11" & "#140" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(113)
             .Add(114)
             .Add(115)
@@ -1119,11 +1119,11 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        ModulosPorDisciplina.Add(241, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(241, ModulosEstruturaCurricular)
 
         Disciplinas.Add("810" & "#12" & "#100" & "##13")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -1139,12 +1139,12 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        ModulosPorDisciplina.Add(810, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(810, ModulosEstruturaCurricular)
 
         ' Same 316 list as the structure assembly course, up to 4898.
         Disciplinas.Add("316" & "#13" & "#200" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -1173,13 +1173,13 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        ModulosPorDisciplina.Add(316, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(316, ModulosEstruturaCurricular)
 
         ' The third field is 300 here, matching the structure assembly course and not the CNC
         ' one.
         Disciplinas.Add("461" & "#14" & "#300" & "##6")
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(20)
             .Add(21)
             .Add(22)
@@ -1223,7 +1223,7 @@ Friend Class Prof_2012670
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6978))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6979))
         End With
-        ModulosPorDisciplina.Add(461, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(461, ModulosEstruturaCurricular)
 
         'local de estagio
         If PKDisciplinaFicticiaLocal = 0 Then
@@ -1260,13 +1260,13 @@ Friend Class Prof_2012670
         'Prova de Avaliacao Final
         Disciplinas.Add("323" & "#20" & "#600" & "##14")
         ' Key 323 receives the three IDs resolved at the top of the method.
-        DisciplinasEstruturaCurricular = New List(Of Integer)
-        With DisciplinasEstruturaCurricular
+        ModulosEstruturaCurricular = New List(Of Integer)
+        With ModulosEstruturaCurricular
             .Add(FCTT)
             .Add(PAP)
             .Add(IHSFS)
         End With
-        ModulosPorDisciplina.Add(323, DisciplinasEstruturaCurricular)
+        ModulosPorDisciplina.Add(323, ModulosEstruturaCurricular)
 
         'var para identificar o Pk do curso criado
         Dim MyNovo_PK_Curso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NCurso, AnoInicial, Duracao, Sistema, Nivel, Disciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
