@@ -52,7 +52,7 @@ Class Prof_2012302
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         ' This variable is given a fresh list before each subject. The dictionary keeps the list
         ' reference, so adding to an old list would change a subject already stored.
-        Dim GrupoHorarioArray As New List(Of Integer)
+        Dim ListaModulos As New List(Of Integer)
         Dim FK_Area As Integer = 0
 
         ' Name, initial year, duration, system and level together identify the course in the
@@ -101,258 +101,258 @@ Class Prof_2012302
             Disciplinas.Add("578#1#320##13")
             ' Group ids 1 to 12 are fixed ids written as they are, unlike the lists that are
             ' resolved through internal codes.
-            GrupoHorarioArray.Add(1)
-            GrupoHorarioArray.Add(2)
-            GrupoHorarioArray.Add(3)
-            GrupoHorarioArray.Add(4)
-            GrupoHorarioArray.Add(5)
-            GrupoHorarioArray.Add(6)
-            GrupoHorarioArray.Add(7)
-            GrupoHorarioArray.Add(8)
-            GrupoHorarioArray.Add(9)
-            GrupoHorarioArray.Add(10)
-            GrupoHorarioArray.Add(11)
-            GrupoHorarioArray.Add(12)
-            ModulosPorDisciplina.Add(578, GrupoHorarioArray)
+            ListaModulos.Add(1)
+            ListaModulos.Add(2)
+            ListaModulos.Add(3)
+            ListaModulos.Add(4)
+            ListaModulos.Add(5)
+            ListaModulos.Add(6)
+            ListaModulos.Add(7)
+            ListaModulos.Add(8)
+            ListaModulos.Add(9)
+            ListaModulos.Add(10)
+            ListaModulos.Add(11)
+            ListaModulos.Add(12)
+            ModulosPorDisciplina.Add(578, ListaModulos)
 
             'Sociedade, Tecnologia e Ciência
             'OLD = 162
             Disciplinas.Add("399#2#220#21#13")
             ' Grid entries use '#' fields. The first field is the dictionary key and the second is
             ' the running position, 2 here and up to 20.
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(89)
-            GrupoHorarioArray.Add(90)
-            GrupoHorarioArray.Add(91)
-            GrupoHorarioArray.Add(92)
-            GrupoHorarioArray.Add(93)
-            GrupoHorarioArray.Add(94)
-            GrupoHorarioArray.Add(95)
-            GrupoHorarioArray.Add(96)
-            GrupoHorarioArray.Add(97)
-            ModulosPorDisciplina.Add(399, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(89)
+            ListaModulos.Add(90)
+            ListaModulos.Add(91)
+            ListaModulos.Add(92)
+            ListaModulos.Add(93)
+            ListaModulos.Add(94)
+            ListaModulos.Add(95)
+            ListaModulos.Add(96)
+            ListaModulos.Add(97)
+            ModulosPorDisciplina.Add(399, ListaModulos)
 
             'PT
             'OLD = 156
             Disciplinas.Add("331#3#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(98)
-            GrupoHorarioArray.Add(99)
-            GrupoHorarioArray.Add(100)
-            GrupoHorarioArray.Add(101)
-            GrupoHorarioArray.Add(102)
-            GrupoHorarioArray.Add(103)
-            GrupoHorarioArray.Add(104)
-            GrupoHorarioArray.Add(105)
-            GrupoHorarioArray.Add(106)
-            ModulosPorDisciplina.Add(331, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(98)
+            ListaModulos.Add(99)
+            ListaModulos.Add(100)
+            ListaModulos.Add(101)
+            ListaModulos.Add(102)
+            ListaModulos.Add(103)
+            ListaModulos.Add(104)
+            ListaModulos.Add(105)
+            ListaModulos.Add(106)
+            ModulosPorDisciplina.Add(331, ListaModulos)
 
 
             'PA
             'OLD = 154
             Disciplinas.Add("17#4#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
+            ListaModulos = New List(Of Integer)
             ' Each internal code is resolved to a module id at run time. The list keeps the order
             ' of these calls.
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-            ModulosPorDisciplina.Add(17, GrupoHorarioArray)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
+            ModulosPorDisciplina.Add(17, ListaModulos)
 
             'Produção Animal
             'OLD = 192
             Disciplinas.Add("274#5#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-            ModulosPorDisciplina.Add(274, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
+            ModulosPorDisciplina.Add(274, ListaModulos)
 
             'Administração e Contabilidade
             'OLD = 302 (Fica criada aqui mas leva outro valor)
             Disciplinas.Add("401#6#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-            ModulosPorDisciplina.Add(401, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
+            ModulosPorDisciplina.Add(401, ListaModulos)
 
             'Apoio ao Comércio
             'OLD = 301
             Disciplinas.Add("333#7#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-            ModulosPorDisciplina.Add(333, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
+            ModulosPorDisciplina.Add(333, ListaModulos)
 
             'Tecnologias da Informação e Comunicação Aplicadas ao Escritório
             'OLD = 20
             Disciplinas.Add("20#8#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-            ModulosPorDisciplina.Add(20, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
+            ModulosPorDisciplina.Add(20, ListaModulos)
 
             'Outros Conteúdos
             'OLD = 258
             Disciplinas.Add("275#9#220#21#13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-            ModulosPorDisciplina.Add(275, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
+            ModulosPorDisciplina.Add(275, ListaModulos)
 
             'FOrmação em Contexto de Trabalho
             'OLD = 169
             Disciplinas.Add("63#10#220##13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(107)
-            GrupoHorarioArray.Add(108)
-            GrupoHorarioArray.Add(109)
-            GrupoHorarioArray.Add(110)
-            GrupoHorarioArray.Add(111)
-            GrupoHorarioArray.Add(112)
-            ModulosPorDisciplina.Add(63, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(107)
+            ListaModulos.Add(108)
+            ListaModulos.Add(109)
+            ListaModulos.Add(110)
+            ListaModulos.Add(111)
+            ListaModulos.Add(112)
+            ModulosPorDisciplina.Add(63, ListaModulos)
 
             'Atividades Técnicas
             'OLD = 162
             Disciplinas.Add("810#11#100##13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-            ModulosPorDisciplina.Add(810, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
+            ModulosPorDisciplina.Add(810, ListaModulos)
 
             'Português
             'OLD = 4616
             Disciplinas.Add("241#12#140##13")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(113)
-            GrupoHorarioArray.Add(114)
-            GrupoHorarioArray.Add(115)
-            GrupoHorarioArray.Add(116)
-            GrupoHorarioArray.Add(117)
-            GrupoHorarioArray.Add(118)
-            GrupoHorarioArray.Add(119)
-            GrupoHorarioArray.Add(120)
-            GrupoHorarioArray.Add(121)
-            GrupoHorarioArray.Add(122)
-            GrupoHorarioArray.Add(123)
-            GrupoHorarioArray.Add(124)
-            GrupoHorarioArray.Add(126)
-            GrupoHorarioArray.Add(127)
-            GrupoHorarioArray.Add(128)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(113)
+            ListaModulos.Add(114)
+            ListaModulos.Add(115)
+            ListaModulos.Add(116)
+            ListaModulos.Add(117)
+            ListaModulos.Add(118)
+            ListaModulos.Add(119)
+            ListaModulos.Add(120)
+            ListaModulos.Add(121)
+            ListaModulos.Add(122)
+            ListaModulos.Add(123)
+            ListaModulos.Add(124)
+            ListaModulos.Add(126)
+            ListaModulos.Add(127)
+            ListaModulos.Add(128)
             ' 125 is placed after 128, and the list keeps that order.
-            GrupoHorarioArray.Add(125) 'Religiao
-            ModulosPorDisciplina.Add(241, GrupoHorarioArray)
+            ListaModulos.Add(125) 'Religiao
+            ModulosPorDisciplina.Add(241, ListaModulos)
 
 
 
             'Inglês
             'OLD = 63
             Disciplinas.Add("81#13#150##6")
-            GrupoHorarioArray = New List(Of Integer)
+            ListaModulos = New List(Of Integer)
             ' Raw ids are stored as they are, with no lookup.
-            GrupoHorarioArray.Add(1954) 'Professor Inglês 1 ano, Inglês de Continuação 10ano
-            GrupoHorarioArray.Add(1955) 'Professor Inglês 2 ano, Inglês de Continuação 11ano
-            GrupoHorarioArray.Add(1956) 'Professor Inglês 3 ano, Inglês de Continuação 12ano
-            GrupoHorarioArray.Add(1957) 'Professor Inglês 1 ano
-            GrupoHorarioArray.Add(1958) 'Professor Inglês 2 ano
-            GrupoHorarioArray.Add(1959) 'Professor Inglês 3 ano
-            GrupoHorarioArray.Add(1960) 'Professor Inglês de Continuação 10ano, Professor Inglês 1 ano
-            GrupoHorarioArray.Add(1961) 'Professor Inglês de Continuação 11ano, Professor Inglês 2 ano
-            ModulosPorDisciplina.Add(81, GrupoHorarioArray)
+            ListaModulos.Add(1954) 'Professor Inglês 1 ano, Inglês de Continuação 10ano
+            ListaModulos.Add(1955) 'Professor Inglês 2 ano, Inglês de Continuação 11ano
+            ListaModulos.Add(1956) 'Professor Inglês 3 ano, Inglês de Continuação 12ano
+            ListaModulos.Add(1957) 'Professor Inglês 1 ano
+            ListaModulos.Add(1958) 'Professor Inglês 2 ano
+            ListaModulos.Add(1959) 'Professor Inglês 3 ano
+            ListaModulos.Add(1960) 'Professor Inglês de Continuação 10ano, Professor Inglês 1 ano
+            ListaModulos.Add(1961) 'Professor Inglês de Continuação 11ano, Professor Inglês 2 ano
+            ModulosPorDisciplina.Add(81, ListaModulos)
 
             'Matemática
             Disciplinas.Add("316#14#150##6")
-            GrupoHorarioArray = New List(Of Integer)
+            ListaModulos = New List(Of Integer)
             ' The ids for 2904 to 2906 and 4875 to 4898 are added in the written order, 24 in all.
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) 'Matemática
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905)) 'Matemática I - Matemática Aplicada
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906)) 'Matemática II (Condução de Máquinas e Veículos) - Matemática Aplicada
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) 'Matemática
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905)) 'Matemática I - Matemática Aplicada
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906)) 'Matemática II (Condução de Máquinas e Veículos) - Matemática Aplicada
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4875)) 'Matemática - Obras e Infra-estruturas
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4876)) 'Matemática I - Obras e Infra-estruturas
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4877)) 'Matemática II - Obras e Infra-estruturas
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4875)) 'Matemática - Obras e Infra-estruturas
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4876)) 'Matemática I - Obras e Infra-estruturas
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4877)) 'Matemática II - Obras e Infra-estruturas
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4878)) 'Matemática - Sistemas Energéticos
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4879)) 'Matemática I - Sistemas Energéticos
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4880)) 'Matemática II - Sistemas Energéticos
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4878)) 'Matemática - Sistemas Energéticos
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4879)) 'Matemática I - Sistemas Energéticos
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4880)) 'Matemática II - Sistemas Energéticos
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4881)) 'Matemática - Informática de Gestão
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4882)) 'Matemática I - Informática de Gestão
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883)) 'Matemática II - Informática de Gestão
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4881)) 'Matemática - Informática de Gestão
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4882)) 'Matemática I - Informática de Gestão
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4883)) 'Matemática II - Informática de Gestão
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884)) 'Matemática - Tecnologias da Informação e Comunicação
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4885)) 'Matemática I - Tecnologias da Informação e Comunicação
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4886)) 'Matemática II - Tecnologias da Informação e Comunicação
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4884)) 'Matemática - Tecnologias da Informação e Comunicação
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4885)) 'Matemática I - Tecnologias da Informação e Comunicação
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4886)) 'Matemática II - Tecnologias da Informação e Comunicação
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4887)) 'Matemática - Técnicas de Gestão Contabilística
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4888)) 'Matemática I - Técnicas de Gestão Contabilística
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4889)) 'Matemática II - Técnicas de Gestão Contabilística
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4887)) 'Matemática - Técnicas de Gestão Contabilística
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4888)) 'Matemática I - Técnicas de Gestão Contabilística
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4889)) 'Matemática II - Técnicas de Gestão Contabilística
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4890)) 'Matemática - Desenhador Projetista de Construção Civil
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4891)) 'Matemática I - Desenhador Projetista de Construção Civil
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4892)) 'Matemática II - Desenhador Projetista de Construção Civil
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4890)) 'Matemática - Desenhador Projetista de Construção Civil
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4891)) 'Matemática I - Desenhador Projetista de Construção Civil
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4892)) 'Matemática II - Desenhador Projetista de Construção Civil
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4893)) 'Matemática - Produção de Ruminantes
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4894)) 'Matemática I - Produção de Ruminantes
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4895)) 'Matemática II - Produção de Ruminantes
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4893)) 'Matemática - Produção de Ruminantes
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4894)) 'Matemática I - Produção de Ruminantes
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4895)) 'Matemática II - Produção de Ruminantes
 
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896)) 'Matemática - Produção Vegetal
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897)) 'Matemática I - Produção Vegetal
-            GrupoHorarioArray.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898)) 'Matemática II - Produção Vegetal
-            ModulosPorDisciplina.Add(316, GrupoHorarioArray)
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896)) 'Matemática - Produção Vegetal
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897)) 'Matemática I - Produção Vegetal
+            ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898)) 'Matemática II - Produção Vegetal
+            ModulosPorDisciplina.Add(316, ListaModulos)
 
             'História (EsApoio)
             Disciplinas.Add("461#15#200##6")
-            GrupoHorarioArray = New List(Of Integer)
-            GrupoHorarioArray.Add(20) 'Historia A
-            GrupoHorarioArray.Add(21) 'Historia B
-            GrupoHorarioArray.Add(22) 'Latim A
-            GrupoHorarioArray.Add(23) 'Grego A
-            GrupoHorarioArray.Add(24) 'Historia de Portugal, Frances 2
-            GrupoHorarioArray.Add(25) 'Frances 1
-            GrupoHorarioArray.Add(26) 'Ingles 1
-            GrupoHorarioArray.Add(27) 'Ingles 2
-            GrupoHorarioArray.Add(28) 'Ingles 3
-            GrupoHorarioArray.Add(29) 'Ingles 4
-            GrupoHorarioArray.Add(30) 'Ingles 7
-            GrupoHorarioArray.Add(31) 'Ingles 8
-            GrupoHorarioArray.Add(32) 'Ingles 9
-            GrupoHorarioArray.Add(33) 'Ingles 11
-            GrupoHorarioArray.Add(34) 'Ingles 12
-            GrupoHorarioArray.Add(35) 'psicologia B
-            ModulosPorDisciplina.Add(461, GrupoHorarioArray)
+            ListaModulos = New List(Of Integer)
+            ListaModulos.Add(20) 'Historia A
+            ListaModulos.Add(21) 'Historia B
+            ListaModulos.Add(22) 'Latim A
+            ListaModulos.Add(23) 'Grego A
+            ListaModulos.Add(24) 'Historia de Portugal, Frances 2
+            ListaModulos.Add(25) 'Frances 1
+            ListaModulos.Add(26) 'Ingles 1
+            ListaModulos.Add(27) 'Ingles 2
+            ListaModulos.Add(28) 'Ingles 3
+            ListaModulos.Add(29) 'Ingles 4
+            ListaModulos.Add(30) 'Ingles 7
+            ListaModulos.Add(31) 'Ingles 8
+            ListaModulos.Add(32) 'Ingles 9
+            ListaModulos.Add(33) 'Ingles 11
+            ListaModulos.Add(34) 'Ingles 12
+            ListaModulos.Add(35) 'psicologia B
+            ModulosPorDisciplina.Add(461, ListaModulos)
 
             ' Leaving here happens before CriaNovoCurso, so no course is written. The existence
             ' check still finds nothing, so a later run tries again in full.
@@ -391,12 +391,12 @@ Class Prof_2012302
             'FA da disciplina 00323 no ficheiro MISI, com o módulo de 6,0,220 pois é de 240horas
             Disciplinas.Add("323#20#600##14")
             ' The three TIC module ids are resolved at the start of the method.
-            GrupoHorarioArray = New List(Of Integer)
+            ListaModulos = New List(Of Integer)
 
-            GrupoHorarioArray.Add(PK_ModuloTICHorario1)
-            GrupoHorarioArray.Add(PK_ModuloTICHorario2)
-            GrupoHorarioArray.Add(PK_ModuloTICHorario3)
-            ModulosPorDisciplina.Add(323, GrupoHorarioArray)
+            ListaModulos.Add(PK_ModuloTICHorario1)
+            ListaModulos.Add(PK_ModuloTICHorario2)
+            ListaModulos.Add(PK_ModuloTICHorario3)
+            ModulosPorDisciplina.Add(323, ListaModulos)
 
             ' The returned key is the only link to the new course used by the update below. The
             ' grid list and dictionary must stay matched, one key per entry.

@@ -23,12 +23,12 @@ Class Prof_2012329
         ' Volta a criar-se
         ' ************************************************************************************************************************************
         ' ************************************************************************************************************************************
-        Dim NovoDesdobramento As List(Of Integer)
+        Dim ListaModulos As List(Of Integer)
 
         ' 1. Criar o Curso
         Dim Disciplinas As New List(Of String)
         Dim NovoDesdobramentos As New List(Of Integer)
-        Dim Desdobramentos As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim DesdobramentoHistoricos As Integer = 0
         ' Name, start year, duration, system and level are the identity used by the existence
         ' check below. Changing any of them makes the check miss a course created earlier, and a
@@ -84,24 +84,24 @@ Class Prof_2012329
 
 
         ' Each entry is '#'-separated. The first field is the subject key and must equal the
-        ' Desdobramentos key added next. The second field is the position, 1 to 20. The third is
+        ' ModulosPorDisciplina key added next. The second field is the position, 1 to 20. The third is
         ' hours: across all entries they total 3640 (320 + 9×220 + 100 + 140 + 150 + 150 + 200 +
         ' 4×0 + 600).
         Disciplinas.Add("578#1#320##13")
-        NovoDesdobramento = New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12}
-        Desdobramentos.Add(578, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12}
+        ModulosPorDisciplina.Add(578, ListaModulos)
 
         Disciplinas.Add("399#2#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {89, 90, 91, 92, 93, 94, 95, 96, 97}
-        Desdobramentos.Add(399, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {89, 90, 91, 92, 93, 94, 95, 96, 97}
+        ModulosPorDisciplina.Add(399, ListaModulos)
 
         Disciplinas.Add("331#3#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {98, 99, 100, 101, 102, 103, 104, 105, 106}
-        Desdobramentos.Add(331, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {98, 99, 100, 101, 102, 103, 104, 105, 106}
+        ModulosPorDisciplina.Add(331, ListaModulos)
 
         Disciplinas.Add("274#4#220#21#13")
         ' These modules are looked up by internal code, while other lists give IDs directly.
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012),
@@ -111,10 +111,10 @@ Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018)}
-        Desdobramentos.Add(274, NovoDesdobramento)
+        ModulosPorDisciplina.Add(274, ListaModulos)
 
         Disciplinas.Add("17#5#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003),
@@ -124,73 +124,73 @@ Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009)}
-        Desdobramentos.Add(17, NovoDesdobramento)
+        ModulosPorDisciplina.Add(17, ListaModulos)
 
 
         Disciplinas.Add("401#6#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330)}
-        Desdobramentos.Add(401, NovoDesdobramento)
+        ModulosPorDisciplina.Add(401, ListaModulos)
 
         Disciplinas.Add("333#7#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336)}
-        Desdobramentos.Add(333, NovoDesdobramento)
+        ModulosPorDisciplina.Add(333, ListaModulos)
 
         Disciplinas.Add("275#8#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348)}
-        Desdobramentos.Add(275, NovoDesdobramento)
+        ModulosPorDisciplina.Add(275, ListaModulos)
 
         Disciplinas.Add("20#9#220#21#13")
-        NovoDesdobramento = New List(Of Integer) From {
+        ListaModulos = New List(Of Integer) From {
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342)}
-        Desdobramentos.Add(20, NovoDesdobramento)
+        ModulosPorDisciplina.Add(20, ListaModulos)
 
         Disciplinas.Add("63#10#220##13")
-        NovoDesdobramento = New List(Of Integer) From {107, 108, 109, 110, 111, 112}
-        Desdobramentos.Add(63, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {107, 108, 109, 110, 111, 112}
+        ModulosPorDisciplina.Add(63, ListaModulos)
 
         Disciplinas.Add("810#11#100##13")
-        NovoDesdobramento = New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929),
+        ListaModulos = New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934)}
-        Desdobramentos.Add(810, NovoDesdobramento)
+        ModulosPorDisciplina.Add(810, ListaModulos)
 
 
         Disciplinas.Add("241#12#140##13")
-        NovoDesdobramento = New List(Of Integer) From {113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125}
-        Desdobramentos.Add(241, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125}
+        ModulosPorDisciplina.Add(241, ListaModulos)
 
         Disciplinas.Add("81#13#150##6")
-        NovoDesdobramento = New List(Of Integer) From {1954, 1955, 1956, 1957, 1958, 1959, 1960, 1961}
-        Desdobramentos.Add(81, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {1954, 1955, 1956, 1957, 1958, 1959, 1960, 1961}
+        ModulosPorDisciplina.Add(81, ListaModulos)
 
         Disciplinas.Add("316#14#150##6")
-        NovoDesdobramento = New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904),
+        ListaModulos = New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4875),
@@ -217,41 +217,41 @@ Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4895),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897),
 Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898)}
-        Desdobramentos.Add(316, NovoDesdobramento)
+        ModulosPorDisciplina.Add(316, ListaModulos)
 
 
         Disciplinas.Add("461#15#200##6")
-        NovoDesdobramento = New List(Of Integer) From {20, 21, 22, 23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33, 34, 35}
-        Desdobramentos.Add(461, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {20, 21, 22, 23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33, 34, 35}
+        ModulosPorDisciplina.Add(461, ListaModulos)
 
         ' Exiting here discards the lists built so far and creates nothing. A later run retries,
         ' because no course exists yet. Dictionary.Add throws if a looked-up key equals a key
         ' already added, such as 578.
         If AnoCurricular1 = 0 Then Exit Sub
         Disciplinas.Add(AnoCurricular1 & "#16#0##14")
-        Desdobramentos.Add(AnoCurricular1, New List(Of Integer))
+        ModulosPorDisciplina.Add(AnoCurricular1, New List(Of Integer))
 
         If AnoCurricular2 = 0 Then Exit Sub
         Disciplinas.Add(AnoCurricular2 & "#17#0##14")
-        Desdobramentos.Add(AnoCurricular2, New List(Of Integer))
+        ModulosPorDisciplina.Add(AnoCurricular2, New List(Of Integer))
 
         If AnoCurricular3 = 0 Then Exit Sub
         Disciplinas.Add(AnoCurricular3 & "#18#0##14")
-        Desdobramentos.Add(AnoCurricular3, New List(Of Integer))
+        ModulosPorDisciplina.Add(AnoCurricular3, New List(Of Integer))
 
         If Pratica1 = 0 Then Exit Sub
         Disciplinas.Add(Pratica1 & "#19#0##14")
-        Desdobramentos.Add(Pratica1, New List(Of Integer))
+        ModulosPorDisciplina.Add(Pratica1, New List(Of Integer))
 
         ' Projectos Tecnológicos
         Disciplinas.Add("323#20#600##14")
         ' The list holds exactly the three IDs resolved at the start from internal codes
         ' 4871–4873.
-        NovoDesdobramento = New List(Of Integer) From {Trabalho1, Trabalho2, Trabalho3}
-        Desdobramentos.Add(323, NovoDesdobramento)
+        ListaModulos = New List(Of Integer) From {Trabalho1, Trabalho2, Trabalho3}
+        ModulosPorDisciplina.Add(323, ListaModulos)
 
         ' Criamos o Curso
-        PKNovoCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoDeInicio, Duracao, SistemaEnsino, NivelEnsino, Disciplinas, Desdobramentos, "815198", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012329")
+        PKNovoCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoDeInicio, Duracao, SistemaEnsino, NivelEnsino, Disciplinas, ModulosPorDisciplina, "815198", "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012329")
 
         ' Actualizar para Oficial e PNO
         ' Actualizações adicionais

@@ -21,7 +21,7 @@ Friend Class Prof_2012383
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoTransfPolimeros(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
         Dim lstAreas As New List(Of String)
-        Dim lstComponentes As New List(Of Integer)
+        Dim lstModulos As New List(Of Integer)
         Dim dicModulos As New Dictionary(Of Integer, List(Of Integer))
         Dim CargaHoraria As Integer = 0
         ' These five values form the key the existence check matches on. Editing any of them makes
@@ -59,7 +59,7 @@ Friend Class Prof_2012383
 
         'COMUM' 
         lstAreas.Add("578#1#320##13")
-        With lstComponentes
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(6086))
             .Add(DaIDModuloPeloCodigoInterno(6087))
             .Add(DaIDModuloPeloCodigoInterno(6088))
@@ -70,14 +70,14 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(6093))
             .Add(DaIDModuloPeloCodigoInterno(6094))
         End With
-        dicModulos.Add(578, lstComponentes)
+        dicModulos.Add(578, lstModulos)
 
         'Técnica' 
         lstAreas.Add("399#2#220#21#13")
         ' A new list is needed for each area because dicModulos keeps a reference to the list it
         ' was given, so reusing one list would change earlier entries.
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             ' These are added as module ids directly, not looked up through
             ' DaIDModuloPeloCodigoInterno.
             .Add(89)
@@ -90,12 +90,12 @@ Friend Class Prof_2012383
             .Add(96)
             .Add(97)
         End With
-        dicModulos.Add(399, lstComponentes)
+        dicModulos.Add(399, lstModulos)
 
         'Práctica Simulada' 
         lstAreas.Add("331#3#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -106,12 +106,12 @@ Friend Class Prof_2012383
             .Add(105)
             .Add(106)
         End With
-        dicModulos.Add(331, lstComponentes)
+        dicModulos.Add(331, lstModulos)
 
         'Testes Escalonados' 
         lstAreas.Add("274#4#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5010))
             .Add(DaIDModuloPeloCodigoInterno(5011))
             .Add(DaIDModuloPeloCodigoInterno(5012))
@@ -122,12 +122,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(5017))
             .Add(DaIDModuloPeloCodigoInterno(5018))
         End With
-        dicModulos.Add(274, lstComponentes)
+        dicModulos.Add(274, lstModulos)
 
         'Testes Especificos' 
         lstAreas.Add("17#5#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(5001))
             .Add(DaIDModuloPeloCodigoInterno(5002))
             .Add(DaIDModuloPeloCodigoInterno(5003))
@@ -138,12 +138,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(5008))
             .Add(DaIDModuloPeloCodigoInterno(5009))
         End With
-        dicModulos.Add(17, lstComponentes)
+        dicModulos.Add(17, lstModulos)
 
         'Biologia' 
         lstAreas.Add("401#6#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4325))
             .Add(DaIDModuloPeloCodigoInterno(4326))
             .Add(DaIDModuloPeloCodigoInterno(4327))
@@ -151,12 +151,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(4329))
             .Add(DaIDModuloPeloCodigoInterno(4330))
         End With
-        dicModulos.Add(401, lstComponentes)
+        dicModulos.Add(401, lstModulos)
 
         'Física e Quimica' 
         lstAreas.Add("333#7#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4331))
             .Add(DaIDModuloPeloCodigoInterno(4332))
             .Add(DaIDModuloPeloCodigoInterno(4333))
@@ -164,12 +164,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(4335))
             .Add(DaIDModuloPeloCodigoInterno(4336))
         End With
-        dicModulos.Add(333, lstComponentes)
+        dicModulos.Add(333, lstModulos)
 
         'Matemática' 
         lstAreas.Add("275#8#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4343))
             .Add(DaIDModuloPeloCodigoInterno(4344))
             .Add(DaIDModuloPeloCodigoInterno(4345))
@@ -177,12 +177,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(4347))
             .Add(DaIDModuloPeloCodigoInterno(4348))
         End With
-        dicModulos.Add(275, lstComponentes)
+        dicModulos.Add(275, lstModulos)
 
         'Física Generica' 
         lstAreas.Add("20#9#220#21#13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(4337))
             .Add(DaIDModuloPeloCodigoInterno(4338))
             .Add(DaIDModuloPeloCodigoInterno(4339))
@@ -190,12 +190,12 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(4341))
             .Add(DaIDModuloPeloCodigoInterno(4342))
         End With
-        dicModulos.Add(20, lstComponentes)
+        dicModulos.Add(20, lstModulos)
 
         'Geologia' 
         lstAreas.Add("63#10#220##13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -203,12 +203,12 @@ Friend Class Prof_2012383
             .Add(111)
             .Add(112)
         End With
-        dicModulos.Add(63, lstComponentes)
+        dicModulos.Add(63, lstModulos)
 
         'Química' 
         lstAreas.Add("810#11#100##13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(2929))
             .Add(DaIDModuloPeloCodigoInterno(2930))
             .Add(DaIDModuloPeloCodigoInterno(2931))
@@ -216,11 +216,11 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(2933))
             .Add(DaIDModuloPeloCodigoInterno(2934))
         End With
-        dicModulos.Add(810, lstComponentes)
+        dicModulos.Add(810, lstModulos)
         'ÁREAS CIENTÍFICAS TECNOLÓGICAS 
         lstAreas.Add("241#12#140##13")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(113)
             .Add(114)
             .Add(115)
@@ -238,12 +238,12 @@ Friend Class Prof_2012383
             .Add(128)
             .Add(125)
         End With
-        dicModulos.Add(241, lstComponentes)
+        dicModulos.Add(241, lstModulos)
 
         '2ª LINGUA ESTRANGEIRA
         lstAreas.Add("461#13#100##6")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -261,12 +261,12 @@ Friend Class Prof_2012383
             .Add(34)
             .Add(35)
         End With
-        dicModulos.Add(461, lstComponentes)
+        dicModulos.Add(461, lstModulos)
 
         'TIC (Tecnologias de Informação e Comunicação)' 
         lstAreas.Add("631#14#200##6")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(3963))
             .Add(DaIDModuloPeloCodigoInterno(3964))
             .Add(DaIDModuloPeloCodigoInterno(3965))
@@ -275,11 +275,11 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(3968))
             .Add(DaIDModuloPeloCodigoInterno(3969))
         End With
-        dicModulos.Add(631, lstComponentes)
+        dicModulos.Add(631, lstModulos)
 
         lstAreas.Add("693#15#200##6")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(DaIDModuloPeloCodigoInterno(3938))
             .Add(DaIDModuloPeloCodigoInterno(3939))
             .Add(DaIDModuloPeloCodigoInterno(3940))
@@ -288,7 +288,7 @@ Friend Class Prof_2012383
             .Add(DaIDModuloPeloCodigoInterno(3943))
             .Add(DaIDModuloPeloCodigoInterno(3944))
         End With
-        dicModulos.Add(693, lstComponentes)
+        dicModulos.Add(693, lstModulos)
         'Formação em Contexto de Trabalho - Práticas (PCM)' 
         If FCT_PAP_Disc_ID = 0 Then Exit Sub
         lstAreas.Add(FCT_PAP_Disc_ID & "#16#0##14")
@@ -312,13 +312,13 @@ Friend Class Prof_2012383
         'Disciplinas Específicas da Qualificação' 
 
         lstAreas.Add("323#20#600##14")
-        lstComponentes = New List(Of Integer)
-        With lstComponentes
+        lstModulos = New List(Of Integer)
+        With lstModulos
             .Add(BA_Transformacao_Polimeros)
             .Add(Seleccao_Utilizacao_Equipamentos)
             .Add(Exec_Operacoes_Basicas_Prod_Polimeros)
         End With
-        dicModulos.Add(323, lstComponentes)
+        dicModulos.Add(323, lstModulos)
 
         ' The literal 761175 is the same value ChildRun passes as CodigoReferenciaUFCD. Changing
         ' one does not change the other.

@@ -24,7 +24,7 @@ Friend Class Prof_2012388
     Private Sub CriaNovoCursoTecnicoAnimacao2D3D(NomeProvider As String, CodigoInternoNovoCurso As Integer,
                                                  AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
         Dim AreasExternas As New List(Of String)
-        Dim ListaSubperiodos As New List(Of Integer)
+        Dim ListaModulos As New List(Of Integer)
         Dim ModulosDisciplinasAssociadas As New Dictionary(Of Integer, List(Of Integer))
         Dim i As Integer = 0
         ' The same variable feeds both the existence query and the creation call. Both must see
@@ -68,7 +68,7 @@ Friend Class Prof_2012388
 
         '------------------------------------------------------area,duracao,cursorefa,cursofic,areatotal,
         AreasExternas.Add("578#1#320##13")
-        With ListaSubperiodos
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -81,11 +81,11 @@ Friend Class Prof_2012388
         End With
         ' Dictionary.Add throws ArgumentException on a repeated key, so each area number may be
         ' used only once in this course.
-        ModulosDisciplinasAssociadas.Add(578, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(578, ListaModulos)
 
         AreasExternas.Add("399#2#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             ' Unlike most lists here, these values are passed as written and are not resolved
             ' through DaIDModuloPeloCodigoInterno.
             .Add(89)
@@ -98,11 +98,11 @@ Friend Class Prof_2012388
             .Add(96)
             .Add(97)
         End With
-        ModulosDisciplinasAssociadas.Add(399, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(399, ListaModulos)
 
         AreasExternas.Add("331#3#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -113,11 +113,11 @@ Friend Class Prof_2012388
             .Add(105)
             .Add(106)
         End With
-        ModulosDisciplinasAssociadas.Add(331, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(331, ListaModulos)
 
         AreasExternas.Add("274#4#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -128,11 +128,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ModulosDisciplinasAssociadas.Add(274, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(274, ListaModulos)
 
         AreasExternas.Add("17#5#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -143,11 +143,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
-        ModulosDisciplinasAssociadas.Add(17, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(17, ListaModulos)
 
         AreasExternas.Add("401#6#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -155,11 +155,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ModulosDisciplinasAssociadas.Add(401, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(401, ListaModulos)
 
         AreasExternas.Add("333#7#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -167,11 +167,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
-        ModulosDisciplinasAssociadas.Add(333, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(333, ListaModulos)
 
         AreasExternas.Add("275#8#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -179,11 +179,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ModulosDisciplinasAssociadas.Add(275, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(275, ListaModulos)
 
         AreasExternas.Add("20#9#220#21#13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -191,11 +191,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
-        ModulosDisciplinasAssociadas.Add(20, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(20, ListaModulos)
 
         AreasExternas.Add("63#10#220##13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -203,11 +203,11 @@ Friend Class Prof_2012388
             .Add(111)
             .Add(112)
         End With
-        ModulosDisciplinasAssociadas.Add(63, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(63, ListaModulos)
 
         AreasExternas.Add("810#11#100##13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -215,11 +215,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
-        ModulosDisciplinasAssociadas.Add(810, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(810, ListaModulos)
 
         AreasExternas.Add("241#12#140##13")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(113)
             .Add(114)
             .Add(115)
@@ -239,11 +239,11 @@ Friend Class Prof_2012388
             .Add(128)
             .Add(125)
         End With
-        ModulosDisciplinasAssociadas.Add(241, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(241, ListaModulos)
 
         AreasExternas.Add("354#13#200##6")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1931))
@@ -252,11 +252,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        ModulosDisciplinasAssociadas.Add(354, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(354, ListaModulos)
 
         AreasExternas.Add("376#14#200##6")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5019))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5142))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5143))
@@ -268,11 +268,11 @@ Friend Class Prof_2012388
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1944))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5148))
         End With
-        ModulosDisciplinasAssociadas.Add(376, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(376, ListaModulos)
 
         AreasExternas.Add("461#15#100##6")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -290,7 +290,7 @@ Friend Class Prof_2012388
             .Add(34)
             .Add(35)
         End With
-        ModulosDisciplinasAssociadas.Add(461, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(461, ListaModulos)
 
         ' If any placeholder subject lookup returns 0, the method stops before CriaNovoCurso, so
         ' no course row is written. The existence check then finds nothing on the next run, and
@@ -324,13 +324,13 @@ Friend Class Prof_2012388
         ' Area 323 is added only after all four placeholder subjects were found. It reuses the
         ' module IDs looked up from internal codes 4871 to 4873.
         AreasExternas.Add("323#20#600##14")
-        ListaSubperiodos = New List(Of Integer)
-        With ListaSubperiodos
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(rowMacFake)
             .Add(rowLerFake)
             .Add(rowEliceFake)
         End With
-        ModulosDisciplinasAssociadas.Add(323, ListaSubperiodos)
+        ModulosDisciplinasAssociadas.Add(323, ListaModulos)
 
         ' CriaNovoCurso returns the new course key. The UPDATE below uses it to find the row it
         ' changes. The reference code 213356 is written here and again in CodigoReferenciaUFCD.

@@ -29,7 +29,7 @@ Friend Class Prof_2012391
     Private Sub CriaNovoCursoTecnicoComunicacaoServicoDigital(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
 
         Dim ListaDisciplinas As New List(Of String)
-        Dim ListaDisciplinas_ID As New List(Of Integer)
+        Dim ListaModulos As New List(Of Integer)
         ' Key is the subject ID, which is also the first field of the matching ListaDisciplinas entry.
         ' Dictionary.Add throws on a repeated key, so no subject may appear twice.
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
@@ -76,7 +76,7 @@ Friend Class Prof_2012391
         'strClasses(i) = "ID_CLASSE_INTERNO#ORDEM#Nº_Tempos_Semanais#Nº_Tempos_Docente#Nº_max_Tempos_Seguidos#Nº_max_tempos_Seguidos_Área"
 
         ListaDisciplinas.Add("578#1#320##13")
-        With ListaDisciplinas_ID
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -87,11 +87,11 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6093))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
-        ModulosPorDisciplina.Add(578, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(578, ListaModulos)
 
         ListaDisciplinas.Add("399#2#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             ' Literal values go into the list as they are, without a DaIDModuloPeloCodigoInterno
             ' lookup.
             .Add(89)
@@ -104,12 +104,12 @@ Friend Class Prof_2012391
             .Add(96)
             .Add(97)
         End With
-        ModulosPorDisciplina.Add(399, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(399, ListaModulos)
 
 
         ListaDisciplinas.Add("331#3#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -120,11 +120,11 @@ Friend Class Prof_2012391
             .Add(105)
             .Add(106)
         End With
-        ModulosPorDisciplina.Add(331, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(331, ListaModulos)
 
         ListaDisciplinas.Add("274#4#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012))
@@ -135,12 +135,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        ModulosPorDisciplina.Add(274, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(274, ListaModulos)
 
 
         ListaDisciplinas.Add("17#5#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -153,12 +153,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
-        ModulosPorDisciplina.Add(17, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(17, ListaModulos)
 
 
         ListaDisciplinas.Add("401#6#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -166,12 +166,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        ModulosPorDisciplina.Add(401, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(401, ListaModulos)
 
 
         ListaDisciplinas.Add("333#7#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333))
@@ -179,12 +179,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
-        ModulosPorDisciplina.Add(333, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(333, ListaModulos)
 
 
         ListaDisciplinas.Add("275#8#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -192,12 +192,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        ModulosPorDisciplina.Add(275, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(275, ListaModulos)
 
 
         ListaDisciplinas.Add("20#9#220#21#13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -205,12 +205,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
-        ModulosPorDisciplina.Add(20, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(20, ListaModulos)
 
 
         ListaDisciplinas.Add("63#10#220##13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -218,11 +218,11 @@ Friend Class Prof_2012391
             .Add(111)
             .Add(112)
         End With
-        ModulosPorDisciplina.Add(63, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(63, ListaModulos)
 
         ListaDisciplinas.Add("810#11#100##13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -230,11 +230,11 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
-        ModulosPorDisciplina.Add(810, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(810, ListaModulos)
 
         ListaDisciplinas.Add("241#12#140##13")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(113)
             .Add(114)
             .Add(115)
@@ -252,11 +252,11 @@ Friend Class Prof_2012391
             .Add(128)
             .Add(125)
         End With
-        ModulosPorDisciplina.Add(241, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(241, ListaModulos)
 
         ListaDisciplinas.Add("316#13#100##6")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -285,12 +285,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
-        ModulosPorDisciplina.Add(316, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(316, ListaModulos)
 
 
         ListaDisciplinas.Add("354#14#200##6")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1931))
@@ -299,12 +299,12 @@ Friend Class Prof_2012391
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1934))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1935))
         End With
-        ModulosPorDisciplina.Add(354, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(354, ListaModulos)
 
 
         ListaDisciplinas.Add("461#15#300##6")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -322,7 +322,7 @@ Friend Class Prof_2012391
             .Add(34)
             .Add(35)
         End With
-        ModulosPorDisciplina.Add(461, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(461, ListaModulos)
 
         ' Stopping here discards everything built so far. No course is created and the UPDATE
         ' below does not run.
@@ -348,13 +348,13 @@ Friend Class Prof_2012391
 
         ' Order 20 holds only the three modules resolved at the start of the method.
         ListaDisciplinas.Add("323#20#600##14")
-        ListaDisciplinas_ID = New List(Of Integer)
-        With ListaDisciplinas_ID
+        ListaModulos = New List(Of Integer)
+        With ListaModulos
             .Add(PRA_M55_ID)
             .Add(PRC_M52_ID)
             .Add(PRC_M64_ID)
         End With
-        ModulosPorDisciplina.Add(323, ListaDisciplinas_ID)
+        ModulosPorDisciplina.Add(323, ListaModulos)
 
         ' CodigoReferenciaUFCD is passed here and also written again by the UPDATE below.
         Curso_ID = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ListaDisciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012391")

@@ -53,7 +53,7 @@ Friend Class Prof_2012583
         ' the discipline ID that also keys _disciplinaIDs, and the second runs from 1 to 20 in the
         ' order the entries are added. Both collections go to CriaNovoCurso together.
         Dim Disciplinas As New List(Of String)
-        Dim listOfint As New List(Of Int32)
+        Dim listaModulos As New List(Of Int32)
         ' Keyed by discipline ID. Add throws ArgumentException on a repeated key, so no discipline
         ' may appear twice in one course. That includes the IDs returned further down by
         ' GetFKDisciplina or CriaNovaDisciplina.
@@ -99,7 +99,7 @@ Friend Class Prof_2012583
         Disciplinas.Add("578#1#320##13") '2021
         ' These are module IDs added directly, with no lookup by internal code, so modules with
         ' exactly these IDs must already exist.
-        With listOfint
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(1) 'Módulo de formação base 1
             .Add(2) 'Módulo de formação base 2
@@ -115,15 +115,15 @@ Friend Class Prof_2012583
             .Add(12) 'Módulo de formação base 12
         End With
         ' The key must equal the first field of the entry just added, here 578.
-        _disciplinaIDs.Add(578, listOfint)
+        _disciplinaIDs.Add(578, listaModulos)
 
         ' 1ºano -> Disciplinas Gerais: Técnicas de Ouvido Básico (1377**) (100 périodos * 1,20 = 120,0 aulas de 50 minutos * 168 horas)
         Disciplinas.Add("401#2#220#21#13") '2021
         ' A fresh list is needed for each discipline because the dictionary keeps a reference to
         ' the list object. Clearing and refilling the same list would also change every entry
         ' already added.
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(4325)) 'Módulo de formação base 1
             .Add(DaIDModuloPeloCodigoInterno(4326)) 'Módulo de formação base 2
@@ -132,11 +132,11 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(4329)) 'Módulo de formação base 5
             .Add(DaIDModuloPeloCodigoInterno(4330)) 'Módulo de formação base 6
         End With
-        _disciplinaIDs.Add(401, listOfint)
+        _disciplinaIDs.Add(401, listaModulos)
         'Disciplinas Gerais: Técnicas de Leitura à Primeira Vista (1375**) (33 periodos *1,20 = 100 aulas de 50 minutos)
         Disciplinas.Add("333#3#220#21#13")   '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(4331)) 'Módulo de formação base 7
             .Add(DaIDModuloPeloCodigoInterno(4332)) 'Módulo de formação base 8
@@ -145,11 +145,11 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(4335)) 'Módulo de formação base 11
             .Add(DaIDModuloPeloCodigoInterno(4336)) 'Módulo de formação base 12
         End With
-        _disciplinaIDs.Add(333, listOfint)
+        _disciplinaIDs.Add(333, listaModulos)
         'Disciplinas Gerais: Miniétodo de Treino Tonal de Ouvido (1374**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
         Disciplinas.Add("275#4#220#21#13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(4343)) 'Módulo de formação base 13
             .Add(DaIDModuloPeloCodigoInterno(4344)) 'Módulo de formação base 14
@@ -158,11 +158,11 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(4347)) 'Módulo de formação base 17
             .Add(DaIDModuloPeloCodigoInterno(4348)) 'Módulo de formação base 18
         End With
-        _disciplinaIDs.Add(275, listOfint)
+        _disciplinaIDs.Add(275, listaModulos)
         'Disciplinas Gerais: Miniétodo de Treino Modal de Ouvido (1373**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
         Disciplinas.Add("20#5#220#21#13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(4337)) 'Módulo de formação base 19
             .Add(DaIDModuloPeloCodigoInterno(4338)) 'Módulo de formação base 20
@@ -171,12 +171,12 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(4341)) 'Módulo de formação base 23
             .Add(DaIDModuloPeloCodigoInterno(4342)) 'Módulo de formação base 24
         End With
-        _disciplinaIDs.Add(20, listOfint)
+        _disciplinaIDs.Add(20, listaModulos)
 
         '2ºano-> Disciplinas Gerais: Técnicas de Ouvido Intermédia (1378**) (100 périodos * 1,20 = 120,0 aulas de 50 minutos * 168 horas)
         Disciplinas.Add("399#6#220#21#13")  '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(89) 'Módulo de formação Intermédia 1
             .Add(90) 'Módulo de formação Intermédia 2
@@ -188,11 +188,11 @@ Friend Class Prof_2012583
             .Add(96) 'Módulo de formação Intermédia 8
             .Add(97) 'Módulo de formação Intermédia 9
         End With
-        _disciplinaIDs.Add(399, listOfint)
+        _disciplinaIDs.Add(399, listaModulos)
         'Disciplinas Gerais: Técnicas de Leitura à Primeira Vista Intermédia (1376**) (33 periodos *1,20 = 100 aulas de 50 minutos)
         Disciplinas.Add("331#7#220#21#13")    '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
 
             .Add(98) 'Módulo de formação Intermédia 10
@@ -205,11 +205,11 @@ Friend Class Prof_2012583
             .Add(105) 'Módulo de formação Intermédia 17
             .Add(106) 'Módulo de formação Intermédia 18
         End With
-        _disciplinaIDs.Add(331, listOfint)
+        _disciplinaIDs.Add(331, listaModulos)
         'Disciplinas Gerais: Miniétodo de Treino Tonal de Ouvido Intermédio (1374**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
         Disciplinas.Add("274#8#220#21#13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
 
             .Add(DaIDModuloPeloCodigoInterno(5010)) 'Módulo de formação Intermédia 19
@@ -224,11 +224,11 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5018)) 'Módulo de formação Intermédia 27
 
         End With
-        _disciplinaIDs.Add(274, listOfint)
+        _disciplinaIDs.Add(274, listaModulos)
         'Disciplinas Gerais: Miniétodo de Treino Modal de Ouvido Intermédio (1373**) (100 périodos * 1.20 = 120 aulas de 50 minutos * 200 horas)
         Disciplinas.Add("17#9#220#21#13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
 
             .Add(DaIDModuloPeloCodigoInterno(5001)) 'Módulo de formação Intermédia 28
@@ -241,12 +241,12 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5008)) 'Módulo de formação Intermédia 35
             .Add(DaIDModuloPeloCodigoInterno(5009)) 'Módulo de formação Intermédia 36
         End With
-        _disciplinaIDs.Add(17, listOfint)
+        _disciplinaIDs.Add(17, listaModulos)
 
         '3ºano-> Disciplinas SLE: CODA BÁSICO ouvido 1ºano (1922**) (50,00 * 126 hr )
         Disciplinas.Add("63#10#220##13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
 
             .Add(107) 'Módulo de formação Intermédia 37
             .Add(108) 'Módulo de formação Intermédia 38
@@ -255,11 +255,11 @@ Friend Class Prof_2012583
             .Add(111) 'Módulo de formação Intermédia 41
             .Add(112) 'Módulo de formação Intermédia 42
         End With
-        _disciplinaIDs.Add(63, listOfint)
+        _disciplinaIDs.Add(63, listaModulos)
         'Disciplinas SLE: Prática Analítica I  (2061) (116,00 * 92,40 hr) Actualiza descriçao
         Disciplinas.Add("241#11#140##13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
 
             .Add(113) 'Módulo de formação Intermédia 43
             .Add(114) 'Módulo de formação Intermédia 44
@@ -278,11 +278,11 @@ Friend Class Prof_2012583
             .Add(128) 'Módulo de formação Intermédia 57
             .Add(125) 'Módulo de formação Intermédia 58
         End With
-        _disciplinaIDs.Add(241, listOfint)
+        _disciplinaIDs.Add(241, listaModulos)
         'Formação para o Trabalho: 1ª Fase FAT para Menores do ensino especialidade (6003**) ( 1 semana a tempo inteiro )
         Disciplinas.Add("810#12#100##13") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(2929)) 'Módulo de formação base 1
             .Add(DaIDModuloPeloCodigoInterno(2930)) 'Módulo de formação base 2
@@ -292,12 +292,12 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(2934)) 'Módulo de formação base 6
 
         End With
-        _disciplinaIDs.Add(810, listOfint)
+        _disciplinaIDs.Add(810, listaModulos)
 
         '3ºano->Disciplinas SLE: Prática Analítica Prática Combinada I (2062) (116,00 * 27,30 hr ) - ACTUALIZA DESCRIÇAO
         Disciplinas.Add("376#13#200##6") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(5019)) 'básico - Prática Analítica
             .Add(DaIDModuloPeloCodigoInterno(5142)) 'básico módulo de formação 1
@@ -310,12 +310,12 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(1944)) 'avançado 
             .Add(DaIDModuloPeloCodigoInterno(5148)) 'avançado módulo de formação 7
         End With
-        _disciplinaIDs.Add(376, listOfint)
+        _disciplinaIDs.Add(376, listaModulos)
 
         '3ºano->Disciplinas SLE: HISTÓRIA DA MÚSICA ATÉ AO BARROCO (928*)  (50,00 * 37,80 hr)
         Disciplinas.Add("876#14#150##6") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Elementos estruturais da música - Princípios teóricos", 0, 6811, Me._LogVersao))
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(2, "2", "Elementos estruturais da música - Os fundamentos da harmonia tonal", 0, 6812, Me._LogVersao))
@@ -327,14 +327,14 @@ Friend Class Prof_2012583
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(8, "8", "Prática analítica - Em torno da diversidade tonal", 0, 6818, Me._LogVersao))
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(9, "9", "Materiais e processos não-tonais - Diversidades e individualismos no séc. XX e na atualidade", 0, 6819, Me._LogVersao))
         End With
-        _disciplinaIDs.Add(876, listOfint)
+        _disciplinaIDs.Add(876, listaModulos)
 
         '3ºano->Disciplinas SLE: ACUSTICA MUSICAL (930*)  (50,00 * 100 hr)
         Disciplinas.Add("877#15#150##14") '2021
 
 
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Grandezas físicas necessárias para o estudo do som", 0, 6820, Me._LogVersao))
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(2, "2", "O fenómeno físico do som - Comportamento e propriedades", 0, 6812, Me._LogVersao))
@@ -350,7 +350,7 @@ Friend Class Prof_2012583
             .Add(Actualizacoes_Funcoes.CriaNovoModuloCurricular(12, "12", "Organizar auditivamente o discurso musical", 0, 6822, Me._LogVersao))
 
         End With
-        _disciplinaIDs.Add(877, listOfint)
+        _disciplinaIDs.Add(877, listaModulos)
 
         'DISCIPLINAS DE Classe De Conjunto(Jazz)
         fkdisciplinaAHF = GetFKDisciplina("Instrumento - Jazz")
@@ -361,8 +361,8 @@ Friend Class Prof_2012583
         End If
         ' The ID is built into the entry text so that the first field matches the key added below.
         Disciplinas.Add(fkdisciplinaAHF & "#16#300##14") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(5672)) 'módulo de formação 1
             .Add(DaIDModuloPeloCodigoInterno(5673)) 'módulo de formação 2
@@ -372,7 +372,7 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5677)) 'módulo de formação 6
             .Add(DaIDModuloPeloCodigoInterno(5678)) 'módulo de formação 7
         End With
-        _disciplinaIDs.Add(fkdisciplinaAHF, listOfint)
+        _disciplinaIDs.Add(fkdisciplinaAHF, listaModulos)
 
         ' Same find-or-create pattern as above. If the resulting ID equals one already used in
         ' this course, the Add below throws.
@@ -381,8 +381,8 @@ Friend Class Prof_2012583
             fkdisciplinaAHF = Actualizacoes_Funcoes.CriaNovaDisciplina("Combo", "Combo", "")
         End If
         Disciplinas.Add(fkdisciplinaAHF & "#17#230##14") '2021
-        listOfint = New List(Of Integer)
-        With listOfint
+        listaModulos = New List(Of Integer)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(5679)) 'módulo de formação 1
             .Add(DaIDModuloPeloCodigoInterno(5680)) 'módulo de formação 2
@@ -394,7 +394,7 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5686)) 'módulo de formação 8
             .Add(DaIDModuloPeloCodigoInterno(5687)) 'módulo de formação 9
         End With
-        _disciplinaIDs.Add(fkdisciplinaAHF, listOfint)
+        _disciplinaIDs.Add(fkdisciplinaAHF, listaModulos)
 
         fkdisciplinaAHF = GetFKDisciplina("Orquestra de Jazz e Naipe")
         If fkdisciplinaAHF = 0 Then
@@ -402,7 +402,7 @@ Friend Class Prof_2012583
         End If
         Disciplinas.Add(fkdisciplinaAHF & "#18#350##14") '2021
 
-        listOfint = New List(Of Integer)
+        listaModulos = New List(Of Integer)
 
         ' Each module is created only when its internal code does not resolve yet, meaning the
         ' lookup returns 0. The value returned by CriaNovoModuloCurricular is dropped and the ID
@@ -453,7 +453,7 @@ Friend Class Prof_2012583
 
         ' Runs after the creation block, so each code now resolves, whether the module was already
         ' there or has just been made.
-        With listOfint
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(5688)) 'módulo de formação 1
             .Add(DaIDModuloPeloCodigoInterno(5689)) 'módulo de formação 2
@@ -471,7 +471,7 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5701)) 'módulo de formação 14
 
         End With
-        _disciplinaIDs.Add(fkdisciplinaAHF, listOfint)
+        _disciplinaIDs.Add(fkdisciplinaAHF, listaModulos)
 
         fkdisciplinaAHF = GetFKDisciplina("Técnicas de Improvisação")
         If fkdisciplinaAHF = 0 Then
@@ -479,7 +479,7 @@ Friend Class Prof_2012583
         End If
         Disciplinas.Add(fkdisciplinaAHF & "#19#300##14") '2021
 
-        listOfint = New List(Of Integer)
+        listaModulos = New List(Of Integer)
 
         If DaIDModuloPeloCodigoInterno(5702) = 0 Then
             Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Improvisação Estilística - Blues e Dixieland", 25.0, 5702, "")
@@ -518,7 +518,7 @@ Friend Class Prof_2012583
             Actualizacoes_Funcoes.CriaNovoModuloCurricular(12, "12", "Harmonia Jazz - Avançado", 25.0, 5713, "")
         End If
 
-        With listOfint
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(DaIDModuloPeloCodigoInterno(5702)) 'módulo de formação 1
             .Add(DaIDModuloPeloCodigoInterno(5703)) 'módulo de formação 2
@@ -534,19 +534,19 @@ Friend Class Prof_2012583
             .Add(DaIDModuloPeloCodigoInterno(5713)) 'módulo de formação 12
 
         End With
-        _disciplinaIDs.Add(fkdisciplinaAHF, listOfint)
+        _disciplinaIDs.Add(fkdisciplinaAHF, listaModulos)
 
         '3ºano-> Disciplinas Gerais: Projecto Instrumental (1384) (2020)
         Disciplinas.Add("323#20#420##14") ' 2021
-        listOfint = New List(Of Int32)
-        With listOfint
+        listaModulos = New List(Of Int32)
+        With listaModulos
             'ADD OS CÓDIGOS DOS MÓDULOS CURRICULARES ESCOLHIDOS
             .Add(FKAreaCurricularDisciplinaGeral) 'Módulo de Projeto de Instrumento 
             .Add(FKAreaCurricularFinsAoEstudo) 'Módulo de Projeto de Classe de Conjunto até 2017
             .Add(FKAreaCurricularDisciplinaSLE) 'Módulo de Projeto de Classe de Conjunto a partir de 2018
 
         End With
-        _disciplinaIDs.Add(323, listOfint)
+        _disciplinaIDs.Add(323, listaModulos)
 
         ' Receives both the entry strings and the module lists. CodigoReferenciaUFCD is passed
         ' here and is also written by the UPDATE that follows.

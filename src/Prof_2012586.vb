@@ -49,7 +49,7 @@ Class Prof_2012586
         'Verificação se o curso já existe
 
         Dim listaRegrasNovoCurso As New List(Of String)
-        Dim listaDisciplinasNovoCurso As New List(Of Integer)
+        Dim listaModulos As New List(Of Integer)
         Dim listaAssociacaoDisciplinas As New Dictionary(Of Integer, List(Of Integer))
         Dim PKCurso As Integer = 0
 
@@ -91,7 +91,7 @@ Class Prof_2012586
         'CRIA UM NOVO CURSO
         listaRegrasNovoCurso.Add("578#1#320##13")
         ' EFP.2 66h
-        With listaDisciplinasNovoCurso
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6088))
@@ -104,14 +104,14 @@ Class Prof_2012586
         End With
         ' Rule fields are separated by '#'. Every dictionary key repeats the first field of the
         ' rule added just before it. The second field counts 1 to 19 in the order of adding.
-        listaAssociacaoDisciplinas.Add(578, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(578, listaModulos)
         ' EFPR 660h
         listaRegrasNovoCurso.Add("399#2#220#21#13")
         ' Each group needs a fresh list because the dictionary keeps a reference to the list it
         ' was given. Clearing and reusing the previous list would also change the group stored
         ' under 578.
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             ' These module IDs are added as they stand, without the DaIDModuloPeloCodigoInterno
             ' lookup used for the internal codes in other groups.
             .Add(89)
@@ -124,11 +124,11 @@ Class Prof_2012586
             .Add(96)
             .Add(97)
         End With
-        listaAssociacaoDisciplinas.Add(399, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(399, listaModulos)
         ' EFP.3. 620h 
         listaRegrasNovoCurso.Add("331#3#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -149,12 +149,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6417))
 
         End With
-        listaAssociacaoDisciplinas.Add(331, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(331, listaModulos)
         'EFP.4 660h
         listaRegrasNovoCurso.Add("274#4#220#21#13")
 
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
 
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011))
@@ -167,12 +167,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
 
         End With
-        listaAssociacaoDisciplinas.Add(274, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(274, listaModulos)
 
         ' DTD.1  120h
         listaRegrasNovoCurso.Add("17#5#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003))
@@ -185,12 +185,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6396))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6397))
         End With
-        listaAssociacaoDisciplinas.Add(17, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(17, listaModulos)
 
         'DTD.2. 400h 
         listaRegrasNovoCurso.Add("401#6#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327))
@@ -198,12 +198,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
-        listaAssociacaoDisciplinas.Add(401, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(401, listaModulos)
 
         'DTD -3. 500h 
         listaRegrasNovoCurso.Add("333#7#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
 
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332))
@@ -219,12 +219,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6423))
 
         End With
-        listaAssociacaoDisciplinas.Add(333, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(333, listaModulos)
 
         ' TST.1  230h
         listaRegrasNovoCurso.Add("275#8#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345))
@@ -232,12 +232,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
-        listaAssociacaoDisciplinas.Add(275, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(275, listaModulos)
 
         '  TST.2 600h
         listaRegrasNovoCurso.Add("20#9#220#21#13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339))
@@ -251,12 +251,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6402))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6403))
         End With
-        listaAssociacaoDisciplinas.Add(20, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(20, listaModulos)
 
         ' PSH.1  100h
         listaRegrasNovoCurso.Add("63#10#220##13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -264,12 +264,12 @@ Class Prof_2012586
             .Add(111)
             .Add(112)
         End With
-        listaAssociacaoDisciplinas.Add(63, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(63, listaModulos)
 
         'SEA 1300h
         listaRegrasNovoCurso.Add("241#11#140##13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(113)
             .Add(114)
             .Add(115)
@@ -291,12 +291,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6407))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6408))
         End With
-        listaAssociacaoDisciplinas.Add(241, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(241, listaModulos)
 
         'TEC 
         listaRegrasNovoCurso.Add("810#12#100##13")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931))
@@ -312,12 +312,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6443))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6444))
         End With
-        listaAssociacaoDisciplinas.Add(810, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(810, listaModulos)
 
         ' PSH.2  200h
         listaRegrasNovoCurso.Add("316#13#200##6")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2905))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2906))
@@ -347,12 +347,12 @@ Class Prof_2012586
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6410))
         End With
-        listaAssociacaoDisciplinas.Add(316, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(316, listaModulos)
 
         ' EST 300h
         listaRegrasNovoCurso.Add("461#14#300##6")
-        listaDisciplinasNovoCurso = New List(Of Integer)
-        With listaDisciplinasNovoCurso
+        listaModulos = New List(Of Integer)
+        With listaModulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -370,7 +370,7 @@ Class Prof_2012586
             .Add(34)
             .Add(35)
         End With
-        listaAssociacaoDisciplinas.Add(461, listaDisciplinasNovoCurso)
+        listaAssociacaoDisciplinas.Add(461, listaModulos)
 
         ' A zero from any of the four lookups leaves the method through Return. That also skips
         ' CriaNovoCurso and the UPDATE, so no course is created at all. A later run will try
@@ -399,13 +399,13 @@ Class Prof_2012586
 
             ' Estágio Profissional
             listaRegrasNovoCurso.Add("323#19#600##14")
-            listaDisciplinasNovoCurso = New List(Of Integer)
-            With listaDisciplinasNovoCurso
+            listaModulos = New List(Of Integer)
+            With listaModulos
                 .Add(AEP)
                 .Add(AEE)
                 .Add(FCT)
             End With
-            listaAssociacaoDisciplinas.Add(323, listaDisciplinasNovoCurso)
+            listaAssociacaoDisciplinas.Add(323, listaModulos)
         End If
 
         'Cria o Novo Curso

@@ -42,7 +42,7 @@ Class Prof_2012668
 
     Private Sub CriaNovoCursoTecnicoSistemasEolicos(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
         Dim _UFCDList As New List(Of String)
-        Dim _ComponentesList As New List(Of Integer)
+        Dim _ListaModulos As New List(Of Integer)
         Dim _DicComponentes As New Dictionary(Of Integer, List(Of Integer))
         Dim PKCurso As Integer = 0
         Dim strSQL As String = ""
@@ -86,7 +86,7 @@ Class Prof_2012668
         'Comunicacao em Lingua Estrangeira Inglesa
         _UFCDList.Add("578#1#320##13")
 
-        With _ComponentesList
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(6086))
             .Add(DaIDModuloPeloCodigoInterno(6087))
             .Add(DaIDModuloPeloCodigoInterno(6088))
@@ -98,7 +98,7 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6094))
         End With
         ' Every key in _DicComponentes must be unique, because Add throws on a repeated key.
-        _DicComponentes.Add(578, _ComponentesList)
+        _DicComponentes.Add(578, _ListaModulos)
 
         'Conceção e cálculo de sistemas eólicos c/ recurso tecnologias CAD-CAE
         _UFCDList.Add("399#2#220#21#13")
@@ -106,8 +106,8 @@ Class Prof_2012668
         ' A fresh list is needed for each unit because the dictionary keeps a reference to the
         ' list it was given. Reusing one list with Clear would empty or overwrite the entries
         ' already added.
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             ' Literal IDs are mixed with IDs looked up by internal code. The lists keep exactly
             ' the order in which they are written.
             .Add(89)
@@ -120,13 +120,13 @@ Class Prof_2012668
             .Add(96)
             .Add(97)
         End With
-        _DicComponentes.Add(399, _ComponentesList)
+        _DicComponentes.Add(399, _ListaModulos)
 
         'Implementação de sistemas de energia eólica
         _UFCDList.Add("331#3#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(98)
             .Add(99)
             .Add(100)
@@ -145,13 +145,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6416))
             .Add(DaIDModuloPeloCodigoInterno(6417))
         End With
-        _DicComponentes.Add(331, _ComponentesList)
+        _DicComponentes.Add(331, _ListaModulos)
 
         'Componente prática em contexto de trabalho (Formação em Contexto de Trabalho)
         _UFCDList.Add("274#4#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(5010))
             .Add(DaIDModuloPeloCodigoInterno(5011))
             .Add(DaIDModuloPeloCodigoInterno(5012))
@@ -162,13 +162,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(5017))
             .Add(DaIDModuloPeloCodigoInterno(5018))
         End With
-        _DicComponentes.Add(274, _ComponentesList)
+        _DicComponentes.Add(274, _ListaModulos)
 
         'Electrotecnia Aplicada
         _UFCDList.Add("17#5#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(5001))
             .Add(DaIDModuloPeloCodigoInterno(5002))
             .Add(DaIDModuloPeloCodigoInterno(5003))
@@ -182,13 +182,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6396))
             .Add(DaIDModuloPeloCodigoInterno(6397))
         End With
-        _DicComponentes.Add(17, _ComponentesList)
+        _DicComponentes.Add(17, _ListaModulos)
 
         'Princípios Básicos de Eletrónica
         _UFCDList.Add("401#6#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(4325))
             .Add(DaIDModuloPeloCodigoInterno(4326))
             .Add(DaIDModuloPeloCodigoInterno(4327))
@@ -196,13 +196,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(4329))
             .Add(DaIDModuloPeloCodigoInterno(4330))
         End With
-        _DicComponentes.Add(401, _ComponentesList)
+        _DicComponentes.Add(401, _ListaModulos)
 
         'Mecânica – Noções Elementares de Mecânica e Resistência dos Materiais
         _UFCDList.Add("333#7#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(4331))
             .Add(DaIDModuloPeloCodigoInterno(4332))
             .Add(DaIDModuloPeloCodigoInterno(4333))
@@ -217,13 +217,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6422))
             .Add(DaIDModuloPeloCodigoInterno(6423))
         End With
-        _DicComponentes.Add(333, _ComponentesList)
+        _DicComponentes.Add(333, _ListaModulos)
 
         'Metrologia Industrial e Instrumentação de Instalações Elétricas
         _UFCDList.Add("275#8#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(4343))
             .Add(DaIDModuloPeloCodigoInterno(4344))
             .Add(DaIDModuloPeloCodigoInterno(4345))
@@ -231,13 +231,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(4347))
             .Add(DaIDModuloPeloCodigoInterno(4348))
         End With
-        _DicComponentes.Add(275, _ComponentesList)
+        _DicComponentes.Add(275, _ListaModulos)
 
         'Instalações Elétricas
         _UFCDList.Add("20#9#220#21#13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(4337))
             .Add(DaIDModuloPeloCodigoInterno(4338))
             .Add(DaIDModuloPeloCodigoInterno(4339))
@@ -252,13 +252,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6402))
             .Add(DaIDModuloPeloCodigoInterno(6403))
         End With
-        _DicComponentes.Add(20, _ComponentesList)
+        _DicComponentes.Add(20, _ListaModulos)
 
         'Segurança Higiene e Saúde no Trabalho
         _UFCDList.Add("63#10#220##13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(107)
             .Add(108)
             .Add(109)
@@ -266,13 +266,13 @@ Class Prof_2012668
             .Add(111)
             .Add(112)
         End With
-        _DicComponentes.Add(63, _ComponentesList)
+        _DicComponentes.Add(63, _ListaModulos)
 
         'Fontes Renováveis Não Convencionais - Produção de Energia
         _UFCDList.Add("241#11#140##13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(113)
             .Add(114)
             .Add(115)
@@ -298,13 +298,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6407))
             .Add(DaIDModuloPeloCodigoInterno(6408))
         End With
-        _DicComponentes.Add(241, _ComponentesList)
+        _DicComponentes.Add(241, _ListaModulos)
 
         'Inglês Técnico
         _UFCDList.Add("810#12#100##13")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(2929))
             .Add(DaIDModuloPeloCodigoInterno(2930))
             .Add(DaIDModuloPeloCodigoInterno(2931))
@@ -321,13 +321,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6443))
             .Add(DaIDModuloPeloCodigoInterno(6444))
         End With
-        _DicComponentes.Add(810, _ComponentesList)
+        _DicComponentes.Add(810, _ListaModulos)
 
         'Português
         _UFCDList.Add("316#13#200##6")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(DaIDModuloPeloCodigoInterno(2904))
             .Add(DaIDModuloPeloCodigoInterno(2905))
             .Add(DaIDModuloPeloCodigoInterno(2906))
@@ -356,13 +356,13 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(4897))
             .Add(DaIDModuloPeloCodigoInterno(4898))
         End With
-        _DicComponentes.Add(316, _ComponentesList)
+        _DicComponentes.Add(316, _ListaModulos)
 
         'FP - Competências Transversais - Sustentabilidade e Eficiência Energética
         _UFCDList.Add("461#14#300##6")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             .Add(20)
             .Add(21)
             .Add(22)
@@ -406,7 +406,7 @@ Class Prof_2012668
             .Add(DaIDModuloPeloCodigoInterno(6978))
             .Add(DaIDModuloPeloCodigoInterno(6979))
         End With
-        _DicComponentes.Add(461, _ComponentesList)
+        _DicComponentes.Add(461, _ListaModulos)
 
         ' Each of the four subject lookups must find a row. A zero here stops the whole step
         ' before CriaNovoCurso, so nothing is written and a later run tries again from the start.
@@ -436,14 +436,14 @@ Class Prof_2012668
         'PFM (Formação Modular)
         _UFCDList.Add("323#20#600##14")
 
-        _ComponentesList = New List(Of Integer)
-        With _ComponentesList
+        _ListaModulos = New List(Of Integer)
+        With _ListaModulos
             ' PFM bundles the three modules looked up by internal codes 4871 to 4873.
             .Add(_FK_Mod_Mac_1)
             .Add(_FK_Mod_Mac_2)
             .Add(_FK_Mod_Mac_3)
         End With
-        _DicComponentes.Add(323, _ComponentesList)
+        _DicComponentes.Add(323, _ListaModulos)
 
         ' PKCurso now holds the value CriaNovoCurso returns, and the UPDATE below targets
         ' that PK. CodigoReferenciaUFCD is passed here and written again by the UPDATE.
