@@ -53,11 +53,11 @@ Friend Class Prof_2012304
     Private Sub CriaNovoCursoTecnicoMecatronicaAutomovel(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
         'Variaveis Genéricas
         Dim DisciplinasAtribuir As New List(Of String)
-        ' Each list added to DiciplinasPeriodos is keyed by the X field of an entry in
+        ' Each list added to ModulosPorDisciplina is keyed by the X field of an entry in
         ' DisciplinasAtribuir. Dictionary.Add throws on a repeated key, so each disciplina code
         ' may appear only once in this method.
         Dim ListaModulos As New List(Of Integer)
-        Dim DiciplinasPeriodos As New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         ' Despite its name, this receives the PK returned by CriaNovoCurso, which the final UPDATE
         ' uses as PK_Curso.
         Dim PKCurso As Integer = 0
@@ -126,7 +126,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(11)
         ListaModulos.Add(12)
         ' The key repeats the X field of the entry added above, so change both together.
-        DiciplinasPeriodos.Add(578, ListaModulos)
+        ModulosPorDisciplina.Add(578, ListaModulos)
 
         ' Ano 11
         DisciplinasAtribuir.Add("399#2#220#21#13")
@@ -142,7 +142,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(95)
         ListaModulos.Add(96)
         ListaModulos.Add(97)
-        DiciplinasPeriodos.Add(399, ListaModulos)
+        ModulosPorDisciplina.Add(399, ListaModulos)
 
         ' Ano 12
         DisciplinasAtribuir.Add("331#3#220#21#13")
@@ -156,7 +156,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(104)
         ListaModulos.Add(105)
         ListaModulos.Add(106)
-        DiciplinasPeriodos.Add(331, ListaModulos)
+        ModulosPorDisciplina.Add(331, ListaModulos)
 
 
         ' Ano 10 - FCTI
@@ -174,7 +174,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
-        DiciplinasPeriodos.Add(17, ListaModulos)
+        ModulosPorDisciplina.Add(17, ListaModulos)
 
         ' Ano 11 - FCTII
         DisciplinasAtribuir.Add("274#5#220#21#13")
@@ -188,7 +188,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
-        DiciplinasPeriodos.Add(274, ListaModulos)
+        ModulosPorDisciplina.Add(274, ListaModulos)
 
         ' Ano 12 - FCTIII
         DisciplinasAtribuir.Add("401#6#220#21#13")
@@ -199,7 +199,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4328))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4329))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
-        DiciplinasPeriodos.Add(401, ListaModulos)
+        ModulosPorDisciplina.Add(401, ListaModulos)
 
         DisciplinasAtribuir.Add("333#7#220#21#13")
         ListaModulos = New List(Of Integer)
@@ -209,7 +209,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4334))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4335))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
-        DiciplinasPeriodos.Add(333, ListaModulos)
+        ModulosPorDisciplina.Add(333, ListaModulos)
 
         DisciplinasAtribuir.Add("20#8#220#21#13")
         ListaModulos = New List(Of Integer)
@@ -219,7 +219,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
-        DiciplinasPeriodos.Add(20, ListaModulos)
+        ModulosPorDisciplina.Add(20, ListaModulos)
 
         DisciplinasAtribuir.Add("275#9#220#21#13")
         ListaModulos = New List(Of Integer)
@@ -229,7 +229,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
-        DiciplinasPeriodos.Add(275, ListaModulos)
+        ModulosPorDisciplina.Add(275, ListaModulos)
 
         ' Ano 12
         DisciplinasAtribuir.Add("63#10#220##13")
@@ -241,7 +241,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(110)
         ListaModulos.Add(111)
         ListaModulos.Add(112)
-        DiciplinasPeriodos.Add(63, ListaModulos)
+        ModulosPorDisciplina.Add(63, ListaModulos)
 
 
         ' ********************************************* Disciplinas Específicas ME ********************************************* 
@@ -253,7 +253,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2932))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2933))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
-        DiciplinasPeriodos.Add(810, ListaModulos)
+        ModulosPorDisciplina.Add(810, ListaModulos)
 
         DisciplinasAtribuir.Add("241#12#140##13")
         ListaModulos = New List(Of Integer)
@@ -274,7 +274,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(127)
         ListaModulos.Add(128)
         ListaModulos.Add(125)
-        DiciplinasPeriodos.Add(241, ListaModulos)
+        ModulosPorDisciplina.Add(241, ListaModulos)
 
         ' *** 
         DisciplinasAtribuir.Add("316#13#200##6")
@@ -310,7 +310,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4896))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4897))
         ListaModulos.Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
-        DiciplinasPeriodos.Add(316, ListaModulos)
+        ModulosPorDisciplina.Add(316, ListaModulos)
 
         'DICAS
         DisciplinasAtribuir.Add("461#14#300##6")
@@ -331,7 +331,7 @@ Friend Class Prof_2012304
         ListaModulos.Add(33)
         ListaModulos.Add(34)
         ListaModulos.Add(35)
-        DiciplinasPeriodos.Add(461, ListaModulos)
+        ModulosPorDisciplina.Add(461, ListaModulos)
 
         ' *** DISCIPLINAS ME ANTES DESCONTINUADAS
         ' ME Conhecimentos em Ciências
@@ -343,7 +343,7 @@ Friend Class Prof_2012304
 
         ' These four ME disciplinas carry 0 hours, matriz 14 and an empty list. Each one is added
         ' only if its lookup above returned a PK other than 0.
-        DiciplinasPeriodos.Add(PKNovaDisciplinaMEConhecimentosCiencias, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKNovaDisciplinaMEConhecimentosCiencias, New List(Of Integer))
 
         ' ME Aplicação de Normas e Critérios de Qualidade
         If PKNovaDisciplinaMEAplicacaoNormasqualidade = 0 Then Exit Sub
@@ -351,7 +351,7 @@ Friend Class Prof_2012304
         ' Lista a disciplina com o número de aulas
         DisciplinasAtribuir.Add(PKNovaDisciplinaMEAplicacaoNormasqualidade & "#16#0##14")
 
-        DiciplinasPeriodos.Add(PKNovaDisciplinaMEAplicacaoNormasqualidade, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKNovaDisciplinaMEAplicacaoNormasqualidade, New List(Of Integer))
 
         ' ME Técnicas de Desenho 
         If PKNovaDisciplinaMETecnicasDesenho = 0 Then Exit Sub
@@ -359,7 +359,7 @@ Friend Class Prof_2012304
         ' Lista a disciplina com o número de aulas
         DisciplinasAtribuir.Add(PKNovaDisciplinaMETecnicasDesenho & "#17#0##14")
 
-        DiciplinasPeriodos.Add(PKNovaDisciplinaMETecnicasDesenho, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKNovaDisciplinaMETecnicasDesenho, New List(Of Integer))
 
         ' ME Tecnologias aplicadas
         If PKNovaDisciplinaMETecnologiasAplicadas = 0 Then Exit Sub
@@ -367,7 +367,7 @@ Friend Class Prof_2012304
         ' Lista a disciplina com o número de aulas
         DisciplinasAtribuir.Add(PKNovaDisciplinaMETecnologiasAplicadas & "#18#0##14")
 
-        DiciplinasPeriodos.Add(PKNovaDisciplinaMETecnologiasAplicadas, New List(Of Integer))
+        ModulosPorDisciplina.Add(PKNovaDisciplinaMETecnologiasAplicadas, New List(Of Integer))
 
         ' *** Módulos de FCT
         DisciplinasAtribuir.Add("323#19#600##14")
@@ -376,12 +376,12 @@ Friend Class Prof_2012304
         ListaModulos.Add(FCTI_PK)
         ListaModulos.Add(FCTII_PK)
         ListaModulos.Add(FCTIII_PK)
-        DiciplinasPeriodos.Add(323, ListaModulos)
+        ModulosPorDisciplina.Add(323, ListaModulos)
 
 
         ' Cria o Curso e devolve o ID do curso criado 
         PKCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, _
-                                   NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, DisciplinasAtribuir, DiciplinasPeriodos, CInt("523206"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012304")
+                                   NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, DisciplinasAtribuir, ModulosPorDisciplina, CInt("523206"), "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012304")
 
         'Atualiza o Curso Com o PKAreaFormacaoUFCD, PKreferenciaUFCD, CodInterno
 
