@@ -44,7 +44,7 @@ Class Prof_2012397
 
         ' Used only for the modules of subject 323 at the end of the list.
         Dim FormacaoMatematica As Integer = DaIDModuloPeloCodigoInterno(4871)
-        Dim FormacaoLiguaPortuguesa As Integer = DaIDModuloPeloCodigoInterno(4872)
+        Dim FormacaoLinguaPortuguesa As Integer = DaIDModuloPeloCodigoInterno(4872)
         Dim FormacaoTIC As Integer = DaIDModuloPeloCodigoInterno(4873)
 
         'VERIFICA SE JÁ EXISTE NOVO CURSO
@@ -319,7 +319,7 @@ Class Prof_2012397
         DisciplinaModulos = New List(Of Integer)
         With DisciplinaModulos
             .Add(FormacaoMatematica)
-            .Add(FormacaoLiguaPortuguesa)
+            .Add(FormacaoLinguaPortuguesa)
             .Add(FormacaoTIC)
         End With
         ListaDisciplinaModulos.Add(323, DisciplinaModulos)

@@ -78,8 +78,8 @@ Class Prof_2012550
 
         ' Used only by the final exam subject, but looked up even when the course already
         ' exists.
-        Dim LinguagemComerciaPortguesLE As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
-        Dim LinguagemComerciaPortguesLE_Complemento As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
+        Dim LinguagemComercialPortuguesLE As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
+        Dim LinguagemComercialPortuguesLE_Complemento As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
         Dim ComunidadeBrasil As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
 
 
@@ -380,8 +380,8 @@ Class Prof_2012550
             ' The final exam subject holds the three modules looked up at the start of the
             ' method from internal codes 4871, 4872 and 4873.
             wListaModulos = New List(Of Integer)
-            wListaModulos.Add(LinguagemComerciaPortguesLE)
-            wListaModulos.Add(LinguagemComerciaPortguesLE_Complemento)
+            wListaModulos.Add(LinguagemComercialPortuguesLE)
+            wListaModulos.Add(LinguagemComercialPortuguesLE_Complemento)
             wListaModulos.Add(ComunidadeBrasil)
             wListaDisciplinasEModulos.Add(323, wListaModulos)
 
@@ -428,8 +428,8 @@ Class Prof_2012550
         Dim DisciplinaPCE As Integer = Actualizacoes_Funcoes4.GetPKDisciplinaPeloCodigoME(NomeProvider, -999994)
 
         ' Used only by the final exam subject at position 20.
-        Dim LinguagemComerciaPortguesLE As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
-        Dim LinguagemComerciaPortguesLE_Complemento As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
+        Dim LinguagemComercialPortuguesLE As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4871)
+        Dim LinguagemComercialPortuguesLE_Complemento As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4872)
         Dim ComunidadeBrasil As Integer = Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4873)
 
 
@@ -696,8 +696,8 @@ Class Prof_2012550
             wListaDisciplinas.Add("323#20#600##14")
             ' Same three modules as the mould course, from internal codes 4871, 4872 and 4873.
             wListaModulos = New List(Of Integer)
-            wListaModulos.Add(LinguagemComerciaPortguesLE)
-            wListaModulos.Add(LinguagemComerciaPortguesLE_Complemento)
+            wListaModulos.Add(LinguagemComercialPortuguesLE)
+            wListaModulos.Add(LinguagemComercialPortuguesLE_Complemento)
             wListaModulos.Add(ComunidadeBrasil)
             wListaDisciplinasEModulos.Add(323, wListaModulos)
 

@@ -80,9 +80,9 @@ Friend Class Prof_2012623
             ' Targets are matrices of the same discipline that contain module 6310. Courses
             ' without 6310 receive none of the new modules.
             sqlQuery &= "WHERE (C_Curso.CodigoInternoCurso = " & codCurso & ") AND (C_ModuloCurricular.CodigoInterno = 6310) AND (C_MatrizCurricular.FK_Disciplina = " & pkdiscPortLNNM & ")"
-            Dim dtModLingaPort As DataTable = SQL.Q(BdItem.Principal, sqlQuery, SQL.EmptyParam)
+            Dim dtModLinguaPort As DataTable = SQL.Q(BdItem.Principal, sqlQuery, SQL.EmptyParam)
 
-            Dim colMatrizAlvo As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.ColumnAsList(dtModLingaPort, "PK_MatrizCurricular")
+            Dim colMatrizAlvo As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.ColumnAsList(dtModLinguaPort, "PK_MatrizCurricular")
 
             For Each pkMatAlvo As Integer In colMatrizAlvo
                 ' The second argument gives the positions 1 to 6, in the same order as the listing

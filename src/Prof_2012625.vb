@@ -95,9 +95,9 @@ Friend Class Prof_2012625
             ' Targets are again the matrices holding module 6310. Each target gets all nine period
             ' modules at positions 1 to 9.
             sqlQuery &= "WHERE (C_Curso.CodigoInternoCurso = " & codCurso & ") AND (C_ModuloCurricular.CodigoInterno = 6310) AND (C_MatrizCurricular.FK_Disciplina = " & pkdiscPortLNNM & ")"
-            Dim dtModLingaPort As DataTable = SQL.Q(BdItem.Principal, sqlQuery, SQL.EmptyParam)
+            Dim dtModLinguaPort As DataTable = SQL.Q(BdItem.Principal, sqlQuery, SQL.EmptyParam)
 
-            Dim colMatrizAlvo As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.ColumnAsList(dtModLingaPort, "PK_MatrizCurricular")
+            Dim colMatrizAlvo As List(Of Integer) = GalmelioMais.Core.Extensions.Data.DataTables.ColumnAsList(dtModLinguaPort, "PK_MatrizCurricular")
 
             For Each pkMatAlvo As Integer In colMatrizAlvo
                 If pkMod1Ano1Per <> 0 Then Actualizacoes_Funcoes2.InsereModuloComMatriz(pkMatAlvo, 1, "", "", 0, 1, pkMod1Ano1Per, _LogVersao)
