@@ -27,22 +27,22 @@ Friend Class Prof_2012617
         ' Copies every existing row for reference 522238 with code 6009, keeping its hours, area,
         ' level and component values. The copy gets the new name and _LogVersao as creator and
         ' modifier. If no row matches, nothing is inserted.
-        Dim sqlINsertUFCD As String = "INSERT INTO C_Cursos_UFCD_Profissional (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, RegistoManual) "
-        sqlINsertUFCD &= "SELECT '6009' AS CodigoUFCD, 'Magnetismo e eletromagnetismo' AS UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, RegistoManual "
-        sqlINsertUFCD &= "FROM C_Cursos_UFCD_Profissional "
-        sqlINsertUFCD &= "where (codigoreferencia = 522238) AND (codigoufcd = '6009') "
+        Dim sqlInsertUFCD As String = "INSERT INTO C_Cursos_UFCD_Profissional (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, RegistoManual) "
+        sqlInsertUFCD &= "SELECT '6009' AS CodigoUFCD, 'Magnetismo e eletromagnetismo' AS UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, RegistoManual "
+        sqlInsertUFCD &= "FROM C_Cursos_UFCD_Profissional "
+        sqlInsertUFCD &= "where (codigoreferencia = 522238) AND (codigoufcd = '6009') "
 
-        SQL.X(BdItem.Principal, sqlINsertUFCD, SQL.EmptyParam)
+        SQL.X(BdItem.Principal, sqlInsertUFCD, SQL.EmptyParam)
 
 
         ' Uses the same copy pattern for code 6091 under reference 522238. It also depends on a
         ' matching row already existing.
-        sqlINsertUFCD = "INSERT INTO C_Cursos_UFCD_Profissional (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, RegistoManual) "
-        sqlINsertUFCD &= "SELECT '6091' AS CodigoUFCD, 'Domótica - generalidades' AS UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, RegistoManual "
-        sqlINsertUFCD &= "FROM C_Cursos_UFCD_Profissional "
-        sqlINsertUFCD &= "where (codigoreferencia = 522238) AND (codigoufcd = '6091') "
+        sqlInsertUFCD = "INSERT INTO C_Cursos_UFCD_Profissional (CodigoUFCD, UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, RegistoManual) "
+        sqlInsertUFCD &= "SELECT '6091' AS CodigoUFCD, 'Domótica - generalidades' AS UFCD, CargaHorariaUnidade, CodigoReferencia, CodigoArea, Area, Referencial, NivelQNQ, NivelQEQ, Componente, Sigla, GETDATE() AS CreatedOn, '" & _LogVersao & "' AS CreatedBy, GETDATE() AS ModifiedOn, '" & _LogVersao & "' AS ModifiedBy, RegistoManual "
+        sqlInsertUFCD &= "FROM C_Cursos_UFCD_Profissional "
+        sqlInsertUFCD &= "where (codigoreferencia = 522238) AND (codigoufcd = '6091') "
 
-        SQL.X(BdItem.Principal, sqlINsertUFCD, SQL.EmptyParam)
+        SQL.X(BdItem.Principal, sqlInsertUFCD, SQL.EmptyParam)
 
     End Sub
 End Class
