@@ -36,7 +36,7 @@ Friend Class Prof_2012697
     ''' </summary>
     Private Sub PreencheCargaHorariaUCPelosPontosCreditos()
         ' UFCD
-        Dim sqlRestring As String = "UPDATE C_Cursos_UFCD_Profissional " & _
+        Dim sqlUFCD As String = "UPDATE C_Cursos_UFCD_Profissional " & _
                                         "SET CargaHorariaUnidade = CASE " & _
                                             "WHEN PontosDeCredito = 2.25 THEN 25 " & _
                                             "WHEN PontosDeCredito = 4.5 THEN 50 " & _
@@ -48,7 +48,7 @@ Friend Class Prof_2012697
                                         "  AND PontosDeCredito IN (2.25, 4.5)"
         ' The WHERE clause limits rows to 2.25 and 4.5 points, so the CASE never falls through to
         ' NULL. A rerun finds no row with zero or NULL hours left for these values.
-        SQL.X(BdItem.ProfissionalSubSonic, sqlRestring, SQL.Parameter(Of String)("logVersao", _LogVersao))
+        SQL.X(BdItem.ProfissionalSubSonic, sqlUFCD, SQL.Parameter(Of String)("logVersao", _LogVersao))
 
         Dim sqlModuleCurricular As String = "UPDATE C_ModuloCurricular " & _
                                             "SET C_ModuloCurricular.CargaHoraria = CASE " & _
