@@ -58,7 +58,7 @@ Friend Class Prof_2012304
         ' may appear only once in this method.
         Dim ListaModulos As New List(Of Integer)
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
-        ' Despite its name, this receives the PK returned by CriaNovoCurso, which the final UPDATE
+        ' This receives the PK returned by CriaNovoCurso, which the final UPDATE
         ' uses as PK_Curso.
         Dim PKCurso As Integer = 0
 

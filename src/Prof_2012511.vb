@@ -44,7 +44,7 @@ Friend Class Prof_2012511
     ''' CriaNovoCurso, so an early exit leaves the database unchanged.
     ''' </summary>
     Private Sub CriaNovoCursoTecnicoAudioVisuais(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
-        ' Despite its name, this list collects every entry of the course, including those
+        ' This list collects every entry of the course, including those
         ' added after the Ano 2 comment; they differ in the last field (13, 6 or 14).
         Dim Disciplinas As New List(Of String)
         Dim Modulos As New List(Of Integer)
