@@ -36,9 +36,7 @@ Friend Class Prof_2012389
 
         Dim NomeNovoCurso As String = "Técnico de Controlo de Qualidade Alimentar (A Partir De 2015/2016)"
         Dim AnoInicial As Integer = 10
-        ' Despite its name, this value is matched against the Duracao column and passed to
-        ' CriaNovoCurso as the duration.
-        Dim AnoFinal As Integer = 3
+        Dim Duracao As Integer = 3
         Dim FK_SistemaEnsino As Integer = 2 '2=Profissional
         Dim FK_NivelEnsino As Integer = 5 '5=Profissional - Nivel ISCED 4
 
@@ -69,7 +67,7 @@ Friend Class Prof_2012389
         SQL += "FROM C_Curso "
         ' Every filter value is concatenated into the statement text. The name goes inside quotes
         ' and the numbers go in bare.
-        SQL += "WHERE (Nome = '" & NomeNovoCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & AnoFinal & ") AND (FK_SistemaEnsino = " & FK_SistemaEnsino & ") AND (FK_NivelEnsino = " & FK_NivelEnsino & ") "
+        SQL += "WHERE (Nome = '" & NomeNovoCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & FK_SistemaEnsino & ") AND (FK_NivelEnsino = " & FK_NivelEnsino & ") "
         ' Grouping by the key gives one row per matching course. Any row at all stops the step.
         SQL += "GROUP BY PK_Curso"
 
@@ -350,7 +348,7 @@ Friend Class Prof_2012389
         ' The literal 541097 has the same value that ChildRun passes as CodigoReferenciaUFCD. If
         ' one changes, the other must change to match. "V_2012389" uses the same digits as
         ' Version.
-        Dim PkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, AnoFinal, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, ModulosPorDisciplina, 541097, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012389")
+        Dim PkNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, FK_SistemaEnsino, FK_NivelEnsino, Disciplinas, ModulosPorDisciplina, 541097, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012389")
 
         ' This runs only after the course has been created, and it uses the key returned for it.
         ' The two UFCD values are written as quoted text, while CodigoInternoCurso is written as a

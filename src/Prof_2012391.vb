@@ -35,7 +35,7 @@ Friend Class Prof_2012391
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
 
         Dim Curso_ID As Integer = 0
-        Dim NovoCurso As String = "Técnico/a de Planeamento Industrial de Metalurgia e Metalomecânica (A Partir De 2015/2016)"
+        Dim NomeCurso As String = "Técnico/a de Planeamento Industrial de Metalurgia e Metalomecânica (A Partir De 2015/2016)"
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
         Dim SistemaEnsino As Integer = 2
@@ -60,7 +60,7 @@ Friend Class Prof_2012391
         Query += "FROM C_Curso "
         ' The name sits between single quotes in the SQL text, so it must not contain an
         ' apostrophe.
-        Query += "WHERE (Nome = '" & NovoCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
+        Query += "WHERE (Nome = '" & NomeCurso & "') AND (AnoInicial = " & AnoInicial & ") AND (Duracao = " & Duracao & ") AND (FK_SistemaEnsino = " & SistemaEnsino & ") AND (FK_NivelEnsino = " & NivelEnsino & ") "
         ' Only the row count is read, so the grouping just avoids repeating the same PK.
         Query += "GROUP BY PK_Curso"
 
@@ -357,7 +357,7 @@ Friend Class Prof_2012391
         ModulosPorDisciplina.Add(323, ListaModulos)
 
         ' CodigoReferenciaUFCD is passed here and also written again by the UPDATE below.
-        Curso_ID = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ListaDisciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012391")
+        Curso_ID = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, ListaDisciplinas, ModulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", "V_2012391")
 
         ' With the ChildRun arguments this sets AreaFormacaoUFCD = '521', CodigoReferenciaUFCD =
         ' '521053' and CodigoInternoCurso = 90090 on the row whose ID CriaNovoCurso returned.

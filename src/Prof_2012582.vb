@@ -41,7 +41,7 @@ Friend Class Prof_2012582
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
         Dim SistemaEnsino As Integer = 2
-        Dim Tipo As Integer = 5
+        Dim NivelEnsino As Integer = 5
         Dim FK_UFCD_132835 As Integer = DaIDModuloPeloCodigoInterno(4871)
         Dim FK_UFCD_132839 As Integer = DaIDModuloPeloCodigoInterno(4872)
         Dim FK_UFCD_132875 As Integer = DaIDModuloPeloCodigoInterno(4873)
@@ -55,7 +55,7 @@ Friend Class Prof_2012582
         " AND (AnoInicial = " & AnoInicial & ")" & _
         " AND (Duracao = " & Duracao & ")" & _
         " AND (FK_SistemaEnsino = " & SistemaEnsino & ")" & _
-        " AND (FK_NivelEnsino = " & Tipo & ")"
+        " AND (FK_NivelEnsino = " & NivelEnsino & ")"
         sql += " GROUP BY PK_Curso"
 
         Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
@@ -643,7 +643,7 @@ Friend Class Prof_2012582
         CursoModulos.Add(323, ListaModulos_Na_Disciplina)
 
 
-        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, Tipo, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
@@ -662,7 +662,7 @@ Friend Class Prof_2012582
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
         Dim SistemaEnsino As Integer = 2
-        Dim Tipo As Integer = 5
+        Dim NivelEnsino As Integer = 5
         Dim FK_UFCD_132835 As Integer = DaIDModuloPeloCodigoInterno(4871)
         Dim FK_UFCD_132839 As Integer = DaIDModuloPeloCodigoInterno(4872)
         Dim FK_UFCD_132875 As Integer = DaIDModuloPeloCodigoInterno(4873)
@@ -676,7 +676,7 @@ Friend Class Prof_2012582
         " AND (AnoInicial = " & AnoInicial & ")" & _
         " AND (Duracao = " & Duracao & ")" & _
         " AND (FK_SistemaEnsino = " & SistemaEnsino & ")" & _
-        " AND (FK_NivelEnsino = " & Tipo & ")"
+        " AND (FK_NivelEnsino = " & NivelEnsino & ")"
         sql += " GROUP BY PK_Curso"
 
         Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
@@ -1258,7 +1258,7 @@ Friend Class Prof_2012582
         CursoModulos.Add(323, ListaModulos_Na_Disciplina)
 
 
-        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, Tipo, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
@@ -1276,7 +1276,7 @@ Friend Class Prof_2012582
         Dim AnoInicial As Integer = 10
         Dim Duracao As Integer = 3
         Dim SistemaEnsino As Integer = 2
-        Dim Tipo As Integer = 5
+        Dim NivelEnsino As Integer = 5
         Dim FK_UFCD_132835 As Integer = DaIDModuloPeloCodigoInterno(4871)
         Dim FK_UFCD_132839 As Integer = DaIDModuloPeloCodigoInterno(4872)
         Dim FK_UFCD_132875 As Integer = DaIDModuloPeloCodigoInterno(4873)
@@ -1290,7 +1290,7 @@ Friend Class Prof_2012582
         " AND (AnoInicial = " & AnoInicial & ")" & _
         " AND (Duracao = " & Duracao & ")" & _
         " AND (FK_SistemaEnsino = " & SistemaEnsino & ")" & _
-        " AND (FK_NivelEnsino = " & Tipo & ")"
+        " AND (FK_NivelEnsino = " & NivelEnsino & ")"
         sql += " GROUP BY PK_Curso"
 
         Dim dt As DataTable = GalmelioMais.Core.SQL.Q(SubSonic.DataService.GetInstance(NomeProvider).DefaultConnectionString, sql, GalmelioMais.Core.SQL.EmptyParam)
@@ -1856,7 +1856,7 @@ Friend Class Prof_2012582
         CursoModulos.Add(323, ListaModulos_Na_Disciplina)
 
 
-        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, Tipo, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+        Dim NovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeNovoCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, CursoDisciplinas, CursoModulos, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" & CodigoReferenciaUFCD & "', CursoOficial = 1, CodigoInternoCurso = " & CodigoInternoNovoCurso & " WHERE (PK_Curso = " & NovoCurso & ")"
 
