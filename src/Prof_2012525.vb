@@ -63,9 +63,9 @@ Friend Class Prof_2012525
     ''' </summary>
     Private Sub CriaNovoCursoMecanicoAeronavesMaterialVoo(ByVal NomeProvider As String, ByVal CodigoInternoNovoCurso As Integer, ByVal AreaFormacaoUFCD As Integer, ByVal CodigoReferenciaUFCD As Integer)
 
-        Dim dadosCur As New List(Of String)
+        Dim disciplinasCur As New List(Of String)
         Dim modulosCur As New List(Of Integer)
-        Dim disciplinasCur As New Dictionary(Of Integer, List(Of Integer))
+        Dim modulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
 
         '* C_Curso
         Dim nomeCurso As String = "Mecânico de Aeronaves e de Material de Voo (A Partir De 2017/2018)"
@@ -103,7 +103,7 @@ Friend Class Prof_2012525
         '----------------------------------------------
         ' DADOS iniciais
         '----------------------------------------------
-        dadosCur.Add("578#1#320##13")
+        disciplinasCur.Add("578#1#320##13")
 
 
         '################################################
@@ -125,12 +125,12 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6094))
         End With
 
-        ' Each entry in dadosCur is split by '#'. Its first field must equal the key used here
+        ' Each entry in disciplinasCur is split by '#'. Its first field must equal the key used here
         ' for the same discipline, for example "578#1#..." pairs with key 578.
-        disciplinasCur.Add(578, modulosCur)
+        modulosPorDisciplina.Add(578, modulosCur)
 
         '* 399
-        dadosCur.Add("399#2#220#21#13")
+        disciplinasCur.Add("399#2#220#21#13")
         ' A new list is built instead of calling Clear, because the dictionary keeps a
         ' reference to the previous list. Clearing it would empty the modules already stored
         ' for 578.
@@ -149,10 +149,10 @@ Friend Class Prof_2012525
             .Add(97)
         End With
 
-        disciplinasCur.Add(399, modulosCur)
+        modulosPorDisciplina.Add(399, modulosCur)
 
         '* 331
-        dadosCur.Add("331#3#220#21#13")
+        disciplinasCur.Add("331#3#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(98)
@@ -166,10 +166,10 @@ Friend Class Prof_2012525
             .Add(106)
         End With
 
-        disciplinasCur.Add(331, modulosCur)
+        modulosPorDisciplina.Add(331, modulosCur)
 
         '* 274
-        dadosCur.Add("274#4#220#21#13")
+        disciplinasCur.Add("274#4#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -182,10 +182,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018))
         End With
-        disciplinasCur.Add(274, modulosCur)
+        modulosPorDisciplina.Add(274, modulosCur)
 
         '* 17
-        dadosCur.Add("17#5#220#21#13")
+        disciplinasCur.Add("17#5#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -199,10 +199,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009))
         End With
 
-        disciplinasCur.Add(17, modulosCur)
+        modulosPorDisciplina.Add(17, modulosCur)
 
         '* 401
-        dadosCur.Add("401#6#220#21#13")
+        disciplinasCur.Add("401#6#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -213,10 +213,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4330))
         End With
 
-        disciplinasCur.Add(401, modulosCur)
+        modulosPorDisciplina.Add(401, modulosCur)
 
         '* 333
-        dadosCur.Add("333#7#220#21#13")
+        disciplinasCur.Add("333#7#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -227,10 +227,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4336))
         End With
 
-        disciplinasCur.Add(333, modulosCur)
+        modulosPorDisciplina.Add(333, modulosCur)
 
         '* 275
-        dadosCur.Add("275#8#220#21#13")
+        disciplinasCur.Add("275#8#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -241,10 +241,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348))
         End With
 
-        disciplinasCur.Add(275, modulosCur)
+        modulosPorDisciplina.Add(275, modulosCur)
 
         '* 20
-        dadosCur.Add("20#9#220#21#13")
+        disciplinasCur.Add("20#9#220#21#13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -255,11 +255,11 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342))
         End With
 
-        disciplinasCur.Add(20, modulosCur)
+        modulosPorDisciplina.Add(20, modulosCur)
 
 
         '* 63
-        dadosCur.Add("63#10#220##13")
+        disciplinasCur.Add("63#10#220##13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(107)
@@ -270,10 +270,10 @@ Friend Class Prof_2012525
             .Add(112)
         End With
 
-        disciplinasCur.Add(63, modulosCur)
+        modulosPorDisciplina.Add(63, modulosCur)
 
         '* 810
-        dadosCur.Add("810#11#100##13")
+        disciplinasCur.Add("810#11#100##13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -284,10 +284,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934))
         End With
 
-        disciplinasCur.Add(810, modulosCur)
+        modulosPorDisciplina.Add(810, modulosCur)
 
         '* 241
-        dadosCur.Add("241#12#140##13")
+        disciplinasCur.Add("241#12#140##13")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(113)
@@ -309,11 +309,11 @@ Friend Class Prof_2012525
             .Add(125)
         End With
 
-        disciplinasCur.Add(241, modulosCur)
+        modulosPorDisciplina.Add(241, modulosCur)
 
 
         '* 316
-        dadosCur.Add("316#13#200##6")
+        disciplinasCur.Add("316#13#200##6")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -345,10 +345,10 @@ Friend Class Prof_2012525
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4898))
         End With
 
-        disciplinasCur.Add(316, modulosCur)
+        modulosPorDisciplina.Add(316, modulosCur)
 
         '* 461
-        dadosCur.Add("461#14#300##6")
+        disciplinasCur.Add("461#14#300##6")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(20)
@@ -369,33 +369,33 @@ Friend Class Prof_2012525
             .Add(35)
         End With
 
-        disciplinasCur.Add(461, modulosCur)
+        modulosPorDisciplina.Add(461, modulosCur)
 
         ' A zero PK stops the step before CriaNovoCurso, so no partly built course is saved.
         ' The same check is repeated for each of the four disciplines.
         If PK_DISCIPLINA__UFCD00_0113 = 0 Then Exit Sub
         ' The looked-up disciplines are added with a second field of 16 to 19 and an empty
         ' module list.
-        dadosCur.Add(PK_DISCIPLINA__UFCD00_0113 & "#16#0##14")
+        disciplinasCur.Add(PK_DISCIPLINA__UFCD00_0113 & "#16#0##14")
         ' Dictionary.Add throws on a duplicate key. Each looked-up PK must therefore differ
         ' from every literal key already added, such as 578 or 316, or this line raises before
         ' the course is created.
-        disciplinasCur.Add(PK_DISCIPLINA__UFCD00_0113, New List(Of Integer))
+        modulosPorDisciplina.Add(PK_DISCIPLINA__UFCD00_0113, New List(Of Integer))
 
         If PK_DISCIPLINA__UFCD2190_0058 = 0 Then Exit Sub
-        dadosCur.Add(PK_DISCIPLINA__UFCD2190_0058 & "#17#0##14")
-        disciplinasCur.Add(PK_DISCIPLINA__UFCD2190_0058, New List(Of Integer))
+        disciplinasCur.Add(PK_DISCIPLINA__UFCD2190_0058 & "#17#0##14")
+        modulosPorDisciplina.Add(PK_DISCIPLINA__UFCD2190_0058, New List(Of Integer))
 
         If PK_DISCIPLINA__UFCD4423_0654 = 0 Then Exit Sub
-        dadosCur.Add(PK_DISCIPLINA__UFCD4423_0654 & "#18#0##14")
-        disciplinasCur.Add(PK_DISCIPLINA__UFCD4423_0654, New List(Of Integer))
+        disciplinasCur.Add(PK_DISCIPLINA__UFCD4423_0654 & "#18#0##14")
+        modulosPorDisciplina.Add(PK_DISCIPLINA__UFCD4423_0654, New List(Of Integer))
 
         If PK_DISCIPLINA__UFCD5375_0765 = 0 Then Exit Sub
-        dadosCur.Add(PK_DISCIPLINA__UFCD5375_0765 & "#19#0##14")
-        disciplinasCur.Add(PK_DISCIPLINA__UFCD5375_0765, New List(Of Integer))
+        disciplinasCur.Add(PK_DISCIPLINA__UFCD5375_0765 & "#19#0##14")
+        modulosPorDisciplina.Add(PK_DISCIPLINA__UFCD5375_0765, New List(Of Integer))
 
         '**************************** Outros Modulos ***************************************************
-        dadosCur.Add("323#20#600##14")
+        disciplinasCur.Add("323#20#600##14")
         modulosCur = New List(Of Integer)
         With modulosCur
             .Add(PK_MODULO_4871)
@@ -403,11 +403,11 @@ Friend Class Prof_2012525
             .Add(PK_MODULO_4873)
         End With
         ' This is the last entry, so the second fields run 1 to 14 and then 16 to 20.
-        disciplinasCur.Add(323, modulosCur)
+        modulosPorDisciplina.Add(323, modulosCur)
         '----------------------------------------------------------
         ' CRIAR CURSO
         '----------------------------------------------------------
-        PK_CURSO = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeCurso, anoInicialCur, duracaoCur, pkSistemaEnsino, pkNivelEnsino, dadosCur, disciplinasCur, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
+        PK_CURSO = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, nomeCurso, anoInicialCur, duracaoCur, pkSistemaEnsino, pkNivelEnsino, disciplinasCur, modulosPorDisciplina, CodigoReferenciaUFCD, "Portaria nº 74-A/2013 de 15 de Agosto", _LogVersao)
 
         ' This runs only after a course was actually created, because every earlier path that
         ' skips creation also exits. AreaFormacaoUFCD and CodigoReferenciaUFCD are written as
