@@ -25,7 +25,7 @@ Class Prof_2012332
 
         Dim disciplinasAtualizadas = New List(Of String)
         Dim modulosAtualizados = New List(Of Integer)
-        Dim ListaDisciplinas = New Dictionary(Of Integer, List(Of Integer))
+        Dim ModulosPorDisciplina = New Dictionary(Of Integer, List(Of Integer))
         Dim IDNovoCurso As Integer = 0
 
         ' These five values identify the course. The existence check below and CriaNovoCurso must
@@ -66,10 +66,10 @@ Class Prof_2012332
         If dt.Rows.Count <> 0 Then Exit Sub
 
 
-        ' The first field of each entry is the same number used as its key in ListaDisciplinas.
+        ' The first field of each entry is the same number used as its key in ModulosPorDisciplina.
         ' The second field counts up from 1 to 14 and then from 16 to 20.
         disciplinasAtualizadas.Add("578#1#320##13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             ' Dictionary.Add throws ArgumentException on a repeated key, so each subject number
             ' may appear only once in this course.
             .Add(578, New List(Of Integer) From {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12})
@@ -77,17 +77,17 @@ Class Prof_2012332
 
 
         disciplinasAtualizadas.Add("399#2#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(399, New List(Of Integer) From {89, 90, 91, 92, 93, 94, 95, 96, 97})
         End With
 
 
         disciplinasAtualizadas.Add("331#3#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(331, New List(Of Integer) From {98, 99, 100, 101, 102, 103, 104, 105, 106})
         End With
         disciplinasAtualizadas.Add("274#4#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(274, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012),
@@ -100,7 +100,7 @@ Class Prof_2012332
         End With
 
         disciplinasAtualizadas.Add("17#5#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(17, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003),
@@ -113,7 +113,7 @@ Class Prof_2012332
         End With
 
         disciplinasAtualizadas.Add("401#6#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(401, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4326),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4327),
@@ -123,7 +123,7 @@ Class Prof_2012332
         End With
 
         disciplinasAtualizadas.Add("333#7#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(333, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4332),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4333),
@@ -133,7 +133,7 @@ Class Prof_2012332
         End With
 
         disciplinasAtualizadas.Add("275#8#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(275, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345),
@@ -143,7 +143,7 @@ Class Prof_2012332
         End With
 
         disciplinasAtualizadas.Add("20#9#220#21#13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(20, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338),
                         Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339),
@@ -154,11 +154,11 @@ Class Prof_2012332
 
 
         disciplinasAtualizadas.Add("63#10#220##13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(63, New List(Of Integer) From {107, 108, 109, 110, 111, 112})
         End With
         disciplinasAtualizadas.Add("810#11#100##13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(810, New List(Of Integer) From {Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2930),
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2931),
@@ -167,16 +167,16 @@ Class Prof_2012332
                             Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2934)})
         End With
         disciplinasAtualizadas.Add("241#12#140##13")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             ' Module order is kept exactly as listed, with 125 after 128.
             .Add(241, New List(Of Integer) From {113, 114, 115, 116, 117, 118, 119, 120, 121, 122, 123, 124, 126, 127, 128, 125})
         End With
         disciplinasAtualizadas.Add("234#13#200##6")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(234, New List(Of Integer) From {36, 37, 38, 39, 40, 41, 42, 43})
         End With
         disciplinasAtualizadas.Add("461#14#300##6")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(461, New List(Of Integer) From {20, 21, 22, 23, 24, 25, 26, 27, 28, 29, 30, 31, 32, 33, 34, 35})
         End With
 
@@ -186,35 +186,35 @@ Class Prof_2012332
         ' would make Add throw.
         If PKECD_HGP <> 0 Then
             disciplinasAtualizadas.Add(PKECD_HGP & "#16#0##14")
-            ListaDisciplinas.Add(PKECD_HGP, New List(Of Integer))
+            ModulosPorDisciplina.Add(PKECD_HGP, New List(Of Integer))
         Else
             Exit Sub
         End If
 
         If PKECD_DDH <> 0 Then
             disciplinasAtualizadas.Add(PKECD_DDH & "#17#0##14")
-            ListaDisciplinas.Add(PKECD_DDH, New List(Of Integer))
+            ModulosPorDisciplina.Add(PKECD_DDH, New List(Of Integer))
         Else
             Exit Sub
         End If
 
         If PKECD_EAE <> 0 Then
             disciplinasAtualizadas.Add(PKECD_EAE & "#18#0##14")
-            ListaDisciplinas.Add(PKECD_EAE, New List(Of Integer))
+            ModulosPorDisciplina.Add(PKECD_EAE, New List(Of Integer))
         Else
             Exit Sub
         End If
 
         If PKECD_TIC <> 0 Then
             disciplinasAtualizadas.Add(PKECD_TIC & "#19#0##14")
-            ListaDisciplinas.Add(PKECD_TIC, New List(Of Integer))
+            ModulosPorDisciplina.Add(PKECD_TIC, New List(Of Integer))
         Else
             Exit Sub
         End If
 
         ' The ECD modules resolved at the top (4871 to 4873) all go under subject 323.
         disciplinasAtualizadas.Add("323#20#600##14")
-        With ListaDisciplinas
+        With ModulosPorDisciplina
             .Add(323, New List(Of Integer) From {PKMac, PKPT, PKPC})
         End With
 
@@ -222,7 +222,7 @@ Class Prof_2012332
         ' Course creation runs only after every subject and module list has been assembled and all
         ' four ECD lookups have succeeded.
         IDNovoCurso = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso, AnoInicial, Duracao, SistemaEnsino, NivelEnsino, disciplinasAtualizadas,
-                        ListaDisciplinas, "3411000", "Portaria nº 74-A/2013 de 15 de Agosto", "V2012332")
+                        ModulosPorDisciplina, "3411000", "Portaria nº 74-A/2013 de 15 de Agosto", "V2012332")
 
         ' This runs after creation because it needs the new PK_Curso. The UFCD values are written
         ' quoted as text, while CodigoInternoCurso is written unquoted as a number.

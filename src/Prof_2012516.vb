@@ -41,7 +41,7 @@ Class Prof_2012516
                                              AreaFormacaoUFCD As Integer,
                                              CodigoReferenciaUFCD As Integer)
 
-        Dim NovosModulos As New List(Of String)
+        Dim ListaDisciplinas As New List(Of String)
         Dim ListaModulos As New List(Of Integer)
         Dim ListaDisciplinas_Modulos As New Dictionary(Of Integer, List(Of Integer))
         Dim FluxoID As Integer = 0
@@ -80,7 +80,7 @@ Class Prof_2012516
 
         ' -- Disciplinas
 
-        NovosModulos.Add("578#1#320##13") ' Módulos Transversais
+        ListaDisciplinas.Add("578#1#320##13") ' Módulos Transversais
         With ListaModulos
             .add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086)) 'Biossegurança (10ano)
             .add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087)) 'Princípios De Socorrismo (10ano)
@@ -95,7 +95,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(578, ListaModulos)
 
         ' -- Medicina de Emergência Pré-Hospitalar (861)
-        NovosModulos.Add("399#2#220#21#13")
+        ListaDisciplinas.Add("399#2#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             ' These are stored module keys used as they stand. They are not internal codes
@@ -113,7 +113,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(399, ListaModulos)
 
         ' -- Técnicas De Luta Contra Incêndios (861)
-        NovosModulos.Add("331#3#220#21#13")
+        ListaDisciplinas.Add("331#3#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(98)
@@ -129,7 +129,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(331, ListaModulos)
 
         ' -- Código De Estradas (861) 
-        NovosModulos.Add("274#4#220#21#13")
+        ListaDisciplinas.Add("274#4#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -146,7 +146,7 @@ Class Prof_2012516
 
 
         ' -- Matemática (861)
-        NovosModulos.Add("17#5#220#21#13")
+        ListaDisciplinas.Add("17#5#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -162,7 +162,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(17, ListaModulos)
 
         ' -- Luz Incêndio (861)
-        NovosModulos.Add("401#6#220#21#13")
+        ListaDisciplinas.Add("401#6#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325)) ' Módulo 1
@@ -175,7 +175,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(401, ListaModulos)
 
         ' -- Condução Defensiva (131)
-        NovosModulos.Add("333#7#220#21#13")
+        ListaDisciplinas.Add("333#7#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -188,7 +188,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(333, ListaModulos)
 
         ' -- Socorrismo (131)
-        NovosModulos.Add("275#8#220#21#13")
+        ListaDisciplinas.Add("275#8#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -201,7 +201,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(275, ListaModulos)
 
         ' -- Biologia (131)
-        NovosModulos.Add("20#9#220#21#13")
+        ListaDisciplinas.Add("20#9#220#21#13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337)) ' Módulo 1
@@ -214,7 +214,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(20, ListaModulos)
 
         ' --  Exploração Florestal (A Partir De 2015/2016) (851)
-        NovosModulos.Add("63#10#220##13")
+        ListaDisciplinas.Add("63#10#220##13")
         ListaModulos = New List(Of Integer)
         ' These are also stored module keys used as they stand, as are 113 to 128 below.
         With ListaModulos
@@ -228,7 +228,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(63, ListaModulos)
 
         ' --  Supervisão De Grupos (862)
-        NovosModulos.Add("810#11#100##13")
+        ListaDisciplinas.Add("810#11#100##13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929)) '  Módulo 1 – Trabalho De Equipa (60h)
@@ -241,7 +241,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(810, ListaModulos)
 
         '-- Carpintaria (811)
-        NovosModulos.Add("241#12#140##13")
+        ListaDisciplinas.Add("241#12#140##13")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(113) '  Módulo 1 – Segurança No Trabalho (50h)
@@ -266,7 +266,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(241, ListaModulos)
 
         '-- Técnicas De Projecto (521)
-        NovosModulos.Add("83#13#150##6")
+        ListaDisciplinas.Add("83#13#150##6")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(1921)) 'Módulo 1 – Introdução Ao Curso (40h)
@@ -281,7 +281,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(83, ListaModulos)
 
         '-- Montagem De Mobiliário Em Madeiras (811)
-        NovosModulos.Add("316#14#150##6")
+        ListaDisciplinas.Add("316#14#150##6")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904)) 'Módulo 1 – Segurança No Trabalho (50h)
@@ -315,7 +315,7 @@ Class Prof_2012516
         ListaDisciplinas_Modulos.Add(316, ListaModulos)
 
         ' Subject 461 has no heading but follows the same format, as entry 15.
-        NovosModulos.Add("461#15#200##6")
+        ListaDisciplinas.Add("461#15#200##6")
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(20) ' MÓDULO 1 - REUNIAO DO CLIENTE 
@@ -342,28 +342,28 @@ Class Prof_2012516
         ' CriaNovoCurso, so nothing is written. A later run retries, because the check above still
         ' finds no course. The same holds for the three checks that follow.
         If PKDisciplina_MFR = 0 Then Exit Sub
-        NovosModulos.Add(PKDisciplina_MFR & "#16#0##14") 'Módulos Transversais
+        ListaDisciplinas.Add(PKDisciplina_MFR & "#16#0##14") 'Módulos Transversais
         'O nome das disciplinas e dos módulos não é dado, dado que se a disciplinas já existir, não estamos a criar um modulo novo, o nome mantém-se 
         ListaDisciplinas_Modulos.Add(PKDisciplina_MFR, New List(Of Integer))
 
         If PKDisciplina_TG = 0 Then Exit Sub
-        NovosModulos.Add(PKDisciplina_TG & "#17#0##14") 'Módulos Transversais
+        ListaDisciplinas.Add(PKDisciplina_TG & "#17#0##14") 'Módulos Transversais
         'O nome das disciplinas e dos módulos não é dado, dado que se a disciplinas já existir, não estamos a criar um modulo novo, o nome mantém-se 
         ListaDisciplinas_Modulos.Add(PKDisciplina_TG, New List(Of Integer))
 
         If PKDisciplina_CTP = 0 Then Exit Sub
-        NovosModulos.Add(PKDisciplina_CTP & "#18#0##14") 'Módulos Transversais
+        ListaDisciplinas.Add(PKDisciplina_CTP & "#18#0##14") 'Módulos Transversais
         'O nome das disciplinas e dos módulos não é dado, dado que se a disciplinas já existir, não estamos a criar um modulo novo, o nome mantém-se 
         ListaDisciplinas_Modulos.Add(PKDisciplina_CTP, New List(Of Integer))
 
         If PKDisciplina_EPC = 0 Then Exit Sub
-        NovosModulos.Add(PKDisciplina_EPC & "#19#0##14") 'Módulos Transversais
+        ListaDisciplinas.Add(PKDisciplina_EPC & "#19#0##14") 'Módulos Transversais
         'O nome das disciplinas e dos módulos não é dado, dado que se a disciplinas já existir, não estamos a criar um modulo novo, o nome mantém-se 
         ListaDisciplinas_Modulos.Add(PKDisciplina_EPC, New List(Of Integer))
 
         ' The workplace-training subject takes the three modules looked up by internal codes 4871,
         ' 4872 and 4873 at the start.
-        NovosModulos.Add("323#20#600##14") 'Formação em Contexto de Trabalho
+        ListaDisciplinas.Add("323#20#600##14") 'Formação em Contexto de Trabalho
         ListaModulos = New List(Of Integer)
         With ListaModulos
             .Add(PKModuloMedicoEmergenciaPre_Hospitalar)
@@ -382,7 +382,7 @@ Class Prof_2012516
                                                     Duracao,
                                                     SistemaEnsino,
                                                     NivelEnsino,
-                                                    NovosModulos,
+                                                    ListaDisciplinas,
                                                     ListaDisciplinas_Modulos,
                                                     CodigoReferenciaUFCD,
                                                     "Portaria nº 74-A/2013 de 15 de Agosto",

@@ -38,14 +38,14 @@ Friend Class Prof_2012521
 
     ''' <summary>
     ''' Builds the subject list and the modules for each subject, then creates the course. Each
-    ''' entry in Str_ListaDisc needs a key in NovasUFCDsPorModulo equal to the entry's first '#'
+    ''' entry in Str_ListaDisc needs a key in UFCDsPorDisciplina equal to the entry's first '#'
     ''' field.
     ''' </summary>
     Private Sub CriaNovoCursoProducaoAeronautica(NomeProvider As String, CodigoInternoNovoCurso As Integer, AreaFormacaoUFCD As Integer, CodigoReferenciaUFCD As Integer)
 
         Dim Str_ListaDisc As New List(Of String)
         Dim Int_ListaUFCDs As New List(Of Integer)
-        Dim NovasUFCDsPorModulo As New Dictionary(Of Integer, List(Of Integer))
+        Dim UFCDsPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim PKCurso As Integer
         Dim NomeCurso As String = "Técnico de Produção Aeronáutica - Processos Especiais (A Partir De 2017/2018)"
         Dim AnoInicial As Integer = 10
@@ -98,7 +98,7 @@ Friend Class Prof_2012521
 
         ' Dictionary.Add throws on a repeated key, so no subject code may appear twice in this
         ' method.
-        NovasUFCDsPorModulo.Add(578, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(578, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("399#2#220#21#13")
         ' A new list is needed for each subject. Reusing the previous instance would give every
@@ -116,7 +116,7 @@ Friend Class Prof_2012521
             .Add(96)
             .Add(97)
         End With
-        NovasUFCDsPorModulo.Add(399, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(399, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("331#3#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -131,7 +131,7 @@ Friend Class Prof_2012521
             .Add(105)
             .Add(106)
         End With
-        NovasUFCDsPorModulo.Add(331, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(331, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("274#4#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -146,7 +146,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(5017))
             .Add(DaIDModuloPeloCodigoInterno(5018))
         End With
-        NovasUFCDsPorModulo.Add(274, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(274, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("17#5#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -161,7 +161,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(5008))
             .Add(DaIDModuloPeloCodigoInterno(5009))
         End With
-        NovasUFCDsPorModulo.Add(17, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(17, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("401#6#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -173,7 +173,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(4329))
             .Add(DaIDModuloPeloCodigoInterno(4330))
         End With
-        NovasUFCDsPorModulo.Add(401, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(401, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("333#7#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -185,7 +185,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(4335))
             .Add(DaIDModuloPeloCodigoInterno(4336))
         End With
-        NovasUFCDsPorModulo.Add(333, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(333, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("275#8#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -197,7 +197,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(4347))
             .Add(DaIDModuloPeloCodigoInterno(4348))
         End With
-        NovasUFCDsPorModulo.Add(275, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(275, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("20#9#220#21#13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -209,7 +209,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(4341))
             .Add(DaIDModuloPeloCodigoInterno(4342))
         End With
-        NovasUFCDsPorModulo.Add(20, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(20, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("63#10#220##13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -221,7 +221,7 @@ Friend Class Prof_2012521
             .Add(111)
             .Add(112)
         End With
-        NovasUFCDsPorModulo.Add(63, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(63, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("810#11#100##13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -233,7 +233,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(2933))
             .Add(DaIDModuloPeloCodigoInterno(2934))
         End With
-        NovasUFCDsPorModulo.Add(810, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(810, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("241#12#140##13")
         Int_ListaUFCDs = New List(Of Integer)
@@ -255,7 +255,7 @@ Friend Class Prof_2012521
             .Add(128)
             .Add(125)
         End With
-        NovasUFCDsPorModulo.Add(241, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(241, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("316#14#200##6")
         Int_ListaUFCDs = New List(Of Integer)
@@ -288,7 +288,7 @@ Friend Class Prof_2012521
             .Add(DaIDModuloPeloCodigoInterno(4897))
             .Add(DaIDModuloPeloCodigoInterno(4898))
         End With
-        NovasUFCDsPorModulo.Add(316, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(316, Int_ListaUFCDs)
 
         Str_ListaDisc.Add("461#15#300##6")
         Int_ListaUFCDs = New List(Of Integer)
@@ -310,7 +310,7 @@ Friend Class Prof_2012521
             .Add(34)
             .Add(35)
         End With
-        NovasUFCDsPorModulo.Add(461, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(461, Int_ListaUFCDs)
 
         ' If this lookup returns 0, the method stops before CriaNovoCurso, so no course is created
         ' at all. The existence check will still find nothing on a later run. The next three
@@ -323,7 +323,7 @@ Friend Class Prof_2012521
         ' These four subjects are keyed by the looked-up PK instead of a literal code, and they
         ' get empty module lists.
         Str_ListaDisc.Add(PK_A1121 & "#16#0##14")
-        NovasUFCDsPorModulo.Add(PK_A1121, New List(Of Integer))
+        UFCDsPorDisciplina.Add(PK_A1121, New List(Of Integer))
 
         If PK_A1122 = Nothing Then
 
@@ -331,7 +331,7 @@ Friend Class Prof_2012521
         End If
 
         Str_ListaDisc.Add(PK_A1122 & "#17#0##14")
-        NovasUFCDsPorModulo.Add(PK_A1122, New List(Of Integer))
+        UFCDsPorDisciplina.Add(PK_A1122, New List(Of Integer))
 
         If PK_A1123 = Nothing Then
 
@@ -339,7 +339,7 @@ Friend Class Prof_2012521
         End If
 
         Str_ListaDisc.Add(PK_A1123 & "#18#0##14")
-        NovasUFCDsPorModulo.Add(PK_A1123, New List(Of Integer))
+        UFCDsPorDisciplina.Add(PK_A1123, New List(Of Integer))
 
         If PK_A1124 = Nothing Then
 
@@ -347,7 +347,7 @@ Friend Class Prof_2012521
         End If
 
         Str_ListaDisc.Add(PK_A1124 & "#19#0##14")
-        NovasUFCDsPorModulo.Add(PK_A1124, New List(Of Integer))
+        UFCDsPorDisciplina.Add(PK_A1124, New List(Of Integer))
 
         ' The last subject takes the three modules resolved at the start of the method.
         Str_ListaDisc.Add("323#20#600##14")
@@ -357,7 +357,7 @@ Friend Class Prof_2012521
             .Add(PK_Modulo_11)
             .Add(PK_Modulo_12)
         End With
-        NovasUFCDsPorModulo.Add(323, Int_ListaUFCDs)
+        UFCDsPorDisciplina.Add(323, Int_ListaUFCDs)
 
         ' The value returned is the new course's PK, which the UPDATE below depends on.
         PKCurso = CriaNovoCurso(NomeProvider, _
@@ -368,7 +368,7 @@ Friend Class Prof_2012521
                                        FK_SistemaEnsino, _
                                        FK_NivelEnsino, _
                                        Str_ListaDisc, _
-                                       NovasUFCDsPorModulo, _
+                                       UFCDsPorDisciplina, _
                                        CodigoReferenciaUFCD, _
                                        "Portaria nº 74-A/2013 de 15 de Agosto", _
                                        Me._LogVersao)

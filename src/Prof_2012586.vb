@@ -48,7 +48,7 @@ Class Prof_2012586
 
         'Verificação se o curso já existe
 
-        Dim listaRegrasNovoCurso As New List(Of String)
+        Dim listaDisciplinas As New List(Of String)
         Dim listaModulos As New List(Of Integer)
         Dim listaAssociacaoDisciplinas As New Dictionary(Of Integer, List(Of Integer))
         Dim PKCurso As Integer = 0
@@ -89,7 +89,7 @@ Class Prof_2012586
         End If
 
         'CRIA UM NOVO CURSO
-        listaRegrasNovoCurso.Add("578#1#320##13")
+        listaDisciplinas.Add("578#1#320##13")
         ' EFP.2 66h
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
@@ -106,7 +106,7 @@ Class Prof_2012586
         ' rule added just before it. The second field counts 1 to 19 in the order of adding.
         listaAssociacaoDisciplinas.Add(578, listaModulos)
         ' EFPR 660h
-        listaRegrasNovoCurso.Add("399#2#220#21#13")
+        listaDisciplinas.Add("399#2#220#21#13")
         ' Each group needs a fresh list because the dictionary keeps a reference to the list it
         ' was given. Clearing and reusing the previous list would also change the group stored
         ' under 578.
@@ -126,7 +126,7 @@ Class Prof_2012586
         End With
         listaAssociacaoDisciplinas.Add(399, listaModulos)
         ' EFP.3. 620h 
-        listaRegrasNovoCurso.Add("331#3#220#21#13")
+        listaDisciplinas.Add("331#3#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(98)
@@ -151,7 +151,7 @@ Class Prof_2012586
         End With
         listaAssociacaoDisciplinas.Add(331, listaModulos)
         'EFP.4 660h
-        listaRegrasNovoCurso.Add("274#4#220#21#13")
+        listaDisciplinas.Add("274#4#220#21#13")
 
         listaModulos = New List(Of Integer)
         With listaModulos
@@ -170,7 +170,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(274, listaModulos)
 
         ' DTD.1  120h
-        listaRegrasNovoCurso.Add("17#5#220#21#13")
+        listaDisciplinas.Add("17#5#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -188,7 +188,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(17, listaModulos)
 
         'DTD.2. 400h 
-        listaRegrasNovoCurso.Add("401#6#220#21#13")
+        listaDisciplinas.Add("401#6#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -201,7 +201,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(401, listaModulos)
 
         'DTD -3. 500h 
-        listaRegrasNovoCurso.Add("333#7#220#21#13")
+        listaDisciplinas.Add("333#7#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
 
@@ -222,7 +222,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(333, listaModulos)
 
         ' TST.1  230h
-        listaRegrasNovoCurso.Add("275#8#220#21#13")
+        listaDisciplinas.Add("275#8#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -235,7 +235,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(275, listaModulos)
 
         '  TST.2 600h
-        listaRegrasNovoCurso.Add("20#9#220#21#13")
+        listaDisciplinas.Add("20#9#220#21#13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -254,7 +254,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(20, listaModulos)
 
         ' PSH.1  100h
-        listaRegrasNovoCurso.Add("63#10#220##13")
+        listaDisciplinas.Add("63#10#220##13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(107)
@@ -267,7 +267,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(63, listaModulos)
 
         'SEA 1300h
-        listaRegrasNovoCurso.Add("241#11#140##13")
+        listaDisciplinas.Add("241#11#140##13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(113)
@@ -294,7 +294,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(241, listaModulos)
 
         'TEC 
-        listaRegrasNovoCurso.Add("810#12#100##13")
+        listaDisciplinas.Add("810#12#100##13")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -315,7 +315,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(810, listaModulos)
 
         ' PSH.2  200h
-        listaRegrasNovoCurso.Add("316#13#200##6")
+        listaDisciplinas.Add("316#13#200##6")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -350,7 +350,7 @@ Class Prof_2012586
         listaAssociacaoDisciplinas.Add(316, listaModulos)
 
         ' EST 300h
-        listaRegrasNovoCurso.Add("461#14#300##6")
+        listaDisciplinas.Add("461#14#300##6")
         listaModulos = New List(Of Integer)
         With listaModulos
             .Add(20)
@@ -378,7 +378,7 @@ Class Prof_2012586
         If codPTDAC = 0 Then
             Return
         Else
-            listaRegrasNovoCurso.Add(codPTDAC & "#15#0##14")
+            listaDisciplinas.Add(codPTDAC & "#15#0##14")
             ' These subjects get an empty module list. Dictionary.Add throws if a looked-up PK
             ' equals a key already added, such as 578 or another of the four codes.
             listaAssociacaoDisciplinas.Add(codPTDAC, New List(Of Integer))
@@ -386,19 +386,19 @@ Class Prof_2012586
             ' The lookups are checked in the order PTDAC, PSH, TEC, PSH12, so the first missing
             ' one stops the step.
             If codPSH = 0 Then Return
-            listaRegrasNovoCurso.Add(codPSH & "#16#0##14")
+            listaDisciplinas.Add(codPSH & "#16#0##14")
             listaAssociacaoDisciplinas.Add(codPSH, New List(Of Integer))
 
             If codTEC = 0 Then Return
-            listaRegrasNovoCurso.Add(codTEC & "#17#0##14")
+            listaDisciplinas.Add(codTEC & "#17#0##14")
             listaAssociacaoDisciplinas.Add(codTEC, New List(Of Integer))
 
             If codPSH12 = 0 Then Return
-            listaRegrasNovoCurso.Add(codPSH12 & "#18#0##14")
+            listaDisciplinas.Add(codPSH12 & "#18#0##14")
             listaAssociacaoDisciplinas.Add(codPSH12, New List(Of Integer))
 
             ' Estágio Profissional
-            listaRegrasNovoCurso.Add("323#19#600##14")
+            listaDisciplinas.Add("323#19#600##14")
             listaModulos = New List(Of Integer)
             With listaModulos
                 .Add(AEP)
@@ -411,7 +411,7 @@ Class Prof_2012586
         'Cria o Novo Curso
         Dim idNovoCurso As Integer = Actualizacoes_Funcoes.CriaNovoCurso(NomeProvider, 1, NomeCurso,
                                                                          AnoInicial, Duracao, SistemaEnsino,
-                                                                         NivelEnsino, listaRegrasNovoCurso, listaAssociacaoDisciplinas, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
+                                                                         NivelEnsino, listaDisciplinas, listaAssociacaoDisciplinas, CodigoReferenciaUFCD, "Portaria nº 235-A/2018 de 23 de Agosto", _LogVersao)
 
         'Atualiza os campos adicionais
         sql = "UPDATE C_Curso SET AreaFormacaoUFCD = '" & AreaFormacaoUFCD & "', CodigoReferenciaUFCD = '" &
