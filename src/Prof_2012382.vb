@@ -29,7 +29,7 @@ Friend Class Prof_2012382
                  CodigoReferenciaUFCD As Integer
                  )
 
-        Dim cadeiasNovoCurso As New List(Of String)
+        Dim cadeirasNovoCurso As New List(Of String)
         Dim PKModulos_Disc As New List(Of Integer)
         Dim ModulosPorDisciplina As New Dictionary(Of Integer, List(Of Integer))
         Dim idxCad As Integer = 0
@@ -77,7 +77,7 @@ Friend Class Prof_2012382
         End If
 
         'PORTUGUES
-        cadeiasNovoCurso.Add("578#1#320##13")
+        cadeirasNovoCurso.Add("578#1#320##13")
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6086))
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(6087))
@@ -94,7 +94,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(578, PKModulos_Disc)
 
         'MATEMÁTICA
-        cadeiasNovoCurso.Add("399#2#220#21#13")
+        cadeirasNovoCurso.Add("399#2#220#21#13")
         ' A new list is needed for each subject because the dictionary keeps a reference to the
         ' list. Clearing and reusing the old list would change the modules of the subject added
         ' before.
@@ -115,7 +115,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(399, PKModulos_Disc)
 
         'FÍSICA E QUÍMICA
-        cadeiasNovoCurso.Add("331#3#220#21#13")
+        cadeirasNovoCurso.Add("331#3#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(98)
@@ -131,7 +131,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(331, PKModulos_Disc)
 
         'PROCESSAMENTO DE TERMOPLÁSTICOS
-        cadeiasNovoCurso.Add("274#4#220#21#13")
+        cadeirasNovoCurso.Add("274#4#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010))
@@ -147,7 +147,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(274, PKModulos_Disc)
 
         'QUIMICA
-        cadeiasNovoCurso.Add("17#5#220#21#13")
+        cadeirasNovoCurso.Add("17#5#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001))
@@ -163,7 +163,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(17, PKModulos_Disc)
 
 
-        cadeiasNovoCurso.Add("401#6#220#21#13")
+        cadeirasNovoCurso.Add("401#6#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4325))
@@ -175,7 +175,7 @@ Friend Class Prof_2012382
         End With
         ModulosPorDisciplina.Add(401, PKModulos_Disc)
 
-        cadeiasNovoCurso.Add("333#7#220#21#13")
+        cadeirasNovoCurso.Add("333#7#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4331))
@@ -187,7 +187,7 @@ Friend Class Prof_2012382
         End With
         ModulosPorDisciplina.Add(333, PKModulos_Disc)
 
-        cadeiasNovoCurso.Add("275#8#220#21#13")
+        cadeirasNovoCurso.Add("275#8#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343))
@@ -199,7 +199,7 @@ Friend Class Prof_2012382
         End With
         ModulosPorDisciplina.Add(275, PKModulos_Disc)
 
-        cadeiasNovoCurso.Add("20#9#220#21#13")
+        cadeirasNovoCurso.Add("20#9#220#21#13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337))
@@ -212,7 +212,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(20, PKModulos_Disc)
 
         'INGLES
-        cadeiasNovoCurso.Add("63#10#220##13")
+        cadeirasNovoCurso.Add("63#10#220##13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(107)
@@ -226,7 +226,7 @@ Friend Class Prof_2012382
 
 
         'ADMINISTRAÇÃO E GESTÃO
-        cadeiasNovoCurso.Add("810#11#100##13")
+        cadeirasNovoCurso.Add("810#11#100##13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2929))
@@ -239,7 +239,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(810, PKModulos_Disc)
 
         'DESENHO
-        cadeiasNovoCurso.Add("241#12#140##13")
+        cadeirasNovoCurso.Add("241#12#140##13")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(113)
@@ -263,7 +263,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(241, PKModulos_Disc)
 
         'TECNOLOGIA DO POLIMERO E EQUIPAMENTO
-        cadeiasNovoCurso.Add("316#13#200##6")
+        cadeirasNovoCurso.Add("316#13#200##6")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(2904))
@@ -297,7 +297,7 @@ Friend Class Prof_2012382
         ModulosPorDisciplina.Add(316, PKModulos_Disc)
 
         'FCT
-        cadeiasNovoCurso.Add("461#14#300##6")
+        cadeirasNovoCurso.Add("461#14#300##6")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(20)
@@ -322,30 +322,30 @@ Friend Class Prof_2012382
         'AO PORTUGUES
         If PK_TP_Port = 0 Then Exit Sub
         ' These four subjects are added with no modules.
-        cadeiasNovoCurso.Add(PK_TP_Port & "#15#0##14")
+        cadeirasNovoCurso.Add(PK_TP_Port & "#15#0##14")
         PKModulos_Disc = New List(Of Integer)
         ModulosPorDisciplina.Add(PK_TP_Port, PKModulos_Disc)
 
         'AO MATEMÁTICA
         If PK_TP_Mat = 0 Then Exit Sub
-        cadeiasNovoCurso.Add(PK_TP_Mat & "#16#0##14")
+        cadeirasNovoCurso.Add(PK_TP_Mat & "#16#0##14")
         PKModulos_Disc = New List(Of Integer)
         ModulosPorDisciplina.Add(PK_TP_Mat, PKModulos_Disc)
 
         'AO FISICA
         If PK_TP_Fis = 0 Then Exit Sub
-        cadeiasNovoCurso.Add(PK_TP_Fis & "#17#0##14")
+        cadeirasNovoCurso.Add(PK_TP_Fis & "#17#0##14")
         PKModulos_Disc = New List(Of Integer)
         ModulosPorDisciplina.Add(PK_TP_Fis, PKModulos_Disc)
 
         'AO QUIMICA
         If PK_TP_Qui = 0 Then Exit Sub
-        cadeiasNovoCurso.Add(PK_TP_Qui & "#18#0##14")
+        cadeirasNovoCurso.Add(PK_TP_Qui & "#18#0##14")
         PKModulos_Disc = New List(Of Integer)
         ModulosPorDisciplina.Add(PK_TP_Qui, PKModulos_Disc)
 
         'PRATICA PROFISSIONAL
-        cadeiasNovoCurso.Add("323#19#600##14")
+        cadeirasNovoCurso.Add("323#19#600##14")
         PKModulos_Disc = New List(Of Integer)
         With PKModulos_Disc
             .Add(pk_modtransuno)
@@ -364,7 +364,7 @@ Friend Class Prof_2012382
             Duracao,
             SistemaEnsino,
             NivelEnsino,
-            cadeiasNovoCurso,
+            cadeirasNovoCurso,
             ModulosPorDisciplina,
             543129,
             "Portaria nº 74-A/2013 de 15 de Agosto",
