@@ -143,7 +143,7 @@ Partial Public Class AuxiliosService
     End Function
 
     Public Function ImportDocentesAlunosParaProfissional(ByVal NIFEscola As String) As String
-        Dim ERRO As String = ""
+        Dim StrSQL As String = ""
         Dim util As New UtilService
         Dim ServerName As String = GetServerName()
         Dim RegistosCopiados As Integer = 0
@@ -153,27 +153,27 @@ Partial Public Class AuxiliosService
         Dim connectionStringUtilFinal As String = "Data Source=" & ServerName & "; Database=UtilizadoresMaisPermissoes; Integrated Security=true;"
         Dim connectionStringUtilFinal_SQL As String = "Data Source=" & ServerName & "; Database=UtilizadoresMaisPermissoes; User ID=<DB_USER>; password=<DB_PASSWORD>; Integrated Security=false;"
 
-        ERRO = "USE master SELECT name FROM sysdatabases WHERE name = 'UtilizadoresMaisPermissoes'"
+        StrSQL = "USE master SELECT name FROM sysdatabases WHERE name = 'UtilizadoresMaisPermissoes'"
 
         Try
             ' This probe decides which login the permissions database is reached with. If the
             ' integrated-security connection throws, every later query against it uses the
             ' SQL-login string instead. The query's result is not used.
-            SQL.X(connectionStringUtilFinal, ERRO, SQL.EmptyParam)
+            SQL.X(connectionStringUtilFinal, StrSQL, SQL.EmptyParam)
         Catch ex As Exception
             connectionStringUtilFinal = connectionStringUtilFinal_SQL
         End Try
 
         Try
-            ERRO = "SELECT D_Professor.PK_Professor, D_Professor.Nome, D_Professor.NomeReduzido, D_Professor.NumeroContribuinte, D_Professor.Email, "
-            ERRO &= "D_Professor.Telefone, D_Professor.NumID, D_LigacaoUtilizadorProfessor.FK_Utilizador "
-            ERRO &= "FROM D_Professor LEFT OUTER JOIN "
-            ERRO &= "D_LigacaoUtilizadorProfessor ON D_Professor.PK_Professor = D_LigacaoUtilizadorProfessor.FK_Professor "
+            StrSQL = "SELECT D_Professor.PK_Professor, D_Professor.Nome, D_Professor.NomeReduzido, D_Professor.NumeroContribuinte, D_Professor.Email, "
+            StrSQL &= "D_Professor.Telefone, D_Professor.NumID, D_LigacaoUtilizadorProfessor.FK_Utilizador "
+            StrSQL &= "FROM D_Professor LEFT OUTER JOIN "
+            StrSQL &= "D_LigacaoUtilizadorProfessor ON D_Professor.PK_Professor = D_LigacaoUtilizadorProfessor.FK_Professor "
             ' The NIF is the matching key, so deleted teachers and those without a NIF are not
             ' imported.
-            ERRO &= "WHERE (Apagado = 0) AND (NOT NumeroContribuinte IS NULL) AND (NumeroContribuinte <> '') ORDER BY Nome"
+            StrSQL &= "WHERE (Apagado = 0) AND (NOT NumeroContribuinte IS NULL) AND (NumeroContribuinte <> '') ORDER BY Nome"
 
-            Dim dtProf As DataTable = SQL.Q(connectionStringIdentFinal, ERRO, SQL.EmptyParam)
+            Dim dtProf As DataTable = SQL.Q(connectionStringIdentFinal, StrSQL, SQL.EmptyParam)
             For Each l As DataRow In dtProf.Rows
                 ' Apostrophes become spaces. The cleaned name is used for both the duplicate check
                 ' and the insert.
@@ -201,7 +201,7 @@ Partial Public Class AuxiliosService
     End Function
 
     Private Function VerificaDocenteJaExiste(ByVal NIFEscola As String, ByVal NIF As String, ByVal Nome As String, ByVal connectionStringFinal As String) As Boolean
-        Dim ERRO As String = ""
+        Dim StrSQL As String = ""
         Dim util As New UtilService
         Dim ListaDeParametros As New List(Of System.Data.SqlClient.SqlParameter)
 
@@ -210,12 +210,12 @@ Partial Public Class AuxiliosService
         ' matched. In the other branch the extra parameter list stays empty and only @NIF is sent.
         If NIF = NIFEscola Then
             'Evita duplicar os dados: quando o número de contribuinte é o da escola, a pesquisa é feita também pelo nome
-            ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) AND (Nome = @Nome) GROUP BY PK_Professor"
+            StrSQL = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) AND (Nome = @Nome) GROUP BY PK_Professor"
             ListaDeParametros.Add(GalmelioMais.Core.SQL.Parameter("Nome", Nome))
         Else
-            ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
+            StrSQL = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
         End If
-        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("NIF", NIF), ListaDeParametros.ToArray())
+        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("NIF", NIF), ListaDeParametros.ToArray())
 
         ' The row count becomes the Boolean result, so any matching professor counts as already
         ' existing.
@@ -228,13 +228,13 @@ Partial Public Class AuxiliosService
                                 ByVal NIF As String, ByVal Email As String, ByVal Telefone As String,
                                 ByVal BI As String, ByVal FKUtilizadorAlunos As Integer)
 
-        Dim ERRO As String = ""
+        Dim StrSQL As String = ""
         Dim util As New UtilService
 
-        ERRO = "INSERT INTO P_Professor ( Nome, NomeReduzido, NumeroContribuinte, Email, Apagado, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, Telefone, NumeroIdentificacao, ProfessorExterno) "
+        StrSQL = "INSERT INTO P_Professor ( Nome, NomeReduzido, NumeroContribuinte, Email, Apagado, FK_Escola, CreatedOn, CreatedBy, ModifiedOn, ModifiedBy, Telefone, NumeroIdentificacao, ProfessorExterno) "
         ' CONVERT style 105 reads dd-mm-yyyy, so Date.Now is formatted explicitly in that order.
-        ERRO &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
-        GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Nome", Nome),
+        StrSQL &= "VALUES (@Nome, @NomeR, @NIF, @Email, 0, 1, CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', CONVERT(DATETIME,'" & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(Date.Now) & "', 105), 'INOVAR-MIRETEC', @Telefone, @BI, 0)"
+        GalmelioMais.Core.SQL.X(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("Nome", Nome),
                               GalmelioMais.Core.SQL.Parameter("NomeR", NomeR),
                               GalmelioMais.Core.SQL.Parameter("NIF", NIF),
                               GalmelioMais.Core.SQL.Parameter("Email", Email),
@@ -243,10 +243,10 @@ Partial Public Class AuxiliosService
 
         'recuperar o ID da nova linha para usar nos dados do utilizador... 
         'assim garanto que são feitas correctamente e que este PROF não tem acesso à aplicação do CydaNia
-        ERRO = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
+        StrSQL = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
         ' The insert does not return its PK, so the professor is looked up again by NIF. GROUP BY
         ' gives one row per matching PK, and the first one is used.
-        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("NIF", NIF))
+        Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("NIF", NIF))
         If dtProf.Rows.Count <> 0 Then
             If Not dtProf.Rows(0)(0) Is DBNull.Value Then
                 Call InsereProfessorUtilizador(connectionStringFinal, connectionStringUtilFinal, connectionStringIdentFinal, dtProf.Rows(0)(0), IDProfIdent, Nome, BI, NIF, Email, FKUtilizadorAlunos)
@@ -260,7 +260,7 @@ Partial Public Class AuxiliosService
                                           ByVal IDProfIdent As Integer, ByVal NomeProfessor As String, ByVal BI As String,
                                           ByVal CF As String, ByVal E_Mail As String, ByVal FKUtilizadorAlunos As Integer)
 
-        Dim ERRO As String = ""
+        Dim StrSQL As String = ""
         Dim Util As New UtilService
         Dim LoginProf As String = ""
         Dim PassProf As String = ""
@@ -272,8 +272,8 @@ Partial Public Class AuxiliosService
 
         If Trim(E_Mail) <> "" Then EmailProf = E_Mail
 
-        ERRO = "SELECT  Login, Password, Email FROM Utilizador WHERE (PK_Utilizador = @FKUtilizadorAlunos) GROUP BY  Login, Password, Email"
-        Dim dtUtil As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, GalmelioMais.Core.SQL.Parameter("FKUtilizadorAlunos", FKUtilizadorAlunos))
+        StrSQL = "SELECT  Login, Password, Email FROM Utilizador WHERE (PK_Utilizador = @FKUtilizadorAlunos) GROUP BY  Login, Password, Email"
+        Dim dtUtil As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("FKUtilizadorAlunos", FKUtilizadorAlunos))
         If dtUtil.Rows.Count <> 0 Then
             If Not dtUtil.Rows(0)(0) Is DBNull.Value Then LoginProf = dtUtil.Rows(0)(0)
             If Not dtUtil.Rows(0)(1) Is DBNull.Value Then PassProf = dtUtil.Rows(0)(1)
@@ -293,17 +293,17 @@ Partial Public Class AuxiliosService
             'Verifica se o LOGIN já foi utilizado...
             'Apenas para o PROF não automático, visto que no caso dos AUTOMÁTICOS não há problema de duplicarem Utilizadores...
             'têm o mesmo Login e password
-            ERRO = "SELECT PK_Utilizador FROM Utilizador WHERE (Login = @Login) GROUP BY PK_Utilizador"
+            StrSQL = "SELECT PK_Utilizador FROM Utilizador WHERE (Login = @Login) GROUP BY PK_Utilizador"
             ' This checks the login against the Utilizador table of the permissions database. If
             ' the login is found there, no user and no profile are created.
-            Dim dtContentores As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, ERRO, GalmelioMais.Core.SQL.Parameter("Login", LoginProf))
+            Dim dtContentores As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("Login", LoginProf))
             If dtContentores.Rows.Count <> 0 Then
                 Exit Sub
             End If
 
-            ERRO = "INSERT INTO RM_Utilizador (FK_Professor, NomeUtilizador, Login, Password, Email, Escola) "
-            ERRO &= "VALUES (@IDProfessorProf, @NomeProfessor, @Login, @Pass, @Email, 1)"
-            GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf),
+            StrSQL = "INSERT INTO RM_Utilizador (FK_Professor, NomeUtilizador, Login, Password, Email, Escola) "
+            StrSQL &= "VALUES (@IDProfessorProf, @NomeProfessor, @Login, @Pass, @Email, 1)"
+            GalmelioMais.Core.SQL.X(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf),
                                   GalmelioMais.Core.SQL.Parameter("NomeProfessor", NomeProfessor),
                                   GalmelioMais.Core.SQL.Parameter("Login", LoginProf),
                                   GalmelioMais.Core.SQL.Parameter("Pass", PassProf),
@@ -316,9 +316,9 @@ Partial Public Class AuxiliosService
                 Exit Sub
             End If
 
-            ERRO = "INSERT INTO  RM_UtilizadorEmPerfil (FK_Utilizador, FK_Perfil) "
-            ERRO &= "VALUES (@IDU, 2)"
-            GalmelioMais.Core.SQL.X(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDU", IDU))
+            StrSQL = "INSERT INTO  RM_UtilizadorEmPerfil (FK_Utilizador, FK_Perfil) "
+            StrSQL &= "VALUES (@IDU, 2)"
+            GalmelioMais.Core.SQL.X(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("IDU", IDU))
 
         End If 'fim vai criar utilizador
 
@@ -328,11 +328,11 @@ Partial Public Class AuxiliosService
     'desde que não seja associado a automático
 
     Private Function DaIDUtilizadorProfissional(ByVal IDProfessorProf As Integer, ByVal connectionStringFinal As String) As Integer
-        Dim ERRO As String = ""
+        Dim StrSQL As String = ""
         Dim util As New UtilService
 
-        ERRO = "SELECT PK_Utilizador FROM RM_Utilizador WHERE (FK_Professor = @IDProfessorProf) GROUP BY PK_Utilizador"
-        Dim dtvalProfUtilizador As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, ERRO, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf))
+        StrSQL = "SELECT PK_Utilizador FROM RM_Utilizador WHERE (FK_Professor = @IDProfessorProf) GROUP BY PK_Utilizador"
+        Dim dtvalProfUtilizador As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("IDProfessorProf", IDProfessorProf))
         ' This returns the first linked user's PK, or 0 when the professor has none.
         If dtvalProfUtilizador.Rows.Count <> 0 Then
             If Not dtvalProfUtilizador.Rows(0)(0) Is DBNull.Value Then Return dtvalProfUtilizador.Rows(0)(0)
@@ -345,38 +345,38 @@ Partial Public Class AuxiliosService
         Dim LogService As New LogService
         Dim Util As New UtilService
 
-        Dim SQLErro As String = ""
+        Dim StrSQL As String = ""
         Dim DTMatriculaAtual As New DataTable
         Dim DTMatriculaAntiga As New DataTable
 
-        SQLErro = "SELECT M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao, D_EncarregadoEducacao.Nome "
-        SQLErro &= "FROM  M_OfertaTurno INNER JOIN "
-        SQLErro &= "M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular INNER JOIN "
-        SQLErro &= "M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno INNER JOIN "
-        SQLErro &= "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN "
-        SQLErro &= "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma INNER JOIN "
-        SQLErro &= "D_EncarregadoEducacao ON M_Matricula.EncarregadoEducacao = D_EncarregadoEducacao.PK_EncarregadoEducacao "
-        SQLErro &= "WHERE (M_Turma.AnoLectivo = @AnoLetivoAnterior) "
+        StrSQL = "SELECT M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao, D_EncarregadoEducacao.Nome "
+        StrSQL &= "FROM  M_OfertaTurno INNER JOIN "
+        StrSQL &= "M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular INNER JOIN "
+        StrSQL &= "M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno INNER JOIN "
+        StrSQL &= "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN "
+        StrSQL &= "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma INNER JOIN "
+        StrSQL &= "D_EncarregadoEducacao ON M_Matricula.EncarregadoEducacao = D_EncarregadoEducacao.PK_EncarregadoEducacao "
+        StrSQL &= "WHERE (M_Turma.AnoLectivo = @AnoLetivoAnterior) "
         ' Only enrolments with a guardian set are considered. The inner join also drops those
         ' whose guardian row no longer exists.
-        SQLErro &= " AND (M_Matricula.EncarregadoEducacao <> 0 AND NOT M_Matricula.EncarregadoEducacao IS NULL) "
-        SQLErro &= "GROUP BY M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao, D_EncarregadoEducacao.Nome "
-        DTMatriculaAntiga = SQL.Q(cnn, SQLErro, SQL.Parameter("AnoLetivoAnterior", AnoLetivoAnterior))
+        StrSQL &= " AND (M_Matricula.EncarregadoEducacao <> 0 AND NOT M_Matricula.EncarregadoEducacao IS NULL) "
+        StrSQL &= "GROUP BY M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao, D_EncarregadoEducacao.Nome "
+        DTMatriculaAntiga = SQL.Q(cnn, StrSQL, SQL.Parameter("AnoLetivoAnterior", AnoLetivoAnterior))
 
-        SQLErro = "SELECT M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao "
-        SQLErro &= "FROM  M_OfertaTurno INNER JOIN "
-        SQLErro &= "M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular INNER JOIN "
-        SQLErro &= "M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno INNER JOIN "
-        SQLErro &= "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN "
-        SQLErro &= "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma "
-        SQLErro &= "WHERE (M_Turma.AnoLectivo = @AnoLetivoAtual) "
+        StrSQL = "SELECT M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao "
+        StrSQL &= "FROM  M_OfertaTurno INNER JOIN "
+        StrSQL &= "M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular INNER JOIN "
+        StrSQL &= "M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno INNER JOIN "
+        StrSQL &= "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN "
+        StrSQL &= "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma "
+        StrSQL &= "WHERE (M_Turma.AnoLectivo = @AnoLetivoAtual) "
         ' Without CopiarTudo, only enrolments with no guardian (0 or NULL) are filled. With it,
         ' existing guardians are replaced as well.
         If CopiarTudo = False Then
-            SQLErro &= " AND (M_Matricula.EncarregadoEducacao = 0 OR M_Matricula.EncarregadoEducacao IS NULL) "
+            StrSQL &= " AND (M_Matricula.EncarregadoEducacao = 0 OR M_Matricula.EncarregadoEducacao IS NULL) "
         End If
-        SQLErro &= "GROUP BY M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao"
-        DTMatriculaAtual = SQL.Q(cnn, SQLErro, SQL.Parameter("AnoLetivoAtual", AnoLetivoAtual))
+        StrSQL &= "GROUP BY M_Matricula.FK_Aluno, M_Matricula.PK_Matricula, M_Matricula.EncarregadoEducacao"
+        DTMatriculaAtual = SQL.Q(cnn, StrSQL, SQL.Parameter("AnoLetivoAtual", AnoLetivoAtual))
 
         For Each Linha As DataRow In DTMatriculaAtual.Rows
             Dim FKMatriucla As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "PK_Matricula", 0)
@@ -399,11 +399,11 @@ Partial Public Class AuxiliosService
             Dim PKEENovo As Integer = 0
 
             'Retorna nova PK EE
-            SQLErro = "INSERT INTO D_EncarregadoEducacao (Tipo, Nome, Residencia, FK_CodigoPostal, Telefone, Telemovel, Fax, Email, NIF, FK_Nacionalidade, FK_Naturalidade, FK_Distrito, FK_Concelho, FK_Freguesia, FK_FormacaoProfissional, FK_Profissao, FK_SituacaoEmprego) "
-            SQLErro &= "SELECT Tipo, Nome, Residencia, FK_CodigoPostal, Telefone, Telemovel, Fax, Email, NIF, FK_Nacionalidade, FK_Naturalidade, FK_Distrito, FK_Concelho, FK_Freguesia, FK_FormacaoProfissional, FK_Profissao, FK_SituacaoEmprego "
-            SQLErro &= "FROM D_EncarregadoEducacao "
-            SQLErro &= "WHERE (PK_EncarregadoEducacao = @EE_Antigo)"
-            SQL.X(cnn, SQLErro, SQL.Parameter("EE_Antigo", EncarrgadoEducacao))
+            StrSQL = "INSERT INTO D_EncarregadoEducacao (Tipo, Nome, Residencia, FK_CodigoPostal, Telefone, Telemovel, Fax, Email, NIF, FK_Nacionalidade, FK_Naturalidade, FK_Distrito, FK_Concelho, FK_Freguesia, FK_FormacaoProfissional, FK_Profissao, FK_SituacaoEmprego) "
+            StrSQL &= "SELECT Tipo, Nome, Residencia, FK_CodigoPostal, Telefone, Telemovel, Fax, Email, NIF, FK_Nacionalidade, FK_Naturalidade, FK_Distrito, FK_Concelho, FK_Freguesia, FK_FormacaoProfissional, FK_Profissao, FK_SituacaoEmprego "
+            StrSQL &= "FROM D_EncarregadoEducacao "
+            StrSQL &= "WHERE (PK_EncarregadoEducacao = @EE_Antigo)"
+            SQL.X(cnn, StrSQL, SQL.Parameter("EE_Antigo", EncarrgadoEducacao))
             ' The copied guardian gets a new identity that the insert does not return. It is found
             ' again as the highest PK with the same name, excluding the original. Example:
             ' original 40 is copied to 95, so MAX over that name without 40 gives 95. This relies
@@ -412,8 +412,8 @@ Partial Public Class AuxiliosService
             If PKEENovo = 0 Then Continue For
 
             'Atualiza dados da matricula
-            SQLErro = "UPDATE M_Matricula SET EncarregadoEducacao = @PKEENovo WHERE (PK_Matricula = @PKMatricula)"
-            SQL.X(cnn, SQLErro, SQL.Parameter("PKEENovo", PKEENovo),
+            StrSQL = "UPDATE M_Matricula SET EncarregadoEducacao = @PKEENovo WHERE (PK_Matricula = @PKMatricula)"
+            SQL.X(cnn, StrSQL, SQL.Parameter("PKEENovo", PKEENovo),
                   SQL.Parameter("PKMatricula", FKMatriucla))
 
             LogService.SaveLog("COPIAR EE DO ANO LETIVO ANTERIOR", "", "FKALuno: " & FKAluno & " # FKMatricula: " & FKMatriucla & " # EEAntigo: " & FKEncarregoEducacaoAntigo & " # EENovo: " & PKEENovo & "", "", Nothing, "INOVAR", FKMatriucla)
@@ -423,12 +423,12 @@ Partial Public Class AuxiliosService
 
     Private Function GetPKEE(ByVal Nome As String, ByVal PKIgnorar As Integer) As Integer
 
-        Dim SQLErro As String = ""
+        Dim StrSQL As String = ""
         Dim Util As New UtilService
 
         ' MAX returns one NULL row when no other guardian has that name, and that gives 0.
-        SQLErro = "SELECT MAX(PK_EncarregadoEducacao) AS PK FROM D_EncarregadoEducacao WHERE (Nome = @Nome) AND (PK_EncarregadoEducacao <> @PKIgnorar) "
-        Dim DT As DataTable = SQL.Q(cnn, SQLErro, SQL.Parameter("Nome", Nome), SQL.Parameter("PKIgnorar", PKIgnorar))
+        StrSQL = "SELECT MAX(PK_EncarregadoEducacao) AS PK FROM D_EncarregadoEducacao WHERE (Nome = @Nome) AND (PK_EncarregadoEducacao <> @PKIgnorar) "
+        Dim DT As DataTable = SQL.Q(cnn, StrSQL, SQL.Parameter("Nome", Nome), SQL.Parameter("PKIgnorar", PKIgnorar))
         If DT.Rows.Count <> 0 Then
             If Not DT.Rows(0)(0) Is DBNull.Value Then Return DT.Rows(0)(0)
         End If
@@ -445,16 +445,16 @@ Partial Public Class AuxiliosService
         Next
     End Sub
     Public Sub DeleteAlunosEpocaRecuperacao(ByVal AnoLetivo As Integer, ByVal EnderecoIP As String, ByVal UtilizadorLog As String)
-        Dim SQLErro As String = ""
+        Dim StrSQL As String = ""
         Dim Util As New UtilService
         Dim LogService As New LogService
 
-        SQLErro = "SELECT PK_ProvaRecuperacao, FK_LinhaMatriculaModulo, FK_Aluno, FK_Turma, FK_Disciplina, FK_Modulo, Nota, DataNota, FK_EpocaRecuperacao, FaltouProva "
-        SQLErro &= "FROM M_ProvaRecuperacao "
+        StrSQL = "SELECT PK_ProvaRecuperacao, FK_LinhaMatriculaModulo, FK_Aluno, FK_Turma, FK_Disciplina, FK_Modulo, Nota, DataNota, FK_EpocaRecuperacao, FaltouProva "
+        StrSQL &= "FROM M_ProvaRecuperacao "
         ' Only sign-ups with no grade and no missed-exam flag are selected, meaning nobody sat or
         ' missed the exam.
-        SQLErro &= "WHERE (AnoLectivo = @AnoLetivo) AND (FaltouProva = 0) AND (Nota = 0)"
-        Dim DT As DataTable = SQL.Q(cnn, SQLErro, SQL.Parameter("AnoLetivo", AnoLetivo))
+        StrSQL &= "WHERE (AnoLectivo = @AnoLetivo) AND (FaltouProva = 0) AND (Nota = 0)"
+        Dim DT As DataTable = SQL.Q(cnn, StrSQL, SQL.Parameter("AnoLetivo", AnoLetivo))
 
         For Each Registo As DataRow In DT.Rows
             Dim LPK As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Registo, "PK_ProvaRecuperacao", 0)
