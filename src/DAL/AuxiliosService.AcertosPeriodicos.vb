@@ -78,7 +78,7 @@ Partial Public Class AuxiliosService
 
 #Region "Acertos periodicos"
     Public Function GetDatasMatricula(ByVal AnoLetivo As Integer) As List(Of String)
-        Dim LResutaldo As New List(Of String)
+        Dim LResultado As New List(Of String)
         Dim Data As DataSet
         Dim util As New UtilService
         Dim LData As Date
@@ -99,9 +99,9 @@ Partial Public Class AuxiliosService
             ' A missing date becomes 1900-01-01. The list holds the dates as strings in the
             ' current culture's date format.
             LData = util.TryGetValue(Of DateTime)(UtilService.CDateMinha(LinhaDT("DataMatricula")), New Date(1900, 1, 1)).ToShortDateString
-            LResutaldo.Add(LData)
+            LResultado.Add(LData)
         Next
-        Return LResutaldo
+        Return LResultado
     End Function
 
     Public Sub UpdateDatasMatricula(ByVal AnoLectivo As Integer, ByVal DataDe As Date, ByVal DataPara As Date, ByVal LogUtilizador As String)
@@ -379,11 +379,11 @@ Partial Public Class AuxiliosService
         DTMatriculaAtual = SQL.Q(cnn, StrSQL, SQL.Parameter("AnoLetivoAtual", AnoLetivoAtual))
 
         For Each Linha As DataRow In DTMatriculaAtual.Rows
-            Dim FKMatriucla As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "PK_Matricula", 0)
+            Dim FKMatricula As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "PK_Matricula", 0)
             Dim FKAluno As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "FK_Aluno", 0)
             ' This is the enrolment's guardian before the update. It is kept only for the log
             ' line.
-            Dim FKEncarregoEducacaoAntigo As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "EncarregadoEducacao", 0)
+            Dim FKEncarregadoEducacaoAntigo As Integer = GalmelioMais.Core.Extensions.Data.DataRows.[Try](Linha, "EncarregadoEducacao", 0)
 
             ' This finds last year's enrolment rows for the same student. Only the first match
             ' supplies the guardian. A student with no match keeps the current value.
@@ -391,10 +391,10 @@ Partial Public Class AuxiliosService
             If EE Is Nothing Then Continue For
             If EE.Count <= 0 Then Continue For
 
-            Dim EncarrgadoEducacao As Integer = EE(0).Item("EncarregadoEducacao")
+            Dim PKEEAnoAnterior As Integer = EE(0).Item("EncarregadoEducacao")
             Dim NomeEE As String = EE(0).Item("Nome")
             ' A zero guardian id is skipped so that no empty guardian is copied.
-            If EncarrgadoEducacao = 0 Then Continue For
+            If PKEEAnoAnterior = 0 Then Continue For
 
             Dim PKEENovo As Integer = 0
 
@@ -403,20 +403,20 @@ Partial Public Class AuxiliosService
             StrSQL &= "SELECT Tipo, Nome, Residencia, FK_CodigoPostal, Telefone, Telemovel, Fax, Email, NIF, FK_Nacionalidade, FK_Naturalidade, FK_Distrito, FK_Concelho, FK_Freguesia, FK_FormacaoProfissional, FK_Profissao, FK_SituacaoEmprego "
             StrSQL &= "FROM D_EncarregadoEducacao "
             StrSQL &= "WHERE (PK_EncarregadoEducacao = @EE_Antigo)"
-            SQL.X(cnn, StrSQL, SQL.Parameter("EE_Antigo", EncarrgadoEducacao))
+            SQL.X(cnn, StrSQL, SQL.Parameter("EE_Antigo", PKEEAnoAnterior))
             ' The copied guardian gets a new identity that the insert does not return. It is found
             ' again as the highest PK with the same name, excluding the original. Example:
             ' original 40 is copied to 95, so MAX over that name without 40 gives 95. This relies
             ' on the copy being the newest row with that name.
-            PKEENovo = GetPKEE(NomeEE, EncarrgadoEducacao)
+            PKEENovo = GetPKEE(NomeEE, PKEEAnoAnterior)
             If PKEENovo = 0 Then Continue For
 
             'Atualiza dados da matricula
             StrSQL = "UPDATE M_Matricula SET EncarregadoEducacao = @PKEENovo WHERE (PK_Matricula = @PKMatricula)"
             SQL.X(cnn, StrSQL, SQL.Parameter("PKEENovo", PKEENovo),
-                  SQL.Parameter("PKMatricula", FKMatriucla))
+                  SQL.Parameter("PKMatricula", FKMatricula))
 
-            LogService.SaveLog("COPIAR EE DO ANO LETIVO ANTERIOR", "", "FKALuno: " & FKAluno & " # FKMatricula: " & FKMatriucla & " # EEAntigo: " & FKEncarregoEducacaoAntigo & " # EENovo: " & PKEENovo & "", "", Nothing, "INOVAR", FKMatriucla)
+            LogService.SaveLog("COPIAR EE DO ANO LETIVO ANTERIOR", "", "FKALuno: " & FKAluno & " # FKMatricula: " & FKMatricula & " # EEAntigo: " & FKEncarregadoEducacaoAntigo & " # EENovo: " & PKEENovo & "", "", Nothing, "INOVAR", FKMatricula)
         Next
 
     End Sub
