@@ -205,7 +205,7 @@ Namespace DAL
 
             StrSql = "SELECT PK_Professor FROM P_Professor "
             DTProf = SQL.Q(cnn, StrSql, SQL.EmptyParam)
-            PKProfessores = CType(DTProf.Distinct("PK_Professor"), IEnumerable(Of Integer)).ToList()
+            PKProfessores = DTProf.Distinct("PK_Professor").ToList()
             ' Keeps the IN list from ever being empty, since NOT IN () would not parse.
             If PKProfessores.Count = 0 Then PKProfessores.Add(-1)
 

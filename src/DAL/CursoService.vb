@@ -162,7 +162,7 @@ Partial Public Class CursoService
 
         ' Each distinct matrix gets its own absence total, and the running sums are reset at the
         ' start of each pass.
-        Dim Disciplinas As List(Of Integer) = CType(Dt.Distinct("PK_MatrizCurricular"), IEnumerable(Of Integer)).ToList()
+        Dim Disciplinas As List(Of Integer) = Dt.Distinct("PK_MatrizCurricular").ToList()
 
 
         For DisNumber As Integer = 0 To Disciplinas.Count - 1
@@ -369,12 +369,12 @@ Partial Public Class CursoService
 
         Dim Dt As DataTable = SQL.Q(SubSonic.DataService.GetInstance("SubsonicProvider").DefaultConnectionString, StrSql, SQL.Parameter(Of Integer)("@CargaHoraria", 0), listaParametros.ToArray)
 
-        Dim Disciplinas As List(Of Integer) = CType(Dt.Distinct("PK_MatrizCurricular"), IEnumerable(Of Integer)).ToList()
+        Dim Disciplinas As List(Of Integer) = Dt.Distinct("PK_MatrizCurricular").ToList()
 
 
         For DisNumber As Integer = 0 To Disciplinas.Count - 1
 
-            Dim Modulos As List(Of Integer) = CType(DataTables.Distinct(Dt.Select("PK_MatrizCurricular = " & Disciplinas(DisNumber) & ""), "PK_ModuloCurricular"), IEnumerable(Of Integer)).ToList()
+            Dim Modulos As List(Of Integer) = DataTables.Distinct(Dt.Select("PK_MatrizCurricular = " & Disciplinas(DisNumber) & ""), "PK_ModuloCurricular").ToList()
 
             For ModNumber As Integer = 0 To Modulos.Count - 1
 

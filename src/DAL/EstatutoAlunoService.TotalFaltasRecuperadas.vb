@@ -352,7 +352,7 @@ Partial Public Class EstatutoAlunoService
         Dim L As New List(Of DTOEstatutoAlunoMesBloqueado)
         Dim ds As DataSet
 
-        ds = CType(DB.Select(), SqlQuery).From(EstatutoAlunoMesesBloqueado.Schema) _
+        ds = DB.Select().From(EstatutoAlunoMesesBloqueado.Schema) _
                                         .Where(EstatutoAlunoMesesBloqueado.Columns.Fk_Escola) _
                                         .IsEqualTo(IDEscola) _
                                         .And(EstatutoAlunoMesesBloqueado.Columns.AnoLetivo) _
@@ -404,7 +404,7 @@ Partial Public Class EstatutoAlunoService
     Private Function GetPKMesesMedidasProvaRecuperacao(ByVal IDEscola As Integer, ByVal Anoletivo As Integer, ByVal Mes As Integer) As Integer
         Dim ds As DataSet
 
-        ds = CType(DB.Select(EstatutoAlunoMesesBloqueado.Columns.Pk_EstatutoAlunoMesesBloqueados), SqlQuery).From(EstatutoAlunoMesesBloqueado.Schema) _
+        ds = DB.Select(EstatutoAlunoMesesBloqueado.Columns.Pk_EstatutoAlunoMesesBloqueados).From(EstatutoAlunoMesesBloqueado.Schema) _
                                         .Where(EstatutoAlunoMesesBloqueado.Columns.Fk_Escola) _
                                         .IsEqualTo(IDEscola) _
                                         .And(EstatutoAlunoMesesBloqueado.Columns.AnoLetivo) _
@@ -428,7 +428,7 @@ Partial Public Class EstatutoAlunoService
     Public Function CheckMesBloqueadoMedidasProvas(ByVal IDEscola As Integer, ByVal AnoLetivo As Integer, ByVal Mes As Integer) As Boolean
         Dim ds As DataSet
 
-        ds = CType(DB.Select(EstatutoAlunoMesesBloqueado.Columns.Bloqueado), SqlQuery).From(EstatutoAlunoMesesBloqueado.Schema) _
+        ds = DB.Select(EstatutoAlunoMesesBloqueado.Columns.Bloqueado).From(EstatutoAlunoMesesBloqueado.Schema) _
                                         .Where(EstatutoAlunoMesesBloqueado.Columns.Fk_Escola) _
                                         .IsEqualTo(IDEscola) _
                                         .And(EstatutoAlunoMesesBloqueado.Columns.AnoLetivo) _
