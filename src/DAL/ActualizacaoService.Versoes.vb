@@ -120,8 +120,7 @@ Namespace DAL
             End If
         End Sub
         Public Function PrecisaActualizar(ByVal VersaoPrograma As Integer, ByVal IDEscola As Integer) As Boolean
-            Dim v As New ActualizacaoService
-            Dim VersaoBD As Integer = v.DaVersaoBaseDados(IDEscola)
+            Dim VersaoBD As Integer = DaVersaoBaseDados(IDEscola)
             ' Returns True only when the desktop version recorded for the school is lower than the
             ' program's. Equal or higher means no update. A school with no rows counts as 0.
             If VersaoBD < VersaoPrograma Then

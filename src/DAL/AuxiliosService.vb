@@ -411,9 +411,8 @@ Partial Public Class AuxiliosService
     ''' new offer is also a key depends on that order.
     ''' </summary>
     Public Sub RetificaModulosFaltamAlunos(ByVal DictOF As Dictionary(Of Integer, Integer))
-        For Each OriginalOF As Integer In DictOF.Keys()
-            Dim AntigaOF As Integer = OriginalOF
-            Dim NovoOF As Integer = DictOF.Item(OriginalOF)
+        For Each AntigaOF As Integer In DictOF.Keys()
+            Dim NovoOF As Integer = DictOF.Item(AntigaOF)
             CorrigeModulos(AntigaOF, NovoOF)
         Next
     End Sub
