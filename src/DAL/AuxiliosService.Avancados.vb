@@ -272,17 +272,17 @@ Partial Public Class AuxiliosService
                 ' value is ignored. If two classes share an FK_Ano, the later row wins, and the
                 ' course key and name always come from the last row.
                 Select Case drNumeroCurso.Try("FK_Ano", 0)
-                    Case 14
+                    Case Ano._10ºAno
                         IDTurmaAno1 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno1 = UtilService.GetDescricaoAnoCurricular(14, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno1 = UtilService.GetDescricaoAnoCurricular(Ano._10ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo1 = drNumeroCurso.Try("AnoLectivo", 0)
-                    Case 15
+                    Case Ano._11ºAno
                         IDTurmaAno2 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno2 = UtilService.GetDescricaoAnoCurricular(15, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno2 = UtilService.GetDescricaoAnoCurricular(Ano._11ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo2 = drNumeroCurso.Try("AnoLectivo", 0)
-                    Case 16
+                    Case Ano._12ºAno
                         IDTurmaAno3 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno3 = UtilService.GetDescricaoAnoCurricular(16, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno3 = UtilService.GetDescricaoAnoCurricular(Ano._12ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo3 = drNumeroCurso.Try("AnoLectivo", 0)
                 End Select
 
@@ -382,17 +382,17 @@ Partial Public Class AuxiliosService
                 ' This follows the same slot rules as the other overload: other FK_Ano values are
                 ' ignored, and the last row for a year wins.
                 Select Case drNumeroCurso.Try("FK_Ano", 0)
-                    Case 14
+                    Case Ano._10ºAno
                         IDTurmaAno1 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno1 = UtilService.GetDescricaoAnoCurricular(14, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno1 = UtilService.GetDescricaoAnoCurricular(Ano._10ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo1 = drNumeroCurso.Try("AnoLectivo", 0)
-                    Case 15
+                    Case Ano._11ºAno
                         IDTurmaAno2 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno2 = UtilService.GetDescricaoAnoCurricular(15, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno2 = UtilService.GetDescricaoAnoCurricular(Ano._11ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo2 = drNumeroCurso.Try("AnoLectivo", 0)
-                    Case 16
+                    Case Ano._12ºAno
                         IDTurmaAno3 = drNumeroCurso.Try("PK_Turma", 0)
-                        DescricaoDesignacaoTurmaAno3 = UtilService.GetDescricaoAnoCurricular(16, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
+                        DescricaoDesignacaoTurmaAno3 = UtilService.GetDescricaoAnoCurricular(Ano._12ºAno, AnoCurricular123) + " " + drNumeroCurso.Try("Designacao", "")
                         AnoLectivo3 = drNumeroCurso.Try("AnoLectivo", 0)
                 End Select
 

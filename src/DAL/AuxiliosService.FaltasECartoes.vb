@@ -168,11 +168,11 @@ Partial Public Class AuxiliosService
             Dim _ano As Integer = 0
             ' FK_Ano 14, 15 and 16 map to 10, 11 and 12. Any other value exports 0.
             Select Case dr.Try("FK_Ano", 0)
-                Case 14
+                Case Ano._10ºAno
                     _ano = 10
-                Case 15
+                Case Ano._11ºAno
                     _ano = 11
-                Case 16
+                Case Ano._12ºAno
                     _ano = 12
             End Select
 

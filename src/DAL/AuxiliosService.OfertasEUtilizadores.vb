@@ -106,11 +106,11 @@ Partial Public Class AuxiliosService
                         ' Only FK_Ano 14, 15 and 16 map to curricular years 1 to 3. Any other
                         ' value leaves AnoCurricular at 0 for the distribution lookup.
                         Select Case turmaTmp.Fk_Ano
-                            Case 14
+                            Case Ano._10ºAno
                                 AnoCurricular = 1
-                            Case 15
+                            Case Ano._11ºAno
                                 AnoCurricular = 2
-                            Case 16
+                            Case Ano._12ºAno
                                 AnoCurricular = 3
                         End Select
 
@@ -181,11 +181,11 @@ Partial Public Class AuxiliosService
             Dim AnoCurricular As Integer = 0
             Dim turmaTmp As New Turma(IDTurmaEmFalta)
             Select Case turmaTmp.Fk_Ano
-                Case 14
+                Case Ano._10ºAno
                     AnoCurricular = 1
-                Case 15
+                Case Ano._11ºAno
                     AnoCurricular = 2
-                Case 16
+                Case Ano._12ºAno
                     AnoCurricular = 3
             End Select
 

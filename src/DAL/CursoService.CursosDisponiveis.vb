@@ -110,15 +110,15 @@ Namespace DAL
                             PK_Turma1 = row2.Item(Turma.Columns.Pk_Turma)
                             ' The codes 14, 15 and 16 are passed for levels 10, 11 and 12
                             ' respectively, so keep that pairing if the slots change.
-                            Ano1Texto = UtilService.GetDescricaoAnoCurricular(14, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano1Texto = UtilService.GetDescricaoAnoCurricular(Ano._10ºAno, AnoCurricular123) & " " & DesignacaoTurma
                         Case 11
                             Ano2 = CStr(row2.Item("AnoLectivo")) & "/" & Mid(CStr(CInt(row2.Item("Anolectivo")) + 1), 3, 2)
                             PK_Turma2 = row2.Item(Turma.Columns.Pk_Turma)
-                            Ano2Texto = UtilService.GetDescricaoAnoCurricular(15, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano2Texto = UtilService.GetDescricaoAnoCurricular(Ano._11ºAno, AnoCurricular123) & " " & DesignacaoTurma
                         Case 12
                             Ano3 = CStr(row2.Item("AnoLectivo")) & "/" & Mid(CStr(CInt(row2.Item("Anolectivo")) + 1), 3, 2)
                             PK_Turma3 = row2.Item(Turma.Columns.Pk_Turma)
-                            Ano3Texto = UtilService.GetDescricaoAnoCurricular(16, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano3Texto = UtilService.GetDescricaoAnoCurricular(Ano._12ºAno, AnoCurricular123) & " " & DesignacaoTurma
                     End Select
                 Next
 
@@ -180,15 +180,15 @@ Namespace DAL
                         Case 10
                             Ano1 = CStr(row2.Item("AnoLectivo")) & "/" & Mid(CStr(CInt(row2.Item("Anolectivo")) + 1), 3, 2)
                             PK_Turma1 = row2.Item(Turma.Columns.Pk_Turma)
-                            Ano1Texto = UtilService.GetDescricaoAnoCurricular(14, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano1Texto = UtilService.GetDescricaoAnoCurricular(Ano._10ºAno, AnoCurricular123) & " " & DesignacaoTurma
                         Case 11
                             Ano2 = CStr(row2.Item("AnoLectivo")) & "/" & Mid(CStr(CInt(row2.Item("Anolectivo")) + 1), 3, 2)
                             PK_Turma2 = row2.Item(Turma.Columns.Pk_Turma)
-                            Ano2Texto = UtilService.GetDescricaoAnoCurricular(15, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano2Texto = UtilService.GetDescricaoAnoCurricular(Ano._11ºAno, AnoCurricular123) & " " & DesignacaoTurma
                         Case 12
                             Ano3 = CStr(row2.Item("AnoLectivo")) & "/" & Mid(CStr(CInt(row2.Item("Anolectivo")) + 1), 3, 2)
                             PK_Turma3 = row2.Item(Turma.Columns.Pk_Turma)
-                            Ano3Texto = UtilService.GetDescricaoAnoCurricular(16, AnoCurricular123) & " " & DesignacaoTurma
+                            Ano3Texto = UtilService.GetDescricaoAnoCurricular(Ano._12ºAno, AnoCurricular123) & " " & DesignacaoTurma
                     End Select
                 Next
                 _ListaOfertasCurso.Add(New DALDTOs.DTOCursosOferecidos(NomeCursoLimpo, Ano1, Ano2, Ano3, PK_Curso, PK_Turma1, Ano1Texto, PK_Turma2, Ano2Texto, PK_Turma3, Ano3Texto))
