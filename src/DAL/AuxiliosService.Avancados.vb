@@ -153,12 +153,12 @@ Partial Public Class AuxiliosService
                                                               GalmelioMais.Core.SQL.EmptyParam)
             For Each drUtilizadoresComMesmoFKProfessor As DataRow In dtUtilizadoresComMesmoFKProfessor.Rows
                 Dim NomeUtilizador As String = drUtilizadoresComMesmoFKProfessor.Try("NomeUtilizador", "")
-                Dim LoginUtiilizador As String = drUtilizadoresComMesmoFKProfessor.Try("Login", "")
+                Dim LoginUtilizador As String = drUtilizadoresComMesmoFKProfessor.Try("Login", "")
                 Dim NomeDocente As String = drUtilizadoresComMesmoFKProfessor.Try("Nome", "")
                 ' Each account adds three lines and a line of asterisks. Two accounts for one
                 ' teacher give eight lines.
                 retorno = retorno + "Nome Utilizador : '" + NomeUtilizador + "'"
-                retorno = retorno + vbCrLf + "Login Utilizador : '" + LoginUtiilizador + "'"
+                retorno = retorno + vbCrLf + "Login Utilizador : '" + LoginUtilizador + "'"
                 retorno = retorno + vbCrLf + "Docente: '" + NomeDocente + "'" + vbCrLf + "*******************************************************" + vbCrLf
 
             Next
@@ -287,8 +287,8 @@ Partial Public Class AuxiliosService
                 End Select
 
             Next
-            Dim d As List(Of DTOCursosOferecidos) = GetListaTurmasCursosComAlunosMaisQueUmaOferta(IDTurmaAno1, IDTurmaAno2, IDTurmaAno3, AnoLetivo, AnoCurricular123)
-            If d.Count <> 0 Then
+            Dim OutrasOfertas As List(Of DTOCursosOferecidos) = GetListaTurmasCursosComAlunosMaisQueUmaOferta(IDTurmaAno1, IDTurmaAno2, IDTurmaAno3, AnoLetivo, AnoCurricular123)
+            If OutrasOfertas.Count <> 0 Then
                 ' The course name is cut before its first "(", so "Curso X (Nivel 4)" becomes
                 ' "Curso X". If there is no "(", the whole name is kept. An empty name from a
                 ' course with no rows stays empty.
@@ -399,11 +399,11 @@ Partial Public Class AuxiliosService
             Next
             '21 03 2016
             '2. ao registar uma aluno que já frequenta uma oferta no mesmo curso
-            Dim d As List(Of DTOListaAlunosDirectorTurma) = GetListaAlunosTurmasCursosComMaisQueUmaOferta(IDTurma1, IDTurmaAno1, AnoLetivo)
+            Dim AlunosNasDuasOfertas As List(Of DTOListaAlunosDirectorTurma) = GetListaAlunosTurmasCursosComMaisQueUmaOferta(IDTurma1, IDTurmaAno1, AnoLetivo)
             ' Only first-year classes are compared here: IDTurma1 of the caller's course against
             ' IDTurmaAno1 of this other course. The returned students are used only for their
             ' count, so this course is listed when at least one student is found in both.
-            If d.Count <> 0 Then
+            If AlunosNasDuasOfertas.Count <> 0 Then
                 retorno.Add(New DTOCursosOferecidos(Trim(Split(displayCursoT1, "(")(0)), AnoLectivo1.ToString, AnoLectivo2.ToString, AnoLectivo3.ToString, Fk_CursoT1, IDTurmaAno1, DescricaoDesignacaoTurmaAno1, IDTurmaAno2, DescricaoDesignacaoTurmaAno2, IDTurmaAno3, DescricaoDesignacaoTurmaAno3))
             End If
 
@@ -459,10 +459,10 @@ Partial Public Class AuxiliosService
         ' order.
         SQL = SQL + "GROUP BY  M_Matricula.FK_Aluno "
 
-        Dim dtAlunosOrdenadosPorNome As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
+        Dim dtAlunos As DataTable = GalmelioMais.Core.SQL.Q(cnn, SQL, _
                                     GalmelioMais.Core.SQL.EmptyParam)
 
-        For Each dr As DataRow In dtAlunosOrdenadosPorNome.Rows
+        For Each dr As DataRow In dtAlunos.Rows
 
             Dim FKAluno As Integer = dr.Try("FK_Aluno", 0)
             ' One IdentAluno lookup runs per student, for the name and process number.
