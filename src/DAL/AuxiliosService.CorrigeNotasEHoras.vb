@@ -149,9 +149,8 @@ Namespace DAL
                         Next
 
 
-                        For Each Q In LQuerysEliminar
-                            Dim Q1 = "DELETE FROM M_LinhaMatriculaModulo WHERE (PK_LinhaMatriculaModulo = " & Q & ") "
-                            SQL.Q(cnn, Q1, SQL.EmptyParam)
+                        For Each IDEliminar In LQuerysEliminar
+                            SQL.Q(cnn, "DELETE FROM M_LinhaMatriculaModulo WHERE (PK_LinhaMatriculaModulo = " & IDEliminar & ") ", SQL.EmptyParam)
                         Next
 
 
