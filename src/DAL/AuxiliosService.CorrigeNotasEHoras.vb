@@ -196,7 +196,7 @@ Namespace DAL
             Dim resultado = String.Empty
 
 
-            Dim registosFalta = DB.Select(HorarioData.Columns.Pk_HorarioDatas + " AS Id",
+            Dim registosHorario = DB.Select(HorarioData.Columns.Pk_HorarioDatas + " AS Id",
                                           HorarioData.Columns.TempoLectivo,
                                           Turma.Columns.AnoLectivo
                                       ).From(HorarioData.Schema
@@ -207,7 +207,7 @@ Namespace DAL
                                       ).Or(HorarioData.Columns.HoraTermo).IsNull _
                                       .Or(HorarioData.Columns.HoraTermo).IsEqualTo("").ExecuteTypedList(Of RegistosActualizacaoHoraInicioTermo)
 
-            Dim registosDev = DB.Select(TempoTipoFaltum.Columns.Pk_TempoTipoFalta + " AS Id",
+            Dim registosFaltas = DB.Select(TempoTipoFaltum.Columns.Pk_TempoTipoFalta + " AS Id",
                                         TempoTipoFaltum.Columns.Tempo + " AS TempoLectivo",
                                         Turma.Columns.AnoLectivo
                                       ).From(TempoTipoFaltum.Schema
@@ -223,12 +223,12 @@ Namespace DAL
 
 
             'Validações
-            If Not registosFalta.Any() AndAlso Not registosDev.Any() Then
+            If Not registosHorario.Any() AndAlso Not registosFaltas.Any() Then
                 Return "Não há tempos com HoraInicio ou HoraTermo a Null"
             End If
 
 
-            Dim todosRegistos = registosFalta.Union(registosDev)
+            Dim todosRegistos = registosHorario.Union(registosFaltas)
 
             Dim anoLectivosPreencher = todosRegistos.Select(Function(x) x.AnoLectivo).Distinct.ToList
 
@@ -254,17 +254,17 @@ Namespace DAL
             Dim utilService = New UtilService()
 
             'Preencher os tempos com os horários do ano lectivo corespondente
-            Dim tempovsanoLeitivo = tempos.Select(Function(tempo) New With
+            Dim temposAnosLectivos = tempos.Select(Function(tempo) New With
                                              {
                                              Key .AnoLectivo = tempo.AnoLectivo,
                                              Key .TempoLectivo = tempo.TempoLectivo
                                              }
                                            ).Distinct
 
-            For Each temoYletivo In tempovsanoLeitivo
+            For Each tempoAnoLectivo In temposAnosLectivos
 
-                Dim anoLectivoAtual = temoYletivo.AnoLectivo
-                Dim tempoLectivo = temoYletivo.TempoLectivo
+                Dim anoLectivoAtual = tempoAnoLectivo.AnoLectivo
+                Dim tempoLectivo = tempoAnoLectivo.TempoLectivo
 
                 Dim condicaoMesmoAnoLectivo As Func(Of RegistosActualizacaoHoraInicioTermo, Boolean) = Function(x) x.AnoLectivo = anoLectivoAtual _
                                                                 And x.TempoLectivo = tempoLectivo
@@ -276,7 +276,7 @@ Namespace DAL
                     Continue For
                 End If
 
-                Dim registosHorariosComMesmoTempo = registosFalta.Where(condicaoMesmoAnoLectivo)
+                Dim registosHorariosComMesmoTempo = registosHorario.Where(condicaoMesmoAnoLectivo)
 
                 If registosHorariosComMesmoTempo.HasItems Then
                     For Each listaID In utilService.GetSplittedList(registosHorariosComMesmoTempo.Select(Function(x) x.Id), 200)
@@ -288,9 +288,9 @@ Namespace DAL
                     Next
                 End If
 
-                Dim registosdevWhere = registosDev.Where(condicaoMesmoAnoLectivo)
-                If registosdevWhere.HasItems Then
-                    For Each listaID In utilService.GetSplittedList(registosdevWhere.Select(Function(x) x.Id), 200)
+                Dim registosFaltasComMesmoTempo = registosFaltas.Where(condicaoMesmoAnoLectivo)
+                If registosFaltasComMesmoTempo.HasItems Then
+                    For Each listaID In utilService.GetSplittedList(registosFaltasComMesmoTempo.Select(Function(x) x.Id), 200)
                         DB.Update(Of TempoTipoFaltum) _
                                 .Set(TempoTipoFaltum.Columns.HoraInicio).EqualTo(tempoCorrespondente.HoraInicio) _
                                 .Set(TempoTipoFaltum.Columns.HoraTermo).EqualTo(tempoCorrespondente.HoraTermo) _
