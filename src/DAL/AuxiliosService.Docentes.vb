@@ -42,14 +42,14 @@ Namespace DAL
                 If Not DR("PK_UtilizadorNoPerfil") Is DBNull.Value Then PKUtilizadorPerfil = DR("PK_UtilizadorNoPerfil")
 
                 StrSql = "SELECT PK_LigacaoUtilizadorProfessor, FK_Utilizador, FK_Professor FROM D_LigacaoUtilizadorProfessor WHERE (FK_Utilizador = @FKUtilizador) ORDER BY FK_Professor DESC"
-                Dim DSLigacao As DataTable = SQL.Q(cnnIdent, StrSql, SQL.Parameter("FKUtilizador", PKUtilizador))
+                Dim DTLigacao As DataTable = SQL.Q(cnnIdent, StrSql, SQL.Parameter("FKUtilizador", PKUtilizador))
 
                 ' An account with no teacher link or with no profile is removed outright, together
                 ' with every profile it holds.
-                If DSLigacao.Rows.Count = 0 OrElse PKUtilizadorPerfil = 0 Then
+                If DTLigacao.Rows.Count = 0 OrElse PKUtilizadorPerfil = 0 Then
                     ApagaUtilizador(PKUtilizador, cnnU)
                 Else
-                    VerificaOutros = VerificaProfessor(DSLigacao, PKUtilizadorPerfil, cnnU)
+                    VerificaOutros = VerificaProfessor(DTLigacao, PKUtilizadorPerfil, cnnU)
                 End If
                 SubUtilizador += 1
 
@@ -86,13 +86,13 @@ Namespace DAL
         ''' caller to carry on with the remaining accounts. With exactly one link it returns True at
         ''' once.
         ''' </summary>
-        Private Function VerificaProfessor(ByVal DS As DataTable, ByVal PKUtilizadorPerfil As Integer, ByVal cnnU As String) As Boolean
+        Private Function VerificaProfessor(ByVal DTLigacao As DataTable, ByVal PKUtilizadorPerfil As Integer, ByVal cnnU As String) As Boolean
             Dim StrSql As String = ""
             Dim SubProfessor As Integer = 1
             Dim TemOutros As Boolean = False
             Dim util As New UtilService
-            For Each DR As DataRow In DS.Rows
-                If SubProfessor = DS.Rows.Count Then
+            For Each DR As DataRow In DTLigacao.Rows
+                If SubProfessor = DTLigacao.Rows.Count Then
                     If SubProfessor = 1 Then Return True
                     Return TemOutros
                 End If
