@@ -15,13 +15,13 @@ Partial Public Class AuxiliosService
                                  PKTurma1Para As Integer, PKTurma2Para As Integer, PKTurma3Para As Integer,
                                  ListaAlunos As List(Of Integer), EnderecoIP As String, Utilizador As String)
 
-        Dim _where As String = ""
+        Dim _strSQL As String = ""
         Dim _util As New UtilService
 
         Dim _ListaAlunos As String = UtilService.BuildIN(ListaAlunos, "")
 
         'dataset que vai guardar o curso das turmas de destino da copia
-        _where = "SELECT M_Matricula.FK_Aluno, C_MatrizCurricular.FK_Disciplina, C_MatrizCurricular.FK_ComponenteFormacao, " &
+        _strSQL = "SELECT M_Matricula.FK_Aluno, C_MatrizCurricular.FK_Disciplina, C_MatrizCurricular.FK_ComponenteFormacao, " &
                 "M_Turma.FK_Ano, M_LinhaMatricula.PK_LinhaMatricula " &
                 "FROM M_LinhaMatricula INNER JOIN " &
                 "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN " &
@@ -32,12 +32,12 @@ Partial Public Class AuxiliosService
                 "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma "
         ' Only destination offers with a non-zero CargaHoraria are candidates, so subjects with no
         ' hours in the destination class get no copied absences.
-        _where &= "WHERE (M_OfertaCurricular.FK_Turma IN (@PKTurma1Para, @PKTurma2Para, @PKTurma3Para)) AND (M_Matricula.FK_Aluno IN " & _ListaAlunos & ") AND (M_OfertaCurricular.CargaHoraria <> 0) "
+        _strSQL &= "WHERE (M_OfertaCurricular.FK_Turma IN (@PKTurma1Para, @PKTurma2Para, @PKTurma3Para)) AND (M_Matricula.FK_Aluno IN " & _ListaAlunos & ") AND (M_OfertaCurricular.CargaHoraria <> 0) "
 
-        Dim _dt As DataTable = SQL.Q(Me.cnn, _where, SQL.Parameter("PKTurma1Para", PKTurma1Para), New SqlParameter() {SQL.Parameter("PKTurma2Para", PKTurma2Para), SQL.Parameter("PKTurma3Para", PKTurma3Para)})
+        Dim _dt As DataTable = SQL.Q(Me.cnn, _strSQL, SQL.Parameter("PKTurma1Para", PKTurma1Para), New SqlParameter() {SQL.Parameter("PKTurma2Para", PKTurma2Para), SQL.Parameter("PKTurma3Para", PKTurma3Para)})
 
         'dataset com a faltas do aluno
-        _where = "SELECT M_Matricula.FK_Aluno, M_LinhaMatriculaFalta.DataFalta, M_TempoTipoFalta.Fk_TipoFalta, " &
+        _strSQL = "SELECT M_Matricula.FK_Aluno, M_LinhaMatriculaFalta.DataFalta, M_TempoTipoFalta.Fk_TipoFalta, " &
                 "M_TempoTipoFalta.Tempo, C_MatrizCurricular.FK_Disciplina, C_MatrizCurricular.FK_ComponenteFormacao, " &
                 "M_Turma.FK_Ano " &
                 "FROM M_TempoTipoFalta INNER JOIN " &
@@ -49,9 +49,9 @@ Partial Public Class AuxiliosService
                 "C_DistribuicaoCurricular ON M_OfertaCurricular.FK_DistribuicaoCurricular = C_DistribuicaoCurricular.PK_DistribuicaoCurricular INNER JOIN " &
                 "C_MatrizCurricular ON C_DistribuicaoCurricular.FK_MatrizCurricular = C_MatrizCurricular.PK_MatrizCurricular INNER JOIN " &
                 "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma "
-        _where &= "WHERE (M_OfertaCurricular.FK_Turma IN (@PKTurma1De, @PKTurma2De, @PKTurma3De)) AND (M_Matricula.FK_Aluno IN " & _ListaAlunos & ") "
+        _strSQL &= "WHERE (M_OfertaCurricular.FK_Turma IN (@PKTurma1De, @PKTurma2De, @PKTurma3De)) AND (M_Matricula.FK_Aluno IN " & _ListaAlunos & ") "
 
-        Dim _dtFaltas As DataTable = SQL.Q(Me.cnn, _where, SQL.Parameter("PKTurma1De", PKTurma1De), New SqlParameter() {SQL.Parameter("PKTurma2De", PKTurma2De), SQL.Parameter("PKTurma3De", PKTurma3De)})
+        Dim _dtFaltas As DataTable = SQL.Q(Me.cnn, _strSQL, SQL.Parameter("PKTurma1De", PKTurma1De), New SqlParameter() {SQL.Parameter("PKTurma2De", PKTurma2De), SQL.Parameter("PKTurma3De", PKTurma3De)})
 
         Dim _houveAlteracao As Boolean = False
 
@@ -100,16 +100,16 @@ Partial Public Class AuxiliosService
     ''' </summary>
     Private Function CriaRegistoFalta(PKLinhaM As Integer, DiaFalta As Date, FKTipoFalta As Integer, Tempo As Integer, UtilizadorLOG As String) As Boolean
 
-        Dim _where As String = ""
+        Dim _strSQL As String = ""
         Dim _util As New UtilService
 
-        _where = "SELECT M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta "
-        _where &= "FROM  M_TempoTipoFalta INNER JOIN M_LinhaMatriculaFalta ON M_TempoTipoFalta.FK_LinhaMatriculaFalta = M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta "
-        _where &= "WHERE (" & UtilService.SQLDateEqual(LinhaMatriculaFaltum.Columns.DataFalta, DiaFalta.Date) & ") AND (M_TempoTipoFalta.Fk_TipoFalta = " & FKTipoFalta & ") "
-        _where &= "AND (M_TempoTipoFalta.Tempo = @Tempo) AND (M_LinhaMatriculaFalta.FK_LinhaMatricula = @PKLinhaM) "
-        _where &= "GROUP BY M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta"
+        _strSQL = "SELECT M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta "
+        _strSQL &= "FROM  M_TempoTipoFalta INNER JOIN M_LinhaMatriculaFalta ON M_TempoTipoFalta.FK_LinhaMatriculaFalta = M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta "
+        _strSQL &= "WHERE (" & UtilService.SQLDateEqual(LinhaMatriculaFaltum.Columns.DataFalta, DiaFalta.Date) & ") AND (M_TempoTipoFalta.Fk_TipoFalta = " & FKTipoFalta & ") "
+        _strSQL &= "AND (M_TempoTipoFalta.Tempo = @Tempo) AND (M_LinhaMatriculaFalta.FK_LinhaMatricula = @PKLinhaM) "
+        _strSQL &= "GROUP BY M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta"
 
-        Dim _dtaux As DataTable = SQL.Q(Me.cnn, _where, SQL.Parameter("Tempo", Tempo), New SqlParameter() {SQL.Parameter("PKLinhaM", PKLinhaM)})
+        Dim _dtaux As DataTable = SQL.Q(Me.cnn, _strSQL, SQL.Parameter("Tempo", Tempo), New SqlParameter() {SQL.Parameter("PKLinhaM", PKLinhaM)})
         ' An absence is created only when the line has none with the same day, type and Tempo, so
         ' running the copy again adds no duplicates and returns False.
         If _dtaux.Rows.Count = 0 Then
@@ -141,24 +141,24 @@ Partial Public Class AuxiliosService
     ''' </summary>
     Public Function GetAlunosCartoesQUALATIA(AnoLectivo As Integer, Separador As String) As List(Of String)
 
-        Dim _where As String = ""
+        Dim _strSQL As String = ""
         Dim _util As New UtilService
         Dim _lstreturn As New List(Of String)
-        _where = "SELECT M_Matricula.PK_Matricula, M_Matricula.FK_Aluno, M_Turma.FK_Ano, M_Turma.Designacao, M_Matricula.EscalaoAse, " &
+        _strSQL = "SELECT M_Matricula.PK_Matricula, M_Matricula.FK_Aluno, M_Turma.FK_Ano, M_Turma.Designacao, M_Matricula.EscalaoAse, " &
                  "M_Matricula.AutorizaSairLivre, M_Matricula.AutorizaSairAlmoco, M_Matricula.AutorizaSairTempo, " &
                  "D_EncarregadoEducacao.Nome AS NomeEE "
-        _where &= "FROM M_Matricula INNER JOIN M_LinhaMatricula ON M_Matricula.PK_Matricula = M_LinhaMatricula.FK_Matricula INNER JOIN " &
+        _strSQL &= "FROM M_Matricula INNER JOIN M_LinhaMatricula ON M_Matricula.PK_Matricula = M_LinhaMatricula.FK_Matricula INNER JOIN " &
                   "M_OfertaTurno ON M_LinhaMatricula.FK_OfertaTurno = M_OfertaTurno.PK_OfertaTurno INNER JOIN " &
                   "M_OfertaCurricular ON M_OfertaTurno.FK_OfertaCurricular = M_OfertaCurricular.PK_OfertaCurricular INNER JOIN " &
                   "M_Turma ON M_OfertaCurricular.FK_Turma = M_Turma.PK_Turma " &
                   "LEFT OUTER JOIN D_EncarregadoEducacao ON M_Matricula.EncarregadoEducacao = D_EncarregadoEducacao.PK_EncarregadoEducacao "
-        _where &= "WHERE (M_Turma.AnoLectivo = @AnoLectivo) "
+        _strSQL &= "WHERE (M_Turma.AnoLectivo = @AnoLectivo) "
         ' Grouping collapses the many enrolment lines of one enrolment into a single row, so each
         ' enrolment for the school year exports once.
-        _where &= "GROUP BY M_Matricula.PK_Matricula, M_Matricula.FK_Aluno, M_Turma.FK_Ano, M_Turma.Designacao, M_Matricula.EscalaoAse, " &
+        _strSQL &= "GROUP BY M_Matricula.PK_Matricula, M_Matricula.FK_Aluno, M_Turma.FK_Ano, M_Turma.Designacao, M_Matricula.EscalaoAse, " &
                   "D_EncarregadoEducacao.Nome, M_Matricula.AutorizaSairLivre, M_Matricula.AutorizaSairAlmoco, M_Matricula.AutorizaSairTempo"
 
-        Dim _dt As DataTable = SQL.Q(Me.cnn, _where, SQL.Parameter("AnoLectivo", AnoLectivo))
+        Dim _dt As DataTable = SQL.Q(Me.cnn, _strSQL, SQL.Parameter("AnoLectivo", AnoLectivo))
 
         For Each dr As DataRow In _dt.Rows
             Dim _EE As String = Mid(dr.Try(Of String)("NomeEE", ""), 1, 60)
@@ -253,21 +253,21 @@ Partial Public Class AuxiliosService
                                          ListaModulos As List(Of DALDTOs.DTOModulosDisciplina), FKCompFormacao As Integer)
 
         Dim _IDDisc As Integer = 0
-        Dim _where As String = ""
+        Dim _strSQL As String = ""
         Dim _dt As New DataTable
         Dim _util As New UtilService
         Dim _userLog As String = "AUXILIO INOVAR CRIA DISCIPLINA"
 
 
         'Verifica se já existe disciplina com esse nome
-        _where = "SELECT PK_Disciplina "
-        _where &= "FROM C_Disciplina "
+        _strSQL = "SELECT PK_Disciplina "
+        _strSQL &= "FROM C_Disciplina "
         ' Both sides are upper-cased, so the name match ignores case. An existing subject with
         ' that name is reused, and the first row wins if several match.
-        _where &= "WHERE ({ fn UCASE(NomeExtenso) } =@NomeDisciplina) "
-        _where &= "GROUP BY PK_Disciplina"
+        _strSQL &= "WHERE ({ fn UCASE(NomeExtenso) } =@NomeDisciplina) "
+        _strSQL &= "GROUP BY PK_Disciplina"
 
-        _dt = SQL.Q(Me.cnn, _where, SQL.Parameter("NomeDisciplina", UCase(NomeDisciplina)))
+        _dt = SQL.Q(Me.cnn, _strSQL, SQL.Parameter("NomeDisciplina", UCase(NomeDisciplina)))
         If _dt.Rows.Count = 0 Then
         Else
             If _dt.Rows(0).Item(0) Is DBNull.Value Then
@@ -309,14 +309,14 @@ Partial Public Class AuxiliosService
 
     Public Sub UpdateNotasEquivalenciaNulas(LogUtilizador As String, EnderecoIP As String)
 
-        Dim _where As String = ""
+        Dim _strSQL As String = ""
         Dim _LogService As New LogService
 
         ' This affects every row in the table with a null grade, with no filter by school or year.
-        _where = "UPDATE M_LinhaMatriculaModulo SET NotaPorEquivalencia = 0 " &
+        _strSQL = "UPDATE M_LinhaMatriculaModulo SET NotaPorEquivalencia = 0 " &
                  " WHERE (NotaPorEquivalencia IS NULL) "
 
-        SQL.X(Me.cnn, _where, SQL.EmptyParam)
+        SQL.X(Me.cnn, _strSQL, SQL.EmptyParam)
 
         ' The log is written on every call, even when no row was null.
         _LogService.SaveLog("AUXILIO NOTAS EQUIVALENCIA NULAS",
