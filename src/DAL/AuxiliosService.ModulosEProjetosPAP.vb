@@ -26,12 +26,12 @@ Partial Public Class AuxiliosService
         SQL += "HAVING (M_LinhaMatricula.FK_Matricula = @IDMatricula) "
         SQL += "ORDER BY M_LinhaMatricula.PK_LinhaMatricula "
 
-        Dim DS As DataTable = Q(cnn, SQL, Parameter("IDMatricula", IDMatricula))
+        Dim DT As DataTable = Q(cnn, SQL, Parameter("IDMatricula", IDMatricula))
 
         Dim LFK_OfertaTurno As New List(Of Integer)
         Dim LFK_DistribuicaoModulo As New List(Of Integer)
 
-        For Each Dr As DataRow In DS.Rows
+        For Each Dr As DataRow In DT.Rows
             If Not LFK_OfertaTurno.Contains(Dr("FK_OfertaTurno")) Then LFK_OfertaTurno.Add(Dr("FK_OfertaTurno"))
             If Not LFK_DistribuicaoModulo.Contains(Dr("FK_DistribuicaoModulo")) Then LFK_DistribuicaoModulo.Add(Dr("FK_DistribuicaoModulo"))
         Next
@@ -40,18 +40,18 @@ Partial Public Class AuxiliosService
         ' one row is a duplicate and triggers the merge.
         For i As Integer = 0 To LFK_OfertaTurno.Count - 1
             For j As Integer = 0 To LFK_DistribuicaoModulo.Count - 1
-                Dim DRFK As DataRow() = DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND FK_DistribuicaoModulo = " & LFK_DistribuicaoModulo.Item(j))
+                Dim DRFK As DataRow() = DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND FK_DistribuicaoModulo = " & LFK_DistribuicaoModulo.Item(j))
                 If DRFK.Length > 1 Then
                     ' existe mais que um modulo
                     ' vamos apagar o modulo sem nota
-                    ColocaNotasNosRegistos(DS, LFK_OfertaTurno.Item(i), LFK_DistribuicaoModulo.Item(j))
+                    ColocaNotasNosRegistos(DT, LFK_OfertaTurno.Item(i), LFK_DistribuicaoModulo.Item(j))
                     Dim PK_LinhaMatricula As Integer = 0
                     ' ColocaNotasNosRegistos has already copied a grade onto the zero-grade
                     ' duplicates, so this test sees those rows as graded. It looks at the whole
                     ' offer-turn, not only this module, so one graded line decides which line the
                     ' offer-turn keeps. "Not ... < 1" means at least one row.
-                    If Not DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND Nota <> 0").Length < 1 Then
-                        Dim DRLinhaMatriculaModulo As DataRow() = DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND Nota <> 0")
+                    If Not DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND Nota <> 0").Length < 1 Then
+                        Dim DRLinhaMatriculaModulo As DataRow() = DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND Nota <> 0")
                         For Each drw As DataRow In DRLinhaMatriculaModulo
                             PK_LinhaMatricula = drw("PK_LinhaMatricula")
                             ' The first graded line of the offer-turn is kept off the delete list,
@@ -59,20 +59,20 @@ Partial Public Class AuxiliosService
                             If LPKsApagar.Contains(PK_LinhaMatricula) Then LPKsApagar.Remove(PK_LinhaMatricula)
                             Exit For
                         Next
-                        Dim DRS As DataRow() = DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND PK_LinhaMatricula <> " & PK_LinhaMatricula)
+                        Dim DRS As DataRow() = DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND PK_LinhaMatricula <> " & PK_LinhaMatricula)
                         For Each dr As DataRow In DRS
                             If Not LPKsApagar.Contains(dr("PK_LinhaMatricula")) Then LPKsApagar.Add(dr("PK_LinhaMatricula"))
                         Next
                     Else
                         ' No line of the offer-turn has a grade, so the first line returned is the
                         ' one kept.
-                        Dim DRS As DataRow() = DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " ")
+                        Dim DRS As DataRow() = DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " ")
                         For Each Dr As DataRow In DRS
                             PK_LinhaMatricula = Dr("PK_LinhaMatricula")
                             Exit For
                         Next
-                        Dim D As DataRow() = DS.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND PK_LinhaMatricula <> " & PK_LinhaMatricula)
-                        For Each drw As DataRow In D
+                        Dim DRApagar As DataRow() = DT.Select("FK_OfertaTurno = " & LFK_OfertaTurno.Item(i) & " AND PK_LinhaMatricula <> " & PK_LinhaMatricula)
+                        For Each drw As DataRow In DRApagar
                             If Not LPKsApagar.Contains(drw("PK_LinhaMatricula")) Then LPKsApagar.Add(drw("PK_LinhaMatricula"))
                         Next
                     End If
@@ -104,13 +104,13 @@ Partial Public Class AuxiliosService
         SQL = "SELECT PK_LinhaMatricula "
         SQL += "FROM M_LinhaMatricula "
         SQL += "WHERE (FK_Matricula = @IDMatricula) "
-        DS = Q(cnn, SQL, Parameter("IDMatricula", IDMatricula))
+        DT = Q(cnn, SQL, Parameter("IDMatricula", IDMatricula))
         ' Every line of this enrolment is checked, not only the ones marked above, so a line that
         ' already had no modules is deleted too, with its absences.
-        For Each Dr As DataRow In DS.Rows
+        For Each Dr As DataRow In DT.Rows
             SQL = "SELECT PK_LinhaMatriculaModulo FROM M_LinhaMatriculaModulo WHERE (FK_LinhaMatricula = " & Dr("PK_LinhaMatricula") & ") GROUP BY PK_LinhaMatriculaModulo"
-            Dim DTAno As DataTable = Q(cnn, SQL, EmptyParam)
-            If DTAno.Rows.Count = 0 Then
+            Dim DTModulos As DataTable = Q(cnn, SQL, EmptyParam)
+            If DTModulos.Rows.Count = 0 Then
                 '--------------------------------------------------------------------------------------------------
                 SQL = "DELETE FROM  M_TempoTipoFalta WHERE (FK_LinhaMatriculaFalta IN (SELECT PK_LinhaMatriculaFalta FROM M_LinhaMatriculaFalta WHERE (FK_LinhaMatricula = " & Dr("PK_LinhaMatricula") & "))) "
                 X(cnn, SQL, EmptyParam)
@@ -126,35 +126,35 @@ Partial Public Class AuxiliosService
     End Sub
     ''' <summary>
     ''' Copies the highest non-zero grade of one offer-turn/module pair onto every row of that pair
-    ''' whose grade is 0, both in the database and in DS. Nothing changes when no row of the pair
+    ''' whose grade is 0, both in the database and in DT. Nothing changes when no row of the pair
     ''' has a grade. Rows holding a different non-zero grade keep it.
     ''' </summary>
-    Private Sub ColocaNotasNosRegistos(ByVal DS As DataTable, ByVal IDOfertaTurno As Integer, ByVal IDDistribuicao As Integer)
-        If Not DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0").Length < 1 Then
-            Dim NotaTrue As Double = 0 : Dim DataNota As String = ""
+    Private Sub ColocaNotasNosRegistos(ByVal DT As DataTable, ByVal IDOfertaTurno As Integer, ByVal IDDistribuicao As Integer)
+        If Not DT.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0").Length < 1 Then
+            Dim NotaMaisAlta As Double = 0 : Dim DataNota As String = ""
             ' Sorting by "Nota Desc" puts the highest grade first, so that grade and its date are
             ' the ones copied.
-            Dim DRNota As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0", "Nota Desc")
+            Dim DRNota As DataRow() = DT.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota <> 0", "Nota Desc")
             For Each Dr As DataRow In DRNota
-                NotaTrue = Dr("Nota")
+                NotaMaisAlta = Dr("Nota")
                 If Not IsDBNull(Dr("DataNota")) Then DataNota = GalmelioMais.Core.Extensions.Dates.To_ddmmyyyyhhmmss(CDate(Dr("DataNota")))
                 Exit For
             Next
-            Dim DRZero As DataRow() = DS.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota = 0")
+            Dim DRZero As DataRow() = DT.Select("FK_OfertaTurno = " & IDOfertaTurno & " AND FK_DistribuicaoModulo = " & IDDistribuicao & " AND Nota = 0")
             For Ix As Integer = 0 To DRZero.Length - 1
                 Dim IDLinhaMatriculaModulo As Integer = DRZero(Ix)("PK_LinhaMatriculaModulo")
                 ' The Double becomes text in the current culture, and a comma separator is swapped
                 ' for a dot so SQL Server reads a number, e.g. 14,5 becomes 14.5. Style 105 reads
                 ' the date parameter as dd-mm-yyyy.
                 Dim SQL As String = "UPDATE M_LinhaMatriculaModulo SET " &
-                    "Nota = " & Replace(NotaTrue, ",", ".") & ", " &
+                    "Nota = " & Replace(NotaMaisAlta, ",", ".") & ", " &
                     "DataNota = CONVERT(DATETIME,NULLIF(@DataNota,''),105) " &
                     "WHERE (PK_LinhaMatriculaModulo = " & IDLinhaMatriculaModulo & ")"
                 X(cnn, SQL, Parameter("DataNota", DataNota))
-                ' The row in DS is updated too, so the later "Nota <> 0" selects in
+                ' The row in DT is updated too, so the later "Nota <> 0" selects in
                 ' RectificaLinhaMatriculaModulo see it as graded. AcceptChanges stops the edited
                 ' row from staying in the Modified state.
-                DRZero(Ix)("Nota") = NotaTrue : DRZero(Ix).AcceptChanges()
+                DRZero(Ix)("Nota") = NotaMaisAlta : DRZero(Ix).AcceptChanges()
             Next
         End If
     End Sub
@@ -203,7 +203,7 @@ Partial Public Class AuxiliosService
             ' three records gives three entries.
             For Each dr2 As DataRow In DS.Tables(0).Rows
                 Dim PK_MatriculaAlunoPAP As Integer = dr2.Try("PK_MatriculaAlunoPAP", 0)
-                Dim A As New IdentAluno(FK_Aluno)
+                Dim Aluno As New IdentAluno(FK_Aluno)
                 Dim Prof As New Professor(FK_ProfessorOrientador)
                 ' A null CreatedOn shows as 1 Jan 1900 in short-date form, while a null DataNota
                 ' below gives an empty string.
@@ -222,8 +222,8 @@ Partial Public Class AuxiliosService
                     .And(SumarioOrientadorAluno.Columns.TipoSumario).IsEqualTo("PAP").ExecuteDataSet
                 Dim NumSumarios As Integer = DS2.Tables(0).Rows.Count
 
-                L.Add(New DTOAlunosPAP(PK_MatriculaAlunoPAP, A.NumeroProcesso, NumSumarios, FK_Aluno,
-                                       A.Nome, Projeto, FK_ProfessorOrientador, Prof.Nome, DTInsc, nota, DTNota))
+                L.Add(New DTOAlunosPAP(PK_MatriculaAlunoPAP, Aluno.NumeroProcesso, NumSumarios, FK_Aluno,
+                                       Aluno.Nome, Projeto, FK_ProfessorOrientador, Prof.Nome, DTInsc, nota, DTNota))
             Next
         Next
         Return L
