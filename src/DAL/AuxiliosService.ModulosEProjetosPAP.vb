@@ -163,8 +163,7 @@ Partial Public Class AuxiliosService
         Dim DS As DataSet = DB.Select(MatriculaAlunoPAP.Columns.Pk_MatriculaAlunoPAP).From(MatriculaAlunoPAP.Schema) _
             .Where(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).IsNull() _
             .ExecuteDataSet()
-        Dim LPKs As List(Of Integer) = DS.Tables(0).Distinct("Pk_MatriculaAlunoPAP").ToList
-        Return LPKs
+        Return DS.Tables(0).Distinct("Pk_MatriculaAlunoPAP").ToList
     End Function
     Public Sub DeleteProjetosPAPSemProfessor()
         Dim SQL As String = ""
