@@ -124,15 +124,13 @@ Partial Public Class AuxiliosService
                             ' Joins can repeat a module line. Only its first grade and date are
                             ' kept.
                             If Not dicNotas.ContainsKey(PK_LinhaMatriculaModulo) Then
-                                Dim ls2 As List(Of String) = {CStr(nota), dataNota.ToShortDateString}.ToList
-                                dicNotas.Add(PK_LinhaMatriculaModulo, ls2)
+                                dicNotas.Add(PK_LinhaMatriculaModulo, {CStr(nota), dataNota.ToShortDateString}.ToList)
                             End If
 
                             Dim PK_Aluno As Integer = rowNota.Try("FK_Aluno", 0)
                             If Not dicAluno.ContainsKey(PK_Aluno) Then
-                                Dim idAluno As New IdentAluno(PK_Aluno)
-                                Dim ls3 As List(Of String) = {CStr(idAluno.NumeroProcesso), idAluno.Nome}.ToList
-                                dicAluno.Add(PK_Aluno, ls3)
+                                Dim alunoIdent As New IdentAluno(PK_Aluno)
+                                dicAluno.Add(PK_Aluno, {CStr(alunoIdent.NumeroProcesso), alunoIdent.Nome}.ToList)
                             End If
 
 
