@@ -137,18 +137,18 @@ Partial Public Class AuxiliosService
                         Next
 
                         'LOOP MODULO
-                        Dim dtaf As List(Of DTOAssiduidadeMatriculaModulo) = faltasService.GetAssiduidadeMatriculaModulos(IDEscola, listPKTurma(i), listPKDisciplina(j), listPKOfertaturno(k), listPKModuloCurricular(L), OrdemNaturalModulos, SumariosPorHoraInicioFim, listPk_MatriculasModulo, Config235, True, Pk_ComponenteFormacao, PK_MatrizCurricular, FaltasPorAnoLetivo, AnoLetivoParaPortaria235)
+                        Dim lsAssiduidade As List(Of DTOAssiduidadeMatriculaModulo) = faltasService.GetAssiduidadeMatriculaModulos(IDEscola, listPKTurma(i), listPKDisciplina(j), listPKOfertaturno(k), listPKModuloCurricular(L), OrdemNaturalModulos, SumariosPorHoraInicioFim, listPk_MatriculasModulo, Config235, True, Pk_ComponenteFormacao, PK_MatrizCurricular, FaltasPorAnoLetivo, AnoLetivoParaPortaria235)
 
                         ' The comparison is strict, so attendance exactly equal to LimiteMinimo is
                         ' not listed.
-                        For Each dtafModulo In dtaf.Where(Function(x) x.Assiduidade_Numerico < LimiteMinimo)
+                        For Each assiduidadeModulo In lsAssiduidade.Where(Function(x) x.Assiduidade_Numerico < LimiteMinimo)
 
                             ' Both lookups throw KeyNotFoundException if the attendance list
                             ' returns a student or module line that was not collected from
                             ' rowsNotas above.
-                            Dim lsAluno = dicAluno(dtafModulo.PK_Aluno)
-                            Dim lsNota = dicNotas(dtafModulo.PK_LinhaMatriculaModulo)
-                            dtRet.Rows.Add(DescAno, DescTurma, DescDisciplina, CodigoModulo, DescModulo, lsAluno(0), lsAluno(1), dtafModulo.Assiduidade_Texto, lsNota(0), lsNota(1))
+                            Dim lsAluno = dicAluno(assiduidadeModulo.PK_Aluno)
+                            Dim lsNota = dicNotas(assiduidadeModulo.PK_LinhaMatriculaModulo)
+                            dtRet.Rows.Add(DescAno, DescTurma, DescDisciplina, CodigoModulo, DescModulo, lsAluno(0), lsAluno(1), assiduidadeModulo.Assiduidade_Texto, lsNota(0), lsNota(1))
 
                         Next
 
@@ -281,11 +281,11 @@ Partial Public Class AuxiliosService
             lsPK_Turma = dicTurma(FK_Turma)
 
 
-            Dim dtDisciplinas As List(Of DTODisciplinasHabilitacoes) = habilitacaoService.DaListaDisciplinasHabilitacoes(FK_Turma, FK_Aluno, 1, CodigoEscolaMISI, "")
+            Dim lsDisciplinas As List(Of DTODisciplinasHabilitacoes) = habilitacaoService.DaListaDisciplinasHabilitacoes(FK_Turma, FK_Aluno, 1, CodigoEscolaMISI, "")
 
             Dim notasmodificadas As Boolean = False
 
-            For Each dtd As DTODisciplinasHabilitacoes In dtDisciplinas
+            For Each dtd As DTODisciplinasHabilitacoes In lsDisciplinas
                 ' Discipline 323 is skipped here and when saving, matching its exclusion in the
                 ' listing query.
                 If dtd.Pk_Disciplina = BriteRix.Disciplina.FCT Then Continue For
@@ -302,10 +302,10 @@ Partial Public Class AuxiliosService
             If notasmodificadas Then
                 ' This runs after every missing grade has been calculated and before anything is
                 ' saved, because it receives the whole list of disciplines.
-                habilitacaoService.CheckNotaFinalPortuguesComPLNM(dtDisciplinas, FK_Aluno, OrdemNaturalModulos, AnoCurricular123)
+                habilitacaoService.CheckNotaFinalPortuguesComPLNM(lsDisciplinas, FK_Aluno, OrdemNaturalModulos, AnoCurricular123)
                 ' This saves every non-zero grade in the list, not only the ones just calculated,
                 ' so the list's contents after CheckNotaFinalPortuguesComPLNM are what get stored.
-                For Each dtd In dtDisciplinas
+                For Each dtd In lsDisciplinas
                     If dtd.Pk_Disciplina = BriteRix.Disciplina.FCT Then Continue For
                     If dtd.ClassificacaoFinal = 0 Then Continue For
 
