@@ -54,11 +54,11 @@ Partial Public Class AuxiliosService
     ''' </summary>
     Public Sub UpdateOrdemErradaOfertaCurricular(ByVal PKOfertaCurricular As Integer, ByVal OrdemMatriz As Integer, ByVal OrdemOferta As Integer, LogUtilizador As String, EnderecoIP As String)
         Dim strSql As String = ""
-        Dim logServce As New LogService
+        Dim logService As New LogService
 
         strSql = "UPDATE M_OfertaCurricular SET Ordem = @OrdemMatriz WHERE (PK_OfertaCurricular = @PKOfertaCurricular) "
         SQL.X(cnn, strSql, SQL.Parameter(Of Integer)("OrdemMatriz", OrdemMatriz), SQL.Parameter(Of Integer)("PKOfertaCurricular", PKOfertaCurricular))
-        logServce.SaveLog("AUXILIO ORDEM ERRADA OFERTA CURRICULAR", EnderecoIP, "Atualizou PKOfertaCurricular:" & PKOfertaCurricular & " De:" & OrdemOferta & " Para:" & OrdemMatriz, "", Nothing, LogUtilizador, PKOfertaCurricular)
+        logService.SaveLog("AUXILIO ORDEM ERRADA OFERTA CURRICULAR", EnderecoIP, "Atualizou PKOfertaCurricular:" & PKOfertaCurricular & " De:" & OrdemOferta & " Para:" & OrdemMatriz, "", Nothing, LogUtilizador, PKOfertaCurricular)
     End Sub
     ''' <summary>
     ''' With IDTurmaFaltaOfCurricular &gt; 0 this only fills in missing offers for that class.
@@ -255,9 +255,9 @@ Partial Public Class AuxiliosService
                     SQL.X(cnn, strSql)
                     Dim UltimoPK As Integer = 0
                     strSql = "SELECT MAX(PK_OfertaCurricular) AS Ultimo FROM M_OfertaCurricular "
-                    Dim dT As DataTable = SQL.Q(cnn, strSql)
-                    If dT.Rows.Count <> 0 Then
-                        UltimoPK = CInt(dT.Rows(0)(0))
+                    Dim dtUltimo As DataTable = SQL.Q(cnn, strSql)
+                    If dtUltimo.Rows.Count <> 0 Then
+                        UltimoPK = CInt(dtUltimo.Rows(0)(0))
                     End If
 
                     strSql = "SELECT FK_OfertaCurricular "
