@@ -179,7 +179,7 @@ Partial Public Class AuxiliosService
       Dim LogWeb As String = Left("AUX_COPIAR_SUMARIOS_WEB_" + UtilizadorLOG, 50)
 
       'Info extra (ano lectivo) para poder ir buscar o tempo lectivo à T.EducativaTurma
-      Dim T As New Turma(IDTurmaNova)
+      Dim TurmaNova As New Turma(IDTurmaNova)
 
       'Dados da vista anterior
       SQL = "SELECT PK_ProfessorSumario, DataSumario, FK_TempoLectivo, NumeroSumario, DescricaoSumario, HoraInicio, HoraFim, SumarioAulasConjuntas, TipoSumario  "
@@ -245,7 +245,7 @@ Partial Public Class AuxiliosService
          PSNovo.DataSumario = data
 
          'Vou buscar o PK do tempo lectivo, na T.EducativaTurma, àquela Turma.AnoLectivo para a hora do sumário
-         Dim NovoPKTempoLectivo As Integer = ServicoAnoLectivo.GetPKTempoLectivo(1, T.AnoLectivo, HoraInicio, IDTurmaNova)
+         Dim NovoPKTempoLectivo As Integer = ServicoAnoLectivo.GetPKTempoLectivo(1, TurmaNova.AnoLectivo, HoraInicio, IDTurmaNova)
          ' When no time slot is found for the target class and start hour, the source summary's
          ' slot is kept.
          If NovoPKTempoLectivo = 0 Then
@@ -323,13 +323,13 @@ Partial Public Class AuxiliosService
 
       Dim LAmod As New List(Of DTOMatriculaDeAlunoEmModulo)
       Dim us As New UtilService
-      Dim A As New IdentAluno(IdentAluno.Columns.NumeroProcesso, Processo)
+      Dim Aluno As New IdentAluno(IdentAluno.Columns.NumeroProcesso, Processo)
       ' Returns an empty list when no student has this process number.
-      If A.IsNew Then Return LAmod
+      If Aluno.IsNew Then Return LAmod
 
       ' DISTINCT collapses the one row per enrolment line that the joins produce into one per
       ' enrolment.
-      Dim ds As DataSet = DB.Select("DISTINCT " & Matricula.Columns.Pk_Matricula, Matricula.Columns.DataMatricula, Matricula.Columns.MatriculaActiva, Turma.Columns.Fk_Ano, Turma.Columns.Designacao).From(OfertaTurno.Schema).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn).Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLetivo).And(Matricula.Columns.Fk_Aluno).IsEqualTo(A.Pk_IdentAluno).ExecuteDataSet
+      Dim ds As DataSet = DB.Select("DISTINCT " & Matricula.Columns.Pk_Matricula, Matricula.Columns.DataMatricula, Matricula.Columns.MatriculaActiva, Turma.Columns.Fk_Ano, Turma.Columns.Designacao).From(OfertaTurno.Schema).InnerJoin(LinhaMatricula.Fk_OfertaTurnoColumn, OfertaTurno.Pk_OfertaTurnoColumn).InnerJoin(Matricula.Pk_MatriculaColumn, LinhaMatricula.Fk_MatriculaColumn).InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn).Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLetivo).And(Matricula.Columns.Fk_Aluno).IsEqualTo(Aluno.Pk_IdentAluno).ExecuteDataSet
 
       For Each dr As DataRow In ds.Tables(0).Rows
 
@@ -341,7 +341,7 @@ Partial Public Class AuxiliosService
 
          ' Fields with no source in this query are filled with zero, False, Nothing or an empty
          ' string. The date is formatted in the current culture.
-         LAmod.Add(New DTOMatriculaDeAlunoEmModulo(IDM, DescricaoAno, 0, DatMa.ToShortDateString, 0, False, MatAct, DesTur, 0, 0, A.Nome, Nothing, ""))
+         LAmod.Add(New DTOMatriculaDeAlunoEmModulo(IDM, DescricaoAno, 0, DatMa.ToShortDateString, 0, False, MatAct, DesTur, 0, 0, Aluno.Nome, Nothing, ""))
 
       Next
 
@@ -350,12 +350,12 @@ Partial Public Class AuxiliosService
 
 
    Public Sub UpdateMatriculaAtiva(PKMatricula As Integer, Ativa As Boolean)
-      Dim Matriz As New Matricula(PKMatricula)
+      Dim oMatricula As New Matricula(PKMatricula)
       ' An unknown enrolment is ignored without error.
-      If Matriz.IsNew Then Exit Sub
+      If oMatricula.IsNew Then Exit Sub
 
-      Matriz.MatriculaActiva = Ativa
-      Matriz.Save("AUXILIO ATIVAR MATRICULA")
+      oMatricula.MatriculaActiva = Ativa
+      oMatricula.Save("AUXILIO ATIVAR MATRICULA")
 
    End Sub
 
