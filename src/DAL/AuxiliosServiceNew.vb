@@ -67,18 +67,18 @@ Public Class AuxiliosServiceNew
 
             ' Row 0 is kept. Only row 1 is merged and deleted on this pass, so a third copy
             ' remains until another row of DT or a later run reaches it.
-            Dim FKDistribuição1 As Integer = DT2.Rows(0).Item("PK_DistribuicaoModulo")
+            Dim FKDistribuicao1 As Integer = DT2.Rows(0).Item("PK_DistribuicaoModulo")
 
             Dim FKDistribuicao2 As Integer = DT2.Rows(1).Item("PK_DistribuicaoModulo")
 
-            RetificaDistribuicoes(FKDistribuição1, FKDistribuicao2, LogDescritivo)
+            RetificaDistribuicoes(FKDistribuicao1, FKDistribuicao2, LogDescritivo)
 
             ' Must follow RetificaDistribuicoes, which reads grades and summaries from the row
             ' deleted here.
             ApagaRegistoDistribuicaoModulo(FKDistribuicao2)
 
 
-            Dim LogFinal As String = "Alterou PK_DistribuicaoModulo_Errado:" & FKDistribuicao2 & "; para PK_DistribuicaoModulo_Certo:" & FKDistribuição1 & "; apagou PK_DistribuicaoModulo:" & FKDistribuicao2 & ""
+            Dim LogFinal As String = "Alterou PK_DistribuicaoModulo_Errado:" & FKDistribuicao2 & "; para PK_DistribuicaoModulo_Certo:" & FKDistribuicao1 & "; apagou PK_DistribuicaoModulo:" & FKDistribuicao2 & ""
             Log.SaveLog(LogDescritivo,
                         EnderecoIP,
                         LogFinal, "",
@@ -98,32 +98,32 @@ Public Class AuxiliosServiceNew
 
         Dim StrSQL As String = ""
 
-        Dim DT_LinhaDistribuicao1 As New DataTable
-        Dim DT_LinhaDistribuicao2 As New DataTable
+        Dim DT_LinhaDistribuicaoErrada As New DataTable
+        Dim DT_LinhaDistribuicaoCorreta As New DataTable
 
 
         StrSQL = "SELECT * FROM M_LinhaMatriculaModulo WHERE (FK_DistribuicaoModulo = @PKDistribuicaoErrada)"
-        DT_LinhaDistribuicao1 = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoErrada", PKDistribuicaoErrada))
+        DT_LinhaDistribuicaoErrada = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoErrada", PKDistribuicaoErrada))
 
         StrSQL = "SELECT * FROM M_LinhaMatriculaModulo WHERE (FK_DistribuicaoModulo = @PKDistribuicaoCorreta)"
-        DT_LinhaDistribuicao2 = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoCorreta", PKDistribuicaoCorreta))
+        DT_LinhaDistribuicaoCorreta = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoCorreta", PKDistribuicaoCorreta))
 
-        Dim DT_Encerramentos As DataTable
+        Dim DT_Sumarios As DataTable
 
-        For Each F3_Row As DataRow In DT_LinhaDistribuicao1.Select("Nota <> 0")
+        For Each RowErrada As DataRow In DT_LinhaDistribuicaoErrada.Select("Nota <> 0")
 
             ' If an enrolment has no line at all under the correct distribution, its graded line is
             ' moved there. If its line there already has a grade, nothing is copied and
             ' ApagaRegistoDistribuicaoModulo later deletes that line with the rest.
-            If DT_LinhaDistribuicao2.Select("FK_LinhaMatricula = " & F3_Row.Try("FK_LinhaMatricula", 0) & " AND Nota = 0 ").Length = 0 Then
-                If DT_LinhaDistribuicao2.Select("FK_LinhaMatricula = " & F3_Row.Try("FK_LinhaMatricula", 0)).Length = 0 Then
+            If DT_LinhaDistribuicaoCorreta.Select("FK_LinhaMatricula = " & RowErrada.Try("FK_LinhaMatricula", 0) & " AND Nota = 0 ").Length = 0 Then
+                If DT_LinhaDistribuicaoCorreta.Select("FK_LinhaMatricula = " & RowErrada.Try("FK_LinhaMatricula", 0)).Length = 0 Then
                     StrSQL = "UPDATE M_LinhaMatriculaModulo SET FK_DistribuicaoModulo = @PKDistribuicaoCorreta WHERE (Pk_LinhaMatriculaModulo = @PKLinha)"
-                    SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoCorreta", PKDistribuicaoCorreta), SQL.Parameter("PKLinha", F3_Row.Try("Pk_LinhaMatriculaModulo", 0)))
+                    SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoCorreta", PKDistribuicaoCorreta), SQL.Parameter("PKLinha", RowErrada.Try("Pk_LinhaMatriculaModulo", 0)))
                 End If
                 Continue For
             End If
 
-            For Each DistribuicaoCerta As DataRow In DT_LinhaDistribuicao2.Select("FK_LinhaMatricula = " & F3_Row.Try("FK_LinhaMatricula", 0) & " AND Nota = 0 ")
+            For Each DistribuicaoCerta As DataRow In DT_LinhaDistribuicaoCorreta.Select("FK_LinhaMatricula = " & RowErrada.Try("FK_LinhaMatricula", 0) & " AND Nota = 0 ")
 
                 ' Despite the name, this is the line under the kept distribution.
                 Dim FKLinhaMatriculaErrada As Integer = DistribuicaoCerta.Try("Pk_LinhaMatriculaModulo", 0)
@@ -133,9 +133,9 @@ Public Class AuxiliosServiceNew
                 End If
 
                 Dim Distribuicao = New LinhaMatriculaModulo(FKLinhaMatriculaErrada)
-                Distribuicao.Nota = F3_Row.Try("Nota", 0.0)
+                Distribuicao.Nota = RowErrada.Try("Nota", 0.0)
                 ' A missing DataNota becomes 1 January 1900.
-                Distribuicao.DataNota = F3_Row.Try("DataNota", New DateTime(1900, 1, 1)).Date
+                Distribuicao.DataNota = RowErrada.Try("DataNota", New DateTime(1900, 1, 1)).Date
                 Distribuicao.Save(Log)
 
             Next
@@ -143,9 +143,9 @@ Public Class AuxiliosServiceNew
         Next
 
         StrSQL = "SELECT PK_ProfessorSumario FROM P_ProfessorSumario WHERE (FK_DistribuicaoModulo = @PKDistribuicaoErrada)"
-        DT_Encerramentos = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoErrada", PKDistribuicaoErrada))
+        DT_Sumarios = SQL.Q(BdItem.Principal, StrSQL, SQL.Parameter("PKDistribuicaoErrada", PKDistribuicaoErrada))
 
-        For Each Sumario As DataRow In DT_Encerramentos.Rows
+        For Each Sumario As DataRow In DT_Sumarios.Rows
 
             Dim SumarioOBJ As New ProfessorSumario(Sumario.Try("PK_ProfessorSumario", 0))
 
