@@ -405,7 +405,7 @@ Public Class AuxiliosServiceNew
         Dim config As Configuracao = New Configuracao(Configuracao.Columns.Fk_Escola, 1)
         ' Lambdas run concurrently and only this bag is shared between them. Each class decodes
         ' its own dictionary.
-        Dim lsts As New ConcurrentBag(Of String)
+        Dim lstUpdates As New ConcurrentBag(Of String)
         Dim chaveAlunos As String = "ConfigAlunos"
         Dim chaveSumarios As String = "ConfigSumarios"
         ' Days and minutes become one minute count. For example, 2 days plus 30 minutes gives
@@ -420,7 +420,7 @@ Public Class AuxiliosServiceNew
         Parallel.ForEach(dadosExtraTurmas, parallelSettings, Sub(t)
 
                                                                  Dim dic = t.Decode()
-                                                                 Dim udp = False
+                                                                 Dim alterou = False
 
                                                                  Dim configAl As New ConfigTurmaAluno
                                                                  If (dic.ContainsKey(chaveAlunos)) Then
@@ -432,11 +432,11 @@ Public Class AuxiliosServiceNew
                                                                          configAl = New ConfigTurmaAluno With {
                                                                              .DTEditaIdent = True
                                                                          }
-                                                                         udp = True
+                                                                         alterou = True
                                                                      End If
                                                                  End If
                                                                  ' An unset nullable flag counts as False.
-                                                                 udp = udp OrElse (configAl.DTEditaFaltas <> (config.DTPodeApagarFaltasHasValue AndAlso config.DTPodeApagarFaltas))
+                                                                 alterou = alterou OrElse (configAl.DTEditaFaltas <> (config.DTPodeApagarFaltasHasValue AndAlso config.DTPodeApagarFaltas))
                                                                  configAl.DTEditaFaltas = config.DTPodeApagarFaltasHasValue AndAlso config.DTPodeApagarFaltas
                                                                  dic.Item(chaveAlunos) = configAl.ToJson()
 
@@ -445,12 +445,12 @@ Public Class AuxiliosServiceNew
                                                                      configSu = dic.Item(chaveSumarios).FromJson(Of ConfigTurmaSumario)()
                                                                      If configSu Is Nothing Then
                                                                          configSu = New ConfigTurmaSumario
-                                                                         udp = True
+                                                                         alterou = True
                                                                      End If
                                                                  End If
-                                                                 udp = udp OrElse Not {configSu.NumMinutos, configSu.NumMinutosFazerSumario, configSu.NumMinutosFazerSumarioAntesDoTempo, configSu.NumMinutosFaltas}.All(Function(x) x = minutos) OrElse (configSu.ValidaIpsExternos <> (config.UsarGamaIPsHasValue AndAlso config.UsarGamaIPs))
-                                                                 udp = udp OrElse (configSu.SumarioRestritoAoHorario <> (config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario))
-                                                                 udp = udp OrElse (configSu.SumarioNaoLectivoRestritoAoHorario <> (config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario))
+                                                                 alterou = alterou OrElse Not {configSu.NumMinutos, configSu.NumMinutosFazerSumario, configSu.NumMinutosFazerSumarioAntesDoTempo, configSu.NumMinutosFaltas}.All(Function(x) x = minutos) OrElse (configSu.ValidaIpsExternos <> (config.UsarGamaIPsHasValue AndAlso config.UsarGamaIPs))
+                                                                 alterou = alterou OrElse (configSu.SumarioRestritoAoHorario <> (config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario))
+                                                                 alterou = alterou OrElse (configSu.SumarioNaoLectivoRestritoAoHorario <> (config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario))
                                                                  configSu.NumMinutos = minutos
                                                                  configSu.NumMinutosFazerSumario = minutos
                                                                  configSu.NumMinutosFazerSumarioAntesDoTempo = minutos
@@ -458,7 +458,7 @@ Public Class AuxiliosServiceNew
                                                                  configSu.ValidaIpsExternos = config.UsarGamaIPsHasValue AndAlso config.UsarGamaIPs
                                                                  configSu.SumarioRestritoAoHorario = config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario
                                                                  configSu.SumarioNaoLectivoRestritoAoHorario = config.SumariosPeloHorarioHasValue AndAlso config.SumariosPeloHorario
-                                                                 ' These fixed values do not affect udp. If only they
+                                                                 ' These fixed values do not affect alterou. If only they
                                                                  ' differ, no update is written for the class.
                                                                  configSu.CalculaAulasPelosSumarios = False
                                                                  configSu.CalcularFaltasCEFPorCurso = False
@@ -470,20 +470,20 @@ Public Class AuxiliosServiceNew
                                                                  configSu.RecuperacaoFaltasContaParaLimites = False
                                                                  dic.Item(chaveSumarios) = configSu.ToJson()
 
-                                                                 If udp Then
+                                                                 If alterou Then
                                                                      t.SetNewDadosExtra(dic)
-                                                                     lsts.Add(t.GetUpdateString)
+                                                                     lstUpdates.Add(t.GetUpdateString)
                                                                  End If
 
                                                              End Sub)
 
         ' updates
-        If lsts.Any Then
+        If lstUpdates.Any Then
             ' The column's max length is passed along with the suffixed user name.
             Dim usermod = UtilService.BuildBySubSonic($"{user}_(aux_configs)", ip, Turma.ModifiedByColumn.MaxLength)
             ' All updates go in one batch separated by ";", sharing one user and one local
             ' timestamp.
-            SQL.X(BdItem.Principal, String.Join(";", lsts), New SqlClient.SqlParameter("pUser", usermod), New SqlClient.SqlParameter("pDate", Now))
+            SQL.X(BdItem.Principal, String.Join(";", lstUpdates), New SqlClient.SqlParameter("pUser", usermod), New SqlClient.SqlParameter("pDate", Now))
         End If
 
     End Sub
