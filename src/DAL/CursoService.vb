@@ -198,7 +198,7 @@ Partial Public Class CursoService
 
             Else
                 'para garantir a contagem por ano letivo, criou-se um dicionário com a Carga Horário da Disciplina de acordo com o seu tempo letivo
-                Dim dicCargaHorariaPorAno As Dictionary(Of Integer, Double) = New Dictionary(Of Integer, Double)
+                Dim dicCargaHorariaPorTempoLetivo As Dictionary(Of Integer, Double) = New Dictionary(Of Integer, Double)
                 For Each Linha As DataRow In Dt.Select("PK_MatrizCurricular = " & Disciplinas(DisNumber) & "")
 
                     Dim NumMinutosTempoLetivo As Integer = Linha.[Try]("NumMinutosTempoLetivo", 0)
@@ -208,19 +208,19 @@ Partial Public Class CursoService
                     ' added together. Key 0 collects rows with no length found, and they are
                     ' treated as 45 minutes below. Rounding happens only once for the whole
                     ' matrix.
-                    If Not dicCargaHorariaPorAno.ContainsKey(NumMinutosTempoLetivo) Then
-                        dicCargaHorariaPorAno.Add(NumMinutosTempoLetivo, CargaHoraria) 'a chave é o NumMinutosTempoLetivo
+                    If Not dicCargaHorariaPorTempoLetivo.ContainsKey(NumMinutosTempoLetivo) Then
+                        dicCargaHorariaPorTempoLetivo.Add(NumMinutosTempoLetivo, CargaHoraria) 'a chave é o NumMinutosTempoLetivo
                     Else
-                        Dim horas As Double = dicCargaHorariaPorAno(NumMinutosTempoLetivo)
-                        dicCargaHorariaPorAno(NumMinutosTempoLetivo) = horas + CargaHoraria
+                        Dim horas As Double = dicCargaHorariaPorTempoLetivo(NumMinutosTempoLetivo)
+                        dicCargaHorariaPorTempoLetivo(NumMinutosTempoLetivo) = horas + CargaHoraria
                     End If
 
                 Next
 
-                For Each iCargaHoraria As Integer In dicCargaHorariaPorAno.Keys
+                For Each iMinutosTempoLetivo As Integer In dicCargaHorariaPorTempoLetivo.Keys
 
-                    Dim NumMinutosTempoLetivo As Double = iCargaHoraria
-                    Dim CargaHoraria As Double = dicCargaHorariaPorAno(iCargaHoraria)
+                    Dim NumMinutosTempoLetivo As Double = iMinutosTempoLetivo
+                    Dim CargaHoraria As Double = dicCargaHorariaPorTempoLetivo(iMinutosTempoLetivo)
                     Dim TempoLetivoRef As Double = NumMinutosTempoLetivo
                     If TempoLetivoRef = 0 Then TempoLetivoRef = 45
 
