@@ -1768,17 +1768,17 @@ Namespace DAL
 
                 If CheckVersaoBDJaExiste(1, "2012.134") = False Then
                     ' criar campos da nova funcionalidade Ficheiros
-                    Dim ddic1 As New Dictionary(Of String, String)
+                    Dim ddicFicheiros As New Dictionary(Of String, String)
                     ' The key is declared apart from the other columns and is a VARCHAR(50), not
                     ' an identity integer, so every insert must supply an ID. The dictionary holds
                     ' the remaining columns: Ficheiro as image for the file contents, Nome up to
                     ' 200 characters and Legenda up to 400.
                     Dim ddicKeys As String = " ID varchar(50) PRIMARY KEY "
-                    ddic1("Ficheiro") = "image"
-                    ddic1("Nome") = "varchar(200)"
-                    ddic1("Legenda") = "varchar(400)"
+                    ddicFicheiros("Ficheiro") = "image"
+                    ddicFicheiros("Nome") = "varchar(200)"
+                    ddicFicheiros("Legenda") = "varchar(400)"
 
-                    CriaTabelaComPk("Ficheiros", ddicKeys, ddic1, "SubSonicProviderImagens")
+                    CriaTabelaComPk("Ficheiros", ddicKeys, ddicFicheiros, "SubSonicProviderImagens")
 
 
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''
