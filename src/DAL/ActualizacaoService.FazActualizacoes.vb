@@ -2351,8 +2351,7 @@ Namespace DAL
 
                     'codigo de concelho nos agrupamentos
                     CriaCampo("CodConcelho", "D_AgrupamentosMISI", "varchar(50) NULL", "SubSonicProvider")
-                    Dim u As New EscolasMisiUpdate
-                    u.Save()
+                    Call New EscolasMisiUpdate().Save()
 
                     'Criação nova série
                     CriaCampo("BasVocacional", "D_DisciplinasMISI", "varchar(50)", "SubSonicProvider")
@@ -2362,8 +2361,7 @@ Namespace DAL
                     CriaCampo("Sec_Recorrente_ArtesVisuaisEAudioVisuais", "D_DisciplinasMISI", "varchar(50)", "SubSonicProvider")
                     CriaCampo("Sec_Vocacional", "D_DisciplinasMISI", "varchar(50)", "SubSonicProvider")
                     ' This is saved only after all six D_DisciplinasMISI columns above exist.
-                    Dim u2 As New DisciplinasMisiUpdate
-                    u2.Save()
+                    Call New DisciplinasMisiUpdate().Save()
                     GravaVersaoWeb(IDEscola, "2012.255")
                 End If
 
