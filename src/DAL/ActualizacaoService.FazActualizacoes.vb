@@ -2481,16 +2481,16 @@ Namespace DAL
                         ' this block selects and rewrites only the remaining ones.
                         For Each dr As DataRow In dt.Rows
                             Dim FK_Disciplina As String = dr.Try("FK_Disciplina")
-                            Dim FK_PRofessor As String = dr.Try("FK_Professor")
-                            Dim NOmeProfessor As String = dicP.Try(FK_PRofessor)
-                            Dim NOmeDisciplina As String = dicD.Try(FK_Disciplina)
+                            Dim FK_Professor As String = dr.Try("FK_Professor")
+                            Dim NomeProfessor As String = dicP.Try(FK_Professor)
+                            Dim NomeDisciplina As String = dicD.Try(FK_Disciplina)
                             Dim PK As Integer = dr.Try("PK_ProfessorAgenda", 0)
 
                             ' For example, a row for the discipline "Matemática" and a professor
                             ' named X gets Descricao "Teste de Matemática, X". Only rows selected
                             ' above, whose Descricao was NULL, are touched, so descriptions
                             ' already typed in are left alone.
-                            Dim descricao As String = "Teste de " & NOmeDisciplina & ", " & NOmeProfessor
+                            Dim descricao As String = "Teste de " & NomeDisciplina & ", " & NomeProfessor
                             ' The description is built into the SQL text rather than passed as a
                             ' parameter, so every single quote is stripped first. A quote left in
                             ' would end the string literal early and break the statement. As a
