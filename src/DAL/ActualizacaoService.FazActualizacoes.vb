@@ -312,8 +312,7 @@ Namespace DAL
                 VerificaModulosFQCursoTCC(594)
 
                 'verifica os modulos de iniciaçao de Francês de varios cursos que nao estavam a existir
-                Dim lstNomeCursos As List(Of Integer) = {261, 444, 406}.ToList
-                VerificaModulosFrancesIniciacao(lstNomeCursos)
+                VerificaModulosFrancesIniciacao({261, 444, 406}.ToList)
 
                 VerificaModulosNaoExistemDisciplinas(41)
                 VerificaModulosNaoExistemDisciplinas(42)
