@@ -272,11 +272,11 @@ Partial Public Class EstatutoAlunoService
             If FKTipoFalta = 0 AndAlso FK_TempoTipoFalta = -1 Then
                 FKTipoFalta = TipoFaltaEnum.Justificada
             End If
-            Dim TIpoFaltaHoraInicio As String = DataRows.Try(Of String)(r, TempoTipoFaltum.Columns.HoraInicio, "00:00")
+            Dim TipoFaltaHoraInicio As String = DataRows.Try(Of String)(r, TempoTipoFaltum.Columns.HoraInicio, "00:00")
             Dim TipoFaltaHoraFim As String = DataRows.Try(Of String)(r, TempoTipoFaltum.Columns.HoraTermo, "00:00")
 
             ' Fk_LinhaMatriculaFalta is read with CInt, so every link row must have it set.
-            list.Add(New DTOMedidasCorretRecupSumariosFaltas(0, 0, FK_Sumario, FK_DistrMod, FKModuloCurricular, sCodModCur, sDescModCur, UtilService.CDateMinha(sDataSum).ToShortDateString, "", CInt(r("Fk_LinhaMatriculaFalta")), FK_TempoTipoFalta, FKTipoFalta, sTempoFalta, True, TIpoFaltaHoraInicio, TipoFaltaHoraFim, DataRows.Try(Of Date)(r, "DataSumario", #1/1/1900#).Date, 0))
+            list.Add(New DTOMedidasCorretRecupSumariosFaltas(0, 0, FK_Sumario, FK_DistrMod, FKModuloCurricular, sCodModCur, sDescModCur, UtilService.CDateMinha(sDataSum).ToShortDateString, "", CInt(r("Fk_LinhaMatriculaFalta")), FK_TempoTipoFalta, FKTipoFalta, sTempoFalta, True, TipoFaltaHoraInicio, TipoFaltaHoraFim, DataRows.Try(Of Date)(r, "DataSumario", #1/1/1900#).Date, 0))
         Next
 
         Return list

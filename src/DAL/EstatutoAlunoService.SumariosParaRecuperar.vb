@@ -221,7 +221,7 @@ Namespace DAL
                 ' slot-and-date filters never match.
                 Dim dataFaltaNumerica As String = Dates.ToSqlDate(Data.DataRows.Try(dr, "DataFalta", New Date(1900, 1, 1)))
                 Dim descricaoSumario As String = ""
-                Dim FK_distruiModulo As Integer = 0
+                Dim FK_DistribuicaoModulo As Integer = 0
                 Dim PK_moduloCurricular As Integer = 0
                 Dim ordemModulo As String = ""
                 Dim designacaoModulo As String = ""
@@ -262,7 +262,7 @@ Namespace DAL
                     If dataFalta = dataSumario Then
                         descricaoSumario = Data.DataRows.Try(Of String)(drSum, "DescricaoSumario", "")
                         FK_ProfessorSumario = Data.DataRows.Try(drSum, "Pk_ProfessorSumario", 0)
-                        FK_distruiModulo = Data.DataRows.Try(drSum, "FK_DistribuicaoModulo", 0)
+                        FK_DistribuicaoModulo = Data.DataRows.Try(drSum, "FK_DistribuicaoModulo", 0)
                         PK_moduloCurricular = Data.DataRows.Try(drSum, "PK_ModuloCurricular", 0)
                         HoraInicio = Data.DataRows.Try(Of String)(drSum, "HoraInicio", "")
                         HoraFim = Data.DataRows.Try(Of String)(drSum, "HoraFim", "")
@@ -293,7 +293,7 @@ Namespace DAL
                 ' date; the search then looks at the discipline's shifts not already in
                 ' listaOfertaTurno.
                 If FK_ProfessorSumario = 0 Then
-                    servFaltas.CheckFaltasSemModulo(dtSumariosTurma, Data.DataRows.Try(dr, "Tempo", 0), dataFaltaNumerica, turnos.Except(listaOfertaTurno).ToList, descricaoSumario, FK_ProfessorSumario, FK_distruiModulo, PK_moduloCurricular, HoraInicio, HoraFim, OrdemANQModulos, ordemModulo, designacaoModulo)
+                    servFaltas.CheckFaltasSemModulo(dtSumariosTurma, Data.DataRows.Try(dr, "Tempo", 0), dataFaltaNumerica, turnos.Except(listaOfertaTurno).ToList, descricaoSumario, FK_ProfessorSumario, FK_DistribuicaoModulo, PK_moduloCurricular, HoraInicio, HoraFim, OrdemANQModulos, ordemModulo, designacaoModulo)
                 End If
 
                 ' For a new measure, a pair already linked to any corrective or recovery measure
@@ -328,7 +328,7 @@ Namespace DAL
                     End If
                 End If
 
-                dtoListRecupMedidaCorretiva.Add(New DTOMedidasCorretRecupSumariosFaltas(0, 0, FK_ProfessorSumario, FK_distruiModulo, PK_moduloCurricular, ordemModulo, designacaoModulo, dataFalta, descricaoSumario, dr.Item("Pk_LinhaMatriculaFalta"), dr.Item("Pk_TempoTipoFalta"), dr.Item("FK_TipoFalta"), siglaTipoFalta, tConjunta, Data.DataRows.Try(Of String)(dr, TempoTipoFaltum.Columns.HoraInicio, "00:00"), Data.DataRows.Try(Of String)(dr, TempoTipoFaltum.Columns.HoraTermo, "00:00"), Data.DataRows.Try(Of Date)(dr, "DataFalta", New Date(1900, 1, 1)).Date, 0))
+                dtoListRecupMedidaCorretiva.Add(New DTOMedidasCorretRecupSumariosFaltas(0, 0, FK_ProfessorSumario, FK_DistribuicaoModulo, PK_moduloCurricular, ordemModulo, designacaoModulo, dataFalta, descricaoSumario, dr.Item("Pk_LinhaMatriculaFalta"), dr.Item("Pk_TempoTipoFalta"), dr.Item("FK_TipoFalta"), siglaTipoFalta, tConjunta, Data.DataRows.Try(Of String)(dr, TempoTipoFaltum.Columns.HoraInicio, "00:00"), Data.DataRows.Try(Of String)(dr, TempoTipoFaltum.Columns.HoraTermo, "00:00"), Data.DataRows.Try(Of Date)(dr, "DataFalta", New Date(1900, 1, 1)).Date, 0))
 
             Next
 
@@ -440,12 +440,12 @@ Namespace DAL
                         If sumario.IsNew Then
                             Continue For
                         End If
-                        Dim distruiModulo As New DistribuicaoModulo(sumario.Fk_DistribuicaoModulo)
-                        Dim modCurricular As New ModuloCurricular(distruiModulo.Fk_ModuloCurricular)
+                        Dim distribuicao As New DistribuicaoModulo(sumario.Fk_DistribuicaoModulo)
+                        Dim modCurricular As New ModuloCurricular(distribuicao.Fk_ModuloCurricular)
                         Dim PK_LinhaMatriculaFalta = LigacaoSumarioFalta(ListaPkSumario)
                         Dim linhaMatriculaFalta As New LinhaMatriculaFaltum(PK_LinhaMatriculaFalta)
                         Dim tempoTipoFalta As New TempoTipoFaltum(TempoTipoFaltum.Columns.Fk_LinhaMatriculaFalta, PK_LinhaMatriculaFalta)
-                        Dim TiPofalta As New TipoFaltum(tempoTipoFalta.Fk_TipoFalta)
+                        Dim TipoFalta As New TipoFaltum(tempoTipoFalta.Fk_TipoFalta)
                         Dim tMarcarSumario As Boolean = False
                         If dtoMedida IsNot Nothing Then
                             Dim dr2 = dtRecuperacao.Select("FK_Sumario = " & ListaPkSumario & "")
@@ -461,9 +461,9 @@ Namespace DAL
                         ' distribution order.
                         Dim ordemModulo As String = modCurricular.Codigo
                         If Not OrdemANQModulos Then
-                            ordemModulo = distruiModulo.Ordem
+                            ordemModulo = distribuicao.Ordem
                         End If
-                        dtoListRecupMedidaCorretiva.Add(New DTOMedidasCorretRecupSumariosFaltas(-99, -99, ListaPkSumario, sumario.Fk_DistribuicaoModulo, distruiModulo.Fk_ModuloCurricular, ordemModulo, modCurricular.Designacao, Dates.To_ddmmyyyy_ZeroPadded(sumario.DataSumario), sumario.DescricaoSumario, PK_LinhaMatriculaFalta, tempoTipoFalta.Pk_TempoTipoFalta, tempoTipoFalta.Fk_TipoFalta, TiPofalta.Letra, tMarcarSumario, sumario.HoraInicio, sumario.HoraFim, sumario.DataSumario.Date, 0))
+                        dtoListRecupMedidaCorretiva.Add(New DTOMedidasCorretRecupSumariosFaltas(-99, -99, ListaPkSumario, sumario.Fk_DistribuicaoModulo, distribuicao.Fk_ModuloCurricular, ordemModulo, modCurricular.Designacao, Dates.To_ddmmyyyy_ZeroPadded(sumario.DataSumario), sumario.DescricaoSumario, PK_LinhaMatriculaFalta, tempoTipoFalta.Pk_TempoTipoFalta, tempoTipoFalta.Fk_TipoFalta, TipoFalta.Letra, tMarcarSumario, sumario.HoraInicio, sumario.HoraFim, sumario.DataSumario.Date, 0))
                     End If
                 Next
 

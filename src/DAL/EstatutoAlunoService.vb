@@ -98,7 +98,7 @@ Namespace DAL
                 ' through CDateMinha when the entry is built.
                 Dim Data As String = uService.TryGetValue(Of String)(Row("Data"), New Date(1900, 1, 1).ToShortDateString)
                 Dim IDMatrizCurricular As Integer = uService.TryGetValue(Of Integer)(Row("FK_MatrizCurricular"), 0)
-                Dim IDDiscplina As Integer = uService.TryGetValue(Of Integer)(Row("PK_Disciplina"), 0)
+                Dim IDDisciplina As Integer = uService.TryGetValue(Of Integer)(Row("PK_Disciplina"), 0)
                 Dim NomeDisciplina As String = uService.TryGetValue(Of String)(Row("NomeExtenso"), "")
                 Dim Modalidade As String = uService.TryGetValue(Of String)(Row("Modalidade"), "")
                 Dim Avaliacao As String = uService.TryGetValue(Of String)(Row("Avaliacao"), "")
@@ -132,7 +132,7 @@ Namespace DAL
                 ' This overload always passes False for the flag and an empty description, for
                 ' both kinds. The other overload passes True for corrective measures and fills in
                 ' a description.
-                Lista.Add(New DTOMedidasCorretivasRecuperacao(ID, IDMatricula, IDTurma, False, "MC", "", UtilService.CDateMinha(Data).ToShortDateString, IDMatrizCurricular, IDDiscplina, NomeDisciplina, Modalidade, Avaliacao, FaltasJustifRecupera, FaltasInjustifRecupera, HorasRecuperadasInjust, HorasRecuperadasJust))
+                Lista.Add(New DTOMedidasCorretivasRecuperacao(ID, IDMatricula, IDTurma, False, "MC", "", UtilService.CDateMinha(Data).ToShortDateString, IDMatrizCurricular, IDDisciplina, NomeDisciplina, Modalidade, Avaliacao, FaltasJustifRecupera, FaltasInjustifRecupera, HorasRecuperadasInjust, HorasRecuperadasJust))
             Next
 
             ' Same steps as the loop above, but the time slots are matched by Fk_MedidaRecuperacao
@@ -142,7 +142,7 @@ Namespace DAL
                 Dim IDMatricula As Integer = uService.TryGetValue(Of Integer)(Row("FK_Matricula"), 0)
                 Dim Data As String = uService.TryGetValue(Of String)(Row("Data"), New Date(1900, 1, 1).ToShortDateString)
                 Dim IDMatrizCurricular As Integer = uService.TryGetValue(Of Integer)(Row("FK_MatrizCurricular"), 0)
-                Dim IDDiscplina As Integer = uService.TryGetValue(Of Integer)(Row("PK_Disciplina"), 0)
+                Dim IDDisciplina As Integer = uService.TryGetValue(Of Integer)(Row("PK_Disciplina"), 0)
                 Dim NomeDisciplina As String = uService.TryGetValue(Of String)(Row("NomeExtenso"), "")
                 Dim Modalidade As String = uService.TryGetValue(Of String)(Row("Modalidade"), "")
                 Dim Avaliacao As String = uService.TryGetValue(Of String)(Row("Avaliacao"), "")
@@ -166,7 +166,7 @@ Namespace DAL
                         End If
                     Next
                 End If
-                Lista.Add(New DTOMedidasCorretivasRecuperacao(ID, IDMatricula, IDTurma, False, "MR", "", UtilService.CDateMinha(Data).ToShortDateString, IDMatrizCurricular, IDDiscplina, NomeDisciplina, Modalidade, Avaliacao, FaltasJustifRecupera, FaltasInjustifRecupera, HorasRecuperadasInjust, HorasRecuperadasJust))
+                Lista.Add(New DTOMedidasCorretivasRecuperacao(ID, IDMatricula, IDTurma, False, "MR", "", UtilService.CDateMinha(Data).ToShortDateString, IDMatrizCurricular, IDDisciplina, NomeDisciplina, Modalidade, Avaliacao, FaltasJustifRecupera, FaltasInjustifRecupera, HorasRecuperadasInjust, HorasRecuperadasJust))
             Next
 
 

@@ -237,7 +237,7 @@ Namespace DAL
             For Each Row As DataRow In dtClone.Rows
                 Dim horaInicio As String = DataRows.Try(Of String)(Row, "HoraInicio", "")
                 Dim horaTermo As String = DataRows.Try(Of String)(Row, "HoraTermo", "")
-                Dim TempeLectivo As Integer = 0
+                Dim TempoLectivo As Integer = 0
                 Dim DisciplinaSTR As String = CStr(Row.Item("NomeExtenso"))
                 Dim PK_MatrizCurricular As Integer = CInt(Row.Item("PK_MatrizCurricular"))
 
@@ -252,8 +252,8 @@ Namespace DAL
 
                 ' Hours already on the absence row win, and only blank ones are filled from the
                 ' class's lesson period with the same Tempo. With several matching periods the
-                ' hours come from the first non-null one and TempeLectivo from the last; with
-                ' none, TempeLectivo stays 0 and blank hours stay blank.
+                ' hours come from the first non-null one and TempoLectivo from the last; with
+                ' none, TempoLectivo stays 0 and blank hours stay blank.
                 For Each rowTH As DataRow In TH.Tables(0).Select("Tempo = " & CStr(CType(Row.Item("Tempo"), Integer)))
                     If horaInicio = "" Then
                         If Not (rowTH("HoraInicio") Is DBNull.Value) Then
@@ -266,7 +266,7 @@ Namespace DAL
                         End If
                     End If
                     If Not (rowTH("Pk_AnoLectivoTempoLectivo") Is DBNull.Value) Then
-                        TempeLectivo = CInt(rowTH("Pk_AnoLectivoTempoLectivo"))
+                        TempoLectivo = CInt(rowTH("Pk_AnoLectivoTempoLectivo"))
                     End If
                 Next
 
@@ -306,7 +306,7 @@ Namespace DAL
 
                 info = info & " (" & t_IMD(0).ToString & "I - " & t_IMD(1).ToString & "J - " & t_IMD(2).ToString & "M - " & t_IMD(3).ToString & "D - " & t_IMD(4).ToString & "P - " & t_IMD(5).ToString & "MX)"
 
-                l.Add(New DTOEvento(CDateMinha(CStr(Row.Item("DataFalta"))), TempeLectivo, info, ClassesEventos.Falta, ""))
+                l.Add(New DTOEvento(CDateMinha(CStr(Row.Item("DataFalta"))), TempoLectivo, info, ClassesEventos.Falta, ""))
             Next
 
             Return l

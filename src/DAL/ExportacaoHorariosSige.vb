@@ -284,13 +284,13 @@ Namespace DAL
             Dim dataInicio As Date = Now
 
             Dim DSAlunos As DataSet = DB.Select("DISTINCT " & Matricula.Fk_AlunoColumn.QualifiedName).From(Matricula.Schema).InnerJoin(LinhaMatricula.Fk_MatriculaColumn, Matricula.Pk_MatriculaColumn).InnerJoin(OfertaTurno.Pk_OfertaTurnoColumn, LinhaMatricula.Fk_OfertaTurnoColumn).InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, OfertaTurno.Fk_OfertaCurricularColumn).Where(OfertaCurricular.Columns.Fk_Turma).In(lIDTurmas).ExecuteDataSet
-            Dim coutAlunos As Integer = DSAlunos.Tables(0).Rows.Count
+            Dim countAlunos As Integer = DSAlunos.Tables(0).Rows.Count
             If PBar Is Nothing Then
 
             Else
                 ' Example: 20 students give a range of 1 to 67. pctVal starts at 4 and grows per
                 ' student, per delete step and per saved group.
-                PBar.SetMinMaxProgressBar(1, (coutAlunos * 3) + 7)
+                PBar.SetMinMaxProgressBar(1, (countAlunos * 3) + 7)
             End If
             Dim DTurmaHorariosAlunos As New Dictionary(Of Integer, List(Of DTOListaAlunosDirectorTurma))
             Dim DTurmaHorarios As New Dictionary(Of Integer, List(Of DTOHorarioSemanal))
