@@ -183,7 +183,7 @@ Partial Public Class EstatutoAlunoService
         Dim list As New List(Of DTOMedidasCorretRecupSumariosFaltas)
         Dim utilSrvc As New UtilService
         Dim mtSrvc As New MatriculaService
-        Dim s1 As String = ""
+        Dim sqlLigacoes As String = ""
 
         Dim ldtoMatric As New List(Of Integer)
         ldtoMatric.Add(FKMatricula)
@@ -216,24 +216,24 @@ Partial Public Class EstatutoAlunoService
         End If
 
 
-        Dim sql1 As String = "SELECT " & EstatutoAlunoProvasRecuperacao.Columns.Pk_EstatutoAlunoProvasRecuperacao & " "
-        sql1 &= "FROM " & Tables.EstatutoAlunoProvasRecuperacao & " "
-        sql1 &= "WHERE (" & EstatutoAlunoProvasRecuperacao.Columns.Fk_Matricula & " IN " & UtilService.BuildIN(ldtoMatric, "") & ") AND ( " & EstatutoAlunoProvasRecuperacao.Columns.Fk_MatrizCurricular & " = " & FKMatrizCurricular & ") "
+        Dim sqlProvas As String = "SELECT " & EstatutoAlunoProvasRecuperacao.Columns.Pk_EstatutoAlunoProvasRecuperacao & " "
+        sqlProvas &= "FROM " & Tables.EstatutoAlunoProvasRecuperacao & " "
+        sqlProvas &= "WHERE (" & EstatutoAlunoProvasRecuperacao.Columns.Fk_Matricula & " IN " & UtilService.BuildIN(ldtoMatric, "") & ") AND ( " & EstatutoAlunoProvasRecuperacao.Columns.Fk_MatrizCurricular & " = " & FKMatrizCurricular & ") "
 
-        Dim sql2 As String = "SELECT " & EstatutoAlunoMedidasCorrectiva.Columns.Pk_EstatutoAlunoMedidasCorrectivas & " "
-        sql2 &= "FROM " & Tables.EstatutoAlunoMedidasCorrectiva & " "
-        sql2 &= "WHERE (" & EstatutoAlunoMedidasCorrectiva.Columns.Fk_Matricula & " IN " & UtilService.BuildIN(ldtoMatric, "") & ") AND ( " & EstatutoAlunoMedidasCorrectiva.Columns.Fk_MatrizCurricular & " = " & FKMatrizCurricular & ") "
+        Dim sqlMedidas As String = "SELECT " & EstatutoAlunoMedidasCorrectiva.Columns.Pk_EstatutoAlunoMedidasCorrectivas & " "
+        sqlMedidas &= "FROM " & Tables.EstatutoAlunoMedidasCorrectiva & " "
+        sqlMedidas &= "WHERE (" & EstatutoAlunoMedidasCorrectiva.Columns.Fk_Matricula & " IN " & UtilService.BuildIN(ldtoMatric, "") & ") AND ( " & EstatutoAlunoMedidasCorrectiva.Columns.Fk_MatrizCurricular & " = " & FKMatrizCurricular & ") "
 
-        s1 = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Pk_EstatutoAlunoSumarioRecupera).From(EstatutoAlunoSumarioRecupera.Schema).BuildSqlStatement
+        sqlLigacoes = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Pk_EstatutoAlunoSumarioRecupera).From(EstatutoAlunoSumarioRecupera.Schema).BuildSqlStatement
 
         ' A link counts if it belongs to either kind of measure on any of the enrolments found.
-        s1 &= "WHERE (" & EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva & " IN (" & sql2 & ")) "
-        s1 &= "OR (" & EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao & " IN (" & sql1 & ")) "
+        sqlLigacoes &= "WHERE (" & EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva & " IN (" & sqlMedidas & ")) "
+        sqlLigacoes &= "OR (" & EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao & " IN (" & sqlProvas & ")) "
 
-        Dim dt1 As DataTable = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, s1, SQL.EmptyParam)
+        Dim dtLigacoes As DataTable = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sqlLigacoes, SQL.EmptyParam)
 
         Dim ListaSumario As New List(Of Integer)
-        If dt1.Rows.Count > 0 Then ListaSumario = DataTables.Distinct(dt1, "Pk_EstatutoAlunoSumarioRecupera").ToList()
+        If dtLigacoes.Rows.Count > 0 Then ListaSumario = DataTables.Distinct(dtLigacoes, "Pk_EstatutoAlunoSumarioRecupera").ToList()
 
         ' Same -1 placeholder as in the save, so the IN list below is never empty and an enrolment
         ' with no recovered links returns an empty list.
@@ -241,16 +241,16 @@ Partial Public Class EstatutoAlunoService
 
         ' The time-slot table is left-joined so links without a slot row are kept, while the inner
         ' joins drop any link whose lesson summary or module is missing.
-        Dim s As String = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao, EstatutoAlunoSumarioRecupera.Columns.Fk_Sumario, EstatutoAlunoSumarioRecupera.Columns.Fk_LinhaMatriculaFalta, ProfessorSumario.Columns.DataSumario, TempoTipoFaltum.Columns.Fk_TipoFalta, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn.QualifiedName & " AS Pk_TempoTipoFalta ", TempoTipoFaltum.TempoColumn.QualifiedName, ProfessorSumario.Columns.Fk_DistribuicaoModulo, ModuloCurricular.Columns.Pk_ModuloCurricular, ModuloCurricular.Columns.Codigo, ModuloCurricular.Columns.Designacao, TempoTipoFaltum.HoraInicioColumn.QualifiedName & " " & TempoTipoFaltum.Columns.HoraInicio, TempoTipoFaltum.HoraTermoColumn.QualifiedName & " " & TempoTipoFaltum.Columns.HoraTermo) _
+        Dim sqlRecuperados As String = DB.Select(EstatutoAlunoSumarioRecupera.Columns.Fk_MediaCorretiva, EstatutoAlunoSumarioRecupera.Columns.Fk_MedidaRecuperacao, EstatutoAlunoSumarioRecupera.Columns.Fk_Sumario, EstatutoAlunoSumarioRecupera.Columns.Fk_LinhaMatriculaFalta, ProfessorSumario.Columns.DataSumario, TempoTipoFaltum.Columns.Fk_TipoFalta, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn.QualifiedName & " AS Pk_TempoTipoFalta ", TempoTipoFaltum.TempoColumn.QualifiedName, ProfessorSumario.Columns.Fk_DistribuicaoModulo, ModuloCurricular.Columns.Pk_ModuloCurricular, ModuloCurricular.Columns.Codigo, ModuloCurricular.Columns.Designacao, TempoTipoFaltum.HoraInicioColumn.QualifiedName & " " & TempoTipoFaltum.Columns.HoraInicio, TempoTipoFaltum.HoraTermoColumn.QualifiedName & " " & TempoTipoFaltum.Columns.HoraTermo) _
             .From(EstatutoAlunoSumarioRecupera.Schema).LeftOuterJoin(TempoTipoFaltum.Pk_TempoTipoFaltaColumn, EstatutoAlunoSumarioRecupera.Fk_TempoTipoFaltaColumn) _
             .InnerJoin(ProfessorSumario.Pk_ProfessorSumarioColumn, EstatutoAlunoSumarioRecupera.Fk_SumarioColumn) _
             .InnerJoin(DistribuicaoModulo.Pk_DistribuicaoModuloColumn, ProfessorSumario.Fk_DistribuicaoModuloColumn) _
             .InnerJoin(ModuloCurricular.Pk_ModuloCurricularColumn, DistribuicaoModulo.Fk_ModuloCurricularColumn) _
             .BuildSqlStatement
 
-        s &= "Where ( " & EstatutoAlunoSumarioRecupera.Pk_EstatutoAlunoSumarioRecuperaColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaSumario, "") & ") "
+        sqlRecuperados &= "Where ( " & EstatutoAlunoSumarioRecupera.Pk_EstatutoAlunoSumarioRecuperaColumn.QualifiedName & " IN " & UtilService.BuildIN(ListaSumario, "") & ") "
 
-        Dim dt As DataTable = SQL.Q([Shared].BdItem.Principal, s, SQL.EmptyParam)
+        Dim dt As DataTable = SQL.Q([Shared].BdItem.Principal, sqlRecuperados, SQL.EmptyParam)
 
         For Each r As DataRow In dt.Rows
             Dim FK_TempoTipoFalta As Integer = DataRows.Try(r, "Pk_TempoTipoFalta", 0)
