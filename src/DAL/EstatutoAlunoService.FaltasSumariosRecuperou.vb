@@ -17,28 +17,28 @@ Partial Public Class EstatutoAlunoService
 
         Dim strSql As String = ""
 
-        Dim strSql2 As String
+        Dim sqlProvas As String
         ' Recovery-test keys for students enrolled in the given classes, limited to tests in the
         ' given curricula. Used as a subquery in the main WHERE.
-        strSql2 = "SELECT DISTINCT " & EstatutoAlunoProvasRecuperacao.Columns.Pk_EstatutoAlunoProvasRecuperacao & " "
-        strSql2 &= "FROM " & Tables.OfertaTurno & " INNER JOIN "
-        strSql2 &= Tables.LinhaMatricula & " ON " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " = " & LinhaMatricula.Fk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
-        strSql2 &= Tables.OfertaCurricular & " ON " & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
-        strSql2 &= Tables.Turma & " ON " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = " & Turma.Pk_TurmaColumn.QualifiedName & " INNER JOIN "
-        strSql2 &= Tables.EstatutoAlunoProvasRecuperacao & " ON " & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = " & EstatutoAlunoProvasRecuperacao.Fk_MatriculaColumn.QualifiedName & " "
+        sqlProvas = "SELECT DISTINCT " & EstatutoAlunoProvasRecuperacao.Columns.Pk_EstatutoAlunoProvasRecuperacao & " "
+        sqlProvas &= "FROM " & Tables.OfertaTurno & " INNER JOIN "
+        sqlProvas &= Tables.LinhaMatricula & " ON " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " = " & LinhaMatricula.Fk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
+        sqlProvas &= Tables.OfertaCurricular & " ON " & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
+        sqlProvas &= Tables.Turma & " ON " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = " & Turma.Pk_TurmaColumn.QualifiedName & " INNER JOIN "
+        sqlProvas &= Tables.EstatutoAlunoProvasRecuperacao & " ON " & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = " & EstatutoAlunoProvasRecuperacao.Fk_MatriculaColumn.QualifiedName & " "
 
-        strSql2 &= "WHERE (" & Turma.Pk_TurmaColumn.QualifiedName & " IN " & UtilService.BuildIN(LFKTurma, "") & ") AND ( " & EstatutoAlunoProvasRecuperacao.Columns.Fk_MatrizCurricular & " IN " & UtilService.BuildIN(LFKMatrizCurricular, "") & ") "
+        sqlProvas &= "WHERE (" & Turma.Pk_TurmaColumn.QualifiedName & " IN " & UtilService.BuildIN(LFKTurma, "") & ") AND ( " & EstatutoAlunoProvasRecuperacao.Columns.Fk_MatrizCurricular & " IN " & UtilService.BuildIN(LFKMatrizCurricular, "") & ") "
 
-        Dim strSql22 As String
+        Dim sqlMedidas As String
 
         ' Same shape as the recovery-test subquery, but for corrective measures.
-        strSql22 = "SELECT DISTINCT " & EstatutoAlunoMedidasCorrectiva.Columns.Pk_EstatutoAlunoMedidasCorrectivas & " "
-        strSql22 &= "FROM " & Tables.OfertaTurno & " INNER JOIN "
-        strSql22 &= Tables.LinhaMatricula & " ON " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " = " & LinhaMatricula.Fk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
-        strSql22 &= Tables.OfertaCurricular & " ON " & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
-        strSql22 &= Tables.Turma & " ON " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = " & Turma.Pk_TurmaColumn.QualifiedName & " INNER JOIN "
-        strSql22 &= Tables.EstatutoAlunoMedidasCorrectiva & " ON " & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = " & EstatutoAlunoMedidasCorrectiva.Fk_MatriculaColumn.QualifiedName & "  "
-        strSql22 &= "WHERE (" & Turma.Pk_TurmaColumn.QualifiedName & " IN " & UtilService.BuildIN(LFKTurma, "") & ") AND ( " & EstatutoAlunoMedidasCorrectiva.Columns.Fk_MatrizCurricular & " IN " & UtilService.BuildIN(LFKMatrizCurricular, "") & ") "
+        sqlMedidas = "SELECT DISTINCT " & EstatutoAlunoMedidasCorrectiva.Columns.Pk_EstatutoAlunoMedidasCorrectivas & " "
+        sqlMedidas &= "FROM " & Tables.OfertaTurno & " INNER JOIN "
+        sqlMedidas &= Tables.LinhaMatricula & " ON " & OfertaTurno.Pk_OfertaTurnoColumn.QualifiedName & " = " & LinhaMatricula.Fk_OfertaTurnoColumn.QualifiedName & " INNER JOIN "
+        sqlMedidas &= Tables.OfertaCurricular & " ON " & OfertaTurno.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
+        sqlMedidas &= Tables.Turma & " ON " & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " = " & Turma.Pk_TurmaColumn.QualifiedName & " INNER JOIN "
+        sqlMedidas &= Tables.EstatutoAlunoMedidasCorrectiva & " ON " & LinhaMatricula.Fk_MatriculaColumn.QualifiedName & " = " & EstatutoAlunoMedidasCorrectiva.Fk_MatriculaColumn.QualifiedName & "  "
+        sqlMedidas &= "WHERE (" & Turma.Pk_TurmaColumn.QualifiedName & " IN " & UtilService.BuildIN(LFKTurma, "") & ") AND ( " & EstatutoAlunoMedidasCorrectiva.Columns.Fk_MatrizCurricular & " IN " & UtilService.BuildIN(LFKMatrizCurricular, "") & ") "
 
         ' Matricula is joined twice, once for each kind of measure, so the corrective side uses
         ' the alias M_Matricula_1. Each side gives its own student key.
@@ -58,8 +58,8 @@ Partial Public Class EstatutoAlunoService
 
         ' OR, so a summary qualifies when either of its two links falls in the selected classes
         ' and curricula.
-        strSql &= "WHERE (" & EstatutoAlunoSumarioRecupera.Fk_MediaCorretivaColumn.QualifiedName & " IN (" & strSql22 & ")) "
-        strSql &= "OR (" & EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName & " IN (" & strSql2 & ")) "
+        strSql &= "WHERE (" & EstatutoAlunoSumarioRecupera.Fk_MediaCorretivaColumn.QualifiedName & " IN (" & sqlMedidas & ")) "
+        strSql &= "OR (" & EstatutoAlunoSumarioRecupera.Fk_MedidaRecuperacaoColumn.QualifiedName & " IN (" & sqlProvas & ")) "
 
         Dim dtEstStart As DataTable = SQL.Q([Shared].BdItem.Principal, strSql, SQL.EmptyParam)
 
@@ -116,20 +116,20 @@ Partial Public Class EstatutoAlunoService
         Dim dictdist As Dictionary(Of Integer, Integer)
         dictdist = New Dictionary(Of Integer, Integer)
 
-        Dim Sql2 As String
+        Dim sqlDistribuicoes As String
 
         ' The curriculum lookup runs only when a distribution module exists. Otherwise dictdist
         ' stays empty and every entry gets curriculum 0.
         If LFdistribuicaomod.Count > 0 Then
-            Sql2 = "SELECT " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & ", " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " "
-            Sql2 &= "FROM " & Tables.DistribuicaoModulo & " INNER JOIN "
-            Sql2 &= Tables.OfertaCurricular & " ON " & DistribuicaoModulo.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
-            Sql2 &= Tables.DistribuicaoCurricular & " ON " & OfertaCurricular.Fk_DistribuicaoCurricularColumn.QualifiedName & " = " & DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn.QualifiedName & " "
-            Sql2 &= "WHERE (" & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & " IN " & UtilService.BuildIN(LFdistribuicaomod.Distinct.ToList, "") & ") "
+            sqlDistribuicoes = "SELECT " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & ", " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " "
+            sqlDistribuicoes &= "FROM " & Tables.DistribuicaoModulo & " INNER JOIN "
+            sqlDistribuicoes &= Tables.OfertaCurricular & " ON " & DistribuicaoModulo.Fk_OfertaCurricularColumn.QualifiedName & " = " & OfertaCurricular.Pk_OfertaCurricularColumn.QualifiedName & " INNER JOIN "
+            sqlDistribuicoes &= Tables.DistribuicaoCurricular & " ON " & OfertaCurricular.Fk_DistribuicaoCurricularColumn.QualifiedName & " = " & DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn.QualifiedName & " "
+            sqlDistribuicoes &= "WHERE (" & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & " IN " & UtilService.BuildIN(LFdistribuicaomod.Distinct.ToList, "") & ") "
             ' GROUP BY leaves one row per module and curriculum pair for the dictionary.
-            Sql2 &= "GROUP BY " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & ", " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " "
+            sqlDistribuicoes &= "GROUP BY " & DistribuicaoModulo.Pk_DistribuicaoModuloColumn.QualifiedName & ", " & DistribuicaoCurricular.Fk_MatrizCurricularColumn.QualifiedName & " "
 
-            Dim dtdist As DataTable = SQL.Q([Shared].BdItem.Principal, Sql2, SQL.EmptyParam)
+            Dim dtdist As DataTable = SQL.Q([Shared].BdItem.Principal, sqlDistribuicoes, SQL.EmptyParam)
 
             If dtdist.Rows.Count > 0 Then
                 dictdist = dtdist.ToDictionary(Of Integer, Integer)("Pk_DistribuicaoModulo", "Fk_MatrizCurricular")
