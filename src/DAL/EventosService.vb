@@ -385,7 +385,7 @@ Namespace DAL
 
             Dim l As New List(Of DTOEvento)
             Dim u As New UtilService
-            Dim t As New CursoService
+            Dim servicoCurso As New CursoService
             ' DISTINCT keeps agenda rows that repeat after the join with Disciplina from appearing
             ' twice.
             Dim strSQL As String = "SELECT DISTINCT " &
@@ -403,7 +403,7 @@ Namespace DAL
             If PkOfertaCurricular > 0 Then
                 ' The offer is turned into its discipline and matched on Pk_Disciplina; the id is
                 ' an Integer, so CStr yields only digits.
-                strSQL = strSQL & " AND " & Disciplina.Columns.Pk_Disciplina & " = " & CStr(t.DaIDDisciplinaPelaOfertaCurricular(PkOfertaCurricular))
+                strSQL = strSQL & " AND " & Disciplina.Columns.Pk_Disciplina & " = " & CStr(servicoCurso.DaIDDisciplinaPelaOfertaCurricular(PkOfertaCurricular))
             End If
 
             strSQL = strSQL & " ORDER BY " & ProfessorAgenda.Columns.Data & " DESC, " & ProfessorAgenda.Columns.Fk_AnoLectivoTempoLectivo & " DESC"
