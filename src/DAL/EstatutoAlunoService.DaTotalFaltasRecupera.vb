@@ -134,7 +134,7 @@ Namespace DAL
         ''' <summary> Recupera Matrizes Curriculares dos Sumários a Recuperar </summary>
         Public Function GetMatrizesCurricularesSumariosParaRecuperar(ByVal FKMatricula As Integer, ByVal FKTurma As Integer, ByVal MostraTodasDisciplinasCurso As Boolean) As Dictionary(Of Integer, String)
             'dicionario a preencher (ID,nome_matriz)
-            Dim D As New Dictionary(Of Integer, String)
+            Dim dicMatrizes As New Dictionary(Of Integer, String)
             Dim U As New UtilService
 
             ' The first query's WHERE clause is appended as text after the built statement, with
@@ -180,14 +180,14 @@ Namespace DAL
                 Dim Nome As String = DataRows.Try(Of String)(DR, "NomeExtenso", "")
                 ' DISTINCT works on the id and name pair, so an id is added only the first time it
                 ' appears.
-                If Not D.ContainsKey(i) Then D.Add(i, Nome)
+                If Not dicMatrizes.ContainsKey(i) Then dicMatrizes.Add(i, Nome)
             Next
 
             'matriz de outras disciplinas
-            Dim L As List(Of Integer) = D.Keys.ToList()
+            Dim LIDsMatrizes As List(Of Integer) = dicMatrizes.Keys.ToList()
             ' The NOT IN clause below needs at least one value. When the first query found
             ' nothing, -99 fills the list so that clause stays valid.
-            If L.Count = 0 Then L.Add(-99)
+            If LIDsMatrizes.Count = 0 Then LIDsMatrizes.Add(-99)
 
             Dim M As New Matricula(FKMatricula)
             SQL = "SELECT DISTINCT " & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & ", " & Disciplina.NomeExtensoColumn.QualifiedName & " "
@@ -209,12 +209,12 @@ Namespace DAL
                 ' This lists subjects taught in any class of the same course offering. It excludes
                 ' subjects already found and keeps only summaries that meet the date condition
                 ' against the enrollment date.
-                SQL &= "WHERE (" & Turma.Columns.NumeroOfertaCurso & " = " & T.NumeroOfertaCurso & ") AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(L, "") & ") AND " _
+                SQL &= "WHERE (" & Turma.Columns.NumeroOfertaCurso & " = " & T.NumeroOfertaCurso & ") AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(LIDsMatrizes, "") & ") AND " _
                     & "(" & UtilService.SQLDateLess(ProfessorSumario.DataSumarioColumn.QualifiedName, M.DataMatricula.Date) & ") "
                 ' This query runs on a different connection from the absence query above.
                 DT2 = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL)
             Else
-                SQL &= "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " = @FKTurma) AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(L, "") & ") AND " _
+                SQL &= "WHERE (" & ProfessorSumario.Fk_TurmaColumn.QualifiedName & " = @FKTurma) AND (" & MatrizCurricular.Pk_MatrizCurricularColumn.QualifiedName & " NOT IN " & UtilService.BuildIN(LIDsMatrizes, "") & ") AND " _
                 & "(" & UtilService.SQLDateLess(ProfessorSumario.DataSumarioColumn.QualifiedName, M.DataMatricula.Date) & ") "
                 DT2 = GalmelioMais.Core.SQL.Q(GalmelioMais.Core.[Shared].BdItem.EcraInovarAlunos, SQL, GalmelioMais.Core.SQL.Parameter(Of Integer)("FKTurma", FKTurma))
             End If
@@ -223,12 +223,12 @@ Namespace DAL
             For Each DR As DataRow In DT2.Rows
                 Dim i As Integer = DataRows.Try(DR, "PK_MatrizCurricular", 0)
                 Dim Nome As String = DataRows.Try(Of String)(DR, "NomeExtenso", "")
-                ' Subjects already in D keep their first name. This query only adds subjects with
+                ' Subjects already in dicMatrizes keep their first name. This query only adds subjects with
                 ' no absences recorded, which were found from lesson summaries.
-                If Not D.ContainsKey(i) Then D.Add(i, Nome)
+                If Not dicMatrizes.ContainsKey(i) Then dicMatrizes.Add(i, Nome)
             Next
 
-            Return D
+            Return dicMatrizes
         End Function
     End Class
 End Namespace
