@@ -38,13 +38,13 @@ Partial Public Class CursoService
          .Where(Turma.Columns.Pk_Turma).In(ListaIDTurmas) _
          .ExecuteDataSet()
 
-        Dim List As List(Of Integer) = myDS.Tables(0).Distinct("IDDistribuicaoModulo").ToList()
+        Dim ListaIDsDistribuicao As List(Of Integer) = myDS.Tables(0).Distinct("IDDistribuicaoModulo").ToList()
 
         ' Matriculation lines that reference the distributions are deleted before the
         ' distributions themselves, so no line is left pointing at a removed DistribuicaoModulo.
         ' Both statements use the same ID list.
-        SQL.X(DataService.GetInstance("SubsonicProvider").DefaultConnectionString, "DELETE FROM " & Tables.LinhaMatriculaModulo & " WHERE (" & LinhaMatriculaModulo.Columns.Fk_DistribuicaoModulo & " IN " & UtilService.BuildIN(List, "") & ")", 6000, {SQL.EmptyParam}.ToArray)
-        SQL.X(DataService.GetInstance("SubsonicProvider").DefaultConnectionString, "DELETE FROM " & Tables.DistribuicaoModulo & " WHERE (" & DistribuicaoModulo.Columns.Pk_DistribuicaoModulo & " IN " & UtilService.BuildIN(List, "") & ")", 6000, {SQL.EmptyParam}.ToArray)
+        SQL.X(DataService.GetInstance("SubsonicProvider").DefaultConnectionString, "DELETE FROM " & Tables.LinhaMatriculaModulo & " WHERE (" & LinhaMatriculaModulo.Columns.Fk_DistribuicaoModulo & " IN " & UtilService.BuildIN(ListaIDsDistribuicao, "") & ")", 6000, {SQL.EmptyParam}.ToArray)
+        SQL.X(DataService.GetInstance("SubsonicProvider").DefaultConnectionString, "DELETE FROM " & Tables.DistribuicaoModulo & " WHERE (" & DistribuicaoModulo.Columns.Pk_DistribuicaoModulo & " IN " & UtilService.BuildIN(ListaIDsDistribuicao, "") & ")", 6000, {SQL.EmptyParam}.ToArray)
 
         ' The left outer joins keep ofertas that have no turno, or turnos that have no professor;
         ' those rows carry DBNull in the missing columns. The inner join on OfertaCurricular means
