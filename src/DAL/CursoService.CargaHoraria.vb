@@ -254,8 +254,7 @@ Partial Public Class CursoService
                 ' Each class total is converted and rounded up on its own before it is added. With
                 ' a lesson length of 45, classes of 140 and 100 give 4 + 3 = 7, not Ceiling(240 /
                 ' 45) = 6. CInt first rounds the total to a whole number, half to even.
-                Dim TotalTemposTmp As Double = Math.Ceiling(CInt(CargaHoraria) / If(TempoLectivoTurma = 0, 1, TempoLectivoTurma))
-                TotalTempos += TotalTemposTmp
+                TotalTempos += Math.Ceiling(CInt(CargaHoraria) / If(TempoLectivoTurma = 0, 1, TempoLectivoTurma))
             Else
                 ' CargaHorariaTempos is summed as it is, with no lesson-length conversion. The
                 ' final Ceiling only changes the result if these values are fractional.

@@ -99,8 +99,7 @@ Partial Public Class CursoService
         If MyCurso.CursoOficialHasValue Then
             If MyCurso.CursoOficial = False Then
                 If MyCurso.CodigoInternoCurso < -90000 Then
-                    Dim myserviceNO As New CursoUFCDService
-                    myserviceNO.DeleteCursoNaoOficial(IDCurso)
+                    Call New CursoUFCDService().DeleteCursoNaoOficial(IDCurso)
                 End If
             End If
         End If
