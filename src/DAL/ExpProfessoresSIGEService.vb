@@ -77,13 +77,13 @@ Public Class ExpProfessoresSIGEService
             UTILIZADOR.NContribuinte = Docente.NumeroContribuinte
             UTILIZADOR.Telemovel = Docente.Telefone
             Try
-                Dim IDUtil = SIGEWS.SalvarUtilzador2(UTILIZADOR)
-                If Not IDUtil.Ok Then
-                    erros.Add("Docente '" & Docente.Nome & "' - " & IDUtil.Message)
+                Dim resUtilizador = SIGEWS.SalvarUtilzador2(UTILIZADOR)
+                If Not resUtilizador.Ok Then
+                    erros.Add("Docente '" & Docente.Nome & "' - " & resUtilizador.Message)
                     Continue For
                 End If
 
-                Dim resUtilGrupo = SIGEWS.AddGroupToUser(IDUtil.Value, Grupo.ID)
+                Dim resUtilGrupo = SIGEWS.AddGroupToUser(resUtilizador.Value, Grupo.ID)
                 If Not resUtilGrupo.Ok Then
                     erros.Add("Docente '" & Docente.Nome & "' - " & resUtilGrupo.Message)
                     Continue For
@@ -92,12 +92,12 @@ Public Class ExpProfessoresSIGEService
                 ' After an exception, the save and the group add are tried once more. A second
                 ' exception records the full exception text.
                 Try
-                    Dim IDUtil = SIGEWS.SalvarUtilzador2(UTILIZADOR)
-                    If Not IDUtil.Ok Then
-                        erros.Add("Docente '" & Docente.Nome & "' - " & IDUtil.Message)
+                    Dim resUtilizador = SIGEWS.SalvarUtilzador2(UTILIZADOR)
+                    If Not resUtilizador.Ok Then
+                        erros.Add("Docente '" & Docente.Nome & "' - " & resUtilizador.Message)
                         Continue For
                     End If
-                    Dim resUtilGrupo = SIGEWS.AddGroupToUser(IDUtil.Value, Grupo.ID)
+                    Dim resUtilGrupo = SIGEWS.AddGroupToUser(resUtilizador.Value, Grupo.ID)
                     If Not resUtilGrupo.Ok Then
                         erros.Add("Docente '" & Docente.Nome & "' - " & resUtilGrupo.Message)
                         Continue For
