@@ -398,7 +398,7 @@ Namespace DAL
         ''' </summary>
         Public Function VerificaNovoCursoDisponivelJaExiste(PK_Curso As Integer, AnoInicio As Integer, IDEscola As Integer) As Integer
             'Aqui temos de ir buscar o Numero da Oferta do Curso com a Escola, e ver se existe no Novo Institucional
-            Dim RowCount As Integer = DB.Select(Turma.Columns.Pk_Turma) _
+            Return DB.Select(Turma.Columns.Pk_Turma) _
                 .From(Turma.Schema) _
                 .InnerJoin(OfertaCurricular.Fk_TurmaColumn, Turma.Pk_TurmaColumn) _
                 .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
@@ -414,7 +414,6 @@ Namespace DAL
                                      .From(OfertaCurricular.Schema) _
                                      .Where(OfertaCurricular.Columns.Fk_Escola).IsEqualTo(IDEscola)) _
                 .GetRecordCount()
-            Return RowCount
         End Function
 
     End Class
