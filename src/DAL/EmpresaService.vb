@@ -313,7 +313,7 @@ Public Class EmpresaService
     Public Function DaListaSumariosOrientadorAluno(ByVal IDMatriculaAlunoFCT As Integer, ByVal IDTurma As Integer, ByVal IDProfessorPAP As Integer, ByVal TipoSumario As String, ByVal SumariosPorAluno As Boolean) As List(Of DTOSumarioOrientadorAluno)
         Dim Lista As New List(Of DTOSumarioOrientadorAluno)
         Dim Rs As New DataSet
-        Dim T As Turma
+        Dim oTurma As Turma
         If SumariosPorAluno Then
             ' Per-student mode with no enrolment returns an empty list without running any query.
             If IDMatriculaAlunoFCT = 0 Then Return Lista
@@ -322,7 +322,7 @@ Public Class EmpresaService
                 OrderDesc(SumarioOrientadorAluno.Columns.DataSumario).ExecuteDataSet()
         Else
             If TipoSumario = "PAP" Then
-                T = New Turma(IDTurma)
+                oTurma = New Turma(IDTurma)
                 ' This branch filters by the PAP supervisor and by the academic year of the given
                 ' class. Summaries from every class of that year are returned, not just IDTurma.
                 ' The join matches Fk_MatriculaAlunoFCT against the PAP enrolment key.
@@ -335,7 +335,7 @@ Public Class EmpresaService
                          InnerJoin(MatriculaAlunoPAP.Pk_MatriculaAlunoPAPColumn, SumarioOrientadorAluno.Fk_MatriculaAlunoFCTColumn).
                          InnerJoin(Turma.Pk_TurmaColumn, MatriculaAlunoPAP.Fk_TurmaColumn).
                          Where(MatriculaAlunoPAP.Columns.Fk_ProfessorOrientador).IsEqualTo(IDProfessorPAP).
-                         And(Turma.Columns.AnoLectivo).IsEqualTo(T.AnoLectivo).
+                         And(Turma.Columns.AnoLectivo).IsEqualTo(oTurma.AnoLectivo).
                          And(SumarioOrientadorAluno.Columns.TipoSumario).Like(TipoSumario).
                          OrderDesc(SumarioOrientadorAluno.Columns.DataSumario).ExecuteDataSet()
             Else
@@ -697,10 +697,10 @@ Public Class EmpresaService
     Public Function DaDadosMatriculaAlunoFCT(ByVal IDMatriculaFCT As Integer) As DTOAlunosFCT
         Dim FCTService As New FCTService
         Dim MatFCT As New MatriculaAlunoFCT(IDMatriculaFCT)
-        Dim A As New Entidade
-        A.LoadAluno(MatFCT.Fk_Aluno)
+        Dim Aluno As New Entidade
+        Aluno.LoadAluno(MatFCT.Fk_Aluno)
         Dim ListaE As List(Of DTOAlunosFCTEstagio) = FCTService.GetEstagiosAlunosFCT((New Integer() {IDMatriculaFCT}).ToList)
-        Return New DTOAlunosFCT(IDMatriculaFCT, A.Processo, 0, MatFCT.Fk_Aluno, A.Nome, ListaE)
+        Return New DTOAlunosFCT(IDMatriculaFCT, Aluno.Processo, 0, MatFCT.Fk_Aluno, Aluno.Nome, ListaE)
     End Function
 
     Public Function GravaContratoAlunoEmpresa(ByVal IDClausula As Integer, ByVal dtoEstagio As DTOAlunosFCTEstagio, ByVal Titulo As String, ByVal Clausula As String, ByVal Contrato As String, ByVal UtilizadorLOG As String) As Integer
