@@ -186,21 +186,21 @@ Public Class CursoServiceNew
                 ' A year without a distribution, or whose distribution no longer exists, reports
                 ' order 0.
                 If PKDistr1 <> 0 Then
-                    Dim lo1() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr1 & "")
-                    If lo1 IsNot Nothing AndAlso lo1.Count > 0 Then
-                        Ordem1Ano = lo1(0).Try("Ordem", 0)
+                    Dim drDistr1() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr1 & "")
+                    If drDistr1 IsNot Nothing AndAlso drDistr1.Count > 0 Then
+                        Ordem1Ano = drDistr1(0).Try("Ordem", 0)
                     End If
                 End If
                 If PKDistr2 <> 0 Then
-                    Dim lo2() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr2 & "")
-                    If lo2 IsNot Nothing AndAlso lo2.Count > 0 Then
-                        Ordem2Ano = lo2(0).Try("Ordem", 0)
+                    Dim drDistr2() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr2 & "")
+                    If drDistr2 IsNot Nothing AndAlso drDistr2.Count > 0 Then
+                        Ordem2Ano = drDistr2(0).Try("Ordem", 0)
                     End If
                 End If
                 If PKDistr3 <> 0 Then
-                    Dim lo3() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr3 & "")
-                    If lo3 IsNot Nothing AndAlso lo3.Count > 0 Then
-                        Ordem3Ano = lo3(0).Try("Ordem", 0)
+                    Dim drDistr3() As DataRow = dtModulo.Select("Pk_DistribuicaoModulo = " & PKDistr3 & "")
+                    If drDistr3 IsNot Nothing AndAlso drDistr3.Count > 0 Then
+                        Ordem3Ano = drDistr3(0).Try("Ordem", 0)
                     End If
                 End If
 
