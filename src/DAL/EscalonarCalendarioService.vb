@@ -34,8 +34,8 @@ Public Class EscalonarCalendarioService
         ' Student ids are collected once so all students load in one IN query rather than one
         ' query per row.
         Dim LFKAlunos As List(Of Integer) = dtcalendar.Distinct("FK_Aluno").ToList()
-        Dim Ls As New List(Of DALIDENT.IdentAluno)
-        Ls = (From a As DALIDENT.IdentAluno In New DALIDENT.IdentAlunoCollection().Where(DALIDENT.IdentAluno.Columns.Pk_IdentAluno, SubSonic.Comparison.In, LFKAlunos).Load()
+        Dim LIdentAlunos As New List(Of DALIDENT.IdentAluno)
+        LIdentAlunos = (From a As DALIDENT.IdentAluno In New DALIDENT.IdentAlunoCollection().Where(DALIDENT.IdentAluno.Columns.Pk_IdentAluno, SubSonic.Comparison.In, LFKAlunos).Load()
               Select a).ToList
         For Each rowCandidatas As DataRow In dtcalendar.Rows
             Dim PKProva As Integer = rowCandidatas.Try("Pk_ProvaRecuperacao", 0)
@@ -63,10 +63,10 @@ Public Class EscalonarCalendarioService
                 Dim NomeAluno As String = ""
                 ' If a student is not found, the process number and name stay empty instead of
                 ' failing the row.
-                Dim ia As DALIDENT.IdentAluno = Ls.FirstOrDefault(Function(x) x.Pk_IdentAluno = FKAluno)
-                If ia IsNot Nothing Then
-                    NumeroProcesso = ia.NumeroProcesso
-                    NomeAluno = ia.Nome
+                Dim aluno As DALIDENT.IdentAluno = LIdentAlunos.FirstOrDefault(Function(x) x.Pk_IdentAluno = FKAluno)
+                If aluno IsNot Nothing Then
+                    NumeroProcesso = aluno.NumeroProcesso
+                    NomeAluno = aluno.Nome
                 End If
                 LDTOCalendarioProvas.Add(New DTODadosCalendarioProvas(PKProva, FKDisciplina, Designacao, Sigla, FKModulo, DesignacaoModulo, strModulo, FKAluno, NumeroProcesso, NomeAluno))
             End If
