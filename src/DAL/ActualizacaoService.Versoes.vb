@@ -252,14 +252,14 @@ Namespace DAL
         End Sub
         Public Shared Sub EscreveLogErro(ByVal Tipo As String, ByVal Erro As String)
             Dim MsgErro As String = ""
-            Dim MsgErroTMP As String = ""
+            Dim MsgErroLista As String = ""
             ' The event log gets a single-line entry. The list keeps a multi-line form of the same
             ' error.
             MsgErro = Date.Now & " // " & Tipo & " // " & Erro
-            MsgErroTMP = Date.Now & " » " & Tipo & vbCrLf & vbCrLf & Erro
+            MsgErroLista = Date.Now & " » " & Tipo & vbCrLf & vbCrLf & Erro
             ' ListaErrosActualizacaoWeb must already be assigned before this is called, because
             ' Add is called on it directly.
-            ListaErrosActualizacaoWeb.Add(MsgErroTMP)
+            ListaErrosActualizacaoWeb.Add(MsgErroLista)
             WriteToEventLog(MsgErro, "EnsinoProfissional_Site", EventLogEntryType.Error, "Application")
         End Sub
         Private Shared Function WriteToEventLog(ByVal Entry As String, _
