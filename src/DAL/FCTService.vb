@@ -644,10 +644,10 @@ Public Class FCTService
         Dim Horas As Double = 0
         For Each row As DataRow In DT.Rows
             If Not (row("HoraInicioSumario") Is DBNull.Value) And Not (row("HoraFimSumario") Is DBNull.Value) Then
-                Dim HoraInicioSuma As Date = row("HoraInicioSumario")
+                Dim HoraInicioSumario As Date = row("HoraInicioSumario")
                 Dim HoraFimSumario As Date = row("HoraFimSumario")
                 Dim Tempo As New TimeSpan
-                Tempo = HoraFimSumario - HoraInicioSuma
+                Tempo = HoraFimSumario - HoraInicioSumario
                 ' An end earlier than the start is read as crossing midnight. Example: 23:15 to
                 ' 00:30 gives -22:45, which becomes TimeSpan(2, -45, 0) = 1:15. The test is on
                 ' Tempo.Hours, so a negative span shorter than one hour is added as it is.
@@ -693,11 +693,11 @@ Public Class FCTService
 
                     If Not (row("HoraInicioSumario") Is DBNull.Value) And Not (row("HoraFimSumario") Is DBNull.Value) Then
 
-                        Dim HoraInicioSuma As Date = row.Try("HoraInicioSumario", New Date(1900, 1, 1, 0, 0, 0))
+                        Dim HoraInicioSumario As Date = row.Try("HoraInicioSumario", New Date(1900, 1, 1, 0, 0, 0))
                         Dim HoraFimSumario As Date = row.Try("HoraFimSumario", New Date(1900, 1, 1, 0, 0, 0))
                         Dim Tempo As New TimeSpan
 
-                        Tempo = HoraFimSumario - HoraInicioSuma
+                        Tempo = HoraFimSumario - HoraInicioSumario
                         If Tempo.Hours < 0 Then
                             'Alterado dia 16/05/2013
                             Dim Horas24 As Integer = 24 + Tempo.Hours
@@ -1052,13 +1052,13 @@ Public Class FCTService
             If Not (DTOAlunoFCT.Nota_Final = 0) Then
 
                 StrNota = DTOAlunoFCT.Nota_Final
-                Dim StringnotaDecimal3Ano() = Split(StrNota, ",")
+                Dim StringnotaDecimalFinal() = Split(StrNota, ",")
 
-                If UBound(StringnotaDecimal3Ano) = 0 Then
+                If UBound(StringnotaDecimalFinal) = 0 Then
                     NotafinalStr = StrNota & " (" & UTIL.PorExtenso2(StrNota) & ")"
                 Else
-                    NotafinalStr = StrNota & " (" & UTIL.PorExtenso2(StringnotaDecimal3Ano(0)) _
-                        & " vírgula " & UTIL.PorExtenso2(StringnotaDecimal3Ano(1)) & ")"
+                    NotafinalStr = StrNota & " (" & UTIL.PorExtenso2(StringnotaDecimalFinal(0)) _
+                        & " vírgula " & UTIL.PorExtenso2(StringnotaDecimalFinal(1)) & ")"
                 End If
             End If
 
@@ -1821,7 +1821,7 @@ Public Class FCTService
                                         CoreSQL.Parameter("FKAluno", FKAluno))
 
         Dim VarHorasFCTComUFCDs As Decimal = 0D
-        Dim VarsomaHorasUFCDs As Decimal = 0D
+        Dim VarsomaNotasUFCDs As Decimal = 0D
 
         Dim LDistMod As New List(Of Integer)
         Dim LModCurr As New Dictionary(Of Integer, Double)
@@ -1854,9 +1854,9 @@ Public Class FCTService
 
             ' Hours of every kept row are added, including kept zero-mark rows.
             VarHorasFCTComUFCDs += row.Try(DistribuicaoModulo.Columns.CargaHoraria, 0D)
-            ' VarsomaHorasUFCDs accumulates marks, not hours. Further down it is replaced by their
+            ' VarsomaNotasUFCDs sums the marks. Further down it is replaced by their
             ' mean.
-            VarsomaHorasUFCDs += VarNota
+            VarsomaNotasUFCDs += VarNota
         Next
 
         'CALC COM UFCDS______________________________________________________________________
@@ -1881,7 +1881,7 @@ Public Class FCTService
                 VarMediaFCT = UtilService.Arredonda(VarMediaFCT / VarTotalHorasFCTComUFCD, 1)
             End If
             If VarNumUFCDs > 0 Then
-                VarsomaHorasUFCDs = UtilService.Arredonda(CDec(LModCurr.Values.Sum) / VarNumUFCDs, 1)
+                VarsomaNotasUFCDs = UtilService.Arredonda(CDec(LModCurr.Values.Sum) / VarNumUFCDs, 1)
             End If
 
             '2 - Percentagens 
@@ -1902,7 +1902,7 @@ Public Class FCTService
             VarNumComponenteFCT = UtilService.Arredonda(VarMediaFCT * (VarPercentagemHorasFCT / 100), 1)
 
             'Media das UFCDs x percentagem de horas das UFCDs
-            VarNumComponenteUFCD = UtilService.Arredonda(VarsomaHorasUFCDs * (VarPercentagemHorasUFCD / 100), 1)
+            VarNumComponenteUFCD = UtilService.Arredonda(VarsomaNotasUFCDs * (VarPercentagemHorasUFCD / 100), 1)
 
             ' The sum of the two components is rounded to a whole mark, for example 11.5 + 3.4 =
             ' 14.9 gives 15.
