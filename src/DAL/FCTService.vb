@@ -550,8 +550,7 @@ Public Class FCTService
         Dim DT As DataTable = CoreSQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, CoreSQL.Parameter("IDTurma", IDTurma))
 
         For Each row As DataRow In DT.Rows
-            Dim VarFaltou As Tuple(Of Integer, Date, Integer) = Tuple.Create(row.Try("FK_Aluno", 0), row.Try("Data", New Date(1900, 1, 1)).Date, 1)
-            RES.Add(VarFaltou)
+            RES.Add(Tuple.Create(row.Try("FK_Aluno", 0), row.Try("Data", New Date(1900, 1, 1)).Date, 1))
         Next
 
         Return RES
@@ -585,8 +584,7 @@ Public Class FCTService
                                         CoreSQL.Parameter("Ano", Ano), CoreSQL.Parameter("Mes", Mes))
 
         For Each row As DataRow In DT.Rows
-            Dim DiaFCT As Date = UtilService.CDateMinha(row("Data"))
-            RES.Add(DiaFCT)
+            RES.Add(UtilService.CDateMinha(row("Data")))
         Next
 
         Return RES
@@ -1371,10 +1369,9 @@ Public Class FCTService
         Next
 
         'para as FCTs sem UFCDs definidas - completar os nomes das colunas
-        Dim AlunosFCTSemUFCDsDefinidas As Integer = LColunasModulos_Nomes.Count
         ' Pads the names to at least 14 entries, so the indexed reads below never go out of range
         ' when there are fewer than 12 modules.
-        For II As Integer = AlunosFCTSemUFCDsDefinidas To 13
+        For II As Integer = LColunasModulos_Nomes.Count To 13
             LColunasModulos_Nomes.Add("")
         Next
 
@@ -1411,9 +1408,8 @@ Public Class FCTService
             Next
 
             'para as FCTs sem UFCDs definidas - completar as colunas de UFCDs com zeros
-            Dim UFCDsFSzeros As Integer = LNotas.Count
             ' Pads the marks to at least 14 values, for the same reason as the names.
-            For II As Integer = UFCDsFSzeros To 13
+            For II As Integer = LNotas.Count To 13
                 LNotas.Add(0D)
             Next
 
@@ -1987,8 +1983,7 @@ Public Class FCTService
 
 
             '3 - Calcular e arredondar componente FCT
-            Dim Media As Decimal = (VarMediaFCT + (VarsomaNotasUFCDs * PesoUFCDs)) / 100
-            Return UtilService.Arredonda(Media, 0)
+            Return UtilService.Arredonda((VarMediaFCT + (VarsomaNotasUFCDs * PesoUFCDs)) / 100, 0)
 
         End If
 
