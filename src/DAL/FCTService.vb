@@ -219,7 +219,7 @@ Public Class FCTService
             If DRLinhaMatricula IsNot Nothing AndAlso DRLinhaMatricula.Count > 0 Then
 
                 'Eliminar os Sumarios dados depois da data da situação da matrícula
-                If DRLinhaMatricula(0).Try("FK_SituacaoMatricula", 0) = 5 Then Continue For
+                If DRLinhaMatricula(0).Try("FK_SituacaoMatricula", 0) = BriteRix.SituacaoMatricula.NaoFrequencia Then Continue For
 
                 ' A null DataSituacao falls back to 1900-01-01. Every summary is later than that,
                 ' so all of this student's rows are removed and the totals come out 0.
@@ -1268,7 +1268,7 @@ Public Class FCTService
         Dim TurmaService As New TurmaService
         Dim UTIL As New UtilService
         Dim CServ As New CursoService
-        Dim IDDisciplinaFCT As Integer = 323
+        Dim IDDisciplinaFCT As Integer = BriteRix.Disciplina.FCT
 
         DT.Columns.Add("NumProcesso", GetType(Integer))
         DT.Columns.Add("Nome", GetType(String))
