@@ -193,15 +193,15 @@ Namespace DAL
 
                 Dim FaltasComponente As Integer = 0
                 Dim FaltasComponenteAbonadas As Integer = 0
-                Dim tempoLectivoTotalFaltasFJ As Integer = 0
-                Dim tempoLectivoTotalFaltasInj As Integer = 0
+                Dim tempoLectivoTotalFaltasInjustificadas As Integer = 0
+                Dim tempoLectivoTotalFaltasJustificadas As Integer = 0
                 Dim tempoLectivoTotalCorret As Integer = 0
                 Dim TempoTotalFaltasRecup As Integer = 0
 
                 Dim tempoFaltasComponente As TimeSpan = TimeSpan.Zero
                 Dim tempoFaltasComponenteAbonadas As TimeSpan = TimeSpan.Zero
-                Dim tempoTotalFaltasFJ As TimeSpan = TimeSpan.Zero
-                Dim tempoTotalFaltasInj As TimeSpan = TimeSpan.Zero
+                Dim tempoTotalFaltasInjustificadas As TimeSpan = TimeSpan.Zero
+                Dim tempoTotalFaltasJustificadas As TimeSpan = TimeSpan.Zero
                 Dim tempoTotalCorret As TimeSpan = TimeSpan.Zero
                 Dim TempoTotalFaltasRecupTime As TimeSpan = TimeSpan.Zero
 
@@ -221,14 +221,14 @@ Namespace DAL
                     ' its start-to-end duration.
                     Select Case DTOFalta.FK_TipoFalta
                         Case 1
-                            tempoLectivoTotalFaltasFJ += 1
-                            tempoTotalFaltasFJ += TempoDiferencaHoras
+                            tempoLectivoTotalFaltasInjustificadas += 1
+                            tempoTotalFaltasInjustificadas += TempoDiferencaHoras
                         Case 3
                             tempoLectivoTotalCorret += 1
                             tempoTotalCorret += TempoDiferencaHoras
                         Case 4
-                            tempoLectivoTotalFaltasInj += 1
-                            tempoTotalFaltasInj += TempoDiferencaHoras
+                            tempoLectivoTotalFaltasJustificadas += 1
+                            tempoTotalFaltasJustificadas += TempoDiferencaHoras
                     End Select
 
 
@@ -271,11 +271,11 @@ Namespace DAL
                 Next
 
 
-                ' Example: 3 FJ + 2 unjustified + 1 corrective − 1 recovered − 0 excused = 5. The
+                ' Example: 3 unjustified + 2 justified + 1 corrective − 1 recovered − 0 excused = 5. The
                 ' total can go negative. The percentage is then clamped, but the absence count is
                 ' reported as it is.
-                Dim TotalFaltasdadas As Integer = tempoLectivoTotalFaltasFJ + tempoLectivoTotalFaltasInj + tempoLectivoTotalCorret - FaltasComponente - FaltasComponenteAbonadas
-                Dim TempoFaltasdadas As TimeSpan = tempoTotalFaltasFJ + tempoTotalFaltasInj + tempoTotalCorret - tempoFaltasComponente - tempoFaltasComponenteAbonadas
+                Dim TotalFaltasdadas As Integer = tempoLectivoTotalFaltasInjustificadas + tempoLectivoTotalFaltasJustificadas + tempoLectivoTotalCorret - FaltasComponente - FaltasComponenteAbonadas
+                Dim TempoFaltasdadas As TimeSpan = tempoTotalFaltasInjustificadas + tempoTotalFaltasJustificadas + tempoTotalCorret - tempoFaltasComponente - tempoFaltasComponenteAbonadas
                 Dim Percentagem As Double = 0
 
 
