@@ -18,7 +18,7 @@ Partial Public Class FaltasService
     ''' </summary>
     Public Function DaTotalTemposEHorasFaltasAlunoAM_EF_TR_MT(IDMatricula As Integer, DataInicio As Date, DataFim As Date, DataSituacao As Date, IDDisciplinaParaConsulta As Integer, IDTurma As Integer, LAlunosModulos_EF_NF As Dictionary(Of Integer, List(Of Tuple(Of Integer, String, Date))), IncluirSumariosNormaisFCT As Boolean, FKSituacaoAB As Integer) As Tuple(Of Integer, TimeSpan)
         Dim DT As DataTable = New DataTable()
-        Dim DS2 As DataSet
+        Dim DSSumariosDisciplina As DataSet
         Dim SQL As String = ""
         Dim LIDSumarios As List(Of Date) = New List(Of Date)
         Dim TotalTemposTurma As Integer = -1
@@ -193,10 +193,10 @@ Partial Public Class FaltasService
             'CALCULE AQUI OS TEMPOS RELATIVAMENTE À DISCIPLINA'
             'os Tempos Maximos são a diferença entre a Pauta final e o tempo de módulos NF!
             DT = New DataTable()
-            DS2 = New DataSet()
-            ' Table 0 of DS2 holds only this subject's summaries, and GetTemposEHorasModuloNF
+            DSSumariosDisciplina = New DataSet()
+            ' Table 0 of DSSumariosDisciplina holds only this subject's summaries, and GetTemposEHorasModuloNF
             ' reads that table alone.
-            DS2.Tables.Add(New DataView(dtPautas, "FK_Disciplina = " & LIDsDisciplinasDistintas(i) & "", "", DataViewRowState.CurrentRows).ToTable())  'todos os dias de Pauta
+            DSSumariosDisciplina.Tables.Add(New DataView(dtPautas, "FK_Disciplina = " & LIDsDisciplinasDistintas(i) & "", "", DataViewRowState.CurrentRows).ToTable())  'todos os dias de Pauta
 
             ' The flags set below are never reset between subjects. One subject in situation 1
             ' anywhere in the list sends the final branch down the situation 1 path for the whole
@@ -255,7 +255,7 @@ Partial Public Class FaltasService
 
                     ' Periods and hours of NF modules after their start date are taken off the
                     ' summary totals.
-                    Dim TModNF = GetTemposEHorasModuloNF(IDMatricula, DS2, LAlunosModulos_EF_NF)
+                    Dim TModNF = GetTemposEHorasModuloNF(IDMatricula, DSSumariosDisciplina, LAlunosModulos_EF_NF)
                     TotalTempos -= TModNF.Item1
                     TotHoras -= TModNF.Item2
 
@@ -270,7 +270,7 @@ Partial Public Class FaltasService
                             TotHoras += UtilService.CalculaDiferencaEntreHoras(GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraInicio, "00:00"), GalmelioMais.Core.Extensions.Data.DataRows.Try(Linha, ProfessorSumario.Columns.HoraFim, "00:00"))
                         Next
 
-                        Dim TModNF = GetTemposEHorasModuloNF(IDMatricula, DS2, LAlunosModulos_EF_NF)
+                        Dim TModNF = GetTemposEHorasModuloNF(IDMatricula, DSSumariosDisciplina, LAlunosModulos_EF_NF)
                         TotalTempos -= TModNF.Item1
                         TotHoras -= TModNF.Item2
                     End If
@@ -327,31 +327,31 @@ Partial Public Class FaltasService
 
     ''' <summary>
     ''' compara Totais Tempos MODULOS FQ com os Números de tempos que o módulo sumariou FQ
-    ''' DS2 tem que pelo menos, ter uma tabela e o primeiro elemento do datatable que deve ser os tempos de Pauta!
+    ''' DSSumariosDisciplina tem que pelo menos, ter uma tabela e o primeiro elemento do datatable que deve ser os tempos de Pauta!
     ''' </summary>
-    ''' <param name="DS2">Linhas dos sumários (totais Aula ou Aula Milhagem) desse módulo
+    ''' <param name="DSSumariosDisciplina">Linhas dos sumários (totais Aula ou Aula Milhagem) desse módulo
     ''' coerência que tem que ter ajustinhos na alteração / delete / insert... quando é FQ estatisticas
     '''  ----- > demora a responder ao utilizador (Count modulos * Pauta para Aluno / disciplina)
     ''' </param>
-    Public Function GetTemposModuloNF(IDMatricula As Integer, DS2 As DataSet, LAlunosModulos_EF_NF As Dictionary(Of Integer, List(Of Tuple(Of Integer, String, Date)))) As Integer
+    Public Function GetTemposModuloNF(IDMatricula As Integer, DSSumariosDisciplina As DataSet, LAlunosModulos_EF_NF As Dictionary(Of Integer, List(Of Tuple(Of Integer, String, Date)))) As Integer
         ' Gives the same count as GetTemposEHorasModuloNF, without the hours.
-        Return GetTemposEHorasModuloNF(IDMatricula, DS2, LAlunosModulos_EF_NF).Item1
+        Return GetTemposEHorasModuloNF(IDMatricula, DSSumariosDisciplina, LAlunosModulos_EF_NF).Item1
     End Function
 
     ''' <summary>
-    ''' Counts summaries in DS2.Tables(0) that belong to one of the student's NF modules and fall
+    ''' Counts summaries in DSSumariosDisciplina.Tables(0) that belong to one of the student's NF modules and fall
     ''' strictly after that module's date (Item3). A summary on the module date is not counted, and
     ''' one on the next day is. Returns 0 periods and zero hours when the dictionary is Nothing,
-    ''' lacks IDMatricula, or DS2 has no table.
+    ''' lacks IDMatricula, or DSSumariosDisciplina has no table.
     ''' </summary>
-    Public Function GetTemposEHorasModuloNF(IDMatricula As Integer, DS2 As DataSet, LAlunosModulos_EF_NF As Dictionary(Of Integer, List(Of Tuple(Of Integer, String, Date)))) As Tuple(Of Integer, TimeSpan) 'total tempos - horas
+    Public Function GetTemposEHorasModuloNF(IDMatricula As Integer, DSSumariosDisciplina As DataSet, LAlunosModulos_EF_NF As Dictionary(Of Integer, List(Of Tuple(Of Integer, String, Date)))) As Tuple(Of Integer, TimeSpan) 'total tempos - horas
         Dim TotalTempos As Integer = 0
         Dim TotalHoras As TimeSpan = New TimeSpan(0, 0, 0)
 
         If (LAlunosModulos_EF_NF IsNot Nothing) AndAlso LAlunosModulos_EF_NF.ContainsKey(IDMatricula) Then
-            If (DS2 IsNot Nothing) Then
-                If (DS2.Tables.Count > 0) Then
-                    For Each LinhaSumario As DataRow In DS2.Tables(0).Rows
+            If (DSSumariosDisciplina IsNot Nothing) Then
+                If (DSSumariosDisciplina.Tables.Count > 0) Then
+                    For Each LinhaSumario As DataRow In DSSumariosDisciplina.Tables(0).Rows
                         Dim fkDistribuiçãoModulo = GalmelioMais.Core.Extensions.Data.DataRows.Try(LinhaSumario, "Fk_DistribuicaoModulo", 0)
                         ' A missing DataSumario becomes 1900-01-01, so such a row is counted only
                         ' if the module date is earlier still.
