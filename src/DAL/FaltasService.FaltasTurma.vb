@@ -28,8 +28,8 @@ Partial Public Class FaltasService
     ''' </summary>
     Public Function DaListaFaltasTurma_InovarAlunos(ByVal idTurma As Integer, DataInicio As Date, DataFim As Date, SoFaltasdoAnoLectivo As Boolean, IDEscola As Integer, OrdemNaturalModulos As Boolean) As List(Of DTOFaltasAlunoDisciplinaDiscriminado)
         Dim sc As New TurmaService
-        Dim dsFaltas As New DataTable
-        Dim dsModulos As New DataTable
+        Dim dtFaltas As New DataTable
+        Dim dtModulos As New DataTable
         Dim ListaFaltas As New List(Of DTOFaltasAlunoDisciplinaDiscriminado)
 
         Dim strQueryFaltas As String = SubSonic.DB.Select(Matricula.Columns.Pk_Matricula, Matricula.Columns.Fk_Aluno, LinhaMatriculaFaltum.Columns.Pk_LinhaMatriculaFalta, LinhaMatriculaFaltum.Columns.DataFalta, TempoTipoFaltum.Columns.Fk_TipoFalta, TempoTipoFaltum.TempoColumn.QualifiedName & " " & TempoTipoFaltum.Columns.Tempo, TempoTipoFaltum.Columns.Fk_MotivoJustificacaoFalta, MatrizCurricular.Columns.Fk_Disciplina,
@@ -130,34 +130,34 @@ Partial Public Class FaltasService
         ' Newest day first, then by period and start time. The result list keeps this order.
         strQueryFaltas = strQueryFaltas & "ORDER BY " & LinhaMatriculaFaltum.Columns.DataFalta & " DESC, " & TempoTipoFaltum.TempoColumn.QualifiedName & " ASC, " & TempoTipoFaltum.Columns.HoraInicio & " ASC"
 
-        dsFaltas = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strQueryFaltas, SQL.EmptyParam)
+        dtFaltas = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, strQueryFaltas, SQL.EmptyParam)
 
         Dim querySQL As String = strQuerySumarios & " UNION " & strQuerySumariosMistos
 
-        dsModulos = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, querySQL, SQL.EmptyParam)
+        dtModulos = SQL.Q(SubSonic.DataService.GetInstance("SubSonicProvider").DefaultConnectionString, querySQL, SQL.EmptyParam)
 
         ' The CAST column only reserves a slot that is filled here, so it must be writable first.
-        dsModulos.Columns.Item("DataNumerico").ReadOnly = False
-        For Each drSumarios As DataRow In dsModulos.Rows
+        dtModulos.Columns.Item("DataNumerico").ReadOnly = False
+        For Each drSumarios As DataRow In dtModulos.Rows
             ' DataTable.Select cannot compare these dates reliably as text, so both sides become
             ' the same ToSqlDate number. The CInt needs that value to be numeric. A missing date
             ' becomes 1900-01-01 and matches no real absence day.
             drSumarios("DataNumerico") = CInt(drSumarios.Try("DataSumario", #01/01/1900#).ToSqlDate)
         Next
-        dsModulos.AcceptChanges()
+        dtModulos.AcceptChanges()
 
-        Dim dicModuloPorFaltas As New Dictionary(Of Integer, List(Of Integer))
+        Dim dicTurnosPorMatriz As New Dictionary(Of Integer, List(Of Integer))
         ' Only summary keys actually linked to absences are looked up for joint lessons. Key 0
         ' means no linked summary, so it is dropped. The service is not called when the list is
         ' empty.
-        Dim lPKsSumarios As List(Of Integer) = dsFaltas.Distinct("FK_ProfessorSumario").ToList
+        Dim lPKsSumarios As List(Of Integer) = dtFaltas.Distinct("FK_ProfessorSumario").ToList
         Dim dicSumariosPorModuloConjunto As New Dictionary(Of Integer, List(Of Integer))
         lPKsSumarios.RemoveAll(Function(x) x = 0)
         If lPKsSumarios.Count > 0 Then
             dicSumariosPorModuloConjunto = (New ProfessorWebServise).GetListaIDsSumarioAulasConjuntas(lPKsSumarios)
         End If
 
-        For Each dr As DataRow In dsFaltas.Rows
+        For Each dr As DataRow In dtFaltas.Rows
             Dim tipoFalta As New TipoFaltum(CInt(dr("FK_TipoFalta")))
             Dim disc As New Disciplina(CInt(dr("FK_Disciplina")))
             Dim FKOftTurno As Integer = dr.Try("PK_OfertaTurno", 0)
@@ -165,7 +165,7 @@ Partial Public Class FaltasService
             ' shift, e.g. shift 57 gives the filter list "0,57".
             Dim lFKOftTurno As List(Of Integer) = {0, FKOftTurno}.ToList
             Dim IDSumario As Integer = dr.Try("Fk_ProfessorSumario", 0)
-            Dim pkModuloFalta As Integer = dr.Try("PK_MatrizCurricular", 0)
+            Dim pkMatrizFalta As Integer = dr.Try("PK_MatrizCurricular", 0)
             Dim IDComponenteFormacao As Integer = dr.Try("Fk_ComponenteFormacao", 0)
             Dim PKAluno As Integer = dr.Try("FK_Aluno", 0)
             Dim PKMatricula As Integer = dr.Try("PK_Matricula", 0)
@@ -184,17 +184,17 @@ Partial Public Class FaltasService
                 If dicSumariosPorModuloConjunto.ContainsKey(IDSumario) Then
                     ' For a joint lesson, any summary of the group may carry the module, not only
                     ' the one linked to the absence.
-                    drModulos = dsModulos.Select("Pk_ProfessorSumario IN " & UtilService.BuildIN(dicSumariosPorModuloConjunto(IDSumario), "") & "")
+                    drModulos = dtModulos.Select("Pk_ProfessorSumario IN " & UtilService.BuildIN(dicSumariosPorModuloConjunto(IDSumario), "") & "")
                 Else
-                    drModulos = dsModulos.Select("Pk_ProfessorSumario = " & IDSumario & "")
+                    drModulos = dtModulos.Select("Pk_ProfessorSumario = " & IDSumario & "")
                 End If
 
                 'Verifica se tem modulo correspondente
                 If drModulos.Length = 0 Then
-                    drModulos = dsModulos.Select("FK_Disciplina = " & disc.Pk_Disciplina & " AND Tempo = " & CInt(dr("Tempo")) & " AND DataNumerico = " & DataDaFaltaNumerico & " AND FK_OfertaTurno IN (" & lFKOftTurno.ToCsv & ") ")
+                    drModulos = dtModulos.Select("FK_Disciplina = " & disc.Pk_Disciplina & " AND Tempo = " & CInt(dr("Tempo")) & " AND DataNumerico = " & DataDaFaltaNumerico & " AND FK_OfertaTurno IN (" & lFKOftTurno.ToCsv & ") ")
                 End If
             Else
-                drModulos = dsModulos.Select("FK_Disciplina = " & disc.Pk_Disciplina & " AND Tempo = " & CInt(dr("Tempo")) & " AND DataNumerico = " & DataDaFaltaNumerico & " AND FK_OfertaTurno IN (" & lFKOftTurno.ToCsv & ") ")
+                drModulos = dtModulos.Select("FK_Disciplina = " & disc.Pk_Disciplina & " AND Tempo = " & CInt(dr("Tempo")) & " AND DataNumerico = " & DataDaFaltaNumerico & " AND FK_OfertaTurno IN (" & lFKOftTurno.ToCsv & ") ")
             End If
 
             For Each drow As DataRow In drModulos
@@ -221,24 +221,24 @@ Partial Public Class FaltasService
             If PKModulo = 0 Then
                 ' This map is filled once per curriculum matrix key. Later absences with the same
                 ' key reuse the first list built.
-                If Not dicModuloPorFaltas.ContainsKey(pkModuloFalta) Then
+                If Not dicTurnosPorMatriz.ContainsKey(pkMatrizFalta) Then
                     'Pequeno pormenor para poder usar esta funçao para disciplinas vindo da ficha ou boletim do aluno e da turma 
                     Dim lTurnos As New List(Of Integer)
                     ' In period mode the shifts come from the class's discipline offering.
                     ' Otherwise they come from the student's shifts across the course's years.
                     If SoFaltasdoAnoLectivo Then
-                        lTurnos = (New TurmaService).DaListaTurnosDisciplina(idTurma, pkModuloFalta)
+                        lTurnos = (New TurmaService).DaListaTurnosDisciplina(idTurma, pkMatrizFalta)
                     Else
                         Dim cursoTurma As New Turma(idTurma)
                         lTurnos = (New MatriculaService).getPKsOfertaTurno3AnosAluno(disc.Pk_Disciplina, PKAluno, cursoTurma.NumeroOfertaCurso)
                     End If
                     ' The shifts already tried (0 and the absence's own) are removed. Except also
                     ' drops duplicates.
-                    dicModuloPorFaltas.Add(pkModuloFalta, lTurnos.Except(lFKOftTurno).ToList)
+                    dicTurnosPorMatriz.Add(pkMatrizFalta, lTurnos.Except(lFKOftTurno).ToList)
                 End If
                 ' The outputs are passed ByRef and stay as they are (0 and empty) when no other
                 ' shift has a match.
-                CheckFaltasSemModulo(dsModulos, disc.Pk_Disciplina, dr.Try("Tempo", 0), DataDaFaltaNumerico, IDComponenteFormacao, dicModuloPorFaltas(pkModuloFalta), OrdemNaturalModulos, CodigoModulo, PKModulo, DescricaoModulo)
+                CheckFaltasSemModulo(dtModulos, disc.Pk_Disciplina, dr.Try("Tempo", 0), DataDaFaltaNumerico, IDComponenteFormacao, dicTurnosPorMatriz(pkMatrizFalta), OrdemNaturalModulos, CodigoModulo, PKModulo, DescricaoModulo)
             End If
 
             ' Tempo is passed twice, as a number and as text. Missing times become "00:00".
