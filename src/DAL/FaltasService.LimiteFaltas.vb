@@ -127,7 +127,7 @@ Namespace DAL
                 Dim PKOfertaCur As Integer = row.Try("Pk_OfertaCurricular", 0)
 
                 Dim CargaHorariaDisciplina As Double = row.Try(Of Double)("CargaHoraria", 0)
-                Dim IsFaltaComportamento As Integer = row.Try("Fk_ComponenteFormacao", 0)
+                Dim FKComponenteFormacao As Integer = row.Try("Fk_ComponenteFormacao", 0)
 
                 Dim IDDisciplina As Integer = row.Try("FK_Disciplina", 0)
 
@@ -159,7 +159,7 @@ Namespace DAL
                 ' for component 14 (other than discipline 323) when a course-wide entry exists,
                 ' even with a zero half limit. It counts absence types 1, 3 and 4; the second pass
                 ' counts only type 1.
-                If LimiteFaltasNaoInjustificadasMaisMeia <> 0 OrElse (LimiteFaltasInjustificadasMaisMeia <> 0 AndAlso IsFaltaComportamento = 14 AndAlso Not IDDisciplina = BriteRix.Disciplina.FCT AndAlso Not MaximoFaltasTurmaCurso Is Nothing) Then
+                If LimiteFaltasNaoInjustificadasMaisMeia <> 0 OrElse (LimiteFaltasInjustificadasMaisMeia <> 0 AndAlso FKComponenteFormacao = 14 AndAlso Not IDDisciplina = BriteRix.Disciplina.FCT AndAlso Not MaximoFaltasTurmaCurso Is Nothing) Then
                     ' Contar faltas INJUSTIFICADAS
                     DisciplinasCursoFaltasSQL = "SELECT " & Matricula.Columns.Fk_Aluno & " AS FKAluno, " & Tables.MatrizCurricular & "." & MatrizCurricular.Columns.Pk_MatrizCurricular & ", MAX(" & Tables.LinhaMatricula & "." & LinhaMatricula.Columns.Fk_Matricula & ") AS FK_Matricula, COUNT(" & Tables.TempoTipoFaltum & "." & TempoTipoFaltum.Columns.Pk_TempoTipoFalta & ") AS TotalFaltas, SUM(DATEDIFF(MI, case when (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraInicio & "))) <> 5) then '00:00' else " & TempoTipoFaltum.Columns.HoraInicio & " end, case when (len(RTRIM(LTRIM(" & TempoTipoFaltum.Columns.HoraTermo & "))) <> 5) then '00:00' else " & TempoTipoFaltum.Columns.HoraTermo & " end)) AS TotalFaltasMinutos "
                     DisciplinasCursoFaltasSQL &= "FROM M_LinhaMatriculaFalta INNER JOIN M_TempoTipoFalta ON M_LinhaMatriculaFalta.PK_LinhaMatriculaFalta = M_TempoTipoFalta.FK_LinhaMatriculaFalta INNER JOIN M_LinhaMatricula ON M_LinhaMatriculaFalta.FK_LinhaMatricula = M_LinhaMatricula.PK_LinhaMatricula INNER JOIN M_OfertaTurno ON M_LinhaMatricula.FK_OfertaTurno = M_OfertaTurno.PK_OfertaTurno INNER JOIN "
@@ -199,21 +199,21 @@ Namespace DAL
                             ' curricular matrix to be deducted.
                             Dim RowsFaltasRecuperadas() As DataRow = TotalFaltasPorTurmas.Select("IDMatricula IN " & UtilService.BuildIN(MatriculasPorAluno, "") & " AND IDMatriz = " & FK_MatrizCurricular & "")
 
-                            For Each RowFalatas As DataRow In RowsFaltasRecuperadas
-                                Dim PK_EstatutoAlunoMedidasCorrectivas As Integer = RowFalatas.Try("Pk_EstatutoAlunoMedidasCorrectivas", 0)
+                            For Each RowFaltas As DataRow In RowsFaltasRecuperadas
+                                Dim PK_EstatutoAlunoMedidasCorrectivas As Integer = RowFaltas.Try("Pk_EstatutoAlunoMedidasCorrectivas", 0)
                                 ' Recoveries whose measure or exam is in these lists are not
                                 ' deducted.
                                 If PK_EstatutoAlunoMedidasCorrectivas <> 0 AndAlso MedidasCorrectivasContaJ.Contains(PK_EstatutoAlunoMedidasCorrectivas) Then
                                     Continue For
                                 End If
 
-                                Dim PK_EstatutoAlunoProvasRecuperacao As Integer = RowFalatas.Try("Pk_EstatutoAlunoProvasRecuperacao", 0)
+                                Dim PK_EstatutoAlunoProvasRecuperacao As Integer = RowFaltas.Try("Pk_EstatutoAlunoProvasRecuperacao", 0)
                                 If PK_EstatutoAlunoProvasRecuperacao <> 0 AndAlso ProvasRecuperacaoContaJ.Contains(PK_EstatutoAlunoProvasRecuperacao) Then
                                     Continue For
                                 End If
 
-                                TotalFaltasPorMatriz += RowFalatas.Try("TotalFaltas", 0)
-                                TotalHorasFaltas += RowFalatas.Try(Of Double)("TotalHorasFaltas", 0)
+                                TotalFaltasPorMatriz += RowFaltas.Try("TotalFaltas", 0)
+                                TotalHorasFaltas += RowFaltas.Try(Of Double)("TotalHorasFaltas", 0)
                             Next
                         End If
 
@@ -232,7 +232,7 @@ Namespace DAL
                             ' For component 14 with a course-wide entry, the student's total goes
                             ' into the course accumulator instead of this subject's list. It is
                             ' checked only after all subjects are read.
-                            If IsFaltaComportamento = 14 AndAlso Not MaximoFaltasTurmaCurso Is Nothing Then
+                            If FKComponenteFormacao = 14 AndAlso Not MaximoFaltasTurmaCurso Is Nothing Then
 
                                 If Not DictFaltasDaME_DictAlunoTotalFaltas.ContainsKey(FKAluno) Then
                                     DictFaltasDaME_DictAlunoTotalFaltas.Add(FKAluno, TotalFaltasMinutos)
@@ -247,19 +247,19 @@ Namespace DAL
                                 End If
                             End If
                         Else
-                            Dim TotalFaltasaAluno As Integer = row2.Try("TotalFaltas", 0) - TotalFaltasPorMatriz
+                            Dim TotalFaltasAluno As Integer = row2.Try("TotalFaltas", 0) - TotalFaltasPorMatriz
 
-                            AtingiuLimiteDisciplina = TotalFaltasaAluno >= LimiteFaltasInjustificadasMaisMeia
+                            AtingiuLimiteDisciplina = TotalFaltasAluno >= LimiteFaltasInjustificadasMaisMeia
 
-                            If IsFaltaComportamento = 14 AndAlso Not MaximoFaltasTurmaCurso Is Nothing Then
+                            If FKComponenteFormacao = 14 AndAlso Not MaximoFaltasTurmaCurso Is Nothing Then
 
                                 If Not DictFaltasDaME_DictAlunoTotalFaltas.ContainsKey(FKAluno) Then
-                                    DictFaltasDaME_DictAlunoTotalFaltas.Add(FKAluno, TotalFaltasaAluno)
+                                    DictFaltasDaME_DictAlunoTotalFaltas.Add(FKAluno, TotalFaltasAluno)
                                 Else
-                                    DictFaltasDaME_DictAlunoTotalFaltas(FKAluno) += TotalFaltasaAluno
+                                    DictFaltasDaME_DictAlunoTotalFaltas(FKAluno) += TotalFaltasAluno
                                 End If
                             Else
-                                If TotalFaltasaAluno >= LimiteFaltasNaoInjustificadasMaisMeia Then
+                                If TotalFaltasAluno >= LimiteFaltasNaoInjustificadasMaisMeia Then
                                     ' Atingiu Limite de falt. para essa disciplina, verifica se ultrapassou a falta dobrada nessa disciplina
                                     ListaLimiteFaltas.Add(New DTOAlunoDisciplinasLimiteFaltas(FKAluno, AtingiuLimiteDisciplina, False)) ' LimiteFaltasNaoInjust.
                                 End If
@@ -306,21 +306,21 @@ Namespace DAL
 
                             Dim RowsFaltasRecuperadas() As DataRow = TotalFaltasPorTurmas.Select("IDMatricula IN " & UtilService.BuildIN(MatriculasPorAluno, "") & " AND IDMatriz = " & FK_MatrizCurricular & "")
 
-                            For Each RowFalatas As DataRow In RowsFaltasRecuperadas
-                                Dim PK_EstatutoAlunoMedidasCorrectivas As Integer = RowFalatas.Try("Pk_EstatutoAlunoMedidasCorrectivas", 0)
+                            For Each RowFaltas As DataRow In RowsFaltasRecuperadas
+                                Dim PK_EstatutoAlunoMedidasCorrectivas As Integer = RowFaltas.Try("Pk_EstatutoAlunoMedidasCorrectivas", 0)
                                 If PK_EstatutoAlunoMedidasCorrectivas <> 0 AndAlso MedidasCorrectivasContaJ.Contains(PK_EstatutoAlunoMedidasCorrectivas) Then
                                     Continue For
                                 End If
 
-                                Dim PK_EstatutoAlunoProvasRecuperacao As Integer = RowFalatas.Try("Pk_EstatutoAlunoProvasRecuperacao", 0)
+                                Dim PK_EstatutoAlunoProvasRecuperacao As Integer = RowFaltas.Try("Pk_EstatutoAlunoProvasRecuperacao", 0)
                                 If PK_EstatutoAlunoProvasRecuperacao <> 0 AndAlso ProvasRecuperacaoContaJ.Contains(PK_EstatutoAlunoProvasRecuperacao) Then
                                     Continue For
                                 End If
 
                                 ' This pass deducts the TotalFI column, where the first pass
                                 ' deducts TotalFaltas.
-                                TotalFaltasPorMatriz += RowFalatas.Try("TotalFI", 0)
-                                TotalHorasFaltas += RowFalatas.Try(Of Double)("TotalHorasFaltas", 0)
+                                TotalFaltasPorMatriz += RowFaltas.Try("TotalFI", 0)
+                                TotalHorasFaltas += RowFaltas.Try(Of Double)("TotalHorasFaltas", 0)
                             Next
                         End If
 
@@ -340,11 +340,11 @@ Namespace DAL
                                 ListaLimiteFaltas.Add(New DTOAlunoDisciplinasLimiteFaltas(FKAluno, False, AtingiuLimiteDisciplina)) ' LimiteFaltasInjust
                             End If
                         Else
-                            Dim TotalFaltasaAluno As Integer = row2.Try("TotalFaltas", 0) - TotalFaltasPorMatriz
+                            Dim TotalFaltasAluno As Integer = row2.Try("TotalFaltas", 0) - TotalFaltasPorMatriz
 
-                            AtingiuLimiteDisciplina = TotalFaltasaAluno >= LimiteFaltasInjustificadasMinusMeia
+                            AtingiuLimiteDisciplina = TotalFaltasAluno >= LimiteFaltasInjustificadasMinusMeia
 
-                            If TotalFaltasaAluno >= LimiteFaltasNaoInjustificadasMinusMeia Then
+                            If TotalFaltasAluno >= LimiteFaltasNaoInjustificadasMinusMeia Then
                                 ' Atingiu Limite de falt. para essa disciplina, verifica se ultrapassou a falta dobrada nessa disciplina
                                 ListaLimiteFaltas.Add(New DTOAlunoDisciplinasLimiteFaltas(FKAluno, False, AtingiuLimiteDisciplina)) ' LimiteFaltasInjust
                             End If
