@@ -366,8 +366,7 @@ Namespace DAL
                 Dim ListaLimiteFaltasCurso As New List(Of DTOAlunoDisciplinasLimiteFaltas)
                 ' Each student holds the sum, over all component-14 subjects, of either hours or
                 ' counts, depending on SumariosPorHoraInicioFim.
-                For Each KeyValue As Integer In DictFaltasDaME_DictAlunoTotalFaltas.Keys
-                    Dim IDAluno As Integer = KeyValue
+                For Each IDAluno As Integer In DictFaltasDaME_DictAlunoTotalFaltas.Keys
                     ' The exact half, as for a subject's MX rule above. The same for every student.
                     Dim LimiteFalt As Double = MaximoFaltasTurmaCurso.Maximo_Faltas / 2
 
