@@ -12,7 +12,7 @@ Namespace DAL
         ''' sharing its joint-lesson key.
         ''' </summary>
         Public Function GetLinhaMatriculasModulos_EF_NF(ByVal IDSumario As Integer, ByVal AulasConjuntas As Boolean) As List(Of String)
-            Dim TempResultados As New List(Of String)
+            Dim Resultado As New List(Of String)
             Dim ListaDistribuicaoModulos As New List(Of Integer)
 
             Dim ProfSumario As New ProfessorSumario(IDSumario)
@@ -62,9 +62,9 @@ Namespace DAL
                 End Select
                 ' The separator "#" is part of the result format. Callers split on it, so keep it
                 ' unchanged.
-                TempResultados.Add(Fk_LinhaMatricula & "#" & EFNF)
+                Resultado.Add(Fk_LinhaMatricula & "#" & EFNF)
             Next
-            Return TempResultados
+            Return Resultado
         End Function
 
         ''' <summary>
@@ -72,7 +72,7 @@ Namespace DAL
         ''' no lesson record. The module id is passed as a parameter.
         ''' </summary>
         Public Function GetLinhaMatriculasModulos_EF_NF_SemSumario(ByVal IDDistribuicaoModulo As Integer, ByVal DataSumario As Date) As List(Of String)
-            Dim TempResultados As New List(Of String)
+            Dim Resultado As New List(Of String)
 
             Dim SQLCommand = DB.Select(LinhaMatriculaModulo.Columns.Fk_LinhaMatricula, LinhaMatriculaModulo.Columns.Fk_SituacaoModulo, LinhaMatriculaModulo.Columns.DataSituacaoModulo).From(LinhaMatriculaModulo.Schema)
             Dim Condition = "WHERE (" & LinhaMatriculaModulo.Columns.Fk_DistribuicaoModulo & " = @IDDistribuicaoModulo) AND (" & LinhaMatriculaModulo.Columns.Fk_SituacaoModulo & " IN (4, 5)) "
@@ -90,9 +90,9 @@ Namespace DAL
                     Case 5
                         EFNF = "NF"
                 End Select
-                TempResultados.Add(Fk_LinhaMatricula & "#" & EFNF)
+                Resultado.Add(Fk_LinhaMatricula & "#" & EFNF)
             Next
-            Return TempResultados
+            Return Resultado
         End Function
         ''' <summary>
         ''' Returns the enrolment lines in the lesson's module(s) whose enrolment situation is not 1
@@ -221,7 +221,7 @@ Namespace DAL
                 Dim Fk_LinhaMatricula As Integer = Row.Try("FK_LinhaMatricula", 0)
                 Dim Tempo As Integer = Row.Try("Tempo", 0)
 
-                Dim FaltaAindaEstaPresente As Boolean = True
+                Dim FaltaContinuaApagada As Boolean = True
 
                 If VerificarSeExisteFalta Then
                     ' Both values are integers, so the filter needs no quoting. The date is
@@ -232,13 +232,13 @@ Namespace DAL
                         If DataFaltaExistente = DataFalta.Date Then
                             ' A current absence on the same line, period and day means it was
                             ' recorded again, so the deleted row is excluded.
-                            FaltaAindaEstaPresente = False
+                            FaltaContinuaApagada = False
                             Exit For
                         End If
                     Next
                 End If
 
-                If Not FaltaAindaEstaPresente Then
+                If Not FaltaContinuaApagada Then
                     Continue For
                 End If
 
