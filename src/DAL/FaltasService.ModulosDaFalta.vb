@@ -53,9 +53,9 @@ Namespace DAL
                                 InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn).
                                 BuildSqlStatement()
 
-                Dim cmd As New List(Of SqlClient.SqlParameter)
-                cmd.Add(Parameter("IDDisciplina", IDDisciplina))
-                cmd.Add(Parameter("IDComponenteFormacao", IDComponenteFormacao))
+                Dim Parametros As New List(Of SqlClient.SqlParameter)
+                Parametros.Add(Parameter("IDDisciplina", IDDisciplina))
+                Parametros.Add(Parameter("IDComponenteFormacao", IDComponenteFormacao))
 
 
                 SQL += "INNER JOIN " & Tables.LinhaMatriculaModulo & " ON " & Tables.LinhaMatricula & "." & LinhaMatricula.Columns.Pk_LinhaMatricula & " = " & Tables.LinhaMatriculaModulo & "." & LinhaMatriculaModulo.Columns.Fk_LinhaMatricula & " "
@@ -79,11 +79,11 @@ Namespace DAL
                 ' compares equal to "" here, so it behaves as empty.
                 If (HoraInicio <> "") AndAlso (HoraTermo <> "") Then
                     SQL += "AND (" & TempoTipoFaltum.HoraInicioColumn.QualifiedName & " = @HoraInicio) AND (" & TempoTipoFaltum.HoraTermoColumn.QualifiedName & " = @HoraTermo) "
-                    cmd.Add(Parameter("HoraInicio", HoraInicio))
-                    cmd.Add(Parameter("HoraTermo", HoraTermo))
+                    Parametros.Add(Parameter("HoraInicio", HoraInicio))
+                    Parametros.Add(Parameter("HoraTermo", HoraTermo))
                 ElseIf (TempoLetivo <> 0) Then
                     SQL += "AND (" & TempoTipoFaltum.TempoColumn.QualifiedName & " = @TempoLetivo) "
-                    cmd.Add(Parameter("TempoLetivo", TempoLetivo))
+                    Parametros.Add(Parameter("TempoLetivo", TempoLetivo))
                 End If
                 SQL += "GROUP BY " & LinhaMatriculaFaltum.Columns.DataFalta & ", " & DistribuicaoModulo.Columns.Fk_ModuloCurricular & ", " & Tables.TempoTipoFaltum & "." & TempoTipoFaltum.Columns.Tempo & ", " & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & ", " & TempoTipoFaltum.Fk_ProfessorSumarioColumn.QualifiedName & ", " & ProfessorSumario.SumarioAulasConjuntasColumn.QualifiedName & " "
                 ' UNION, not UNION ALL, removes duplicate rows over the four selected columns. A
@@ -125,9 +125,9 @@ Namespace DAL
                 End If
                 SQL += "GROUP BY " & LinhaMatriculaFaltum.Columns.DataFalta & ", " & DistribuicaoModulo.Columns.Fk_ModuloCurricular & ", " & Tables.TempoTipoFaltum & "." & TempoTipoFaltum.Columns.Tempo & ", " & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & ", " & TempoTipoFaltum.Fk_ProfessorSumarioColumn.QualifiedName & ", " & ProfessorSumario.SumarioAulasConjuntasColumn.QualifiedName & " "
 
-                ' @IDMatricula is passed here rather than in cmd and is used by both halves of the
+                ' @IDMatricula is passed here rather than in Parametros and is used by both halves of the
                 ' UNION.
-                DT = Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, Parameter("IDMatricula", IDMatricula), cmd.ToArray())
+                DT = Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, Parameter("IDMatricula", IDMatricula), Parametros.ToArray())
 
                 Dim ProcessadosAulasConjuntas As New List(Of String)
                 For Each Linha As DataRow In DT.Rows
@@ -176,9 +176,9 @@ Namespace DAL
 
                 ' The second command gets its own parameters, so without Clear the first pass's
                 ' names would be added a second time.
-                cmd.Clear()
-                cmd.Add(Parameter("IDDisciplina", IDDisciplina))
-                cmd.Add(Parameter("IDComponenteFormacao", IDComponenteFormacao))
+                Parametros.Clear()
+                Parametros.Add(Parameter("IDDisciplina", IDDisciplina))
+                Parametros.Add(Parameter("IDComponenteFormacao", IDComponenteFormacao))
 
 
                 SQL += "INNER JOIN " & Tables.LinhaMatriculaModulo & " ON " & Tables.LinhaMatricula & "." & LinhaMatricula.Columns.Pk_LinhaMatricula & " = " & Tables.LinhaMatriculaModulo & "." & LinhaMatriculaModulo.Columns.Fk_LinhaMatricula & " "
@@ -198,11 +198,11 @@ Namespace DAL
 
                 If (HoraInicio <> "") AndAlso (HoraTermo <> "") Then
                     SQL += "AND (" & TempoTipoFaltum.HoraInicioColumn.QualifiedName & " = @HoraInicio) AND (" & TempoTipoFaltum.HoraTermoColumn.QualifiedName & " = @HoraTermo) "
-                    cmd.Add(Parameter("HoraInicio", HoraInicio))
-                    cmd.Add(Parameter("HoraTermo", HoraTermo))
+                    Parametros.Add(Parameter("HoraInicio", HoraInicio))
+                    Parametros.Add(Parameter("HoraTermo", HoraTermo))
                 ElseIf (TempoLetivo <> 0) Then
                     SQL += "AND (" & TempoTipoFaltum.TempoColumn.QualifiedName & " = @TempoLetivo) "
-                    cmd.Add(Parameter("TempoLetivo", TempoLetivo))
+                    Parametros.Add(Parameter("TempoLetivo", TempoLetivo))
                 End If
 
                 SQL += "GROUP BY " & LinhaMatriculaFaltum.Columns.DataFalta & ", " & DistribuicaoModulo.Columns.Fk_ModuloCurricular & ",  " & Tables.TempoTipoFaltum & "." & TempoTipoFaltum.Columns.Tempo & ", " & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & ", " & TempoTipoFaltum.Fk_ProfessorSumarioColumn.QualifiedName & ", " & ProfessorSumario.SumarioAulasConjuntasColumn.QualifiedName & " "
@@ -235,7 +235,7 @@ Namespace DAL
                 End If
                 SQL += "GROUP BY " & LinhaMatriculaFaltum.Columns.DataFalta & ", " & DistribuicaoModulo.Columns.Fk_ModuloCurricular & ",  " & Tables.TempoTipoFaltum & "." & TempoTipoFaltum.Columns.Tempo & ", " & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & ", " & TempoTipoFaltum.Fk_ProfessorSumarioColumn.QualifiedName & ", " & ProfessorSumario.SumarioAulasConjuntasColumn.QualifiedName & " "
 
-                DT = Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, Parameter("IDMatricula", IDMatricula), cmd.ToArray())
+                DT = Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, SQL, Parameter("IDMatricula", IDMatricula), Parametros.ToArray())
 
                 ' The joint-lesson keys start empty for the second pass, so dedup applies within
                 ' each pass, not across them.
