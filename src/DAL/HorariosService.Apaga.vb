@@ -124,18 +124,18 @@ Partial Public Class HorariosService
                                       Utilizador As String)
 
         Dim LogsHorario As New LogHorarioService(Utilizador, IP)
-        Dim idHorarioDatias As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
+        Dim idHorarioDatas As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
                                                                         Where(HorarioData.Columns.Fk_Turma).IsEqualTo(idTurma).
                                                                         And(HorarioData.Columns.Data).IsGreaterThanOrEqualTo(dataInicio).
                                                                         And(HorarioData.Columns.Data).IsLessThanOrEqualTo(dataFim).ExecuteDataSet.Tables(0)), HorarioData.Columns.Pk_HorarioDatas)
 
-        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatias, UtilService.GetSumariosPorHoraInicioFim).ToList()
+        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatas, UtilService.GetSumariosPorHoraInicioFim).ToList()
         Dim first As HorarioGalmelioAlunosParaLogs = toLog.FirstOrDefault()
         Dim ElementToLOG As LogHorarioItem = LogHorarioService.GetLogInfo(first, idTurma, 0, 0, dataInicio, dataFim)
 
         LogsHorario.SetLog("APAGOU HORARIO A PARTIR DE", toLog, "Apagou PKTurma: " & idTurma & " de " & dataInicio.ToShortDateString & " ate " & dataFim.ToShortDateString & "", ElementToLOG.AnoTurma, ElementToLOG.Turma, , , ElementToLOG.DataInicio, ElementToLOG.DataTermo, ElementToLOG.Aplicacao)
 
-        ApagaDoHorario(idHorarioDatias, Utilizador)
+        ApagaDoHorario(idHorarioDatas, Utilizador)
     End Sub
     ''' <summary>
     ''' Same as the overload above, also restricted to one shift offer. The log description does not
@@ -149,20 +149,20 @@ Partial Public Class HorariosService
                                       Utilizador As String)
 
         Dim LogsHorario As New LogHorarioService(Utilizador, IP)
-        Dim idHorarioDatias As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
+        Dim idHorarioDatas As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
                                                                         Where(HorarioData.Columns.Fk_Turma).IsEqualTo(idTurma).
                                                                         And(HorarioData.Columns.Data).IsGreaterThanOrEqualTo(dataInicio).
                                                                         And(HorarioData.Columns.Data).IsLessThanOrEqualTo(dataFim).
                                                                         And(HorarioData.Columns.Fk_OfertaTurno).IsEqualTo(idOfertaturno).ExecuteDataSet.Tables(0)), HorarioData.Columns.Pk_HorarioDatas)
 
-        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatias, UtilService.GetSumariosPorHoraInicioFim).ToList()
+        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatas, UtilService.GetSumariosPorHoraInicioFim).ToList()
         Dim first As HorarioGalmelioAlunosParaLogs = toLog.FirstOrDefault()
         Dim ElementToLOG As LogHorarioItem = LogHorarioService.GetLogInfo(first, idTurma, 0, 0, dataInicio, dataFim)
 
         LogsHorario.SetLog("APAGOU HORARIO A PARTIR DE", toLog, "Apagou PKTurma: " & idTurma & " de " & dataInicio.ToShortDateString & " ate " & dataFim.ToShortDateString & "", ElementToLOG.AnoTurma, ElementToLOG.Turma, , , ElementToLOG.DataInicio, ElementToLOG.DataTermo, ElementToLOG.Aplicacao)
 
 
-        ApagaDoHorario(idHorarioDatias, Utilizador)
+        ApagaDoHorario(idHorarioDatas, Utilizador)
     End Sub
 
     Public Sub ApagaRegistosNoIntervaloSemanasAlternadas(dataInicio As Date, _
@@ -173,7 +173,7 @@ Partial Public Class HorariosService
 
         Dim SemanaImpar As Boolean = False
         Dim LogsHorario As New LogHorarioService(Utilizador, IP)
-        Dim idHorarioDatias As New List(Of Integer)
+        Dim idHorarioDatas As New List(Of Integer)
 
         ' If dataFim is before dataInicio the count is negative and the loop does not run. Nothing
         ' is deleted, but the log entry below is still written.
@@ -192,18 +192,18 @@ Partial Public Class HorariosService
                 Continue For
             End If
 
-            idHorarioDatias.AddRange(DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
+            idHorarioDatas.AddRange(DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
                                             Where(HorarioData.Columns.Fk_Turma).IsEqualTo(idTurma).
                                             And(HorarioData.Columns.Data).IsEqualTo(data).ExecuteDataSet.Tables(0)), HorarioData.Columns.Pk_HorarioDatas))
         Next
 
-        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatias, UtilService.GetSumariosPorHoraInicioFim).ToList()
+        Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatas, UtilService.GetSumariosPorHoraInicioFim).ToList()
         Dim first As HorarioGalmelioAlunosParaLogs = toLog.FirstOrDefault()
         Dim ElementToLOG As LogHorarioItem = LogHorarioService.GetLogInfo(first, idTurma, 0, 0, dataInicio, dataFim)
 
         LogsHorario.SetLog("APAGOU HORARIO SEMANAS ALTERNADAS", toLog, "Apagou PKTurma: " & idTurma & " de " & dataInicio.ToShortDateString & " ate " & dataFim.ToShortDateString & "", ElementToLOG.AnoTurma, ElementToLOG.Turma, , , ElementToLOG.DataInicio, ElementToLOG.DataTermo, ElementToLOG.Aplicacao)
 
-        ApagaDoHorario(idHorarioDatias, Utilizador)
+        ApagaDoHorario(idHorarioDatas, Utilizador)
     End Sub
 
     Public Sub ApagaRegistoDia(data As Date, _
@@ -215,20 +215,20 @@ Partial Public Class HorariosService
 
 
         Dim LogsHorario As New LogHorarioService(Utilizador, IP)
-        Dim idHorarioDatias As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
+        Dim idHorarioDatas As List(Of Integer) = DataTables.Distinct((From pk In DB.Select(HorarioData.Columns.Pk_HorarioDatas).From(HorarioData.Schema).
                                                                         Where(HorarioData.Columns.Fk_Turma).IsEqualTo(idTurma).
                                                                         And(HorarioData.Columns.Data).IsEqualTo(data).ExecuteDataSet.Tables(0)), HorarioData.Columns.Pk_HorarioDatas)
 
         ' Unlike the range deletions, nothing is logged when the day has no slots.
-        If idHorarioDatias.Any() Then
+        If idHorarioDatas.Any() Then
 
-            Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatias, UtilService.GetSumariosPorHoraInicioFim).ToList()
+            Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idHorarioDatas, UtilService.GetSumariosPorHoraInicioFim).ToList()
             Dim first As HorarioGalmelioAlunosParaLogs = toLog.FirstOrDefault()
             Dim ElementToLOG As LogHorarioItem = LogHorarioService.GetLogInfo(first, idTurma, 0, 0, data, data)
 
             LogsHorario.SetLog("APAGOU HORÁRIOS DIA", toLog, "Apagou Horário do dia (" & data.ToShortDateString & ") da Turma (" & idTurma & ")", ElementToLOG.AnoTurma, ElementToLOG.Turma, , , ElementToLOG.DataInicio, ElementToLOG.DataTermo, ElementToLOG.Aplicacao)
 
-            ApagaDoHorario(idHorarioDatias, Utilizador)
+            ApagaDoHorario(idHorarioDatas, Utilizador)
         End If
     End Sub
     Public Sub ApagaRegistoDiaDaSemana( _
@@ -247,9 +247,9 @@ Partial Public Class HorariosService
         ' weekday are affected.
         Dim diaDaSemana As DayOfWeek = dataInicio.DayOfWeek
 
-        Dim idHorarioDatias As New List(Of Integer)
+        Dim idHorarioDatas As New List(Of Integer)
 
-        Dim sum As Boolean = UtilService.GetSumariosPorHoraInicioFim()
+        Dim SumariosPorHoraInicioFim As Boolean = UtilService.GetSumariosPorHoraInicioFim()
 
         Dim ElementToLOG As LogHorarioItem = LogHorarioService.GetLogInfo(Nothing, idTurma, 0, 0, dataInicio, dataFim)
 
@@ -261,7 +261,7 @@ Partial Public Class HorariosService
                                                                         Where(HorarioData.Columns.Fk_Turma).IsEqualTo(idTurma).
                                                                         And(HorarioData.Columns.Data).IsEqualTo(data).ExecuteDataSet.Tables(0)), HorarioData.Columns.Pk_HorarioDatas)
 
-                Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idAdicionar, sum).ToList()
+                Dim toLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(idAdicionar, SumariosPorHoraInicioFim).ToList()
                 Dim first As HorarioGalmelioAlunosParaLogs = toLog.FirstOrDefault()
 
                 ' Days with no slots still get a log entry, using the class-level info computed
@@ -270,11 +270,11 @@ Partial Public Class HorariosService
 
                 LogsHorario.SetLog("APAGOU HORÁRIOS DIA", toLog, "Apagou Horário do dia (" & data.ToShortDateString & ") da Turma (" & idTurma & ")", ElementToLOG_Day.AnoTurma, ElementToLOG_Day.Turma, , , data, data, ElementToLOG_Day.Aplicacao)
 
-                idHorarioDatias.AddRange(idAdicionar)
+                idHorarioDatas.AddRange(idAdicionar)
             End If
         Next
         ' All matching days are deleted together, after every per-day log entry has been written.
-        ApagaDoHorario(idHorarioDatias, Utilizador)
+        ApagaDoHorario(idHorarioDatas, Utilizador)
     End Sub
 
 
