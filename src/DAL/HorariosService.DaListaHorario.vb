@@ -40,7 +40,7 @@ Namespace DAL
       AnoLectivoService.CheckTurmaTemGrelhaTempos_PeloAno(AnoLectivo, idTurma, "HorarioService » DaListaHorario")
 
       'caso aja alguma turma com multiplas disciplinas associadas já espera que seja lectivo apenas no fim-feira (
-      Dim ss = "SELECT " & OfertaTurno.Columns.Fk_OfertaCurricular & " " &
+      Dim sqlOfertasVariosTurnos = "SELECT " & OfertaTurno.Columns.Fk_OfertaCurricular & " " &
                 "FROM " & Tables.OfertaTurno & " INNER JOIN " &
                 Tables.OfertaCurricular & " ON " &
                 Tables.OfertaTurno & "." & OfertaTurno.Columns.Fk_OfertaCurricular & " = " &
@@ -52,7 +52,7 @@ Namespace DAL
       ' Curricular offers of this class that have more than one shift. Their subject code is
       ' always suffixed with the shift number, even when only one of their shifts appears this
       ' week.
-      Dim dt As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, ss, SQL.Parameter("idTurma", idTurma))
+      Dim dt As DataTable = SQL.Q(DataService.GetInstance("SubSonicProvider").DefaultConnectionString, sqlOfertasVariosTurnos, SQL.Parameter("idTurma", idTurma))
 
       Dim idOfertasNaoTurma As New List(Of Integer)
 
@@ -151,18 +151,18 @@ Namespace DAL
       For i As Integer = 0 To 5
         Dim iData = datas.Item(i)
 
-        For tmp As Integer = 1 To Numero_Max_Tempos
+        For numeroTempo As Integer = 1 To Numero_Max_Tempos
 
           Dim tempoL = TemposLectivos.FirstOrDefault(
             Function(t)
-              Return t.Tempo = tmp
+              Return t.Tempo = numeroTempo
             End Function)
 
           Dim selecionado As DataRow()
 
-          ' In this mode a cell matches when its start and end times equal those of tempo tmp and
+          ' In this mode a cell matches when its start and end times equal those of tempo numeroTempo and
           ' its TempoLectivo is 1. In the other mode TempoLectivo holds the tempo number itself.
-          ' tempoL is Nothing when no tempo tmp is defined.
+          ' tempoL is Nothing when no tempo numeroTempo is defined.
           If SumariosPorHoraInicioFim AndAlso tempoL Is Nothing Then
 
             selecionado = New DataRow() {}
@@ -181,7 +181,7 @@ Namespace DAL
           Else
 
             selecionado = DaHorariosPorDatas.Tables(0).Select(
-              (HorarioData.Columns.TempoLectivo & " = " & tmp) & " AND " & (HorarioData.Columns.Data & " = #" & iData.Month & "/" & iData.Day & "/" & iData.Year & "#"))
+              (HorarioData.Columns.TempoLectivo & " = " & numeroTempo) & " AND " & (HorarioData.Columns.Data & " = #" & iData.Month & "/" & iData.Day & "/" & iData.Year & "#"))
 
           End If
 
@@ -191,7 +191,7 @@ Namespace DAL
           If selecionado.Count = 0 Then
 
             Dim horarioSemanal As New DTOHorarioSemanal
-            Dim chave2 = tmp
+            Dim chave2 = numeroTempo
             If Not horarios.ContainsKey(chave2) Then horarios(chave2) = New DTOHorarioSemanal
             horarioSemanal = horarios(chave2)
             horarioSemanal.Tempo = chave2
@@ -228,7 +228,7 @@ Namespace DAL
             For Each r In selecionado
 
               Dim horarioSemanal As New DTOHorarioSemanal
-              Dim chave2 = tmp
+              Dim chave2 = numeroTempo
               If Not horarios.ContainsKey(chave2) Then horarios(chave2) = New DTOHorarioSemanal
               horarioSemanal = horarios(chave2)
               horarioSemanal.Tempo = chave2
