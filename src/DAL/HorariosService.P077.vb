@@ -131,8 +131,7 @@ Namespace DAL
                         str += vbCrLf & DictNomesReduzidosProfessores(FkProfessor)
                     End If
                     LEmps.Add(str)
-                    Dim str2 = LSep2(1)
-                    LSalas.Add(str2)
+                    LSalas.Add(LSep2(1))
                 Next
 
                 ' Several lessons in the same cell are stacked one per line, and their rooms are
@@ -314,8 +313,7 @@ Namespace DAL
                             str += vbCrLf & DictNomesReduzidosProfessores(FkProfessor)
                         End If
                         LEmps.Add(str)
-                        Dim str2 = LSep2(1)
-                        LSalas.Add(str2)
+                        LSalas.Add(LSep2(1))
                     Next
 
                     DTOut.Rows(kvp.Key.Item2)(NomeCelula) = String.Join(vbCrLf, LEmps)
