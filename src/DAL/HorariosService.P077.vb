@@ -218,7 +218,7 @@ Namespace DAL
             Dim Ps As New ProfessorService
             For Each r As DTODisciplinasTurma In TS.DaListaDisciplinasTurma(FKTurma, 0, False)
 
-                Dim CorrectProgramText As String = ""
+                Dim NomesProfessores As String = ""
                 Dim LEntidadProfessor As New List(Of Integer)
                 ' Subject 323 gets no row here, so it never appears in any student's subject list.
                 If r.Pk_Disciplina = BriteRix.Disciplina.FCT Then
@@ -230,17 +230,17 @@ Namespace DAL
                     For Each p As DTOProfessoresDaDisciplina In LProfessores
                         If p.Activo Then
                             If Not LEntidadProfessor.Contains(p.FK_Professor) Then
-                                If Trim(CorrectProgramText) = "" Then
-                                    CorrectProgramText = p._NomeReduzido
+                                If Trim(NomesProfessores) = "" Then
+                                    NomesProfessores = p._NomeReduzido
                                 Else
-                                    CorrectProgramText += "; " & p._NomeReduzido
+                                    NomesProfessores += "; " & p._NomeReduzido
                                 End If
                             End If
                             LEntidadProfessor.Add(p.FK_Professor)
                         End If
                     Next
 
-                    DT.Rows.Add(r.NomeExtenso, CorrectProgramText, r.Pk_OfertaCurricular)
+                    DT.Rows.Add(r.NomeExtenso, NomesProfessores, r.Pk_OfertaCurricular)
                 End If
             Next
             DT.AcceptChanges()
