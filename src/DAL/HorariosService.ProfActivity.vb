@@ -45,18 +45,18 @@ Namespace DAL
 
             ' Only log rows for idProfessor are kept. lRefLog is Nothing when none remain, and
             ' GetLogInfo then gets only the explicit ids.
-            Dim ll As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios, UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
-            Dim lRefLog = ll.FirstOrDefault
+            Dim horariosParaLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios, UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
+            Dim lRefLog = horariosParaLog.FirstOrDefault
 
-            Dim strLogInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
+            Dim logInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
 
             LogServ.SetLog("APAGOU HORÁRIOS PROFESSOR",
-                                      ll,
+                                      horariosParaLog,
                                       $"Suspendeu a actividade do professor ({idProfessor}), da turma ({idTurma}) e turno ({idOfertaTurno}) no intervalo de {dataInicio.To_ddmmyyyy_ZeroPadded} até {dataFim.To_ddmmyyyy_ZeroPadded}",
-                                      strLogInfo.AnoTurma,
-                                      strLogInfo.Turma,
-                                      strLogInfo.Disciplina, strLogInfo.Professor,
-                                      strLogInfo.DataInicio, strLogInfo.DataTermo, strLogInfo.Aplicacao)
+                                      logInfo.AnoTurma,
+                                      logInfo.Turma,
+                                      logInfo.Disciplina, logInfo.Professor,
+                                      logInfo.DataInicio, logInfo.DataTermo, logInfo.Aplicacao)
 
             ' Only the teacher's link is removed. Slots left with no teacher are kept, unlike in
             ' Del_ProfActivity, which deletes them.
@@ -125,18 +125,18 @@ Namespace DAL
             ' The log lists only slots deleted entirely; removing the link from shared slots is
             ' not logged. It is built before ApagaDoHorario runs, from the PKs it is about to
             ' delete.
-            Dim ll As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios.Except(LPKsHorariosComMultiplosProfessores), UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
-            Dim lRefLog = ll.FirstOrDefault
+            Dim horariosParaLog As List(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKsHorarios.Except(LPKsHorariosComMultiplosProfessores), UtilService.GetSumariosPorHoraInicioFim, False).Where(Function(s) s.FK_Professor = idProfessor).ToList
+            Dim lRefLog = horariosParaLog.FirstOrDefault
 
-            Dim strLogInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
+            Dim logInfo = LogHorarioService.GetLogInfo(lRefLog, idTurma, idDisciplina, idProfessor, dataInicio, dataFim)
 
             LogServ.SetLog("APAGOU HORÁRIOS PROFESSOR",
-                                   ll,
+                                   horariosParaLog,
                                     $"Apagou horário do professor ({idProfessor}), da turma ({idTurma}) e turno {UtilService.BuildIN(lOfertaTurnos, "")} no intervalo de {dataInicio.To_ddmmyyyy_ZeroPadded} até {dataFim.To_ddmmyyyy_ZeroPadded}",
-                                     strLogInfo.AnoTurma,
-                                     strLogInfo.Turma,
-                                     strLogInfo.Disciplina, strLogInfo.Professor,
-                                     strLogInfo.DataInicio, strLogInfo.DataTermo, strLogInfo.Aplicacao)
+                                     logInfo.AnoTurma,
+                                     logInfo.Turma,
+                                     logInfo.Disciplina, logInfo.Professor,
+                                     logInfo.DataInicio, logInfo.DataTermo, logInfo.Aplicacao)
 
 
             'Se for o ultimo professor apaga o horario, caso contrário apaga so a ligação do professor 
@@ -156,20 +156,20 @@ Namespace DAL
 
             Dim LogServ As New LogHorarioService(user, ip)
 
-            Dim ll As IEnumerable(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKs, False, False)
+            Dim horariosParaLog As IEnumerable(Of HorarioGalmelioAlunosParaLogs) = DaHorariosPelosPKsParaLogs(LPKs, False, False)
 
             ' Groups the log rows by slot PK. Each group gives one log entry and one delete, and
             ' its first row is the reference for the delete. Lookup groups are never empty, so
             ' lRefLog is always set.
-            Dim ll_agrupados = ll.ToLookup(Function(x) x.PKHorario)
-            For Each item In ll_agrupados
-                Dim horariosDoEvento = ll_agrupados(item.Key)
+            Dim horariosParaLogPorPK = horariosParaLog.ToLookup(Function(x) x.PKHorario)
+            For Each item In horariosParaLogPorPK
+                Dim horariosDoEvento = horariosParaLogPorPK(item.Key)
                 Dim lRefLog = horariosDoEvento.FirstOrDefault
 
-                Dim strLogInfo = LogHorarioService.GetLogInfo(lRefLog, 0, 0, 0, dataInicio, dataFim)
+                Dim logInfo = LogHorarioService.GetLogInfo(lRefLog, 0, 0, 0, dataInicio, dataFim)
 
                 ' Each group is logged before its delete, while its rows still exist.
-                LogServ.SetLog("APAGOU HORARIO EVENTO ENTRE DATAS", horariosDoEvento.ToList, "Apagou eventos do pkHorario:" & lRefLog.PKHorario & " entre dias " & dataInicio.To_ddmmyyyy_ZeroPadded & " e " & dataFim.To_ddmmyyyy_ZeroPadded & "", strLogInfo.AnoTurma, strLogInfo.Turma, strLogInfo.Disciplina, strLogInfo.Professor, strLogInfo.DataInicio, strLogInfo.DataTermo, strLogInfo.Aplicacao)
+                LogServ.SetLog("APAGOU HORARIO EVENTO ENTRE DATAS", horariosDoEvento.ToList, "Apagou eventos do pkHorario:" & lRefLog.PKHorario & " entre dias " & dataInicio.To_ddmmyyyy_ZeroPadded & " e " & dataFim.To_ddmmyyyy_ZeroPadded & "", logInfo.AnoTurma, logInfo.Turma, logInfo.Disciplina, logInfo.Professor, logInfo.DataInicio, logInfo.DataTermo, logInfo.Aplicacao)
 
                 ' Deletes every HorarioData row in the range that repeats the reference slot: same
                 ' class, curricular offer, lesson period, shift, start and end time, and weekday.
@@ -308,13 +308,13 @@ Namespace DAL
         Public Function checkHorarioNoTurno(ByVal IDOfertaCurricular As Integer, ByVal Turno As Integer) As Boolean
 
             Dim MatOferServ As New MatriculaService
-            Dim OfertaTurno As Integer = MatOferServ.DaIdOfertaTurno(IDOfertaCurricular, Turno)
+            Dim IDOfertaTurno As Integer = MatOferServ.DaIdOfertaTurno(IDOfertaCurricular, Turno)
 
             ' Slots stored with shift 0 also count as being in the shift.
             Dim ds As DataSet = DB.Select(HorarioData.Columns.Pk_HorarioDatas) _
                     .From(HorarioData.Schema) _
                     .Where(HorarioData.Columns.Fk_OfertaCurricular).IsEqualTo(IDOfertaCurricular) _
-                    .And(HorarioData.Columns.Fk_OfertaTurno).In(New Object() {0, OfertaTurno}) _
+                    .And(HorarioData.Columns.Fk_OfertaTurno).In(New Object() {0, IDOfertaTurno}) _
                     .ExecuteDataSet()
 
             If ds.Tables(0).Rows.Count <> 0 Then
