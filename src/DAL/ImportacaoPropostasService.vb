@@ -72,8 +72,8 @@ Public Class ImportacaoPropostasService
 
                 If (FKImportacao > 0) Then
                     'guarda log
-                    Dim objLog2 As New LogService
-                    objLog2.SaveLog("ALTEROU DATA DA REUNIAO AVALIACAO - PROPOSTAS", EnderecoIP, "Alerou a data de '" & DataReuniaoAntiga.ToShortDateString & "' para '" & DataReuniao.ToShortDateString & "' da turma PK:" & FKTurma & "", "", Nothing, UtilizadorLOG, FKImportacao)
+                    Dim objLog As New LogService
+                    objLog.SaveLog("ALTEROU DATA DA REUNIAO AVALIACAO - PROPOSTAS", EnderecoIP, "Alerou a data de '" & DataReuniaoAntiga.ToShortDateString & "' para '" & DataReuniao.ToShortDateString & "' da turma PK:" & FKTurma & "", "", Nothing, UtilizadorLOG, FKImportacao)
 
 
                     Dim SQL As String = "SELECT " & LinhaMatriculaModulo.Pk_LinhaMatriculaModuloColumn.QualifiedName & " "
@@ -86,21 +86,21 @@ Public Class ImportacaoPropostasService
                     For Each row As DataRow In dt.Rows
 
                         Dim PKLinhaModulo As Integer = row.Try("Pk_LinhaMatriculaModulo", 0)
-                        Dim objItem2 As New LinhaMatriculaModulo(PKLinhaModulo)
-                        If (objItem2.IsNew) Then
+                        Dim objItemModulo As New LinhaMatriculaModulo(PKLinhaModulo)
+                        If (objItemModulo.IsNew) Then
                             Continue For
                         Else
 
                             ' Only grades still dated on the old meeting date move. A grade that
                             ' was given a different date keeps it. Comparing with .Date ignores
                             ' any time part.
-                            If (objItem2.DataNota.Date <> DataReuniaoAntiga.Date) Then
+                            If (objItemModulo.DataNota.Date <> DataReuniaoAntiga.Date) Then
                                 Continue For
                             Else
-                                objItem2.DataNota = DataReuniao.Date
+                                objItemModulo.DataNota = DataReuniao.Date
                                 ' The user name is cut to 50 characters only here. The other saves
                                 ' pass it whole.
-                                objItem2.Save(Left(UtilizadorLOG, 50))
+                                objItemModulo.Save(Left(UtilizadorLOG, 50))
 
                             End If
 
