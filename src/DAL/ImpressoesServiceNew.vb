@@ -100,7 +100,7 @@ Partial Public Class ImpressoesServiceNew
             Pk_LinhaMatricula = CInt(_row("PK_LinhaMatricula"))
 
             ' Variaveis Auxiliares
-            Dim ValoresMinutos As New List(Of String)
+            Dim CodigosModulos As New List(Of String)
             Dim ValoresAvaliacao As New List(Of String)
             Dim ExisteNota As Boolean = False
 
@@ -129,7 +129,7 @@ Partial Public Class ImpressoesServiceNew
                 'Aproveitamento da Matricula no Modulo
                 If CDate(drv("DataNota")) >= DataInicio And CDate(drv("DataNota")) <= DataFim Then
                     ValoresAvaliacao.Add(drv("Nota"))
-                    ValoresMinutos.Add(codigoAula)
+                    CodigosModulos.Add(codigoAula)
                     ExisteNota = True
                 End If
             Next
@@ -143,8 +143,8 @@ Partial Public Class ImpressoesServiceNew
             _novaLinha.Add(_row("NomeExtenso"))
 
             For i = 1 To 26
-                If ValoresMinutos.Count >= i Then
-                    _novaLinha.Add(ValoresMinutos(i - 1))
+                If CodigosModulos.Count >= i Then
+                    _novaLinha.Add(CodigosModulos(i - 1))
                 Else
                     _novaLinha.Add("")
                 End If
