@@ -231,7 +231,7 @@ Partial Public Class FaltasService
             DatasMatriculaInicioCurso = New MatriculaServiceNew().GetLinhaMatricModuloComDataMatricula(ListaLinhasMatric)
             DatasMatriculaInicioCursoAno = New MatriculaServiceNew().GetDataMatriculaAlunos(New List(Of Integer) From {FKAluno}, FKTurma)
         Else
-            DatasMatriculaInicioCurso = New MatriculaService().GetDataMatriculaInicioCurso(LogicaTurma.NumeroOfertaCurso, LogicaTurma.Fk_Ano = 14)
+            DatasMatriculaInicioCurso = New MatriculaService().GetDataMatriculaInicioCurso(LogicaTurma.NumeroOfertaCurso, LogicaTurma.Fk_Ano = Ano._10ºAno)
         End If
 
         Dim TabelaModulos As DataSet = DB.Select(LinhaMatriculaModulo.Columns.Pk_LinhaMatriculaModulo,

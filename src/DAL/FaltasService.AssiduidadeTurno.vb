@@ -160,7 +160,7 @@ Namespace DAL
                 DictDataInicioMatriculaAnoLetivo = New MatriculaServiceNew().GetLinhaMatricModuloComDataMatricula(ListaPKLMatricModulo)
                 DictDataInicioMatriculaAno = New MatriculaServiceNew().GetDataMatriculaAlunos(lsPKAlunos, FKTurma)
             Else
-                DictDataInicioMatriculaAnoLetivo = New MatriculaService().GetDataMatriculaInicioCurso(Turma.NumeroOfertaCurso, Turma.Fk_Ano = 14)
+                DictDataInicioMatriculaAnoLetivo = New MatriculaService().GetDataMatriculaInicioCurso(Turma.NumeroOfertaCurso, Turma.Fk_Ano = Ano._10ºAno)
             End If
 
 

@@ -57,7 +57,7 @@ Namespace DAL
                             Continue For
                         End If
                         EFNF = "EF"
-                    Case 5
+                    Case TipoSituacaoClassificacao.NaoConsiderada
                         EFNF = "NF"
                 End Select
                 ' The separator "#" is part of the result format. Callers split on it, so keep it
@@ -87,7 +87,7 @@ Namespace DAL
                             Continue For
                         End If
                         EFNF = "EF"
-                    Case 5
+                    Case TipoSituacaoClassificacao.NaoConsiderada
                         EFNF = "NF"
                 End Select
                 Resultado.Add(Fk_LinhaMatricula & "#" & EFNF)

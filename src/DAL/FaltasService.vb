@@ -278,7 +278,7 @@ Partial Public Class FaltasService
                 Dim dataTerminoAluno As Date = DateAdd(DateInterval.Day, -1, drTmp.Try("DataMatricula", New Date(1900, 1, 1))).Date
                 ' For inactive enrolments in classes with Fk_Ano above 14, the range runs up to
                 ' today instead.
-                If Not drTmp.Try("MatriculaActiva", False) AndAlso objTurma.Fk_Ano > 14 Then
+                If Not drTmp.Try("MatriculaActiva", False) AndAlso objTurma.Fk_Ano > Ano._10ºAno Then
                     dataTerminoAluno = Date.Now.Date
                 End If
                 Dim numMatricula As Integer = drTmp.Try("PK_Matricula", 0)
@@ -330,7 +330,7 @@ Partial Public Class FaltasService
                     ' J* rows use -999 as the absence key, type 4, period 0 and no justification
                     ' reason. Their module order is always Codigo, whatever OrdemNaturalModulos
                     ' says.
-                    ListaFaltasGlobal.Add(New DTOFaltasAlunoDisciplinaDiscriminado(argIDAluno, -999, dr.Try("DataSumario", New Date(1900, 1, 1)).Date, 4, "J*", 0, "0", IDDisciplina, disc.NomeExtenso,
+                    ListaFaltasGlobal.Add(New DTOFaltasAlunoDisciplinaDiscriminado(argIDAluno, -999, dr.Try("DataSumario", New Date(1900, 1, 1)).Date, TipoFaltaEnum.Justificada, "J*", 0, "0", IDDisciplina, disc.NomeExtenso,
                                                                                dr.Try("Pk_ModuloCurricular", 0), dr.Try("Codigo", ""), dr.Try("Designacao", ""), dr.Try("HoraInicio", ""), dr.Try("HoraFim", ""), "",
                                                                                Nothing, numMatricula, dr.Try("Pk_ProfessorSumario", 0)))
 

@@ -115,7 +115,7 @@ Namespace DAL
                 ' give "7Feira", so it is renamed below.
                 Dim NomeCelula As String = "Disciplina_" & (kvp.Key.Item1 + 1) & "Feira"
                 Dim Sala As String = "Sala_" & (kvp.Key.Item1 + 1) & "Feira"
-                If kvp.Key.Item1 = 6 Then
+                If kvp.Key.Item1 = DayOfWeek.Saturday Then
                     NomeCelula = "Disciplina_Sabado"
                     Sala = "Sala_Sabado"
                 End If
@@ -299,7 +299,7 @@ Namespace DAL
                     Dim Lsep As String() = Split(Lemp, Sep)
                     Dim NomeCelula As String = "Disciplina_" & (kvp.Key.Item1 + 1) & "Feira"
                     Dim Sala As String = "Sala_" & (kvp.Key.Item1 + 1) & "Feira"
-                    If kvp.Key.Item1 = 6 Then
+                    If kvp.Key.Item1 = DayOfWeek.Saturday Then
                         NomeCelula = "Disciplina_Sabado"
                         Sala = "Sala_Sabado"
                     End If

@@ -209,7 +209,7 @@ Partial Public Class ImpressoesServiceNew
         For Each _row As DataRow In _dataDisciplinas.Rows
             _contador += 1
             ' Subject 323 never appears here, whatever the other settings.
-            If _row.Try("Pk_Disciplina", 0) = 323 Then
+            If _row.Try("Pk_Disciplina", 0) = BriteRix.Disciplina.FCT Then
                 'nao mostrar disciplina OTD no certificado de frequencia                
             Else
                 Dim NomeDisciplina As String = _row.Try("NomeExtenso", "")
