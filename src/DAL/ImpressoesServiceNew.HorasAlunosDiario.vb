@@ -292,7 +292,7 @@ Partial Public Class ImpressoesServiceNew
         For Each alunoincomp In Aluno
             Dim ListaTotalAlunoDias As New List(Of Double)
             Dim valortotalaluno As Double = 0
-            Dim TotalFaltas As Integer = 0
+            Dim DiasAReceber As Integer = 0
             Dim keymatric = alunoincomp.IDMatricula
             Dim Planos As New List(Of DALDTOs.DTOMedidasCorretRecupSumariosFaltas)
 
@@ -625,11 +625,11 @@ Partial Public Class ImpressoesServiceNew
                 ' unrounded value.
                 ListaTotalAlunoDias.Add(Math.Round(TotalMinutos, 2))
 
-                ' TotalFaltas counts days that reach MinimoHoras and are not invalid. It is
+                ' DiasAReceber counts days that reach MinimoHoras and are not invalid. It is
                 ' written to DisAReceber.
                 If TotalMinutos >= MinimoHoras Then
                     If Not TempoPorExtensoInvalido Then
-                        TotalFaltas += 1
+                        DiasAReceber += 1
                     End If
                 End If
 
@@ -644,7 +644,7 @@ Partial Public Class ImpressoesServiceNew
             ' TotalSemArredondamento. ListaDias must supply at least 23 entries, or indexing
             ' ListaTotalAlunoDias throws ArgumentOutOfRangeException.
             Table.Rows.Add(alunoincomp.FK_Aluno, alunoincomp.NomeAluno, ListaTotalAlunoDias(0), ListaTotalAlunoDias(1), ListaTotalAlunoDias(2), ListaTotalAlunoDias(3), ListaTotalAlunoDias(4), ListaTotalAlunoDias(5), ListaTotalAlunoDias(6), ListaTotalAlunoDias(7), ListaTotalAlunoDias(8), ListaTotalAlunoDias(9), ListaTotalAlunoDias(10), ListaTotalAlunoDias(11),
-                           ListaTotalAlunoDias(12), ListaTotalAlunoDias(13), ListaTotalAlunoDias(14), ListaTotalAlunoDias(15), ListaTotalAlunoDias(16), ListaTotalAlunoDias(17), ListaTotalAlunoDias(18), ListaTotalAlunoDias(19), ListaTotalAlunoDias(20), ListaTotalAlunoDias(21), ListaTotalAlunoDias(22), TotalTUDO, TotalFaltas, alunoincomp.Processo, alunoincomp.NumOrdem, valortotalaluno)
+                           ListaTotalAlunoDias(12), ListaTotalAlunoDias(13), ListaTotalAlunoDias(14), ListaTotalAlunoDias(15), ListaTotalAlunoDias(16), ListaTotalAlunoDias(17), ListaTotalAlunoDias(18), ListaTotalAlunoDias(19), ListaTotalAlunoDias(20), ListaTotalAlunoDias(21), ListaTotalAlunoDias(22), TotalTUDO, DiasAReceber, alunoincomp.Processo, alunoincomp.NumOrdem, valortotalaluno)
 
         Next
         rtn = Table
