@@ -16,7 +16,6 @@ Partial Public Class ImpressoesServiceNew
                                            NumeroFaltasPerdeDireitoSubsidio As Integer, IncluirHorasFCT As Boolean, IncluirSumariosFCTNormais As Boolean,
                                            SumariosPorHoraInicioFim As Boolean, ListaPKsMatriculas As List(Of Integer)) As DataTable
 
-        Dim rtn As DataTable
         Dim fctserv As New FCTService
         Dim MatSer As New MatriculaServiceNew
         Dim US As New UtilService
@@ -647,8 +646,7 @@ Partial Public Class ImpressoesServiceNew
                            ListaTotalAlunoDias(12), ListaTotalAlunoDias(13), ListaTotalAlunoDias(14), ListaTotalAlunoDias(15), ListaTotalAlunoDias(16), ListaTotalAlunoDias(17), ListaTotalAlunoDias(18), ListaTotalAlunoDias(19), ListaTotalAlunoDias(20), ListaTotalAlunoDias(21), ListaTotalAlunoDias(22), TotalTUDO, DiasAReceber, alunoincomp.Processo, alunoincomp.NumOrdem, valortotalaluno)
 
         Next
-        rtn = Table
-        Return rtn
+        Return Table
 
     End Function
 
