@@ -94,7 +94,7 @@ Namespace DAL
                 Dim Horas_Sabado As List(Of DTOHorarioDatas) = Horas.Where(Function(y) y.Tempo = _Tempo).Select(Function(y) y.Sabado).Distinct().ToList()
 
                 Dim Disciplinas_2Feira As String = ""
-                Dim Turmas_2Feira As String = ""
+                Dim Salas_2Feira As String = ""
 
                 For Each _Horas_Det As DTOHorarioDatas In Horas_2Feira
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
@@ -126,10 +126,10 @@ Namespace DAL
                         ' and "FQ - 10B" pair with "S1" and "L2".
                         If Trim(Disciplinas_2Feira) = "" Then
                             Disciplinas_2Feira = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_2Feira = det.AbreviaturaSala
+                            Salas_2Feira = det.AbreviaturaSala
                         Else
                             Disciplinas_2Feira += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_2Feira += vbCrLf & det.AbreviaturaSala
+                            Salas_2Feira += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
@@ -137,7 +137,7 @@ Namespace DAL
                 ' This block repeats the Monday logic for Tuesday. Any change to the filtering or
                 ' formatting must be made in all six weekday blocks.
                 Dim Disciplinas_3Feira As String = ""
-                Dim Turmas_3Feira As String = ""
+                Dim Salas_3Feira As String = ""
                 For Each _Horas_Det As DTOHorarioDatas In Horas_3Feira
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
 
@@ -156,17 +156,17 @@ Namespace DAL
 
                         If Trim(Disciplinas_3Feira) = "" Then
                             Disciplinas_3Feira = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_3Feira = det.AbreviaturaSala
+                            Salas_3Feira = det.AbreviaturaSala
                         Else
                             Disciplinas_3Feira += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_3Feira += vbCrLf & det.AbreviaturaSala
+                            Salas_3Feira += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
 
                 ' Same logic as Monday, applied to Wednesday.
                 Dim Disciplinas_4Feira As String = ""
-                Dim Turmas_4Feira As String = ""
+                Dim Salas_4Feira As String = ""
                 For Each _Horas_Det As DTOHorarioDatas In Horas_4Feira
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
 
@@ -185,17 +185,17 @@ Namespace DAL
 
                         If Trim(Disciplinas_4Feira) = "" Then
                             Disciplinas_4Feira = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_4Feira = det.AbreviaturaSala
+                            Salas_4Feira = det.AbreviaturaSala
                         Else
                             Disciplinas_4Feira += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_4Feira += vbCrLf & det.AbreviaturaSala
+                            Salas_4Feira += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
 
                 ' Same logic as Monday, applied to Thursday.
                 Dim Disciplinas_5Feira As String = ""
-                Dim Turmas_5Feira As String = ""
+                Dim Salas_5Feira As String = ""
                 For Each _Horas_Det As DTOHorarioDatas In Horas_5Feira
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
 
@@ -214,17 +214,17 @@ Namespace DAL
 
                         If Trim(Disciplinas_5Feira) = "" Then
                             Disciplinas_5Feira = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_5Feira = det.AbreviaturaSala
+                            Salas_5Feira = det.AbreviaturaSala
                         Else
                             Disciplinas_5Feira += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_5Feira += vbCrLf & det.AbreviaturaSala
+                            Salas_5Feira += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
 
                 ' Same logic as Monday, applied to Friday.
                 Dim Disciplinas_6Feira As String = ""
-                Dim Turmas_6Feira As String = ""
+                Dim Salas_6Feira As String = ""
                 For Each _Horas_Det As DTOHorarioDatas In Horas_6Feira
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
 
@@ -243,16 +243,16 @@ Namespace DAL
 
                         If Trim(Disciplinas_6Feira) = "" Then
                             Disciplinas_6Feira = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_6Feira = det.AbreviaturaSala
+                            Salas_6Feira = det.AbreviaturaSala
                         Else
                             Disciplinas_6Feira += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_6Feira += vbCrLf & det.AbreviaturaSala
+                            Salas_6Feira += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
                 ' Same logic as Monday, applied to Saturday.
                 Dim Disciplinas_Sabado As String = ""
-                Dim Turmas_Sabado As String = ""
+                Dim Salas_Sabado As String = ""
                 For Each _Horas_Det As DTOHorarioDatas In Horas_Sabado
                     For Each det As DTOHorarioDatasDetalhes In _Horas_Det.DetalhesHorario
 
@@ -271,17 +271,17 @@ Namespace DAL
 
                         If Trim(Disciplinas_Sabado) = "" Then
                             Disciplinas_Sabado = det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_Sabado = det.AbreviaturaSala
+                            Salas_Sabado = det.AbreviaturaSala
                         Else
                             Disciplinas_Sabado += vbCrLf & det.SiglaDisciplina & " - " & _Turma.Ano_Turma & _Turma.Nome_Turma
-                            Turmas_Sabado += vbCrLf & det.AbreviaturaSala
+                            Salas_Sabado += vbCrLf & det.AbreviaturaSala
                         End If
                     Next
                 Next
 
                 ' The period cell shows start and end on two lines, e.g. "08:30" and "09:20". A
                 ' weekday with no matching lesson keeps empty strings.
-                _DT.Rows.Add({Horas_de_Intervalo(0) & vbCrLf & Horas_de_Intervalo(1), Disciplinas_2Feira, Turmas_2Feira, Disciplinas_3Feira, Turmas_3Feira, Disciplinas_4Feira, Turmas_4Feira, Disciplinas_5Feira, Turmas_5Feira, Disciplinas_6Feira, Turmas_6Feira, Disciplinas_Sabado, Turmas_Sabado})
+                _DT.Rows.Add({Horas_de_Intervalo(0) & vbCrLf & Horas_de_Intervalo(1), Disciplinas_2Feira, Salas_2Feira, Disciplinas_3Feira, Salas_3Feira, Disciplinas_4Feira, Salas_4Feira, Disciplinas_5Feira, Salas_5Feira, Disciplinas_6Feira, Salas_6Feira, Disciplinas_Sabado, Salas_Sabado})
 
                 _DT.AcceptChanges()
             Next
