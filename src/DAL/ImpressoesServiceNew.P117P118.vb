@@ -312,11 +312,11 @@ Partial Public Class ImpressoesServiceNew
         '// Carrega Lista de Classificações
         Dim _ModuloService As New ModuloService
 
-        Dim dt3 As DataTable = _ModuloService.DaListaAlunosClassificacoesModulosProfessorDataTable(ds, IDModulo, IDTurma, IDDisciplina, IDEscola, IDComponenteFormacao)
+        Dim dtClassificacoes As DataTable = _ModuloService.DaListaAlunosClassificacoesModulosProfessorDataTable(ds, IDModulo, IDTurma, IDDisciplina, IDEscola, IDComponenteFormacao)
 
         Dim dr() As DataRow = Nothing
         ' Students whose grade is not above zero get no row.
-        dr = dt3.Select("Nota > 0")
+        dr = dtClassificacoes.Select("Nota > 0")
 
         Dim listaFaltasRecuperadas As New List(Of DTOFaltasAlunoDisciplinaDiscriminado)
 
