@@ -174,10 +174,10 @@ Namespace DAL
             'Buscar todos os modulos de todas as disciplinas
             Dim ServicoHabilitacao As New HabilitacaoService
             Dim ListaDisciplinas As List(Of DTODisciplinasHabilitacoes) = ServicoHabilitacao.DaListaDisciplinasHabilitacoes(IDTurma, IDAluno, IDEscola, CodigoEscolaMISI, "")
-            Dim ListaDisciplinas2 As List(Of DTODisciplinasHabilitacoes) = ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> BriteRix.Disciplina.FCT).ToList
+            Dim ListaDisciplinasSemFCT As List(Of DTODisciplinasHabilitacoes) = ListaDisciplinas.Where(Function(x) x.Pk_Disciplina <> BriteRix.Disciplina.FCT).ToList
             Dim im As New Imagem(Imagem.Fk_AlunoColumn.ColumnName, IDAluno)
             Dim PkDisciplinaAPSE = New CursoService().GetPKDisciplinaPeloCodigoInterno("3")
-            For Each DTOD As DTODisciplinasHabilitacoes In ListaDisciplinas2.OrderBy(Function(x) x.Ordem)
+            For Each DTOD As DTODisciplinasHabilitacoes In ListaDisciplinasSemFCT.OrderBy(Function(x) x.Ordem)
                 Dim NomeDisciplina As String = DTOD.NomeExtenso
                 ' For the subject whose internal code is "3", the parameter keyed by this
                 ' enrollment line is appended in parentheses when it is not empty.
