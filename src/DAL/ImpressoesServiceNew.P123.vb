@@ -196,13 +196,13 @@ Namespace DAL
                     Dim AssiduidadeNumero As Double = 0
 
                     'pode ser null! se nao tiver carga horaria
-                    Dim DT0Assiduidade As DTOAssiduidadeMatriculaModulo = lDTOAssiduidadeMatriculaModulo.Find(Function(x) x.Pk_LinhaMatriculaModulo = PK_LinhaMatriculaModulo)
+                    Dim DTOAssiduidade As DTOAssiduidadeMatriculaModulo = lDTOAssiduidadeMatriculaModulo.Find(Function(x) x.Pk_LinhaMatriculaModulo = PK_LinhaMatriculaModulo)
 
                     ' Without a workload there is no assiduidade entry, and the text and number
                     ' stay empty and 0.
-                    If DT0Assiduidade IsNot Nothing Then
-                        Assiduidade = DT0Assiduidade.Assiduidade_Texto
-                        AssiduidadeNumero = If(MostraEmTempos, DT0Assiduidade.Tempos_Modulo, DT0Assiduidade.Carga_HorariaModulo)
+                    If DTOAssiduidade IsNot Nothing Then
+                        Assiduidade = DTOAssiduidade.Assiduidade_Texto
+                        AssiduidadeNumero = If(MostraEmTempos, DTOAssiduidade.Tempos_Modulo, DTOAssiduidade.Carga_HorariaModulo)
                     End If
 
                     'PORTARIA 232_E / 2014
