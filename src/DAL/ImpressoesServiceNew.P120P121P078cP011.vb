@@ -207,7 +207,7 @@ Namespace DAL
                 ' Enumerable.OrderBy is a stable sort, so the comparer order from the Sort above
                 ' survives only among modules with equal Ordem. Ordem decides the printed order.
                 For Each DR As DTOMatriculaDeAlunoEmModulo In LST.OrderBy(Function(x) x.Ordem)
-                    If DR.FK_SituacaoModulo = 5 Then
+                    If DR.FK_SituacaoModulo = TipoSituacaoClassificacao.NaoConsiderada Then
 
                     Else
                         Dim Data As String = "--"

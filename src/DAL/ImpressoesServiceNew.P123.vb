@@ -25,11 +25,11 @@ Namespace DAL
             ' A missing value or a value outside 1-3 leaves TipoPortaria at the enum's default.
             If Config.TipoMXPortaria235HasValue Then
                 Select Case Config.TipoMXPortaria235
-                    Case 1
+                    Case UtilService.TipoConfigMXPortaria235.FaltasPorCurso
                         TipoPortaria = UtilService.TipoConfigMXPortaria235.FaltasPorCurso
-                    Case 2
+                    Case UtilService.TipoConfigMXPortaria235.FaltasPorAnoCurricular
                         TipoPortaria = UtilService.TipoConfigMXPortaria235.FaltasPorAnoCurricular
-                    Case 3
+                    Case UtilService.TipoConfigMXPortaria235.FaltasPorModulo
                         TipoPortaria = UtilService.TipoConfigMXPortaria235.FaltasPorModulo
                     Case Else
 
@@ -209,7 +209,7 @@ Namespace DAL
                     Select Case Modulo.FK_SituacaoModulo
                         Case 4
                             Assiduidade = "EF"
-                        Case 5
+                        Case TipoSituacaoClassificacao.NaoConsiderada
                             Assiduidade = "NF"
                         Case Else
 
@@ -235,10 +235,10 @@ Namespace DAL
                         ' Types 1 and 3 count as unjustified and 4 as justified. Other types are
                         ' ignored here.
                         Select Case item.FK_TipoFalta
-                            Case 1, 3
+                            Case TipoFaltaEnum.Injustificada, TipoFaltaEnum.Disciplinar
                                 FaltasInjustificadas_Modulo = FaltasInjustificadas_Modulo + 1
                                 TimeSpanI = TimeSpanI + TempoFaltaAluno
-                            Case 4
+                            Case TipoFaltaEnum.Justificada
                                 FaltasJustificadas_Modulo = FaltasJustificadas_Modulo + 1
                                 TimeSpanE = TimeSpanE + TempoFaltaAluno
                         End Select
@@ -259,10 +259,10 @@ Namespace DAL
                             Dim Diferença As TimeSpan = UtilService.CalculaDiferencaEntreHoras(o._DataInicioSumario, o._DataFimSumario)
                             ' Recoveries are counted only for type 1 and type 4 absences.
                             Select Case item.FK_TipoFalta
-                                Case 1
+                                Case TipoFaltaEnum.Injustificada
                                     RecuperadasInjustificadas_Modulo = RecuperadasInjustificadas_Modulo + 1
                                     TimeSpan_RI = TimeSpan_RI + Diferença
-                                Case 4
+                                Case TipoFaltaEnum.Justificada
                                     RecuperadasJustificadas_Modulo = RecuperadasJustificadas_Modulo + 1
                                     TimeSpan_RE = TimeSpan_RE + Diferença
                             End Select
