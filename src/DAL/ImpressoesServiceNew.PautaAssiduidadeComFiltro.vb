@@ -20,7 +20,7 @@ Partial Public Class ImpressoesServiceNew
 
         ' Seeded with 0 so the IN list is never empty. Each id in ListaT is appended, giving for
         ' example "(0 , 5, 7)".
-        Dim ConfigValue As String = "(0 "
+        Dim TurmasValue As String = "(0 "
         ' Seeded with -1 so the discipline IN list stays valid when ListaDisciplinas is empty.
         Dim DiscValue As String = "(-1"
 
@@ -30,9 +30,9 @@ Partial Public Class ImpressoesServiceNew
         ' Computed once outside the loops, so every module lookup uses the same school year.
         Dim AnoLetivoPortaria235 As Integer = New CursoServiceNew().GetAnoLetivoParaPortaria235("", False)
         For i = 0 To ListaT.Count - 1
-            ConfigValue &= ", " & ListaT(i)
+            TurmasValue &= ", " & ListaT(i)
         Next
-        ConfigValue &= ")"
+        TurmasValue &= ")"
 
         For i = 0 To ListaDisciplinas.Count - 1
             ' Entries are "#"-separated. Field 0 is the discipline id, and CInt throws if it is
@@ -65,7 +65,7 @@ Partial Public Class ImpressoesServiceNew
                                 .InnerJoin(ModuloCurricular.Pk_ModuloCurricularColumn, DistribuicaoModulo.Fk_ModuloCurricularColumn).BuildSqlStatement
 
         querymodulos &= "WHERE (" & MatrizCurricular.Fk_DisciplinaColumn.QualifiedName & " IN " & DiscValue & ") AND " _
-                                & "(" & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " IN " & ConfigValue & ") AND " _
+                                & "(" & OfertaCurricular.Fk_TurmaColumn.QualifiedName & " IN " & TurmasValue & ") AND " _
                                 & "(" & Tables.DistribuicaoModulo & "." & DistribuicaoModulo.Columns.CargaHoraria & " > 0) AND " _
                                 & "(" & ProfessorSumario.Pk_ProfessorSumarioColumn.QualifiedName & " > 0) "
 
@@ -83,7 +83,7 @@ Partial Public Class ImpressoesServiceNew
         Dim ListaDisciplinasEliminadas As New List(Of String)
         Dim ListaNotasEliminadas As New List(Of String)
 
-        Dim DTOAssLsit As New Dictionary(Of String, List(Of DALDTOs.DTOAssiduidadeMatriculaModulo))
+        Dim DTOAssList As New Dictionary(Of String, List(Of DALDTOs.DTOAssiduidadeMatriculaModulo))
 
 
         ' Students come only from IDTurma, while modules come from every class in ListaT.
@@ -110,7 +110,7 @@ Partial Public Class ImpressoesServiceNew
             For Each row As DataRow In array
                 Dim IDLMM = US.TryGetValue(Of Integer)(row("PK_linhaMatriculaModulo"), 0)
                 Dim PK_ModuloCurricular = US.TryGetValue(Of Integer)(row("Pk_ModuloCurricular"), 0)
-                Dim ano = US.TryGetValue(Of Integer)(row("FK_Turma"), 0)
+                Dim turmaModulo = US.TryGetValue(Of Integer)(row("FK_Turma"), 0)
                 Dim CodigoModulo As String = row.Try("Codigo", "")
                 If OrdemNaturalNosModulos = False Then
                     CodigoModulo = row.Try("CodigoModuloDist", "")
@@ -121,9 +121,9 @@ Partial Public Class ImpressoesServiceNew
                 Dim iddisc_idcomp_modulo As String = iddisc & "#" & idcomp & "#" & PK_ModuloCurricular
                 ' The class id is part of this key. A module offered to several classes in ListaT
                 ' gets one column per class.
-                Dim modulo_turmo_cod As String = PK_ModuloCurricular & "#" & ano & "#" & CodigoModulo
-                If IDModulosLectivos.Contains(modulo_turmo_cod) = False Then
-                    IDModulosLectivos.Add(modulo_turmo_cod)
+                Dim modulo_turma_cod As String = PK_ModuloCurricular & "#" & turmaModulo & "#" & CodigoModulo
+                If IDModulosLectivos.Contains(modulo_turma_cod) = False Then
+                    IDModulosLectivos.Add(modulo_turma_cod)
                 End If
 
                 If iddiscvelha.ContainsKey(iddisc_idcomp_modulo) = False Then
@@ -143,7 +143,7 @@ Partial Public Class ImpressoesServiceNew
                 Dim ModuloLectivo() As String = Split(IDModulosLectivos(iModuloLectivo), "#")
                 Dim PK_ModuloCurricular As Integer = ModuloLectivo(0)
 
-                Dim ano As Integer = ModuloLectivo(1)
+                Dim turmaModulo As Integer = ModuloLectivo(1)
                 Dim CodigoModulo As String = ModuloLectivo(2)
 
                 Dim iddisc_idcomp_modulo As String = iddisc & "#" & idcomp & "#" & PK_ModuloCurricular
@@ -156,7 +156,7 @@ Partial Public Class ImpressoesServiceNew
                 ' Makes sure the call below never receives an empty list.
                 If list.Count = 0 Then list.Add(-1)
 
-                Dim ListaFaltasL As List(Of DALDTOs.DTOAssiduidadeMatriculaModulo) = FaltasS.GetAssiduidadeMatriculaModulos(IDEscola, ano, iddisc, 0, PK_ModuloCurricular, OrdemNaturalNosModulos, SumariosPorHoraInicioFim, list, TipoMXFaltasPortaria235, False, idcomp, IDMatrizCurricular, FaltasPorAnoLetivo, AnoLetivoPortaria235)
+                Dim ListaFaltasL As List(Of DALDTOs.DTOAssiduidadeMatriculaModulo) = FaltasS.GetAssiduidadeMatriculaModulos(IDEscola, turmaModulo, iddisc, 0, PK_ModuloCurricular, OrdemNaturalNosModulos, SumariosPorHoraInicioFim, list, TipoMXFaltasPortaria235, False, idcomp, IDMatrizCurricular, FaltasPorAnoLetivo, AnoLetivoPortaria235)
 
                 Dim ListaFaltas = New List(Of DALDTOs.DTOAssiduidadeMatriculaModulo)
                 ' The split is strict below the limit, otherwise at or above it. A value equal to
@@ -177,8 +177,8 @@ Partial Public Class ImpressoesServiceNew
                     ' filter.
                     dt.Columns.Add("Campo" & IndexDisciplina & "", GetType(String))
                     dt.AcceptChanges()
-                    If DTOAssLsit.ContainsKey(iddisc_idcomp_modulo) = False Then
-                        DTOAssLsit.Add(iddisc_idcomp_modulo, ListaFaltas)
+                    If DTOAssList.ContainsKey(iddisc_idcomp_modulo) = False Then
+                        DTOAssList.Add(iddisc_idcomp_modulo, ListaFaltas)
                     End If
                 End If
             Next
@@ -195,7 +195,7 @@ Partial Public Class ImpressoesServiceNew
         Next
         ListaNotas.RemoveAll(Function(n)
                                  Dim p() As String = Split(n, "#")
-                                 Return Not DTOAssLsit.ContainsKey(CInt(p(0)) & "#" & CInt(p(5)) & "#" & CInt(p(2)))
+                                 Return Not DTOAssList.ContainsKey(CInt(p(0)) & "#" & CInt(p(5)) & "#" & CInt(p(2)))
                              End Function)
 
         Dim maximo As Integer = 0
@@ -233,24 +233,24 @@ Partial Public Class ImpressoesServiceNew
                 Dim iddisc As Integer = StringSplitNota(0)
                 ' In the layout of the key built for removed entries
                 ' (disc#sigla#module#code#Nt#comp), field 2 holds the module id and field 5 the
-                ' component. This puts unica in the same disc#comp#module order as the DTOAssLsit
+                ' component. This puts unica in the same disc#comp#module order as the DTOAssList
                 ' keys.
                 Dim idcomp As Integer = StringSplitNota(2)
                 Dim SGL As String = StringSplitNota(4)
                 Dim IDModuloCurr As Integer = StringSplitNota(5)
                 ' "--" stays when the module was filtered out or the student has no record in it.
-                Dim textressult As String = "--"
+                Dim textresult As String = "--"
 
                 Dim unica As String = iddisc & "#" & IDModuloCurr & "#" & idcomp
-                If DTOAssLsit.ContainsKey(unica) Then
-                    Dim dto = DTOAssLsit(unica).Find(Function(x) x.PK_Aluno = IDAluno)
+                If DTOAssList.ContainsKey(unica) Then
+                    Dim dto = DTOAssList(unica).Find(Function(x) x.PK_Aluno = IDAluno)
                     If dto IsNot Nothing Then
-                        textressult = dto.Assiduidade_Numerico
+                        textresult = dto.Assiduidade_Numerico
                     End If
                 End If
 
 
-                celulas.Add(textressult)
+                celulas.Add(textresult)
 
             Next
 
