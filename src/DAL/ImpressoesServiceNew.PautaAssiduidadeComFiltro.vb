@@ -235,13 +235,13 @@ Partial Public Class ImpressoesServiceNew
                 ' (disc#sigla#module#code#Nt#comp), field 2 holds the module id and field 5 the
                 ' component. This puts unica in the same disc#comp#module order as the DTOAssList
                 ' keys.
-                Dim idcomp As Integer = StringSplitNota(2)
+                Dim IDModuloNota As Integer = StringSplitNota(2)
                 Dim SGL As String = StringSplitNota(4)
-                Dim IDModuloCurr As Integer = StringSplitNota(5)
+                Dim IDComponenteNota As Integer = StringSplitNota(5)
                 ' "--" stays when the module was filtered out or the student has no record in it.
                 Dim textresult As String = "--"
 
-                Dim unica As String = iddisc & "#" & IDModuloCurr & "#" & idcomp
+                Dim unica As String = iddisc & "#" & IDComponenteNota & "#" & IDModuloNota
                 If DTOAssList.ContainsKey(unica) Then
                     Dim dto = DTOAssList(unica).Find(Function(x) x.PK_Aluno = IDAluno)
                     If dto IsNot Nothing Then

@@ -225,14 +225,14 @@ Partial Public Class ImpressoesServiceNew
 
                 'Pega a sigla da 
                 Dim IDDisciplina As Integer = StringSplitNota(0)
-                Dim IDClasse As Integer = StringSplitNota(2)
+                Dim IDModuloNota As Integer = StringSplitNota(2)
                 Dim SiglaDisciplina As String = StringSplitNota(4)
-                Dim IDModuloCurricular As Integer = StringSplitNota(5)
+                Dim IDComponenteNota As Integer = StringSplitNota(5)
                 Dim QuantidadeFaltas As String = "--"
 
                 ' Must match the text of a key built for DictQuantidadeAulas, or the cell stays
                 ' "--".
-                Dim KeyMatrizCurricular As String = IDDisciplina & "#" & IDModuloCurricular & "#" & IDClasse
+                Dim KeyMatrizCurricular As String = IDDisciplina & "#" & IDComponenteNota & "#" & IDModuloNota
                 Dim KeyAlunoControle As String = aluno.FK_Aluno & "#" & KeyMatrizCurricular
 
                 ' Skips a repeated entry for the same student, so that row gets one cell fewer.
