@@ -126,7 +126,7 @@ Partial Public Class ImpressoesServiceNew
 
 
                 Dim KeyListMatrizMod As String = IDDisciplina & "#" & IDComponenteFormacao & "#" & IDModuloCurricular
-                Dim KeyListMatrizMod2 As String = IDModuloCurricular & "#" & IDTurmaMod
+                Dim KeyModuloTurma As String = IDModuloCurricular & "#" & IDTurmaMod
                 'aqui id aluno##idmodc 
                 Dim KeyDupli As String = idalu & "##" & IDModuloCurricular
 
@@ -136,9 +136,9 @@ Partial Public Class ImpressoesServiceNew
                     ListaDistLM.Add(KeyDupli)
 
                     ' Key is module#class, so the same module in two classes gives two columns.
-                    If Not ListaModulos.Contains(KeyListMatrizMod2) Then
+                    If Not ListaModulos.Contains(KeyModuloTurma) Then
 
-                    ListaModulos.Add(KeyListMatrizMod2)
+                    ListaModulos.Add(KeyModuloTurma)
 
                     End If
 
@@ -163,7 +163,7 @@ Partial Public Class ImpressoesServiceNew
                 Dim StringSplitM As String() = Split(ListaModulos(k), "#")
 
                 Dim IDModulo As Integer = StringSplitM(0)
-                Dim IDTp As Integer = StringSplitM(1)
+                Dim IDTurmaModulo As Integer = StringSplitM(1)
 
                 Dim KeyModulo As String = IDDisciplina & "#" & IDComponenteFormacao & "#" & IDModulo
 
@@ -185,7 +185,7 @@ Partial Public Class ImpressoesServiceNew
                 ' Keyed without the class, so the first class seen for a module supplies its
                 ' counts and later ones reuse them.
                 If Not DictQuantidadeAulas.ContainsKey(KeyModulo) Then
-                    DictQuantidadeAulas.Add(KeyModulo, FaltasDAL.GetAssiduidadeMatriculaModulos(IDEscola, IDTp, IDDisciplina, 0, IDModulo, OrdemNaturalNosModulos, SumariosPorHoraInicioFim, LMs, TipoMXFaltasPortaria235, False, IDComponenteFormacao, IDMatrizCurricular, FaltasPorAnoLetivo, AnoLetivo2015Nacional))
+                    DictQuantidadeAulas.Add(KeyModulo, FaltasDAL.GetAssiduidadeMatriculaModulos(IDEscola, IDTurmaModulo, IDDisciplina, 0, IDModulo, OrdemNaturalNosModulos, SumariosPorHoraInicioFim, LMs, TipoMXFaltasPortaria235, False, IDComponenteFormacao, IDMatrizCurricular, FaltasPorAnoLetivo, AnoLetivo2015Nacional))
                 End If
 
             Next
