@@ -41,7 +41,7 @@ Partial Public Class ImpressoesServiceNew
     ''' </summary>
     Public Function ImprimirRegistoFaltasAluno_V2(ByVal IDMatricula As Integer, ByVal IDAluno As Integer, ByVal IDTurma As Integer, ByVal OrdemModulosANQ As Boolean, ByVal SumariosPorHoraInicioFim As Boolean, ByVal DataInicio As DateTime, ByVal DataFim As DateTime) As DataTable
 
-        Dim s As New FaltasService
+        Dim ServicoFaltas As New FaltasService
         Dim dt As New DataTable
         ' The class's school year selects how modules are looked up below.
         Dim DTTurma As New Turma(IDTurma)
@@ -120,32 +120,32 @@ Partial Public Class ImpressoesServiceNew
 
         ' Each row is one absence slot, so these counts are slots, not days. Letters other than I,
         ' J, M, D and P are left out of the total.
-        Dim n1 As Integer = dtFaltas.Select("Falta = 'I'").Length
-        Dim n2 As Integer = dtFaltas.Select("Falta = 'J'").Length
-        Dim n3 As Integer = dtFaltas.Select("Falta = 'M'").Length
-        Dim n4 As Integer = dtFaltas.Select("Falta = 'D'").Length
-        Dim n5 As Integer = dtFaltas.Select("Falta = 'P'").Length
+        Dim FaltasI As Integer = dtFaltas.Select("Falta = 'I'").Length
+        Dim FaltasJ As Integer = dtFaltas.Select("Falta = 'J'").Length
+        Dim FaltasM As Integer = dtFaltas.Select("Falta = 'M'").Length
+        Dim FaltasD As Integer = dtFaltas.Select("Falta = 'D'").Length
+        Dim FaltasP As Integer = dtFaltas.Select("Falta = 'P'").Length
 
-        If n1 <> 0 Then
-            TotalFaltas = n1 & "(I)"
+        If FaltasI <> 0 Then
+            TotalFaltas = FaltasI & "(I)"
         End If
 
-        If n2 <> 0 Then
-            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & n2 & "(J)"
+        If FaltasJ <> 0 Then
+            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & FaltasJ & "(J)"
         End If
 
-        If n3 <> 0 Then
-            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & n3 & "(M)"
+        If FaltasM <> 0 Then
+            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & FaltasM & "(M)"
         End If
-        If n4 <> 0 Then
-            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & n4 & "(D)"
-        End If
-
-        If n5 <> 0 Then
-            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & n5 & "(P)"
+        If FaltasD <> 0 Then
+            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & FaltasD & "(D)"
         End If
 
-        Dim Periodos As New List(Of Integer) From {1, 2, 3, 4, 5}
+        If FaltasP <> 0 Then
+            TotalFaltas &= IIf(Trim(TotalFaltas) = "", "", ";") & FaltasP & "(P)"
+        End If
+
+        Dim TiposFaltas As New List(Of Integer) From {1, 2, 3, 4, 5}
 
         Dim dvFaltas = dtFaltas.DefaultView
         ' This sort replaces the date order from the query, so rows come out grouped by subject.
@@ -165,7 +165,7 @@ Partial Public Class ImpressoesServiceNew
             Dim Modulo As String = ""
             ' Looks up modules for this single day and slot. From school year 2020 the slot's
             ' start and end times narrow the lookup; earlier years pass empty strings.
-            Dim Modulos As List(Of Integer) = s.DaListaModulosFaltasAlunoDisciplina(IDTurma, IDMatricula, CodDisciplina, Data, Data, Periodos, CodCompFormacao, IDTempo, If(anoLectivoTurma >= 2020, HoraIF, ""), If(anoLectivoTurma >= 2020, HoraTF, ""))
+            Dim Modulos As List(Of Integer) = ServicoFaltas.DaListaModulosFaltasAlunoDisciplina(IDTurma, IDMatricula, CodDisciplina, Data, Data, TiposFaltas, CodCompFormacao, IDTempo, If(anoLectivoTurma >= 2020, HoraIF, ""), If(anoLectivoTurma >= 2020, HoraTF, ""))
 
             ' Only the first module found is shown. With none, Modulo stays blank.
             If Modulos.Count <> 0 Then
