@@ -37,7 +37,7 @@ Namespace DAL
             Dim TotalUC As Double = 0
             ' Ids are looked up by code. They are treated as leaving situations in the subject
             ' loop and passed to the absence service.
-            Dim SitMatInscrito = oMatriculaService.DaIDSituacaoMatricula(2, "F")
+            Dim SitMatDesistido = oMatriculaService.DaIDSituacaoMatricula(2, "F")
             Dim SitMatAbandono = oMatriculaService.DaIDSituacaoMatricula(2, "AB")
             ' The time of day is stripped so every comparison works on whole days and DataFim is
             ' inclusive.
@@ -65,10 +65,10 @@ Namespace DAL
                 ListaTurmas &= ", " & ListaTurmasCurso(con)
             Next
             ListaTurmas &= ")"
-            Dim t1 As New Turma(ListaTurmasCurso(0))
-            AnoLectivoInicial = t1.AnoLectivo
-            Dim t2 As New Turma(ListaTurmasCurso(2))
-            AnoLectivoFinal = If(t2.IsNew, oTurma.AnoLectivo, t2.AnoLectivo)
+            Dim TurmaInicial As New Turma(ListaTurmasCurso(0))
+            AnoLectivoInicial = TurmaInicial.AnoLectivo
+            Dim TurmaFinal As New Turma(ListaTurmasCurso(2))
+            AnoLectivoFinal = If(TurmaFinal.IsNew, oTurma.AnoLectivo, TurmaFinal.AnoLectivo)
 
             ' DS covers every class of the course and gives the lines, offer shifts and school
             ' year per student and subject. DSAlunos covers only the report class and decides
@@ -265,7 +265,7 @@ Namespace DAL
                     Dim ListaLinhasMat As DataRow() = DSLinhasMatricula.Tables(0).Select("Fk_Matricula = " & IDMatricula & " AND Fk_OfertaCurricular = " & IDOfertaCurricular & " ")
                     If ListaLinhasMat.Count > 0 Then
                         Select Case ListaLinhasMat(0).Try("Fk_SituacaoMatricula", 0)
-                            Case 2, 3, 4, 6, SitMatInscrito, SitMatAbandono
+                            Case 2, 3, 4, 6, SitMatDesistido, SitMatAbandono
                                 If ListaLinhasMat(0)("DataSituacao") IsNot DBNull.Value Then
                                     possuiDataSituacaoAbandono = True
                                     DataSituacaoAbandono = ListaLinhasMat(0).Try(Of Date)("DataSituacao", New Date(1900, 1, 1)).Date
