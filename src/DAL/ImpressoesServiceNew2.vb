@@ -128,16 +128,16 @@ Public Class ImpressoesServiceNew2
             drs = DtTAtual.Select("FK_Disciplina = " & IDDisciplina & " AND Fk_ComponenteFormacao = " + CStr(IDComponenteFormacao) + "")
             For Each r As DataRow In drs
 
-                Dim IDModulooCurricular As Integer
+                Dim IDModuloCurricular As Integer
                 Dim CodigoModulo As String
 
-                IDModulooCurricular = r.Try("Pk_ModuloCurricular", 0)
+                IDModuloCurricular = r.Try("Pk_ModuloCurricular", 0)
                 CodigoModulo = r.Try("Codigo", "")
 
                 ' For the isFCT subject, only modules accepted by checkModuloUFCD are listed.
                 ' temUFCD records whether at least one was.
                 If isFCT Then
-                    If ModuloService.checkModuloUFCD(IDModulooCurricular) Then
+                    If ModuloService.checkModuloUFCD(IDModuloCurricular) Then
                         temUFCD = True
                     Else
                         Continue For
@@ -147,17 +147,17 @@ Public Class ImpressoesServiceNew2
                 ' Only the Ordem-based label goes through CheckCodigoModuloUFCD. The natural-order
                 ' code is used as stored.
                 If Not OrdemNaturalNosModulos Then
-                    CodigoModulo = New ModuloService().CheckCodigoModuloUFCD(IDModulooCurricular, CodigoModulo)
+                    CodigoModulo = New ModuloService().CheckCodigoModuloUFCD(IDModuloCurricular, CodigoModulo)
                 End If
 
-                ListaNotas.Add(IDDisciplina & "#" & NomeCurto & "#" & IDModulooCurricular & "#" & CodigoModulo & "#Nt#" & IDComponenteFormacao & "#" & r.Try("Ano", 0)) 'Codigo Modulo em posição 3 é o CriterioModulo
+                ListaNotas.Add(IDDisciplina & "#" & NomeCurto & "#" & IDModuloCurricular & "#" & CodigoModulo & "#Nt#" & IDComponenteFormacao & "#" & r.Try("Ano", 0)) 'Codigo Modulo em posição 3 é o CriterioModulo
                 ' When ColocaFalta is False, each module gets its own absence entry right after
                 ' its grade entry. When it is True, each subject gets a single absence entry with
                 ' module ID 0, added after the loop.
                 If Not ColocaFalta Then
                     ' The last field, -1, must stay numeric because the grade-sheet builder reads
                     ' it with CInt. Absence entries never use it as a year.
-                    ListaNotas.Add(IDDisciplina & "#" & NomeCurto & "#" & IDModulooCurricular & "##Flts#" & IDComponenteFormacao & "#-1")
+                    ListaNotas.Add(IDDisciplina & "#" & NomeCurto & "#" & IDModuloCurricular & "##Flts#" & IDComponenteFormacao & "#-1")
                 End If
             Next
 
@@ -284,7 +284,7 @@ Public Class ImpressoesServiceNew2
 
         ' These are enrolment lines with any situation other than 1. They supply the situation
         ' abbreviation shown when a module has no grade to print.
-        Dim ds0 As DataSet = DB.Select(LinhaMatricula.Columns.Fk_SituacaoMatricula, Matricula.Columns.Fk_Aluno, LinhaMatricula.Columns.Fk_Matricula, MatrizCurricular.Columns.Fk_Disciplina, MatrizCurricular.Columns.Fk_ComponenteFormacao, LinhaMatricula.Columns.DataSituacao, SituacaoMatricula.Columns.Abreviatura, DistribuicaoCurricular.AnoColumn.QualifiedName) _
+        Dim dsSituacoesMatricula As DataSet = DB.Select(LinhaMatricula.Columns.Fk_SituacaoMatricula, Matricula.Columns.Fk_Aluno, LinhaMatricula.Columns.Fk_Matricula, MatrizCurricular.Columns.Fk_Disciplina, MatrizCurricular.Columns.Fk_ComponenteFormacao, LinhaMatricula.Columns.DataSituacao, SituacaoMatricula.Columns.Abreviatura, DistribuicaoCurricular.AnoColumn.QualifiedName) _
         .From(OfertaCurricular.Schema) _
         .InnerJoin(OfertaTurno.Fk_OfertaCurricularColumn, OfertaCurricular.Pk_OfertaCurricularColumn) _
         .InnerJoin(DistribuicaoCurricular.Pk_DistribuicaoCurricularColumn, OfertaCurricular.Fk_DistribuicaoCurricularColumn) _
@@ -521,7 +521,7 @@ Public Class ImpressoesServiceNew2
 
                     ' Matches on the year carried in the ListaNotas entry, so only the enrolment
                     ' line for that year of the course is used.
-                    Dim drtss As DataRow() = ds0.Tables(0).Select("Ano = " & AnoNota & " AND FK_Aluno = " + CStr(al.FK_Aluno) + " AND FK_Disciplina = " & IDDisciplinaCorrente & " AND FK_ComponenteFormacao = " + CStr(IDComponenteFormacao) + "")
+                    Dim drtss As DataRow() = dsSituacoesMatricula.Tables(0).Select("Ano = " & AnoNota & " AND FK_Aluno = " + CStr(al.FK_Aluno) + " AND FK_Disciplina = " & IDDisciplinaCorrente & " AND FK_ComponenteFormacao = " + CStr(IDComponenteFormacao) + "")
                     For Each r As DataRow In drtss
 
                         If CInt(r.Item("Fk_SituacaoMatricula")) > 1 Then
