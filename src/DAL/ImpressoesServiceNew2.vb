@@ -699,11 +699,11 @@ Public Class ImpressoesServiceNew2
         ' Absences count from P1DataInicio of the first class's school year when that is set.
         ' Otherwise 1900-01-01 acts as the lower bound.
         Dim DataInicio As New Date(1900, 1, 1)
-        Dim Turma2Ano As New Turma(listaTurmasC110(0))
+        Dim PrimeiraTurma As New Turma(listaTurmasC110(0))
 
-        If Not Turma2Ano.IsNew Then
-            Dim Ano2 As New AnoLectivo(AnoLectivo.Columns.Ano, Turma2Ano.AnoLectivo)
-            If Ano2.P1DataInicioHasValue Then DataInicio = Ano2.P1DataInicio
+        If Not PrimeiraTurma.IsNew Then
+            Dim AnoLectivoPrimeiraTurma As New AnoLectivo(AnoLectivo.Columns.Ano, PrimeiraTurma.AnoLectivo)
+            If AnoLectivoPrimeiraTurma.P1DataInicioHasValue Then DataInicio = AnoLectivoPrimeiraTurma.P1DataInicio
         End If
 
 
@@ -877,7 +877,7 @@ Public Class ImpressoesServiceNew2
                 Dim DisciplinaFinal As String = "--"
                 Dim NotaAluno As Double = 0
                 Dim NotaModular As String = "--"
-                Dim Faltaas As Integer = 0
+                Dim Faltas As Integer = 0
                 Dim ACFinal As String = "NA"
                 Dim NomeCurtoDisciplina As String = ""
 
@@ -921,11 +921,11 @@ Public Class ImpressoesServiceNew2
                 End If
                 'Faltas
                 For Each ro As DataRow In DtTFaltas.Select("FK_Aluno = " + CStr(IDAluno) + " AND FK_Disciplina = " + CStr(DC.Fk_Disciplina))
-                    Faltaas = Faltaas + ro.Try("Faltas", 0)
+                    Faltas = Faltas + ro.Try("Faltas", 0)
                 Next
 
-                If Faltaas > 0 Then
-                    NotaModular = CStr(Faltaas)
+                If Faltas > 0 Then
+                    NotaModular = CStr(Faltas)
                 End If
 
                 ' Only the first 8 component 13 subjects and the first 4 component 6 subjects, in
@@ -1039,33 +1039,33 @@ Public Class ImpressoesServiceNew2
             Next
 
             ' 12 FCT e PAP
-            Dim Hab12 As New Habilitacao(Habilitacao.Columns.Fk_Matricula, IDMatricula)
-            If Not Hab12.IsNew Then
-                If Hab12.FctHasValue Then
+            Dim HabilitacaoAluno As New Habilitacao(Habilitacao.Columns.Fk_Matricula, IDMatricula)
+            If Not HabilitacaoAluno.IsNew Then
+                If HabilitacaoAluno.FctHasValue Then
                     ' FCT and PAP are shown only when above 0, and count as "AP" only when above
                     ' 9. This is a fixed cutoff, not the course threshold.
-                    If Hab12.Fct > 0 Then
-                        FCT = CStr(Hab12.Fct)
-                        If Hab12.Fct > 9 Then FCTFinal = "AP"
+                    If HabilitacaoAluno.Fct > 0 Then
+                        FCT = CStr(HabilitacaoAluno.Fct)
+                        If HabilitacaoAluno.Fct > 9 Then FCTFinal = "AP"
                     End If
                 End If
 
-                If Hab12.PapHasValue Then
-                    If Hab12.Pap > 0 Then
-                        NotaPAP = CStr(Hab12.Pap)
-                        If Hab12.Pap > 9 Then PAPFinal = "AP"
+                If HabilitacaoAluno.PapHasValue Then
+                    If HabilitacaoAluno.Pap > 0 Then
+                        NotaPAP = CStr(HabilitacaoAluno.Pap)
+                        If HabilitacaoAluno.Pap > 9 Then PAPFinal = "AP"
                     End If
                 End If
 
                 If MediaCursoDecLei139 Then
 
-                    If Hab12.MediaCurso_DecLei139HasValue Then
-                        If Hab12.MediaCurso_DecLei139 > 0 Then CFC = CStr(Hab12.MediaCurso_DecLei139)
+                    If HabilitacaoAluno.MediaCurso_DecLei139HasValue Then
+                        If HabilitacaoAluno.MediaCurso_DecLei139 > 0 Then CFC = CStr(HabilitacaoAluno.MediaCurso_DecLei139)
                     End If
 
                 Else
-                    If Hab12.MediaCursoHasValue Then
-                        If Hab12.MediaCurso > 0 Then CFC = CStr(Hab12.MediaCurso)
+                    If HabilitacaoAluno.MediaCursoHasValue Then
+                        If HabilitacaoAluno.MediaCurso > 0 Then CFC = CStr(HabilitacaoAluno.MediaCurso)
                     End If
                 End If
 
