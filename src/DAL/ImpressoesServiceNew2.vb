@@ -1136,20 +1136,20 @@ Public Class ImpressoesServiceNew2
             ' a carried-over situation.
             If (ObjectoTurmaActual.Fk_Ano = Ano._12ºAno OrElse VerificarAverbamentoAnosNaoTerminais) AndAlso {"Não Admitido PAP", "Admitido PAP", "Não Concluiu", "Concluiu"}.Contains(SituacaoFinal) Then
 
-                Dim AveragemValor As Integer = MatriculaService.GetAverbamentoMatricula(IDMatricula)
-                Dim LisValoresAverbamentoMatricula As List(Of DTOGenericoPK_Valor) = ListaValoresAverbamento.Where(Function(x) x.PK_Registo = AveragemValor).ToList
-                If LisValoresAverbamentoMatricula IsNot Nothing AndAlso LisValoresAverbamentoMatricula.Count <> 0 Then
+                Dim AverbamentoValor As Integer = MatriculaService.GetAverbamentoMatricula(IDMatricula)
+                Dim ListaValoresAverbamentoMatricula As List(Of DTOGenericoPK_Valor) = ListaValoresAverbamento.Where(Function(x) x.PK_Registo = AverbamentoValor).ToList
+                If ListaValoresAverbamentoMatricula IsNot Nothing AndAlso ListaValoresAverbamentoMatricula.Count <> 0 Then
 
                     ' When Fk_Ano is 16 without the flag, any matching value replaces the result.
                     ' When the flag is set, only records 3 and 4 do.
                     If ObjectoTurmaActual.Fk_Ano = Ano._12ºAno AndAlso Not VerificarAverbamentoAnosNaoTerminais Then
 
-                        SituacaoFinal = LisValoresAverbamentoMatricula(0).Valor_Registo
+                        SituacaoFinal = ListaValoresAverbamentoMatricula(0).Valor_Registo
 
                     Else
 
-                        If {3, 4}.Contains(LisValoresAverbamentoMatricula(0).PK_Registo) Then
-                            SituacaoFinal = LisValoresAverbamentoMatricula(0).Valor_Registo
+                        If {3, 4}.Contains(ListaValoresAverbamentoMatricula(0).PK_Registo) Then
+                            SituacaoFinal = ListaValoresAverbamentoMatricula(0).Valor_Registo
                         End If
                     End If
 
