@@ -126,12 +126,12 @@ Public Class LogService
 
         If NaoAlterouEscalaoAse = False OrElse ForcaRegistoLog = True Then
 
-            Dim I As New IdentAluno(Mat.Fk_Aluno)
+            Dim AlunoIdent As New IdentAluno(Mat.Fk_Aluno)
             Dim IDTurma As Integer = (New TurmaService).DaIDTurmaPelaMatricula(Mat.Pk_Matricula)
-            Dim T As New Turma(IDTurma)
+            Dim TurmaMatricula As New Turma(IDTurma)
             Dim DescricaoAno As String = ""
             ' Only Fk_Ano 14, 15 and 16 get a label; any other value leaves Ano empty.
-            Select Case T.Fk_Ano
+            Select Case TurmaMatricula.Fk_Ano
                 Case Ano._10ºAno
                     DescricaoAno = "1(10)"
                 Case Ano._11ºAno
@@ -143,16 +143,16 @@ Public Class LogService
             ' Only the initial tier and allowance values go into the description, not the current
             ' ones.
             Dim Descricao As String = "idAluno:" & Mat.Fk_Aluno & "; "
-            Descricao &= "NomeAluno:" & I.Nome & "; "
-            Descricao &= "NumeroProcesso:" & I.NumeroProcesso & "; "
+            Descricao &= "NomeAluno:" & AlunoIdent.Nome & "; "
+            Descricao &= "NumeroProcesso:" & AlunoIdent.NumeroProcesso & "; "
             Descricao &= "idMatricula:" & Mat.Pk_Matricula & "; "
             Descricao &= "EscalaoAbonoFamilia:" & AbonoFamiliaInical & "; "
             Descricao &= "EscalaoAse:" & EscalaoAseInicial & "; "
             Descricao &= "idTurma:" & IDTurma & "; "
-            Descricao &= "DesignacaoTurma:" & T.Designacao & "; "
+            Descricao &= "DesignacaoTurma:" & TurmaMatricula.Designacao & "; "
             Descricao &= "Ano:" & DescricaoAno & "; "
-            Descricao &= "IdAno:" & T.Fk_Ano & "; "
-            Descricao &= "AnoLectivo:" & T.AnoLectivo & " "
+            Descricao &= "IdAno:" & TurmaMatricula.Fk_Ano & "; "
+            Descricao &= "AnoLectivo:" & TurmaMatricula.AnoLectivo & " "
 
             SaveLog(TipoRegisto, EnderecoIP, Descricao, "", Nothing, UtilizadorLog, Mat.Pk_Matricula)
         End If
@@ -257,13 +257,13 @@ Public Class LogService
 
             If DRSM Is Nothing OrElse DRSM.Count = 0 Then Continue For
 
-            Dim C As String = R.Try("CreatedBy", "")
+            Dim CriadoPor As String = R.Try("CreatedBy", "")
             ' Entries whose creator contains "I9_" are dropped unless UserInovar is True.
-            If C.Contains("I9_") AndAlso UserInovar = False Then Continue For
+            If CriadoPor.Contains("I9_") AndAlso UserInovar = False Then Continue For
 
 
-            Dim D As Date = R.Try("CreatedOn", New Date(1900, 1, 1))
-            C &= " (" & R.Try("IP", "") & ")"
+            Dim CriadoEm As Date = R.Try("CreatedOn", New Date(1900, 1, 1))
+            CriadoPor &= " (" & R.Try("IP", "") & ")"
 
             Dim DescrAno As String = ""
             Select Case DRSM(0).Try("FK_Ano", 0)
@@ -286,7 +286,7 @@ Public Class LogService
             ' and the same text fills NotaValor and NotaDescricao.
             DTLOG.Rows.Add(DRSM(0).Try("Codigo", ""), DescrAno, DRSM(0).Try("CreatedBY", ""), _
                            DRSM(0).Try("CreatedON", New Date(1900, 1, 1)), _
-                           C, D, strDescrLog, strDescrLog, DRSM(0).Try("PK_Turma", 0), DRSM(0).Try("NomeTurma", ""), DRSM(0).Try("PK_Disciplina", 0), DRSM(0).Try("NomeExtenso", ""), DRSM(0).Try("PK_ModuloCurricular", 0), DRSM(0).Try("NomeModulo", ""))
+                           CriadoPor, CriadoEm, strDescrLog, strDescrLog, DRSM(0).Try("PK_Turma", 0), DRSM(0).Try("NomeTurma", ""), DRSM(0).Try("PK_Disciplina", 0), DRSM(0).Try("NomeExtenso", ""), DRSM(0).Try("PK_ModuloCurricular", 0), DRSM(0).Try("NomeModulo", ""))
 
         Next
 
