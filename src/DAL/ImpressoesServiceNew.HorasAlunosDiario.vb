@@ -28,8 +28,8 @@ Partial Public Class ImpressoesServiceNew
         End If
         ' Both ids are looked up once, used in the situation filter below and passed to the
         ' absences service.
-        Dim pkSituacaoMatriculaRIa As Integer = (New MatriculaService).DaIDSituacaoMatricula(2, "F")
-        Dim pkSituacaoMatriculaRIm As Integer = (New MatriculaService).DaIDSituacaoMatricula(2, "AB")
+        Dim pkSituacaoMatriculaDesistido As Integer = (New MatriculaService).DaIDSituacaoMatricula(2, "F")
+        Dim pkSituacaoMatriculaAnuladaPorFaltas As Integer = (New MatriculaService).DaIDSituacaoMatricula(2, "AB")
         Table.Columns.Add("IDAluno", GetType(Integer))
         Table.Columns.Add("NomeAluno", GetType(String))
         Table.Columns.Add("PrimeiroDia", GetType(Double))
@@ -138,7 +138,7 @@ Partial Public Class ImpressoesServiceNew
                 ' For these situations, an enrolment that also has a situation-1 row keeps the
                 ' change per offer, as "offer#date". Otherwise the date applies to the whole
                 ' enrolment, and only the first such date found is kept.
-                If {2, 3, 4, 6, pkSituacaoMatriculaRIa, pkSituacaoMatriculaRIm}.Contains(pkSituacao) Then
+                If {2, 3, 4, 6, pkSituacaoMatriculaDesistido, pkSituacaoMatriculaAnuladaPorFaltas}.Contains(pkSituacao) Then
                     ' This searches the same grouped result for a situation-1 row of the same
                     ' enrolment.
                     Dim dr = dsAlunosTurmaOT.Tables(0).Select("IDMatricula = " & pkmatricula & " AND IDSituacaoMatricula = 1")
@@ -371,7 +371,7 @@ Partial Public Class ImpressoesServiceNew
 
                 If TemSituacao Then
 
-                    Dim TotalEHorasFaltasAluno As Tuple(Of Integer, TimeSpan) = FSRV.DaTotalTemposEHorasFaltasAlunoAM_EF_TR_MT(keymatric, dia, dia, DataSituacao, 0, IDTurma, DictModulosAlunos, IncluirSumariosFCTNormais, pkSituacaoMatriculaRIm)
+                    Dim TotalEHorasFaltasAluno As Tuple(Of Integer, TimeSpan) = FSRV.DaTotalTemposEHorasFaltasAlunoAM_EF_TR_MT(keymatric, dia, dia, DataSituacao, 0, IDTurma, DictModulosAlunos, IncluirSumariosFCTNormais, pkSituacaoMatriculaAnuladaPorFaltas)
                     TotalFaltasDia = TotalEHorasFaltasAluno.Item1
                     TotalFaltasTimeSpan = TotalEHorasFaltasAluno.Item2
                     ' -1 from the service means nothing is counted for the day. TotalTemposDia
