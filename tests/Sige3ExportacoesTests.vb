@@ -89,6 +89,11 @@ Public Class Sige3ExportacoesTests
                 Assert.Equal({("Ana Silva", "123456789")}, ws.GetAllUtilizador().Select(Function(u) (u.Nome, u.ExternalID)))
                 ' Staff other than teachers need the staff group, which this server lacks.
                 Assert.Equal({"Não existe no SIGE o grupo docente."}, servico.ExportacaoDocentesSIGE3({ana}.ToList(), "", url, False, Nothing))
+                ' With that group, a staff member new to the server is created as staff.
+                ws.SalvarGrupo(New Sige3ws36.WSUtilizadorGrupo With {.Nome = "Funcionários", .Tipo = Sige3ws36.UtilizadorGrupoTipos.funcionario, .ExternalID = ""}, True)
+                Dim rui As New DTOProfessores("Rui Costa", "Rui", "987654321", "rui@escola.pt", 1, 2, "", "22222222", "", "", False)
+                Assert.Empty(servico.ExportacaoDocentesSIGE3({rui}.ToList(), "", url, False, Nothing))
+                Assert.Equal(Sige3ws36.UtilizadorTipos.funcionario, ws.GetUtilizadorParaGalmelioASE(-3, 0, "987654321", "987654321", "").Tipo)
             End Sub)
         Assert.Equal({"Erro na conexão com o SIGE3."}, New ExpProfessoresSIGEService().ExportacaoDocentesSIGE3(New List(Of DTOProfessores), "", "http://127.0.0.1:" & LicencaTests.PortaLivre() & "/", True, Nothing))
     End Sub

@@ -64,7 +64,7 @@ Public Class ExpProfessoresSIGEService
             If UTILIZADOR Is Nothing Then
                 UTILIZADOR = New Sige3ws36.WSUtilizador
                 Try
-                    UTILIZADOR.Tipo = Sige3ws36.UtilizadorTipos.professor
+                    UTILIZADOR.Tipo = If(isDocente, Sige3ws36.UtilizadorTipos.professor, Sige3ws36.UtilizadorTipos.funcionario)
                 Catch ex As Exception
 
                 End Try
