@@ -55,6 +55,20 @@ Public Class DominiosTests
     End Sub
 
     <Fact>
+    Public Sub FilteringByAColumnNameKeepsTheMatchesWhateverTheCaseOfThePropertyName()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim controlador As New EscolaContratoMISIController()
+            controlador.Insert(1, 10, Date.Now, "teste", Date.Now, "teste")
+            controlador.Insert(2, 20, Date.Now, "teste", Date.Now, "teste")
+            Dim contratos = controlador.FetchAll()
+
+            contratos.Where(EscolaContratoMISI.Columns.Fk_Escola, 2).Filter()
+
+            Assert.Equal({20}, contratos.Select(Function(c) c.Contrato))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EachDomainGetsItsStoredCriterionOrANewOne()
         Using bd = BasesDeDados.Actualizadas()
             Dim testes = NovoDominio(1, "Testes", 1)

@@ -14,13 +14,13 @@ Namespace DAL
 			' checked.
 			For i As Integer = Me.Count - 1 To 0 Step -1
 				Dim item As EscolaContratoMISI = Me(i)
-				' Only Equals conditions remove items. ColumnName must match a property name of
-				' EscolaContratoMISI exactly, case included.
+				' Only Equals conditions remove items. ColumnName is looked up as a property name of
+				' EscolaContratoMISI, ignoring case.
 				For Each where As Where In wheres
 					Dim remove As Boolean = False
-					Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+					Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
-					If p.CanRead Then
+					If p IsNot Nothing AndAlso p.CanRead Then
 						Dim val As Object = p.GetValue(item, Nothing)
 						Select Case where.Comparison
 							Case Comparison.Equals
