@@ -65,6 +65,14 @@ Public Class DominiosTests
             contratos.Where(EscolaContratoMISI.Columns.Fk_Escola, 2).Filter()
 
             Assert.Equal({20}, contratos.Select(Function(c) c.Contrato))
+
+            SumarioApoioIndividualMotivoNaoNumerado.Insert(5, 1, Date.Now, "teste", Date.Now, "teste", Date.Now, "teste")
+            SumarioApoioIndividualMotivoNaoNumerado.Insert(6, 2, Date.Now, "teste", Date.Now, "teste", Date.Now, "teste")
+            Dim motivos = New SumarioApoioIndividualMotivoNaoNumeradoCollection().Load()
+
+            motivos.Where(SumarioApoioIndividualMotivoNaoNumerado.Columns.Fk_Sumario, 6).Filter()
+
+            Assert.Equal({2}, motivos.Select(Function(m) m.Fk_Motivo))
         End Using
     End Sub
 

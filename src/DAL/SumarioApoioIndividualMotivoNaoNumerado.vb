@@ -33,12 +33,12 @@ Namespace DAL
                 For Each test As SubSonic.Where In wheres
 
                     Dim remove As Boolean = False
-                    ' ColumnName is looked up as a public property name on the record. The lookup
-                    ' is case-sensitive, so it must match the property name exactly.
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    ' ColumnName is looked up as a public property name on the record, ignoring
+                    ' case.
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     ' A property that cannot be read skips only this condition. The record stays
                     ' unless another condition removes it.
-                    If Not pi.CanRead Then Continue For
+                    If pi Is Nothing OrElse Not pi.CanRead Then Continue For
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case test.Comparison
                     Case Comparison.Equals
