@@ -107,7 +107,7 @@ Partial Public Class AuxiliosService
     Public Sub UpdateDatasMatricula(ByVal AnoLectivo As Integer, ByVal DataDe As Date, ByVal DataPara As Date, ByVal LogUtilizador As String)
         Dim util As New UtilService
 
-        Dim SqlUPDATE As String = "UPDATE M_Matricula set M_Matricula.DataMatricula = '" & UtilService.ToYYYYMMDD(DataPara) & "', M_Matricula.ModifiedOn = '" & UtilService.ToYYYYMMDD(Date.Now.Date) & "', M_Matricula.ModifiedBy = '" & UtilService.ToYYYYMMDD(DataPara) & "' "
+        Dim SqlUPDATE As String = "UPDATE M_Matricula set M_Matricula.DataMatricula = '" & UtilService.ToYYYYMMDD(DataPara) & "', M_Matricula.ModifiedOn = '" & UtilService.ToYYYYMMDD(Date.Now.Date) & "', M_Matricula.ModifiedBy = @LogUtilizador "
         SqlUPDATE &= "FROM M_OfertaTurno INNER JOIN "
         SqlUPDATE &= "M_LinhaMatricula ON M_OfertaTurno.PK_OfertaTurno = M_LinhaMatricula.FK_OfertaTurno INNER JOIN "
         SqlUPDATE &= "M_Matricula ON M_LinhaMatricula.FK_Matricula = M_Matricula.PK_Matricula INNER JOIN "
@@ -117,7 +117,7 @@ Partial Public Class AuxiliosService
         ' DataPara. The year is sent as a parameter, and the dates are written as yyyymmdd.
         SqlUPDATE &= "WHERE (M_Turma.AnoLectivo = @AnoLectivo) AND (DataMatricula = '" & UtilService.ToYYYYMMDD(DataDe) & "')  "
 
-        SQL.X(cnn, SqlUPDATE, SQL.Parameter("AnoLectivo", AnoLectivo))
+        SQL.X(cnn, SqlUPDATE, SQL.Parameter("AnoLectivo", AnoLectivo), SQL.Parameter("LogUtilizador", LogUtilizador))
     End Sub
 #End Region
 
