@@ -243,9 +243,10 @@ Partial Public Class AuxiliosService
 
         'recuperar o ID da nova linha para usar nos dados do utilizador... 
         'assim garanto que são feitas correctamente e que este PROF não tem acesso à aplicação do CydaNia
-        StrSQL = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor"
+        StrSQL = "SELECT PK_professor FROM P_Professor WHERE (NumeroContribuinte = @NIF) GROUP BY PK_Professor ORDER BY PK_Professor DESC"
         ' The insert does not return its PK, so the professor is looked up again by NIF. GROUP BY
-        ' gives one row per matching PK, and the first one is used.
+        ' gives one row per matching PK, newest first, so the row just inserted is used even when
+        ' other professors share the NIF (the school's).
         Dim dtProf As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("NIF", NIF))
         If dtProf.Rows.Count <> 0 Then
             If Not dtProf.Rows(0)(0) Is DBNull.Value Then
