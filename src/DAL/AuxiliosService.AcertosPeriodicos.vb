@@ -294,10 +294,10 @@ Partial Public Class AuxiliosService
             'Verifica se o LOGIN já foi utilizado...
             'Apenas para o PROF não automático, visto que no caso dos AUTOMÁTICOS não há problema de duplicarem Utilizadores...
             'têm o mesmo Login e password
-            StrSQL = "SELECT PK_Utilizador FROM Utilizador WHERE (Login = @Login) GROUP BY PK_Utilizador"
-            ' This checks the login against the Utilizador table of the permissions database. If
-            ' the login is found there, no user and no profile are created.
-            Dim dtContentores As DataTable = GalmelioMais.Core.SQL.Q(connectionStringUtilFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("Login", LoginProf))
+            StrSQL = "SELECT PK_Utilizador FROM RM_Utilizador WHERE (Login = @Login) GROUP BY PK_Utilizador"
+            ' This checks the login against RM_Utilizador, where the user is created. If the login
+            ' is found there, no user and no profile are created.
+            Dim dtContentores As DataTable = GalmelioMais.Core.SQL.Q(connectionStringFinal, StrSQL, GalmelioMais.Core.SQL.Parameter("Login", LoginProf))
             If dtContentores.Rows.Count <> 0 Then
                 Exit Sub
             End If
