@@ -194,11 +194,17 @@ Public Class AuxiliosNovosTests
             turma.Turma.Save("teste")
             Dim turno As New ProfessorTurno() With {.Fk_Professor = 7, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno}
             turno.Save("teste")
+            ' The final teacher's own shift and another teacher's keep no deleted teacher.
+            Dim proprio As New ProfessorTurno() With {.Fk_Professor = 9, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno}
+            proprio.Save("teste")
+            Dim outro As New ProfessorTurno() With {.Fk_Professor = 5, .Fk_OfertaTurno = turma.OfertaTurno.Pk_OfertaTurno}
+            outro.Save("teste")
 
             Call New AuxiliosService().SwitchDocente(7, "Ana", 9, "Ana Lopes", "10.0.0.5", "admin")
 
             Assert.Equal(9, New Turma(turma.Turma.Pk_Turma).Fk_ProfessorDirectorTurma)
             Assert.Equal(9, New ProfessorTurno(turno.Pk_ProfessorTurno).Fk_Professor)
+            Assert.Equal({"7", "", ""}, SQL.Q(Principal(), "SELECT FK_Professor_Deleted FROM M_ProfessorTurno ORDER BY PK_ProfessorTurno").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()))
         End Using
     End Sub
 

@@ -227,8 +227,9 @@ Namespace DAL
 
         ''' <summary>
         ''' Moves every reference from IDProfessorOriginal to IDProfessorFinal, first in cnn and
-        ''' then in cnnIdent. It then records the original id in the matching _Deleted columns. Each
-        ''' step is a separate batch, so a failure part way leaves the earlier batches applied.
+        ''' then in cnnIdent, each database's rows first getting the original id in the matching
+        ''' _Deleted columns. Each step is a separate batch, so a failure part way leaves the earlier
+        ''' batches applied.
         ''' </summary>
         Public Sub SwitchDocente(ByVal IDProfessorOriginal As Integer, ByVal NomePOriginal As String, ByVal IDProfessorFinal As Integer, ByVal NomePFinal As String, ByVal IP As String, ByVal Utilizador As String)
             Dim StrSql As String = ""
@@ -238,6 +239,36 @@ Namespace DAL
             ' The log entry is written before any update, so it exists even if a later batch
             ' fails.
             LogS.SaveLog("AUXILIO UNIFICOU DOCENTE", IP, "Unificou o Docente:'" & NomePOriginal & "' PKOriginal:'" & IDProfessorOriginal & "' com o Docente:'" & NomePFinal & "' PKFinal:'" & IDProfessorFinal & "'", "", Nothing, Utilizador, IDProfessorOriginal)
+
+            ' Only the original teacher's rows with a NULL _Deleted column are written, before they
+            ' are repointed below, so a column filled by an earlier merge keeps that id. The FCT
+            ' orientador's old column is FK_ProfessorOrientador_Unused.
+            StrSql = "UPDATE A_FichaAlunoApoio SET FK_ProfessorApoio_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorApoio = @IDProfessorOriginal AND FK_ProfessorApoio_Deleted IS NULL); "
+            StrSql += "UPDATE A_SumarioApoioApagado SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE A_SumarioApoioIndividual SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE D_CalendarioEpocaRecuperacao SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE M_ActasDireccaoCurso SET FK_Presidente_Deleted = @IDProfessorOriginal WHERE (FK_Presidente = @IDProfessorOriginal AND FK_Presidente_Deleted IS NULL); "
+            StrSql += "UPDATE M_ActasDireccaoCurso SET FK_Secretario_Deleted = @IDProfessorOriginal WHERE (FK_Secretario = @IDProfessorOriginal AND FK_Secretario_Deleted IS NULL); "
+            StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Presidente_Deleted = @IDProfessorOriginal WHERE (FK_Presidente = @IDProfessorOriginal AND FK_Presidente_Deleted IS NULL); "
+            StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Secretario_Deleted = @IDProfessorOriginal WHERE (FK_Secretario = @IDProfessorOriginal AND FK_Secretario_Deleted IS NULL); "
+            StrSql += "UPDATE M_LinhaMatriculaRegistoAvaliacao SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE M_MatriculaAlunoFCT SET FK_ProfessorOrientador_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorOrientador_Unused = @IDProfessorOriginal AND FK_ProfessorOrientador_Deleted IS NULL); "
+            StrSql += "UPDATE M_MatriculaAlunoPAP SET FK_ProfessorOrientador_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorOrientador = @IDProfessorOriginal AND FK_ProfessorOrientador_Deleted IS NULL); "
+            StrSql += "UPDATE M_MatriculaComportamentoAluno SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE M_ProfessorTurno SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE M_ProfessorTurno SET FK_ProfessorSubstitui_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSubstitui = @IDProfessorOriginal AND FK_ProfessorSubstitui_Deleted IS NULL); "
+            StrSql += "UPDATE M_Turma SET FK_ProfessorDirectorCurso_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDirectorCurso = @IDProfessorOriginal AND FK_ProfessorDirectorCurso_Deleted IS NULL); "
+            StrSql += "UPDATE M_Turma SET FK_ProfessorDirectorTurma_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDirectorTurma = @IDProfessorOriginal AND FK_ProfessorDirectorTurma_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorAgenda SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorCargaHoraria SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSinteses SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSintesesFaltas SET FK_ProfessorSintese_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSintese = @IDProfessorOriginal AND FK_ProfessorSintese_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSumario SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSumarioApagado SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSumarioLog SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL); "
+            StrSql += "UPDATE P_ProfessorSumarioLog SET FK_ProfessorInicial_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorInicial = @IDProfessorOriginal AND FK_ProfessorInicial_Deleted IS NULL); "
+            StrSql += "UPDATE P_SumarioDTurmaDCurso SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor = @IDProfessorOriginal AND FK_Professor_Deleted IS NULL) "
+            SQL.X(cnn, StrSql, SQL.Parameter("IDProfessorOriginal", IDProfessorOriginal))
 
             StrSql = "UPDATE A_FichaAlunoApoio SET FK_ProfessorApoio = @IDProfessorFinal  WHERE (FK_ProfessorApoio = @IDProfessorOriginal); "
             StrSql += "UPDATE A_SumarioApoioApagado SET FK_Professor = @IDProfessorFinal  WHERE (FK_Professor = @IDProfessorOriginal); "
@@ -278,6 +309,14 @@ Namespace DAL
                 TemNaDBProfissional = False
             End Try
 
+            StrSql = "UPDATE P_NotificacaoProfessor SET FK_ProfessorProfissional_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorProfissional = @IDProfessorOriginal AND FK_ProfessorProfissional_Deleted IS NULL); "
+            StrSql += "UPDATE P_NotificacaoProfessor SET FK_ProfessorDestinatarioProfissional_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDestinatarioProfissional = @IDProfessorOriginal AND FK_ProfessorDestinatarioProfissional_Deleted IS NULL); "
+            If TemNaDBProfissional Then
+                StrSql += "UPDATE P_CalendarioReunioesProfissional SET FK_ProfessorPresidente_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorPresidente = @IDProfessorOriginal AND FK_ProfessorPresidente_Deleted IS NULL); "
+                StrSql += "UPDATE P_CalendarioReunioesProfissional SET FK_ProfessorSecretario_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSecretario = @IDProfessorOriginal AND FK_ProfessorSecretario_Deleted IS NULL) "
+            End If
+            SQL.X(cnnIdent, StrSql, SQL.Parameter("IDProfessorOriginal", IDProfessorOriginal))
+
             StrSql = "UPDATE P_NotificacaoProfessor SET FK_ProfessorProfissional = " & IDProfessorFinal & " WHERE (FK_ProfessorProfissional = @IDProfessorOriginal); "
             StrSql += "UPDATE P_NotificacaoProfessor SET FK_ProfessorDestinatarioProfissional = @IDProfessorFinal WHERE (FK_ProfessorDestinatarioProfissional = @IDProfessorOriginal); "
             If TemNaDBProfissional Then
@@ -285,45 +324,6 @@ Namespace DAL
                 StrSql += "UPDATE P_CalendarioReunioesProfissional SET FK_ProfessorSecretario = @IDProfessorFinal WHERE (FK_ProfessorSecretario = @IDProfessorOriginal) "
             End If
             SQL.X(cnnIdent, StrSql, SQL.Parameter("IDProfessorFinal", IDProfessorFinal), SQL.Parameter("IDProfessorOriginal", IDProfessorOriginal))
-
-
-            ' Only NULL _Deleted columns are written, so a column filled by an earlier merge keeps
-            ' that id. The filter is on the _Deleted column alone, not on the rows repointed
-            ' above.
-            StrSql = "UPDATE A_FichaAlunoApoio SET FK_ProfessorApoio_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorApoio_Deleted IS NULL); "
-            StrSql += "UPDATE A_SumarioApoioApagado SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE A_SumarioApoioIndividual SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE D_CalendarioEpocaRecuperacao SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE M_ActasDireccaoCurso SET FK_Presidente_Deleted = @IDProfessorOriginal WHERE (FK_Presidente_Deleted IS NULL); "
-            StrSql += "UPDATE M_ActasDireccaoCurso SET FK_Secretario_Deleted = @IDProfessorOriginal WHERE (FK_Secretario_Deleted IS NULL); "
-            StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Presidente_Deleted = @IDProfessorOriginal WHERE (FK_Presidente_Deleted IS NULL); "
-            StrSql += "UPDATE M_EquipaPedagogicaActas SET FK_Secretario_Deleted = @IDProfessorOriginal WHERE (FK_Secretario_Deleted IS NULL); "
-            StrSql += "UPDATE M_LinhaMatriculaRegistoAvaliacao SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE M_MatriculaAlunoFCT SET FK_ProfessorOrientador_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorOrientador_Deleted IS NULL); "
-            StrSql += "UPDATE M_MatriculaAlunoPAP SET FK_ProfessorOrientador_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorOrientador_Deleted IS NULL); "
-            StrSql += "UPDATE M_MatriculaComportamentoAluno SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE M_ProfessorTurno SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE M_ProfessorTurno SET FK_ProfessorSubstitui_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSubstitui_Deleted IS NULL); "
-            StrSql += "UPDATE M_Turma SET FK_ProfessorDirectorCurso_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDirectorCurso_Deleted IS NULL); "
-            StrSql += "UPDATE M_Turma SET FK_ProfessorDirectorTurma_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDirectorTurma_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorAgenda SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorCargaHoraria SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSinteses SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSintesesFaltas SET FK_ProfessorSintese_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSintese_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSumario SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSumarioApagado SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSumarioLog SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL); "
-            StrSql += "UPDATE P_ProfessorSumarioLog SET FK_ProfessorInicial_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorInicial_Deleted IS NULL); "
-            StrSql += "UPDATE P_SumarioDTurmaDCurso SET FK_Professor_Deleted = @IDProfessorOriginal WHERE (FK_Professor_Deleted IS NULL) "
-            SQL.X(cnn, StrSql, SQL.Parameter("IDProfessorOriginal", IDProfessorOriginal))
-
-            StrSql = "UPDATE P_NotificacaoProfessor SET FK_ProfessorProfissional_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorProfissional_Deleted IS NULL); "
-            StrSql += "UPDATE P_NotificacaoProfessor SET FK_ProfessorDestinatarioProfissional_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorDestinatarioProfissional_Deleted IS NULL); "
-            If TemNaDBProfissional Then
-                StrSql += "UPDATE P_CalendarioReunioesProfissional SET FK_ProfessorPresidente_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorPresidente_Deleted IS NULL); "
-                StrSql += "UPDATE P_CalendarioReunioesProfissional SET FK_ProfessorSecretario_Deleted = @IDProfessorOriginal WHERE (FK_ProfessorSecretario_Deleted IS NULL) "
-            End If
-            SQL.X(cnnIdent, StrSql, SQL.Parameter("IDProfessorOriginal", IDProfessorOriginal))
 
 
         End Sub
