@@ -12,9 +12,9 @@ Namespace DAL
     Partial Public Class CursoService
 
         ''' <summary>
-        ''' Lists each course that has classes in the school year. Grouping on both key and name
-        ''' makes the GroupBy act as a distinct. Only the name and course key are filled, and every
-        ''' other DTO field is "" or 0.
+        ''' Lists each course that has classes with offers at the school in the school year.
+        ''' Grouping on both key and name makes the GroupBy act as a distinct. Only the name and
+        ''' course key are filled, and every other DTO field is "" or 0.
         ''' </summary>
         Public Function PreencheCursosDisponiveis(ByVal AnoLectivo As Integer, ByVal IDEscola As Integer) As List(Of DALDTOs.DTOCursosOferecidos)
 
@@ -25,6 +25,7 @@ Namespace DAL
                              .InnerJoin(MatrizCurricular.Pk_MatrizCurricularColumn, DistribuicaoCurricular.Fk_MatrizCurricularColumn) _
                              .InnerJoin(Curso.Pk_CursoColumn, MatrizCurricular.Fk_CursoColumn) _
                              .Where(Turma.Columns.AnoLectivo).IsEqualTo(AnoLectivo) _
+                             .And(OfertaCurricular.Fk_EscolaColumn).IsEqualTo(IDEscola) _
                              .OrderAsc(Curso.Columns.Nome) _
                              .ExecuteDataSet()
 
