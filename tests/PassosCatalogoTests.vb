@@ -83,6 +83,18 @@ Public Class PassosCatalogoTests
     End Sub
 
     <Fact>
+    Public Sub TheMissingModulesOfACourseAreTheSchoolsModulesOfTheInternalCodesNamed()
+        Using bd = BasesDeDados.Actualizadas()
+            ' The school's module of internal code 5010 stands at a key of its own.
+            Dim modulo = CStr(BriteRix.Actualizacoes_Funcoes.CriaNovoModuloCurricular(1, "1", "Módulo 1", 0, 5010, "teste"))
+            BriteRix.Actualizacoes_Funcoes.VerificaModulosFaltamCursoTecnicoElectronicaAutomacaoComando()
+            Dim ligados = SQL.Q(Cnn(), "SELECT FK_ModuloCurricular FROM C_ModuloDisciplina WHERE FK_MatrizCurricular = 507").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+            Assert.Contains(modulo, ligados)
+            Assert.DoesNotContain("5010", ligados)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheMusicCourseStepGivesEachSubjectModulesOfItsOwn()
         Using bd = BasesDeDados.Actualizadas()
             ' A school whose physical education subject has internal code 1: 2012.657 gives it twelve modules too.
