@@ -223,50 +223,50 @@ Partial Public Class Actualizacoes_Funcoes
         ' matrix was looked up last. The value is passed on without a check, so whatever the
         ' lookup returns when nothing matches is what the nine calls receive.
         ID = Actualizacoes_Funcoes3.DaIDMatrizPeloCursoDisciplina(NomeProvider, 5186, 274, 5)
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 27, 1, 5010, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 24, 1, 5011, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 24, 1, 5012, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 24, 1, 5013, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 24, 1, 5014, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 24, 1, 5015, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 7, "", "", 24, 1, 5016, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 8, "", "", 24, 1, 5017, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 9, "", "", 24, 1, 5018, "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 27, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5010), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5011), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5012), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5013), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5014), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5015), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 7, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5016), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 8, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5017), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 9, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5018), "")
 
 
         ' The subject and the last lookup argument change together from block to block (274 with
         ' 5, 17 with 4, 19 with 8, 275 with 9), so edit them as a pair. This block takes the
         ' 5001–5009 set.
         ID = Actualizacoes_Funcoes3.DaIDMatrizPeloCursoDisciplina(NomeProvider, 5186, 17, 4)
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 27, 1, 5001, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 24, 1, 5002, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 24, 1, 5003, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 24, 1, 5004, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 24, 1, 5005, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 24, 1, 5006, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 7, "", "", 24, 1, 5007, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 8, "", "", 24, 1, 5008, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 9, "", "", 24, 1, 5009, "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 27, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5001), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5002), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5003), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5004), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5005), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5006), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 7, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5007), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 8, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5008), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 9, "", "", 24, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(5009), "")
 
         ' The six-module set 4337–4342 goes to the matrix found for subject 19, each module with
         ' 36 as the fifth argument.
         ID = Actualizacoes_Funcoes3.DaIDMatrizPeloCursoDisciplina(NomeProvider, 5186, 19, 8)
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 36, 1, 4337, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 36, 1, 4338, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 36, 1, 4339, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 36, 1, 4340, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 36, 1, 4341, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 36, 1, 4342, "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4337), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4338), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4339), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4340), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4341), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4342), "")
 
         ' The second six-module set, 4343–4348, goes to the matrix found for subject 275, again
         ' with the order restarting at 1.
         ID = Actualizacoes_Funcoes3.DaIDMatrizPeloCursoDisciplina(NomeProvider, 5186, 275, 9)
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 36, 1, 4343, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 36, 1, 4344, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 36, 1, 4345, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 36, 1, 4346, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 36, 1, 4347, "")
-        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 36, 1, 4348, "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 1, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4343), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 2, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4344), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 3, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4345), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 4, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4346), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 5, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4347), "")
+        Actualizacoes_Funcoes2.InsereModuloComMatriz(ID, 6, "", "", 36, 1, Actualizacoes_Funcoes2.DaIDModuloPeloCodigoInterno(4348), "")
     End Sub
 
 End Class

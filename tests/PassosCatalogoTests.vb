@@ -91,6 +91,13 @@ Public Class PassosCatalogoTests
             Dim ligados = SQL.Q(Cnn(), "SELECT FK_ModuloCurricular FROM C_ModuloDisciplina WHERE FK_MatrizCurricular = 507").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
             Assert.Contains(modulo, ligados)
             Assert.DoesNotContain("5010", ligados)
+
+            ' The telecommunications course (5186) finds its matrix row by subject and position.
+            Dim matriz = CInt(SQL.Q(Cnn(), "INSERT INTO C_MatrizCurricular (FK_Curso, Ordem, FK_Disciplina, FK_ComponenteFormacao) VALUES (5186, 5, 274, 5); SELECT SCOPE_IDENTITY()").Rows(0)(0))
+            BriteRix.Actualizacoes_Funcoes.VerificaModulosFaltamCursoTecnicoElectronicaTelecomunicacoes("SubSonicProvider")
+            ligados = SQL.Q(Cnn(), "SELECT FK_ModuloCurricular FROM C_ModuloDisciplina WHERE FK_MatrizCurricular = @Matriz", SQL.Parameter("Matriz", matriz)).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+            Assert.Contains(modulo, ligados)
+            Assert.DoesNotContain("5010", ligados)
         End Using
     End Sub
 
