@@ -19,7 +19,7 @@ Friend Class Prof_2012698
 
     Public Overrides Sub ChildRun(pkEscola As Integer)
         Dim vigenciaCurricular = " (A Partir De 2025/2026)"
-        Dim portaria = "Portaria n� 235-A/2018 de 23 de Agosto"
+        Dim portaria = "Portaria nº 235-A/2018 de 23 de Agosto"
 
         ' The created name carries two spaces before the parenthesis. 2012.699 rewrites course
         ' 90210 to the single-space form.

@@ -27,6 +27,8 @@ Public Class PassosCatalogoTests
             ' 2012.511 gives each subject of its course a position of its own.
             Assert.Empty(SQL.Q(Cnn(), "SELECT m.Ordem FROM C_MatrizCurricular m INNER JOIN C_Curso c ON c.PK_Curso = m.FK_Curso WHERE c.CodigoInternoCurso = @Codigo GROUP BY m.Ordem HAVING COUNT(*) > 1",
                                SQL.Parameter("Codigo", 90104)).Rows)
+            ' 2012.698 gives its course the ordinance as the other steps write it.
+            Assert.Equal("Portaria nº 235-A/2018 de 23 de Agosto", SQL.Q(Cnn(), "SELECT Portaria FROM C_Curso WHERE CodigoInternoCurso = @Codigo", SQL.Parameter("Codigo", 90210)).Rows(0)(0))
         End Using
     End Sub
 
