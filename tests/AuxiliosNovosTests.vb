@@ -3,7 +3,7 @@ Imports DataRow = System.Data.DataRow
 Imports BriteRix.DAL
 Imports GalmelioMais.Core
 
-' The support tools of AuxiliosService.OfertasEUtilizadores and .Docentes: offers out of the matrix order, classes and offers
+' The support tools of AuxiliosService.OfertasEUtilizadores, .Docentes and .CorrigeNotasEHoras: offers out of the matrix order, classes and offers
 ' missing from a course, duplicate users and teachers, and the teachers' copy for the MISI export.
 Public Class AuxiliosNovosTests
 
@@ -205,6 +205,30 @@ Public Class AuxiliosNovosTests
             Assert.Equal(9, New Turma(turma.Turma.Pk_Turma).Fk_ProfessorDirectorTurma)
             Assert.Equal(9, New ProfessorTurno(turno.Pk_ProfessorTurno).Fk_Professor)
             Assert.Equal({"7", "", ""}, SQL.Q(Principal(), "SELECT FK_Professor_Deleted FROM M_ProfessorTurno ORDER BY PK_ProfessorTurno").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingLessonHoursAreFilledFromTheSchedulesOfTheClasssOwnSchool()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim sede As New TurmaDeQuatro()
+            Dim outra As New TurmaDeQuatro()
+            outra.OfertaCurricular.Fk_Escola = 2
+            outra.OfertaCurricular.Save("teste")
+            Dim celulas As New List(Of HorarioData)
+            For Each t In {sede, outra}
+                Dim ano As New AnoLectivo With {.Ano = TurmaDeQuatro.AnoLetivo, .Fk_Escola = t.OfertaCurricular.Fk_Escola}
+                ano.Save("teste")
+                Call New AnoLectivoTempoLectivoTurma With {.Fk_AnoLectivo = ano.Pk_AnoLectivo, .Tempo = 1, .HoraInicio = If(t Is sede, "08:30", "10:00"), .HoraTermo = If(t Is sede, "09:20", "10:50")}.Save("teste")
+                Dim celula As New HorarioData() With {.Data = New Date(2026, 10, 5), .TempoLectivo = 1, .Fk_Turma = t.Turma.Pk_Turma, .Fk_OfertaCurricular = t.OfertaCurricular.Pk_OfertaCurricular, .Fk_OfertaTurno = t.OfertaTurno.Pk_OfertaTurno, .HoraInicio = "", .HoraTermo = ""}
+                celula.Save("teste")
+                celulas.Add(celula)
+            Next
+
+            Assert.Equal("", New AuxiliosService().PreencheHoraInicioTermoEmFalta())
+
+            ' Each class takes the hours of its own school's year.
+            Assert.Equal({"08:30-09:20", "10:00-10:50"}, celulas.Select(Function(c) New HorarioData(c.Pk_HorarioDatas)).Select(Function(c) c.HoraInicio & "-" & c.HoraTermo))
         End Using
     End Sub
 

@@ -198,7 +198,8 @@ Namespace DAL
 
             Dim registosHorario = DB.Select(HorarioData.Columns.Pk_HorarioDatas + " AS Id",
                                           HorarioData.Columns.TempoLectivo,
-                                          Turma.Columns.AnoLectivo
+                                          Turma.Columns.AnoLectivo,
+                                          OfertaCurricular.Fk_EscolaColumn.QualifiedName + " AS Escola"
                                       ).From(HorarioData.Schema
                                       ).InnerJoin(OfertaCurricular.Pk_OfertaCurricularColumn, HorarioData.Fk_OfertaCurricularColumn
                                       ).InnerJoin(Turma.Pk_TurmaColumn, OfertaCurricular.Fk_TurmaColumn
@@ -209,7 +210,8 @@ Namespace DAL
 
             Dim registosFaltas = DB.Select(TempoTipoFaltum.Columns.Pk_TempoTipoFalta + " AS Id",
                                         TempoTipoFaltum.Columns.Tempo + " AS TempoLectivo",
-                                        Turma.Columns.AnoLectivo
+                                        Turma.Columns.AnoLectivo,
+                                        OfertaCurricular.Fk_EscolaColumn.QualifiedName + " AS Escola"
                                       ).From(TempoTipoFaltum.Schema
                                       ).InnerJoin(LinhaMatriculaFaltum.Pk_LinhaMatriculaFaltaColumn, TempoTipoFaltum.Fk_LinhaMatriculaFaltaColumn
                                       ).InnerJoin(LinhaMatricula.Pk_LinhaMatriculaColumn, LinhaMatriculaFaltum.Fk_LinhaMatriculaColumn
@@ -238,11 +240,11 @@ Namespace DAL
                                    AnoLectivo.Columns.Ano + " AS AnoLectivo",
                                    AnoLectivoTempoLectivoTurma.Columns.Tempo + " AS TempoLectivo",
                                    AnoLectivoTempoLectivoTurma.Columns.HoraInicio,
-                                   AnoLectivoTempoLectivoTurma.Columns.HoraTermo
+                                   AnoLectivoTempoLectivoTurma.Columns.HoraTermo,
+                                   AnoLectivo.Columns.Fk_Escola + " AS Escola"
                                   ).From(AnoLectivoTempoLectivoTurma.Schema
                                   ).InnerJoin(AnoLectivo.Pk_AnoLectivoColumn, AnoLectivoTempoLectivoTurma.Fk_AnoLectivoColumn
-                                  ).Where(AnoLectivo.Columns.Fk_Escola).IsEqualTo(1 _
-                                  ).And(AnoLectivo.Columns.Ano).In(anoLectivosPreencher _
+                                  ).Where(AnoLectivo.Columns.Ano).In(anoLectivosPreencher _
                                    ).ExecuteTypedList(Of RegistosActualizacaoHoraInicioTermo)
 
             'Validações
@@ -257,7 +259,8 @@ Namespace DAL
             Dim temposAnosLectivos = tempos.Select(Function(tempo) New With
                                              {
                                              Key .AnoLectivo = tempo.AnoLectivo,
-                                             Key .TempoLectivo = tempo.TempoLectivo
+                                             Key .TempoLectivo = tempo.TempoLectivo,
+                                             Key .Escola = tempo.Escola
                                              }
                                            ).Distinct
 
@@ -265,9 +268,10 @@ Namespace DAL
 
                 Dim anoLectivoAtual = tempoAnoLectivo.AnoLectivo
                 Dim tempoLectivo = tempoAnoLectivo.TempoLectivo
+                Dim escolaAtual = tempoAnoLectivo.Escola
 
                 Dim condicaoMesmoAnoLectivo As Func(Of RegistosActualizacaoHoraInicioTermo, Boolean) = Function(x) x.AnoLectivo = anoLectivoAtual _
-                                                                And x.TempoLectivo = tempoLectivo
+                                                                And x.TempoLectivo = tempoLectivo And x.Escola = escolaAtual
 
                 Dim tempoCorrespondente = tempos.FirstOrDefault(condicaoMesmoAnoLectivo)
 

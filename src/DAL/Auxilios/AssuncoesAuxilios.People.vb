@@ -26,6 +26,7 @@ Public Class RegistosActualizacaoHoraInicioTermo
     Public Property Id As Integer = 0
     Public Property TempoLectivo As Integer = 0
     Public Property AnoLectivo As Integer = 0
+    Public Property Escola As Integer = 0
     ''' <summary>
     ''' Times are plain text with no format check, and stay "00:00" until set.
     ''' </summary>
