@@ -26,9 +26,9 @@ Partial Public Class AccoesFormacaoMISICollection
             Dim item As AccoesFormacaoMISI = Me(i)
             For Each whereTest As Where In wheres
                 Dim shouldDelete As Boolean = False
-                ' ColumnName must be the exact, case-sensitive name of a public property such as
-                ' "Fk_Escola", not the database name "FK_Escola" from Columns.
-                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName)
+                ' ColumnName must name a public property, ignoring case, so "Fk_Escola" and the
+                ' database name "FK_Escola" from Columns both match.
+                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim testValue As Object = propInfo.GetValue(item, Nothing)
                     Select Case whereTest.Comparison
@@ -854,7 +854,7 @@ Partial Public Class AccoesFormacaoMISI
 #Region "Columns Struct"
     ''' <summary>
     ''' Database column names used with GetColumnValue, SetColumnValue and queries. They are not
-    ''' property names, so Filter cannot use them where the casing differs.
+    ''' property names, but Filter matches them to the properties ignoring case.
     ''' </summary>
     Public Structure Columns
 

@@ -17,14 +17,14 @@ Public Class ActasDireccaoCursoCollection
     ''' <summary>
     ''' Filters in place using the same rules as the other collection. It walks backwards, evaluates
     ''' only Comparison.Equals, and removes an item on its first failed condition. ColumnName must
-    ''' be an exact property name.
+    ''' be a property name, in any case.
     ''' </summary>
     Public Function Filter() As ActasDireccaoCursoCollection
         For i As Integer = Me.Count - 1 To 0 Step -1
             Dim item As ActasDireccaoCurso = Me(i)
             For Each whereTest As Where In wheres
                 Dim shouldDelete As Boolean = False
-                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim testValue As Object = propInfo.GetValue(item, Nothing)
                     Select Case whereTest.Comparison

@@ -22,7 +22,7 @@ Namespace DAL
 
                     Dim removeItem As Boolean = False
 
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim value As Object = pi.GetValue(item, Nothing)
                         Select Case whereClause.Comparison

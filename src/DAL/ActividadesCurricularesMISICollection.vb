@@ -20,7 +20,7 @@ Namespace DAL
                 For Each Where As Where In wheres
                     Dim remove As Boolean = False
 
-                    Dim propertyInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(Where.ColumnName)
+                    Dim propertyInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If propertyInfo.CanRead Then
                         Dim columnValue As Object = propertyInfo.GetValue(item, Nothing)
 

@@ -28,7 +28,7 @@ Namespace DAL
                 
                 For Each Where As Where In wheres
                     Dim remove As Boolean = False
-                    Dim p As PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                    Dim p As PropertyInfo = item.GetType().GetProperty(Where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     
                     If p.CanRead Then
                         Dim val As Object = p.GetValue(item, Nothing)

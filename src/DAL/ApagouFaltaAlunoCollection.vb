@@ -31,7 +31,7 @@ Public Class ApagouFaltaAlunoCollection
             For Each test As Where In wheres
                 Dim isMatch As Boolean = False
 
-                Dim compareTo As PropertyInfo = item.GetType.GetProperty(test.ColumnName)
+                Dim compareTo As PropertyInfo = item.GetType.GetProperty(test.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If compareTo.CanRead Then
                     Dim val As Object = compareTo.GetValue(item, Nothing)
                     Select Case test.Comparison

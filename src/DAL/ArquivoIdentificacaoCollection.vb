@@ -24,9 +24,9 @@ Public Partial Class ArquivoIdentificacaoCollection
             Dim item As ArquivoIdentificacao = Me(i)
             For Each condition As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                ' GetProperty is case-sensitive, so ColumnName must match the property name, such
-                ' as Id_Arquivo_Dordazo, not the database column ID_Arquivo_Dordazo.
-                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName)
+                ' GetProperty ignores case, so ColumnName may be the property name, such as
+                ' Id_Arquivo_Dordazo, or the database column ID_Arquivo_Dordazo.
+                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
 
                 If propertyInfo.CanRead Then

@@ -24,9 +24,9 @@ Public Partial Class AvaliacaoAlunoDominioCollection
             Dim item As AvaliacaoAlunoDominio = Me(i)
             For Each condition As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                ' GetProperty is case-sensitive, so ColumnName must match an AvaliacaoAlunoDominio
-                ' property name exactly.
-                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName)
+                ' GetProperty ignores case, so ColumnName must match an AvaliacaoAlunoDominio
+                ' property name in any case.
+                Dim propertyInfo As System.Reflection.PropertyInfo = DirectCast(item, Object).GetType().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
 
                 If propertyInfo.CanRead Then

@@ -697,7 +697,7 @@ Public Class ContratoAlunoEmpresaCollection
                 Dim remove As Boolean = False
                 'Now build the filter based on the typical SubSonic Where
                 'parameters
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case where.Comparison

@@ -521,7 +521,7 @@ Namespace DAL
                     Dim remove As Boolean = False
                     ' The property is looked up by the condition's ColumnName, so a condition only
                     ' matches when that name equals a property name of the view record.
-                    Dim _property As System.Reflection.PropertyInfo = item.GetType().GetProperty([Where].ColumnName)
+                    Dim _property As System.Reflection.PropertyInfo = item.GetType().GetProperty([Where].ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If _property.CanRead Then
                         Dim value As Object = _property.GetValue(item, Nothing)
                         ' Only Equals is evaluated; a condition with any other comparison never

@@ -19,7 +19,7 @@ Public Class CalendarioEpocaRecuperacaoCollection
             Dim item As CalendarioEpocaRecuperacao = Me(i)
             For Each Where As Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case Where.Comparison

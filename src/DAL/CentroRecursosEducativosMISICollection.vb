@@ -25,7 +25,7 @@ Namespace DAL
                     Dim removeItem As Boolean = False
                     ' Each where's ColumnName must also be a property name of the item, since it
                     ' is looked up by reflection.
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         ' Only Equals is checked; a where with any other comparison never removes

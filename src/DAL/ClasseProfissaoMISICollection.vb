@@ -22,7 +22,7 @@ Public Class ClasseProfissaoMISICollection
 
             For Each col As SubSonic.Where In wheres
                 Dim remove As Boolean = False
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val = pi.GetValue(item, Nothing)
                     Select Case col.Comparison

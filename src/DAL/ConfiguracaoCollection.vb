@@ -23,7 +23,7 @@ Public Class ConfiguracaoCollection
             ' Conditions are ANDed; the first one that fails removes the record.
             For Each w As SubSonic.Where In wheres
                 Dim removeItem As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = record.[GetType]().GetProperty(w.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = record.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim propValue As Object = pi.GetValue(record, Nothing)
                     ' Only Equals is applied, and its value must match the property's type

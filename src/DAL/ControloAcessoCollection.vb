@@ -19,8 +19,8 @@ Namespace DAL
         Dim item As ControloAcesso = Me(i)
         For Each Where As Where In Me.wheres
           Dim remove As Boolean = False
-          ' The Where column name must match a property name exactly, case included.
-          Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+          ' The Where column name must match a property name, ignoring case.
+          Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
           If pi.CanRead Then
             Dim propertyValue As Object = pi.GetValue(item, Nothing)

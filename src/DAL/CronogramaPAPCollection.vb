@@ -23,7 +23,7 @@ Public Function Filter() As CronogramaPAPCollection
         For Each where As SubSonic.Where In wheres
             Dim comparand As Boolean = False
             ' The column name is looked up as a property name on the item.
-            Dim pInfo As System.Reflection.PropertyInfo = (CType(item, Object).[GetType]()).GetProperty(where.ColumnName)
+            Dim pInfo As System.Reflection.PropertyInfo = (CType(item, Object).[GetType]()).GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
             If pInfo.CanRead Then
                 Dim val As Object = pInfo.GetValue(item, Nothing)
                 Select Case where.Comparison

@@ -21,7 +21,7 @@ Namespace DAL
                 For Each _Where As Where In Me.wheres
                     Dim matched As Boolean = False
                     'match the where up to the list property
-                    Dim curProp As System.Reflection.PropertyInfo = curItem.GetType().GetProperty(_Where.ColumnName)
+                    Dim curProp As System.Reflection.PropertyInfo = curItem.GetType().GetProperty(_Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If curProp.CanRead Then
                         Dim propValue As Object = curProp.GetValue(curItem, Nothing)
                         Select Case _Where.Comparison

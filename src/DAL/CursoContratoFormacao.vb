@@ -25,10 +25,9 @@ Public Class CursoContratoFormacaoCollection
             ' no criteria set, nothing is removed.
             For Each wh As Where In wheres
                 Dim removeEntry As Boolean = False
-                ' The lookup is case-sensitive and matches property names, not column names.
-                ' Filtering on "FK_Curso" will not find the Fk_Curso property, so criteria must
-                ' use the property spelling.
-                Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(wh.ColumnName)
+                ' The lookup ignores case and matches property names, so filtering on "FK_Curso"
+                ' finds the Fk_Curso property.
+                Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(wh.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim colvalue As Object = pi.GetValue(entry, Nothing)
                     ' Only Equals can remove an entry. A criterion with any other comparison

@@ -36,9 +36,9 @@ Namespace DAL
                 ' removes it.
                 For Each test As SubSonic.Where In wheres
                     Dim removeItem As Boolean = False
-                    ' The property lookup is by name and case-sensitive, so test.ColumnName must
-                    ' spell a public property exactly as it is declared in GrupoAulasConjunta.
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    ' The property lookup is by name and ignores case, so test.ColumnName must
+                    ' name a public property declared in GrupoAulasConjunta.
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         ' Only Equals conditions are evaluated; a condition with any other

@@ -278,9 +278,9 @@ Namespace DAL
                 Dim item As Empresa = Me(i)
                 For Each where As Where In Me.wheres
                     Dim bRemove As Boolean = False
-                    ' GetProperty is case-sensitive by default, so ColumnName has to match the
-                    ' property name exactly.
-                    Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName)
+                    ' GetProperty ignores case here, so ColumnName has to match the property
+                    ' name, in any case.
+                    Dim pi As PropertyInfo = item.GetType.GetProperty(where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim value As Object = pi.GetValue(item, Nothing)
                         Select Case where.Comparison

@@ -23,7 +23,7 @@ Public Class DisciplinaTurmaMISIAlunoCollection
             Dim item As DisciplinaTurmaMISIAluno = Me(i)
             For Each wh As Where In wheres
                 Dim match As Boolean = False
-                Dim pi As Reflection.PropertyInfo = item.[GetType]().GetProperty(wh.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.[GetType]().GetProperty(wh.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim colvalue As Object = pi.GetValue(item, Nothing)
                     Select Case wh.Comparison

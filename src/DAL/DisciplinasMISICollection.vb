@@ -21,7 +21,7 @@ Namespace DAL
 				Dim remove As Boolean = False
 					' Each clause is matched to a property by its column name, so every ColumnName
 					' must equal a property name.
-					Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(wc.ColumnName)
+					Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(wc.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If pi.CanRead Then
 						Dim val As Object = pi.GetValue(item, Nothing)
 						' Only equality is checked, so items under other comparisons are kept.

@@ -28,9 +28,9 @@ Public Class DistribuicaoCurricularCollection
             For Each where As Where In Me.wheres
                 ' isMatch means the item fails the criterion and must be dropped.
                 Dim isMatch As Boolean = False
-                ' The criterion's ColumnName is looked up as a property name on the record, so it
-                ' must be spelled exactly as a declared property.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                ' The criterion's ColumnName is looked up as a property name on the record,
+                ' ignoring case, so it must name a declared property.
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only Equals is evaluated. Any other comparison leaves the item in place.

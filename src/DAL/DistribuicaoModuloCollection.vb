@@ -25,7 +25,7 @@ Public Class DistribuicaoModuloCollection
             ' ignored, and the first failure removes the item.
             For Each where As Where In Me.wheres
                 Dim isMatch As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case where.Comparison

@@ -20,8 +20,8 @@ Public Class DistritosMISICollection
             For Each w As Where In wheres
                 Dim isMatch As Boolean = False
 
-                ' Each condition's column name must match a property name exactly.
-                Dim compareProperty As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+                ' Each condition's column name must match a property name, ignoring case.
+                Dim compareProperty As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                 If compareProperty.CanRead Then
                     Dim val As Object = compareProperty.GetValue(item, Nothing)

@@ -19,7 +19,7 @@ Namespace DAL
                 Dim entry As EncarregadoEducacao = Me(i)
                 For Each column As SubSonic.Where In wheres
                     Dim removeEntry As Boolean = False
-                    Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(column.ColumnName)
+                    Dim pi As Reflection.PropertyInfo = entry.GetType().GetProperty(column.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(entry, Nothing)
                         Select Case column.Comparison

@@ -25,10 +25,10 @@ Public Class EpocasRecuperacaoCollection
             ' Clauses combine as AND: an item stays only if it passes every clause.
             For Each clause As Where In Me.wheres
                 Dim remove As Boolean = False
-                ' The property is looked up by exact, case-sensitive name, so ColumnName must be
-                ' spelled as the property is (Pk_EpocaRecuperacao), not as the database column
+                ' The property is looked up by name, ignoring case, so ColumnName may be spelled
+                ' as the property is (Pk_EpocaRecuperacao) or as the database column
                 ' (PK_EpocaRecuperacao).
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(clause.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(clause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)
                     ' Only Equals clauses can remove an item; any other comparison keeps it.

@@ -20,8 +20,8 @@ Public Class EquipaPedagSinteseAvalIntercalarCollection
             Dim obj As EquipaPedagSinteseAvalIntercalar = Me(i)
             For Each condition As Where In wheres
                 Dim shouldRemove As Boolean = False
-                ' The property name must match the condition's column name exactly.
-                Dim prop As System.Reflection.PropertyInfo = obj.[GetType]().GetProperty(condition.ColumnName)
+                ' The property name must match the condition's column name, ignoring case.
+                Dim prop As System.Reflection.PropertyInfo = obj.[GetType]().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim _o As Object = prop.GetValue(obj, Nothing)
 

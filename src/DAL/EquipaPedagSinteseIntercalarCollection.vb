@@ -29,7 +29,7 @@ Public Class EquipaPedagSinteseIntercalarCollection
             ' Only Equals is evaluated, and other comparisons never remove anything.
             For Each whereClause As Where In Me.wheres
                 Dim iValue As Boolean = False
-                Dim val As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim val As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If val.CanRead Then
                     Dim itemValue As Object = val.GetValue(item, Nothing)
                     Select Case whereClause.Comparison

@@ -22,8 +22,8 @@ Public Class EquipaPedagogicaActaCollection
             Dim item As EquipaPedagogicaActa = Me(i)
             For Each clause As Where In Me.wheres
                 Dim remove As Boolean = False
-                ' ColumnName must match the property name exactly, including case.
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(clause.ColumnName)
+                ' ColumnName must match the property name, ignoring case.
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(clause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)
                     Select Case clause.Comparison

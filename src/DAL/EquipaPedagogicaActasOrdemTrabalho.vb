@@ -29,9 +29,9 @@ Public Class EquipaPedagogicaActasOrdemTrabalhoCollection
             For Each where As Where In wheres
 
                 Dim remove As Boolean = False
-                ' The property is looked up by the exact text of where.ColumnName, so the
-                ' condition must name the property as this class spells it.
-                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                ' The property is looked up by the text of where.ColumnName, ignoring case, so
+                ' the condition must name a property of this class.
+                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)

@@ -25,7 +25,7 @@ Public Class EquipaPedagogicaActasOutrosElementoCollection
             For Each where As Where In wheres
 
                 Dim remove As Boolean = False
-                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)

@@ -26,7 +26,7 @@ Namespace DAL
 				Dim item As EquipaPedagogicaActasTurma = Me(i)
 				For Each w As Where In wheres
 					Dim isMatch As Boolean = False
-					Dim prop As PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+					Dim prop As PropertyInfo = item.GetType().GetProperty(w.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim propValue = prop.GetValue(item, Nothing)
 						Select Case w.Comparison

@@ -30,10 +30,9 @@ Namespace DAL
                 Dim item As EquipaPedagogicaSintesesAvaliacao = Me(i)
                 For Each col As Where In wheres
                     Dim removeItem As Boolean = False
-                    ' The property is looked up by the condition's ColumnName, so the condition
-                    ' must use the property name as declared on the record, not some other
-                    ' spelling.
-                    Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName)
+                    ' The property is looked up by the condition's ColumnName, ignoring case, so the
+                    ' condition must name a property declared on the record.
+                    Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
 

@@ -16,7 +16,7 @@ Public Class EquipaPedagogicaSinteseCollection
             Dim item As EquipaPedagogicaSintese = Me(i)
             For Each _where As Where In Me.wheres
                 Dim doRemove As Boolean = False
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(_where.ColumnName)
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(_where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case _where.Comparison

@@ -25,7 +25,7 @@ Public Class EscolaCaracterizacaoMISICollection
             Dim item As EscolaCaracterizacaoMISI = Me(index)
             For Each col As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(col.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType.GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If (pi.CanRead) Then
                     Dim colvalue As Object = pi.GetValue(item, Nothing)
                     ' Other comparison kinds never remove an item.

@@ -18,7 +18,7 @@ Namespace DAL
 				Dim item As Escola = Me(i)
 				For Each whereClause As Where In wheres
 					Dim remove As Boolean = False
-					Dim propInfo As Reflection.PropertyInfo = item.[GetType]().GetProperty(whereClause.ColumnName)
+					Dim propInfo As Reflection.PropertyInfo = item.[GetType]().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 					If propInfo.CanRead Then
 						Dim objValue As Object = propInfo.GetValue(item, Nothing)
 						Select Case whereClause.Comparison

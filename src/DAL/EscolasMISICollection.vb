@@ -22,7 +22,7 @@ Public Class EscolasMISICollection
             Dim item As EscolasMISI = Me(i)
             For Each test As SubSonic.Where In wheres
                 Dim toRemove As Boolean = False
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)

@@ -33,10 +33,10 @@ Namespace DAL
 				For Each w As Where In wheres
 
 					Dim removeItem As Boolean = False
-					' w.ColumnName is looked up as a property name, case-sensitively, so use Dre
-					' rather than the column name DRE; with no such property propInfo is Nothing
+					' w.ColumnName is looked up as a property name, ignoring case, so Dre and the
+					' column name DRE both match; with no such property propInfo is Nothing
 					' and the next line throws.
-					Dim propInfo As PropertyInfo = wc.GetType().GetProperty(w.ColumnName)
+					Dim propInfo As PropertyInfo = wc.GetType().GetProperty(w.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 					If propInfo.CanRead = True Then
 
 

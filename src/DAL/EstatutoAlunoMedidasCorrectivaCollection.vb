@@ -31,9 +31,9 @@ Namespace DAL
                 For Each w As Where In wheres
 
                     Dim removeItem As Boolean = False
-                    ' ColumnName must exactly match a property name, case included, or propInfo is
+                    ' ColumnName must match a property name, ignoring case, or propInfo is
                     ' Nothing and the next line throws.
-                    Dim propInfo As PropertyInfo = wc.GetType().GetProperty(w.ColumnName)
+                    Dim propInfo As PropertyInfo = wc.GetType().GetProperty(w.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If propInfo.CanRead = True Then
 
 

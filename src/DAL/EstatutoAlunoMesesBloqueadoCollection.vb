@@ -26,7 +26,7 @@ Public Class EstatutoAlunoMesesBloqueadoCollection
             For Each condition As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
 
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)

@@ -27,7 +27,7 @@ Public Class EstatutoAlunoProvasRecuperacaoCollection
                 Dim removeItem As Boolean = False
                 Dim itemType As System.Type = item.[GetType]()
                 ' Where.ColumnName must match a property name on the item.
-                Dim itemInfo As Reflection.PropertyInfo = itemType.GetProperty(Where.ColumnName)
+                Dim itemInfo As Reflection.PropertyInfo = itemType.GetProperty(Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If itemInfo.CanRead Then
                     Dim val As Object = itemInfo.GetValue(item, Nothing)
 

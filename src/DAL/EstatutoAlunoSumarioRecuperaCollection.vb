@@ -27,7 +27,7 @@ Public Class EstatutoAlunoSumarioRecuperaCollection
             For Each whereItem As Where In wheres
                 Dim _remove As Boolean = False
                 ' Using reflection for the Getter
-                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim value As Object = propInfo.GetValue(item, Nothing)
                     ' Only Equals conditions remove items; any other comparison keeps the item.

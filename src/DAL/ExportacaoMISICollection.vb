@@ -24,7 +24,7 @@ Namespace DAL
                 Dim item As ExportacaoMISI = Me(i)
                 For Each wh As Where In wheres
                     Dim isMatch As Boolean = False
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim colValue As Object = prop.GetValue(item, Nothing)
                         Select Case wh.Comparison

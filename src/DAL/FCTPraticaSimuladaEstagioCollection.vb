@@ -15,7 +15,7 @@ Public Class FCTPraticaSimuladaEstagioCollection
             Dim item As FCTPraticaSimuladaEstagio = Me(i)
             For Each w As Where In Me.wheres
                 Dim state As Boolean = False
-                Dim pi As Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim colvalue As Object = pi.GetValue(item, Nothing)
                     ' Only Equals conditions remove items; other comparisons are ignored.

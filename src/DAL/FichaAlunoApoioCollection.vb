@@ -27,7 +27,7 @@ Namespace DAL
                 For Each column As SubSonic.Where In Me.wheres
                     
                     Dim isMatch As Boolean = False
-                    Dim propInfo As PropertyInfo = item.GetType().GetProperty(column.ColumnName)
+                    Dim propInfo As PropertyInfo = item.GetType().GetProperty(column.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If (propInfo.CanRead) Then
                         Dim val As Object = propInfo.GetValue(item, Nothing)
                         

@@ -21,8 +21,8 @@ Public Class FormacaoAcademicaMISICollection
             For Each w As Where In wheres
                 Dim isMatch As Boolean = False
                 ' ColumnName must name a readable public property of the item, and GetProperty
-                ' matches that name case-sensitively.
-                Dim p As Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName)
+                ' matches that name ignoring case.
+                Dim p As Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If p.CanRead Then
                     Dim y As Object = p.GetValue(item, Nothing)
                     Select Case w.Comparison

@@ -16,7 +16,7 @@ Public Class FreguesiasMISICollection
             Dim item As FreguesiasMISI = Me(i)
             For Each w As Where In wheres
                 Dim isMatch As Boolean = False
-                Dim p As Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName)
+                Dim p As Reflection.PropertyInfo = item.GetType.GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If p.CanRead Then
                     Dim y As Object = p.GetValue(item, Nothing)
                     Select Case w.Comparison

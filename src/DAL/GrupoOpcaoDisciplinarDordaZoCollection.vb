@@ -31,7 +31,7 @@ Namespace DAL
                 Dim item As GrupoOpcaoDisciplinarDordaZo = Me(i)
                 For Each test As SubSonic.Where In wheres
                     Dim removeItem As Boolean = False
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         Select Case test.Comparison

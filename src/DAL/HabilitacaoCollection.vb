@@ -25,7 +25,7 @@ Namespace DAL
                 Dim item As Habilitacao = Me(i)
                 For Each where As Where In wheres
                     Dim delete As Boolean = False
-                    Dim prop = item.GetType().GetProperty(where.ColumnName)
+                    Dim prop = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case where.Comparison

@@ -35,10 +35,10 @@ Namespace DAL
                 For Each w As SubSonic.Where In wheres
                     Dim remove As Boolean = False
                     Dim trueVal As Boolean
-                    ' ColumnName is looked up as a public property name of HorarioData, and the
-                    ' match is case-sensitive. It must therefore use the property spelling, for
-                    ' example Fk_Sala rather than the column name FK_Sala.
-                    Dim property1 As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                    ' ColumnName is looked up as a public property name of HorarioData, ignoring
+                    ' case. The property spelling Fk_Sala and the column name FK_Sala both
+                    ' match.
+                    Dim property1 As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     trueVal = property1.CanRead
 
                     If trueVal Then

@@ -21,7 +21,7 @@ Namespace DAL
 
         ''' <summary>
         ''' Works like HorarioDataCollection.Filter: it removes, in place, items failing any Equals
-        ''' condition, matching property names case-sensitively, and returns this same collection.
+        ''' condition, matching property names ignoring case, and returns this same collection.
         ''' </summary>
         Public Function Filter() As HorarioProfessoreCollection
             ' Walking backwards keeps unvisited indexes valid after removals.
@@ -31,7 +31,7 @@ Namespace DAL
                 For Each w As SubSonic.Where In wheres
                     Dim remove As Boolean = False
                     Dim trueVal As Boolean
-                    Dim property1 As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                    Dim property1 As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     trueVal = property1.CanRead
 
                     If trueVal Then

@@ -19,8 +19,8 @@ Namespace DAL
                 For Each colvalue As Where In wheres
                     Dim remove As Boolean = False
                     ' Looks up each condition's ColumnName as a public property name of the item.
-                    ' The lookup is case-sensitive.
-                    Dim _prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(colvalue.ColumnName)
+                    ' The lookup ignores case.
+                    Dim _prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(colvalue.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If _prop.CanRead Then
                         Dim propVal As Object = _prop.GetValue(item, Nothing)
                         ' Only Equals conditions are tested. A condition of any other comparison

@@ -22,7 +22,7 @@ Public Class ImportacaoPropostumCollection
 
                 Dim removeItem As [Boolean] = False
                 ' ColumnName is looked up as a property name on the item.
-                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wItem.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim val As Object = propInfo.GetValue(item, Nothing)
                     Select Case wItem.Comparison

@@ -30,7 +30,7 @@ Public Class LicencaCollection
 				Dim comparison As Boolean = False
 				' ColumnName is resolved by reflection as a property name on the item. It must
 				' therefore name a property, for example LicencaX rather than the column Licenca.
-				Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+				Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 				If prop.CanRead Then
 					Dim compare As Object = prop.GetValue(item, Nothing)
 					' Only Equals is evaluated. Criteria with any other comparison never remove an

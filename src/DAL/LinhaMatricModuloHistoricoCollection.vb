@@ -38,7 +38,7 @@ Public Class LinhaMatricModuloHistoricoCollection
                 Dim removeItem as Boolean = False
                 ' ColumnName must be the name of a public property on the item, not just a
                 ' database column name.
-                Dim propInfo As PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim propInfo As PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If propInfo.CanRead = True Then
                     Dim columnValue as Object = propInfo.GetValue(item, nothing)
                     select case whereClause.Comparison

@@ -19,10 +19,9 @@ Namespace DAL
 				Dim item As LinhaMatricula = Me(i)
 				For Each w As Where In wheres
 					Dim remove As Boolean = False
-					' The lookup is by property name, so w.ColumnName must match a property as
-					' declared here, e.g. "Pk_LinhaMatricula" and not the column name
-					' "PK_LinhaMatricula".
-					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+					' The lookup is by property name, ignoring case, so w.ColumnName may be the
+					' property "Pk_LinhaMatricula" or the column name "PK_LinhaMatricula".
+					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim val As Object = prop.GetValue(item, Nothing)
 						' Only Equals conditions can remove an item; items under any other

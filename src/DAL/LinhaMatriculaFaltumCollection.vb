@@ -19,7 +19,7 @@ Namespace DAL
 				Dim item As LinhaMatriculaFaltum = Me(i)
 				For Each w As Where In wheres
 					Dim remove As Boolean = False
-					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim val As Object = prop.GetValue(item, Nothing)
 						Select Case w.Comparison

@@ -20,7 +20,7 @@ Namespace DAL
                 For Each whereItem As Where In Me.wheres
 
                     Dim compareTo As Object = Nothing
-                    Dim PropertyValue As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                    Dim PropertyValue As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If PropertyValue.CanRead Then
                         compareTo = PropertyValue.GetValue(item, Nothing)
 

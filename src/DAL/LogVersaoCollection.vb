@@ -21,7 +21,7 @@ Public Class LogVersaoCollection
             Dim obj As LogVersao = Item(i)
             For Each whereClause As Where In wheres
                 Dim removeItem As Boolean = False
-                Dim propInfo As System.Reflection.PropertyInfo = obj.[GetType]().GetProperty(whereClause.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = obj.[GetType]().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim currentValue As Object = propInfo.GetValue(obj, Nothing)
                     ' Only Equals clauses can remove items; other comparisons keep them.

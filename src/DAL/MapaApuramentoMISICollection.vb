@@ -25,9 +25,9 @@ Namespace DAL
                 Dim item As MapaApuramentoMISI = Me(i)
                 For Each wh As Where In wheres
                     Dim shouldRemove As Boolean = False
-                    ' Looked up by property name, case-sensitively, so wh.ColumnName must match a
+                    ' Looked up by property name, ignoring case, so wh.ColumnName must match a
                     ' public property of the item.
-                    Dim [property] As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                    Dim [property] As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If [property].CanRead Then
                         Dim colValue As Object = [property].GetValue(item, Nothing)
 

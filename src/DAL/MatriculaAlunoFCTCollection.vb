@@ -25,7 +25,7 @@ Public Class MatriculaAlunoFCTCollection
             Dim item As MatriculaAlunoFCT = Me(i)
             For Each col As Where In wheres
                 Dim remove As Boolean = False
-                Dim pInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName)
+                Dim pInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pInfo.CanRead Then
                     Dim val As Object = pInfo.GetValue(item, Nothing)
                     Select Case col.Comparison

@@ -20,9 +20,9 @@ Public Class MatriculaAlunoFCTEstagioCollection
             For Each w As Where In wheres
                 Dim shouldDelete As Boolean = False
 
-                ' The Where's column name is looked up as a property name on the item. It has to
-                ' match a property such as "Fk_Aluno", not the database name "FK_Aluno".
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                ' The Where's column name is looked up as a property name on the item, ignoring
+                ' case, so both "Fk_Aluno" and the database name "FK_Aluno" match.
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case w.Comparison

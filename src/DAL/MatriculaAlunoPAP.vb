@@ -659,9 +659,8 @@ Public Class MatriculaAlunoPAPJuriCollection
             For Each wh As Where In wheres
                 Dim shouldRemove As Boolean = False
                 ' The condition's column name is matched against a .NET property name on the item,
-                ' so it must be spelled as the property is, not necessarily as the database column
-                ' is.
-                Dim pi As PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                ' ignoring case, so it must name a property, not necessarily a database column.
+                Dim pi As PropertyInfo = item.GetType().GetProperty(wh.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim colValue As Object = pi.GetValue(item, Nothing)

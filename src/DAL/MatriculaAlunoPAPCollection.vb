@@ -29,7 +29,7 @@ Namespace DAL
 				' remove anything. Each ColumnName must name a readable property.
 				For Each _Where As Where In wheres
 					Dim remove As Boolean = False
-					Dim _propertyInfo As Reflection.PropertyInfo = item.[GetType]().GetProperty(_Where.ColumnName)
+					Dim _propertyInfo As Reflection.PropertyInfo = item.[GetType]().GetProperty(_Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
 					If _propertyInfo.CanRead Then
 						Dim _propertyValue As Object = _propertyInfo.GetValue(item, Nothing)

@@ -19,7 +19,7 @@ Namespace DAL
                 For Each w As Where In Me.wheres
                     Dim bRemove As Boolean = False
                     ' Each where column name is looked up as a property name on the item.
-                    Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                    Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         Select Case w.Comparison

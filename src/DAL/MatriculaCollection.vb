@@ -14,7 +14,7 @@ Public Class MatriculaCollection
             Dim item As Matricula = Me(i)
             For Each whereClause As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim propertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim propertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If (propertyInfo.CanRead) Then
                     Dim columnValue = propertyInfo.GetValue(item, Nothing)
                     Select Case whereClause.Comparison

@@ -20,7 +20,7 @@ Namespace DAL
                 Dim entry As MatriculasRecuperadasLOG = Me(i)
                 For Each condition As Where In Me.wheres
                     Dim shouldRemove As Boolean = False
-                    Dim pi As PropertyInfo = entry.GetType().GetProperty(condition.ColumnName)
+                    Dim pi As PropertyInfo = entry.GetType().GetProperty(condition.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(entry, Nothing)
                         Select Case condition.Comparison

@@ -22,7 +22,7 @@ Public Class MatriculasRecuperadasLinhaMatricLOGCollection
             For Each avWhere As Where In wheres
                 Dim remove As Boolean = False
                 ' Each condition's column name must match a property name on the item.
-                Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(avWhere.ColumnName)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType.GetProperty(avWhere.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                 If prop.CanRead Then
                     Dim propVal As Object = prop.GetValue(item, Nothing)

@@ -23,8 +23,8 @@ Public Class MatrizCurricularCollection
 			Dim item As MatrizCurricular = Me(i)
 			For Each test As [Where] In Me.wheres
 				Dim shouldRemove As Boolean = False
-				' ColumnName must match a MatrizCurricular property name exactly.
-				Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+				' ColumnName must match a MatrizCurricular property name, ignoring case.
+				Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 				If pi.CanRead Then
 					Dim val As Object = pi.GetValue(item, Nothing)
 					' Only Equals is evaluated; other comparisons never remove.

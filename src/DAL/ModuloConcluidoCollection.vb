@@ -32,8 +32,8 @@ Namespace DAL
                 For Each w As Where In wheres
 				    Dim shouldDelete as Boolean = False
 				    
-				    ' ColumnName is matched against a property name, case-sensitively.
-				    Dim prop As PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+				    ' ColumnName is matched against a property name, ignoring case.
+				    Dim prop As PropertyInfo = item.GetType().GetProperty(w.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         ' Only Equals removes items. Other comparisons keep the item.

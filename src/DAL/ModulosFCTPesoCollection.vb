@@ -27,7 +27,7 @@ Public Function Filter() As ModulosFCTPesoCollection
 
         For Each w As SubSonic.Where in Me.wheres
             dim match as boolean = false
-            Dim property1 As System.Reflection.PropertyInfo = u.GetType().GetProperty(w.ColumnName)
+            Dim property1 As System.Reflection.PropertyInfo = u.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
             If property1.CanRead Then
                 Dim value As Object = property1.GetValue(u, Nothing)
                 select case w.Comparison

@@ -17,7 +17,7 @@ Namespace DAL
 				For Each w As [Where] In wheres
 					Dim removeItem As Boolean = False
 
-					Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+					Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim val As Object = prop.GetValue(item, Nothing)
 						Select Case w.Comparison

@@ -31,7 +31,7 @@ Namespace DAL
                     ' criterion, and that item is removed. Only equal items remain.
                     Dim isMatch As Boolean = False
                     ' Use reflection to get the property of the object
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         ' Only Equals criteria can remove an item. Other comparisons leave the

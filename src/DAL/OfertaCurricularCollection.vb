@@ -27,7 +27,7 @@ Public Class OfertaCurricularCollection
             For Each [where] As Where In wheres
                 Dim remove As Boolean = False
 
-                Dim prop As PropertyInfo = item.GetType().GetProperty([where].ColumnName)
+                Dim prop As PropertyInfo = item.GetType().GetProperty([where].ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case [where].Comparison

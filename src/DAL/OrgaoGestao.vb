@@ -28,10 +28,9 @@ Namespace DAL
                     ' cannot be read removes the item.
                     Dim compare As Boolean = False
                     Dim val As Object
-                    ' ColumnName is matched to a property name exactly, including case. It must be
-                    ' spelled like the property (Pk_OrgaoGestao), not like the column
-                    ' (PK_OrgaoGestao).
-                    Dim pi = GetType(OrgaoGestao).GetProperty(wt.ColumnName)
+                    ' ColumnName is matched to a property name, ignoring case, so both the
+                    ' property spelling (Pk_OrgaoGestao) and the column (PK_OrgaoGestao) match.
+                    Dim pi = GetType(OrgaoGestao).GetProperty(wt.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         val = pi.GetValue(item, Nothing)
                         Select Case wt.Comparison

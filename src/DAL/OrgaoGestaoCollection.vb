@@ -28,7 +28,7 @@ Public Class OrgaoGestaoCollection
             Dim item As OrgaoGestao = Me(i)
             For Each [where] As Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim val = item.GetType().GetProperty([where].ColumnName)
+                Dim val = item.GetType().GetProperty([where].ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If (val.CanRead) Then
                     Dim origVal = val.GetValue(item, Nothing)
                     ' Only Equals conditions are applied here; an item is never removed because of

@@ -16,7 +16,7 @@ Public Class ParentescoMISICollection
             Dim item As ParentescoMISI = Me(i)
             For Each wh As SubSonic.Where In wheres
                 Dim remove = False
-                Dim propInfo = item.GetType().GetProperty(wh.ColumnName)
+                Dim propInfo = item.GetType().GetProperty(wh.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If (propInfo.CanRead) Then
                     Dim val = propInfo.GetValue(item, Nothing)
 

@@ -14,8 +14,8 @@ Namespace DAL
 
         ''' <summary>
         ''' Removes, in place, items whose property fails an Equals condition. Other comparisons
-        ''' keep the item. ColumnName must match a property name exactly, and the value must not be
-        ''' Nothing.
+        ''' keep the item. ColumnName must match a property name, ignoring case, and the value must not
+        ''' be Nothing.
         ''' </summary>
         Public Function Filter() As PeriodosFCTCollection
             ' Walks backwards so that removals do not shift the unvisited items.
@@ -24,7 +24,7 @@ Namespace DAL
                 For Each wt As Where In Me.wheres
                     Dim shouldRemove As Boolean = False
                     Dim val As Object
-                    Dim pi = item.GetType().GetProperty(wt.ColumnName)
+                    Dim pi = item.GetType().GetProperty(wt.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         val = pi.GetValue(item, Nothing)
                         Select Case wt.Comparison

@@ -25,10 +25,10 @@ Public Class ProfessorCollection
             ' criteria the list comes back unchanged.
             For Each w As Where In Me.wheres
                 Dim isMismatch As Boolean = False
-                ' The property is found by exact, case-sensitive name. A column name that differs
-                ' from the property name, such as "PK_Professor" against Pk_Professor, finds
-                ' nothing, and that criterion is ignored rather than failing the item.
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                ' The property is found by name, ignoring case, so "PK_Professor" finds
+                ' Pk_Professor. A name that matches no property finds nothing, and that
+                ' criterion is ignored rather than failing the item.
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi IsNot Nothing AndAlso pi.CanRead Then
                     Dim propVal As Object = pi.GetValue(item, Nothing)
                     ' Only Equals is evaluated. A criterion with any other comparison never

@@ -21,9 +21,9 @@ Public Class ProfessorAgendaCollection
             Dim item As ProfessorAgenda = Me(i)
             For Each w As Where In Me.wheres
                 Dim isMismatch As Boolean = False
-                ' Lookup is by exact property name. Criteria with no matching readable property
-                ' are ignored.
-                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                ' Lookup is by property name, ignoring case. Criteria with no matching readable
+                ' property are ignored.
+                Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi IsNot Nothing AndAlso pi.CanRead Then
                     Dim propVal As Object = pi.GetValue(item, Nothing)
                     Select Case w.Comparison

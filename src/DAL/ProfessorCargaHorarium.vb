@@ -30,7 +30,7 @@ Namespace DAL
 					Dim shouldRemove As Boolean = False
 					' The condition's ColumnName is used as a property name on ProfessorSintese,
 					' so it must match a property name, not just a database column.
-					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty([where].ColumnName)
+					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty([where].ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim columnValue As Object = prop.GetValue(item, Nothing)
 						' Only Comparison.Equals is evaluated. Any other comparison never removes

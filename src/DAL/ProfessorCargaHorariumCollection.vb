@@ -27,7 +27,7 @@ Namespace DAL
 				Dim item as ProfessorCargaHorarium = Me.Item(i)
 				For Each whereClause as Where In wheres
 					Dim removeItem as Boolean = False
-					Dim pi as System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+					Dim pi as System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If pi.CanRead Then
 						Dim val as Object = pi.GetValue(item, Nothing)
 						Select Case whereClause.Comparison

@@ -24,9 +24,9 @@ Public Class ProfessorSinteseFaltaIntercalarCollection
             Dim item As ProfessorSinteseFaltaIntercalar = Me(i)
             For Each condition As Where In wheres
                 Dim shouldRemove As Boolean = False
-                ' ColumnName must be a public property name such as Fk_TipoFalta, not the column
-                ' FK_TipoFalta, and it is matched case-sensitively.
-                Dim pi As reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName)
+                ' ColumnName must name a public property, such as Fk_TipoFalta; it is matched
+                ' ignoring case, so the column FK_TipoFalta matches too.
+                Dim pi As reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName, reflection.BindingFlags.Public Or reflection.BindingFlags.Instance Or reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case condition.Comparison

@@ -25,8 +25,8 @@ Public Class ProfessorSinteseIntercalarCollection
             For Each condition As Where In wheres
                 Dim shouldRemove As Boolean = False
                 ' ColumnName must name a public property of ProfessorSinteseIntercalar, matched
-                ' case-sensitively.
-                Dim pi As reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName)
+                ' ignoring case.
+                Dim pi As reflection.PropertyInfo = item.GetType().GetProperty(condition.ColumnName, reflection.BindingFlags.Public Or reflection.BindingFlags.Instance Or reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case condition.Comparison

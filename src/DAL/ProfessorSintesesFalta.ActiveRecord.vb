@@ -652,7 +652,7 @@ End Class
                 Dim bRemove As Boolean = False
                 ' Each condition's ColumnName is looked up as a property name on ProfessorSumario,
                 ' so it must match the property name as spelled there.
-                Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(test.ColumnName)
+                Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim propValue As Object = pi.GetValue(item, Nothing)
                     Select Case test.Comparison

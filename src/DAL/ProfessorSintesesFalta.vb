@@ -682,7 +682,7 @@ Public Class ProfessorSintesesFaltaCollection
                 Dim isMatch = False
                 ' The property is looked up by the condition's column name through reflection, so
                 ' the name must match a public property of ProfessorSintesesFalta.
-                Dim val = item.GetType().GetProperty(src.ColumnName)
+                Dim val = item.GetType().GetProperty(src.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If val.CanRead Then
                     Dim baseValue = val.GetValue(item, Nothing)
                     Select Case src.Comparison

@@ -20,7 +20,7 @@ Namespace DAL
                 For Each col As SubSonic.Where In wheres
                     Dim remove As Boolean = False
 
-                    Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName)
+                    Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If p.CanRead Then
                         Dim itemValue As Object = p.GetValue(item, Nothing)
                         ' Only Equals conditions can drop a record; other comparisons leave it in.

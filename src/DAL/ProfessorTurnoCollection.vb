@@ -14,7 +14,7 @@ Public Class ProfessorTurnoCollection
             Dim item As ProfessorTurno = Me(i)
             For Each condition As Where In wheres
                 Dim shouldRemove As Boolean = False
-                Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName)
+                Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)
                     Dim val As Object = condition.ParameterValue

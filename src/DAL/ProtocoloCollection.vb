@@ -19,7 +19,7 @@ Public Class ProtocoloCollection
             Dim item As Protocolo = Me(i)
             For Each clause As SubSonic.Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName)
+                Dim p As PropertyInfo = item.GetType().GetProperty(clause.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 If p.CanRead Then
                     Dim value As Object = p.GetValue(item, Nothing)

@@ -15,7 +15,7 @@ Public Class ProtocoloEmpresaCollection
             For Each wh As Where In wheres
                 Dim remove As Boolean = False
                 ' wh.ColumnName must be a public property name of ProtocoloEmpresa.
-                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(wh.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)
                     Select Case wh.Comparison

@@ -20,7 +20,7 @@ Namespace DAL
 				Dim item As ProvaRecuperacao = Me(i)
                     For Each Where As SubSonic.Where In wheres
                         Dim remove As Boolean = False
-                        Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                        Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                         If p.CanRead Then
                             Dim propValue As Object = p.GetValue(item, Nothing)
                             Select Case Where.Comparison

@@ -24,7 +24,7 @@ Namespace DAL
                 ' An item is kept only if it matches every filter.
                 For Each where As Where In wheres
                     Dim remove As Boolean = False
-                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If propInfo.CanRead Then
                         Dim val = propInfo.GetValue(item, Nothing)
                         Select Case where.Comparison

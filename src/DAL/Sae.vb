@@ -24,9 +24,9 @@ Namespace DAL
                 Dim item As Sae = Me(i)
                 For Each whereTest As Where In wheres
                     Dim compare As Boolean = False
-                    ' GetProperty matches case-sensitively, so ColumnName must be the exact public
-                    ' property name of Sae.
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName)
+                    ' GetProperty ignores case, so ColumnName must be a public property name of Sae,
+                    ' in any case.
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereTest.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val = prop.GetValue(item, Nothing)
 

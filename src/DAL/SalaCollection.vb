@@ -19,7 +19,7 @@ Public Class SalaCollection
             ' comparison types are ignored. Each ColumnName must name a Sala property.
             For Each w As Where In wheres
                 remove = False
-                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                Dim p As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If p.CanRead Then
                     Dim _val As Object = p.GetValue(item, Nothing)
                     If w.Comparison = Comparison.Equals Then

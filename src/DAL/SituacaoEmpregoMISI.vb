@@ -35,9 +35,9 @@ Namespace DAL
 				For Each w In wheres
 					Dim compareTo As Object = Nothing
 					remove = False
-					' The column name is looked up as a property name on the item, so each filter
-					' column needs a readable property with exactly that name.
-					Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+					' The column name is looked up as a property name on the item, ignoring case, so
+					' each filter column needs a readable property with that name.
+					Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If propInfo.CanRead Then
 						compareTo = propInfo.GetValue(item, Nothing)
 						' Only Equals comparisons are checked. Any other comparison never removes

@@ -29,9 +29,9 @@ Public Class SituacaoMatriculaNivelEnsinoCollection
 			For Each col As SubSonic.Where In wheres
 				Dim removeRecord As Boolean = False
 
-				' The condition's ColumnName must match a public property name of the record
-				' exactly.
-				Dim prop As System.Reflection.PropertyInfo = rec.GetType().GetProperty(col.ColumnName)
+				' The condition's ColumnName must match a public property name of the record,
+				' ignoring case.
+				Dim prop As System.Reflection.PropertyInfo = rec.GetType().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 				If prop.CanRead Then
 					Dim val As Object = prop.GetValue(rec, Nothing)
 

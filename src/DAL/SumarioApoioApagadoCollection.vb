@@ -24,7 +24,7 @@ Public Class SumarioApoioApagadoCollection
 			For Each col As SubSonic.Where In wheres
 				Dim removeRecord As Boolean = False
 
-				Dim prop As System.Reflection.PropertyInfo = rec.GetType().GetProperty(col.ColumnName)
+				Dim prop As System.Reflection.PropertyInfo = rec.GetType().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 				If prop.CanRead Then
 					Dim val As Object = prop.GetValue(rec, Nothing)
 

@@ -26,7 +26,7 @@ Public Class SumarioApoioIndividualCollection
             Dim item As SumarioApoioIndividual = Me(i)
             For Each e As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim property1 = item.GetType().GetProperty(e.ColumnName)
+                Dim property1 = item.GetType().GetProperty(e.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If property1.CanRead Then
                     Dim val = property1.GetValue(item, Nothing)
                     ' Only equality criteria filter; any other comparison never removes an item.

@@ -25,7 +25,7 @@ Namespace DAL
                 For Each test As SubSonic.Where In wheres
 
                     Dim remove As Boolean = False
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If Not pi.CanRead Then Continue For
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case test.Comparison

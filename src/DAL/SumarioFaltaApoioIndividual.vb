@@ -25,9 +25,9 @@ Public Class SumarioOrientadorAlunoCollection
             For Each where As Where In wheres
                 Dim remove As Boolean = False
                 Dim t As Type = item.[GetType]()
-                ' The property is looked up by the exact ColumnName text of the condition, through
-                ' reflection on the item's runtime type.
-                Dim info As Reflection.PropertyInfo = t.GetProperty(where.ColumnName)
+                ' The property is looked up by the ColumnName text of the condition, ignoring case,
+                ' through reflection on the item's runtime type.
+                Dim info As Reflection.PropertyInfo = t.GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If info.CanRead Then
                     Dim val As [Object] = info.GetValue(item, Nothing)
                     ' Only Equals conditions can cause removal; a condition with any other

@@ -22,7 +22,7 @@ Namespace DAL
 				Dim item As SumarioFaltaApoioIndividual = Me(i)
 				For Each col As SubSonic.Where In Me.wheres
 					Dim remove As Boolean = False
-					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName)
+					Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(col.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If prop.CanRead Then
 						Dim testItem As Object = prop.GetValue(item, Nothing)
 						Select Case col.Comparison

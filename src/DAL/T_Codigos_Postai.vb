@@ -29,7 +29,7 @@ Namespace DAL
                 Dim item As T_Codigos_Postai = Me(i)
                 For Each [where] As SubSonic.Where In Me.wheres
                     Dim remove As Boolean = False
-                    Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty([where].ColumnName)
+                    Dim p As System.Reflection.PropertyInfo = item.[GetType]().GetProperty([where].ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If p.CanRead Then
                         Dim v As Object = p.GetValue(item, Nothing)
                         Select Case [where].Comparison

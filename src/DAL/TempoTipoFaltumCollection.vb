@@ -23,7 +23,7 @@ Namespace DAL
 		        Dim item As TempoTipoFaltum = Me(i)
 		        For Each column As SubSonic.Where In wheres
 		            Dim remove As Boolean = False
-		            Dim propertyInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(column.ColumnName)
+		            Dim propertyInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(column.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 		            If propertyInfo.CanRead Then
 		                Dim val As Object = propertyInfo.GetValue(item, Nothing)
 		                Select Case column.Comparison

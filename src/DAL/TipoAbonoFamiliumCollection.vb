@@ -24,7 +24,7 @@ Namespace DAL
                 For Each whereItem As Where In wheres
                     removeItem = False
                     ' ColumnName must name a readable property of TipoAbonoFamilium.
-                    propInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                    propInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If propInfo.CanRead Then
                         Dim propValue As Object = propInfo.GetValue(item, Nothing)
                         

@@ -33,7 +33,7 @@ Namespace DAL
                 For Each test As SubSonic.Where In wheres
 
                     Dim remove As Boolean = False
-                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(test.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim val As Object = prop.GetValue(item, Nothing)
                         Select Case test.Comparison

@@ -22,7 +22,7 @@ Public Class TipoTransporteCollection
                For Each col As Where In wheres
                
                     remove=False
-                    pi = item.GetType.GetProperty(col.ColumnName)
+                    pi = item.GetType.GetProperty(col.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim colvalue As Object = pi.GetValue(item,Nothing)
                         ' Other comparison kinds never remove an item.

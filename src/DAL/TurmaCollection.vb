@@ -18,7 +18,7 @@ Namespace DAL
                 For Each Where As Where In wheres
                     Dim removeItem As Boolean = False
 
-                    Dim pi As System.Reflection.PropertyInfo = Turma.GetType().GetProperty(Where.ColumnName)
+                    Dim pi As System.Reflection.PropertyInfo = Turma.GetType().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim value As Object = pi.GetValue(Turma, Nothing)
                         ' Only Equals conditions can remove an item; any other comparison leaves

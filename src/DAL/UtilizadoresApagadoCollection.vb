@@ -27,7 +27,7 @@ Namespace DAL
 			rec = Me(i)
 			For Each w As Where In wheres
 				Dim remove As Boolean = False
-				Dim p As Reflection.PropertyInfo = rec.GetType().GetProperty(w.ColumnName)
+				Dim p As Reflection.PropertyInfo = rec.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 				If p.CanRead Then
 					Dim val As Object = p.GetValue(rec, Nothing)
 					' Only Equals comparisons are applied; any other comparison leaves the record

@@ -14,7 +14,7 @@ Namespace DAL
 				Dim currentItem As Versao = Me(i)
 				For Each whereClause As Where In wheres
 					Dim match = False
-					Dim [property] = currentItem.[GetType]().GetProperty(whereClause.ColumnName)
+					Dim [property] = currentItem.[GetType]().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
 					If [property].CanRead Then
 						Dim val = [property].GetValue(currentItem, Nothing)

@@ -25,7 +25,7 @@ Public Class PessoalCollection
             Dim item As Pessoal = Me(i)
             For Each whereClause As Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim propInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(whereClause.ColumnName)
+                Dim propInfo As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If propInfo.CanRead Then
                     Dim val As Object = propInfo.GetValue(item, Nothing)
                     ' Only Equals is applied; wheres with any other comparison never remove an

@@ -547,7 +547,7 @@ Public Class UtilVencimentoCollection
                 Dim remove As Boolean = False
                 ' The condition's column name must match a public property name on the item's
                 ' runtime type, because the value is read through reflection.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 ' Write-only properties are skipped, so a condition on such a column never removes
                 ' anything.
                 If (pi.CanRead) Then

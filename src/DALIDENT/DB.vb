@@ -920,7 +920,7 @@ Public Class BoletimVacinaCollection
                 Dim shouldRemove As Boolean = False
                 ' The column name is looked up as a property name on the item's runtime type. It
                 ' must match a property of BoletimVacina.
-                Dim propInfo As PropertyInfo = item.GetType().GetProperty(where.ColumnName)
+                Dim propInfo As PropertyInfo = item.GetType().GetProperty(where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 ' A property without a getter is skipped, so its condition never removes anything.
                 If propInfo.CanRead Then

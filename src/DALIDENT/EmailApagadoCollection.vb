@@ -28,7 +28,7 @@ Public Class EmailApagadoCollection
             For Each where As Where In Me.wheres
                 Dim remove As Boolean = False
                 Dim pi As PropertyInfo
-                pi = item.GetType.GetProperty(where.ColumnName)
+                pi = item.GetType.GetProperty(where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)

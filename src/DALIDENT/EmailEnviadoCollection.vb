@@ -18,7 +18,7 @@ Public Class EmailEnviadoCollection
             Dim item As EmailEnviado = Me(i)
             For Each Where As Where In wheres
                 Dim remove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only equality conditions remove items; other comparisons keep them.

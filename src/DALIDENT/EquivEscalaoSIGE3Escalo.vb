@@ -27,10 +27,10 @@ Public Class EquivEscalaoSIGE3EscaloCollection
             Dim item As EquivEscalaoSIGE3Escalo = Me(i)
             For Each whereItem As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                ' The clause's ColumnName is looked up as a property name with the default,
-                ' case-sensitive binding. A clause that names no readable property is skipped and
+                ' The clause's ColumnName is looked up as a property name, ignoring case. A
+                ' clause that names no readable property is skipped and
                 ' never removes the item.
-                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If prop IsNot Nothing AndAlso prop.CanRead Then
                     Dim propValue As Object = prop.GetValue(item, Nothing)
                     ' Only Equals clauses are applied; any other comparison leaves the item in

@@ -25,7 +25,7 @@ Public Class EscolasAgrupamentoCollection
             Dim item As EscolasAgrupamento = Me(i)
             For Each whereItem As Where In Me.wheres
                 Dim shouldRemove As Boolean = False
-                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If prop IsNot Nothing AndAlso prop.CanRead Then
                     Dim propValue As Object = prop.GetValue(item, Nothing)
                     Select Case whereItem.Comparison

@@ -632,10 +632,10 @@ Namespace DALIDENT
                 ' An item must pass every filter to stay. The first filter it fails removes it.
                 For Each colFilter As SubSonic.Where In Me.wheres
                     Dim isRemovable As Boolean = False
-                    ' The filter's column name is used as a property name, and GetProperty matches
-                    ' case exactly. Each filter's column name must therefore match a public
-                    ' property of FicheiroRegistoDisciplinar letter for letter.
-                    Dim testProperty As System.Reflection.PropertyInfo = item.GetType().GetProperty(colFilter.ColumnName)
+                    ' The filter's column name is used as a property name, and GetProperty ignores
+                    ' case. Each filter's column name must therefore name a public property of
+                    ' FicheiroRegistoDisciplinar.
+                    Dim testProperty As System.Reflection.PropertyInfo = item.GetType().GetProperty(colFilter.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If testProperty.CanRead Then
                         Dim testValue As Object = testProperty.GetValue(item, Nothing)
                         ' Only Equals filters can remove an item. Every other comparison is

@@ -27,7 +27,7 @@ Public Class IdentAlunoCollection
             For Each whereItem As Where In Me.wheres
 
                 Dim remove As Boolean = False
-                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName)
+                Dim prop As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereItem.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 
                 If prop.CanRead Then
                     Dim value As Object = prop.GetValue(item, Nothing)

@@ -234,15 +234,15 @@ Public Class LoginDoAlunoCollection
     Inherits ActiveList(Of LoginDoAluno, LoginDoAlunoCollection)
     ''' <summary>
     ''' Follows the same rules as LigacaoUtilizadorProfessorCollection.Filter. It works in memory,
-    ''' keeps only items that pass every Equals clause, needs case-exact property names, and changes
-    ''' the list in place.
+    ''' keeps only items that pass every Equals clause, matches property names ignoring case, and
+    ''' changes the list in place.
     ''' </summary>
     Public Function Filter() As LoginDoAlunoCollection
         For i As Integer = Me.Count - 1 To 0 Step -1
             Dim item As LoginDoAluno = Me(i)
             For Each whereClause As [Where] In wheres
                 Dim remove = False
-                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If p.CanRead Then
                     Dim val As Object = p.GetValue(item, Nothing)
                     Select Case whereClause.Comparison

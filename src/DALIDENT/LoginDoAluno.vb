@@ -22,8 +22,8 @@ Namespace DALIDENT
                 Dim item As MatriculaComportamentoAluno = Me(i)
                 For Each w As Where In wheres
                     Dim remove As Boolean = False
-                    If ((item.GetType().GetProperty(w.ColumnName)).CanRead) Then
-                        Dim val = item.GetType().GetProperty(w.ColumnName).GetValue(item, Nothing)
+                    If ((item.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)).CanRead) Then
+                        Dim val = item.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase).GetValue(item, Nothing)
                         Select Case w.Comparison
                             Case Comparison.Equals
                                 If Not (Object.Equals(val, w.ParameterValue)) Then

@@ -29,9 +29,8 @@ Namespace DALIDENT
             For Each whereClause As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
                 ' The criterion's ColumnName must name a readable public property of
-                ' MotivoDisciplinar with the exact same case, because GetProperty is called
-                ' without binding flags.
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                ' MotivoDisciplinar, in any case.
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If (pi.CanRead) Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     ' Only Equals criteria are applied. Any other comparison leaves the item in

@@ -25,7 +25,7 @@ Namespace DALIDENT
             ' comparisons never remove anything.
             For Each whereClause As SubSonic.Where In Me.wheres
                 Dim remove As Boolean = False
-                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If (pi.CanRead) Then
                     Dim val As Object = pi.GetValue(item, Nothing)
                     Select Case whereClause.Comparison

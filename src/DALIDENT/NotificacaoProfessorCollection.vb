@@ -27,7 +27,7 @@ Namespace DALIDENT
                 Dim item As NotificacaoProfessor = Me(i)
                 For Each w As Where In Me.wheres
                     Dim shouldRemove As Boolean = False
-                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+                    Dim pi As Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If pi.CanRead Then
                         Dim val As Object = pi.GetValue(item, Nothing)
                         ' Only Equals conditions can remove an item; other comparisons keep it.

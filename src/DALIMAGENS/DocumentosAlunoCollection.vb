@@ -19,7 +19,7 @@ Namespace DALIMAGENS
 				Dim item as DocumentosAluno = Me(i)
 				For Each Where As Where In wheres
 					Dim remove as Boolean = False
-					Dim p As PropertyInfo = item.GetType.GetProperty(where.ColumnName)
+					Dim p As PropertyInfo = item.GetType.GetProperty(where.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
 
 					If p.CanRead Then						
 						Dim value As Object = p.GetValue(item, Nothing)

@@ -24,7 +24,7 @@ Public Class DocumentosSumariosProfissionalCollection
 
                 ' The property is found by the where's ColumnName, so that name must match a
                 ' property name on the item.
-                Dim prop = item.GetType().GetProperty(where.ColumnName)
+                Dim prop = item.GetType().GetProperty(where.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim propValue As Object = prop.GetValue(item, Nothing)
                     'use the operator to determine whether we're Really filtering here...

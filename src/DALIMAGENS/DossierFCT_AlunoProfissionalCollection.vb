@@ -21,7 +21,7 @@ Namespace DALIMAGENS
                 For Each w As SubSonic.Where In wheres
                     Dim removeItem As Boolean = False
                     ' w.ColumnName must match a property name on DossierFCT_AlunoProfissional.
-                    Dim col As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName)
+                    Dim col As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If col.CanRead Then
                         Dim val As Object = col.GetValue(item, Nothing)
                         Select Case w.Comparison

@@ -27,7 +27,7 @@ Public Class DossierPAP_AlunoProfissionalCollection
                 Dim bRemove As Boolean = False
                 ' wh.ColumnName must name a public readable property of the item. Only Equals
                 ' comparisons are applied; any other comparison never removes an item.
-                Dim pInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                Dim pInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pInfo.CanRead Then
                     Dim val As Object = pInfo.GetValue(item, Nothing)
                     Select Case wh.Comparison

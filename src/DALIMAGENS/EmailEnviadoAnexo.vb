@@ -28,7 +28,7 @@ Namespace DALIMAGENS
 				' Only Comparison.Equals can remove an item; any other comparison keeps it.
 				For Each w As SubSonic.Where In wheres
 					Dim removeItem As Boolean = False
-					Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName)
+					Dim pi As System.Reflection.PropertyInfo = item.GetType().GetProperty(w.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
 					If pi.CanRead Then
 						Dim val As Object = pi.GetValue(item, Nothing)
 						Select Case w.Comparison

@@ -33,8 +33,8 @@ Public Class EmailEnviadoAnexoCollection
                 Dim remove As Boolean = False
 
                 ' ColumnName must name a public property of EmailEnviadoAnexo, matched
-                ' case-sensitively.
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                ' ignoring case.
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
 
 
                 If prop.CanRead Then

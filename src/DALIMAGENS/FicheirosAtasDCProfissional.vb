@@ -490,7 +490,7 @@ Public Class FicheiroAtasDCProfissionalCollection
                 Dim remove As Boolean = False
                 ' The filter's column name is looked up as a property name on the item, so it has
                 ' to match the property's name, not just the column's.
-                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(Where.ColumnName)
+                Dim pi As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(Where.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                 If pi.CanRead Then
                     Dim value As Object = pi.GetValue(item, Nothing)
                     ' Only Equals filters can remove an item; any other comparison leaves it in

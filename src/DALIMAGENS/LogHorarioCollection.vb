@@ -17,7 +17,7 @@ Namespace DALIMAGENS
                 item = Me(i)
                 For Each condition As Where In wheres
                     Dim shouldRemove As Boolean = False
-                    Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName)
+                    Dim prop As System.Reflection.PropertyInfo = item.[GetType]().GetProperty(condition.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If prop.CanRead Then
                         Dim value As Object = prop.GetValue(item, Nothing)
                         ' Only Equals conditions can remove an item; any other comparison keeps

@@ -24,7 +24,7 @@ Namespace DALIMAGENS
                 Dim item As LogotiposRelatoriosProfissional = Me(i)
                 For Each wh As Where In wheres
                     Dim removeItem As Boolean = False
-                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName)
+                    Dim propInfo As System.Reflection.PropertyInfo = item.GetType().GetProperty(wh.ColumnName, System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
                     If propInfo.CanRead Then
                         Dim val As Object = propInfo.GetValue(item, Nothing)
                         Select Case wh.Comparison

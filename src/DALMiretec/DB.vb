@@ -160,7 +160,7 @@ Private Sub New()
                     Dim remove As Boolean = False
                     ' The condition's column name must match a property name on Ident, since the
                     ' value is read by reflection.
-                    Dim propinfo = item.GetType().GetProperty(whereClause.ColumnName)
+                    Dim propinfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                     If propinfo.CanRead Then
                         Dim val As Object = propinfo.GetValue(item, Nothing)
 

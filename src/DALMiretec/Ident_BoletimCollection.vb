@@ -23,8 +23,8 @@ Public Class Ident_BoletimCollection
             ' Every condition must hold; an item is dropped as soon as one fails.
             For Each whereClause As Where In Me.wheres
                 Dim remove As Boolean = False
-                ' The column name must match a public property name exactly.
-                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName)
+                ' The column name must match a public property name, ignoring case.
+                Dim prop As Reflection.PropertyInfo = item.GetType().GetProperty(whereClause.ColumnName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     ' Only Equals conditions are applied; items facing any other comparison are

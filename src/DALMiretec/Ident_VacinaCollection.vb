@@ -30,7 +30,7 @@ Public Class Ident_VacinaCollection
             Dim item As Ident_Vacina = Me(i)
             For Each condition As Where In wheres
                 Dim remove As Boolean = False
-                Dim prop As PropertyInfo = item.GetType.GetProperty(condition.ColumnName)
+                Dim prop As PropertyInfo = item.GetType.GetProperty(condition.ColumnName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 If prop.CanRead Then
                     Dim val As Object = prop.GetValue(item, Nothing)
                     Select Case condition.Comparison
