@@ -576,7 +576,9 @@ Friend Module TSqlTranslator
     ''' UPDATE T SET ... FROM A JOIN X [AS] T ON ... WHERE w, the target joined after the first table,
     ''' becomes UPDATE X AS [__target] SET ... FROM A JOIN (SELECT rowid AS [__rowid], * FROM X) AS T ON ...
     ''' WHERE [__target].rowid = T.[__rowid] AND (w): SQLite's FROM can't name the target, and its ON
-    ''' conditions can't reach it.
+    ''' conditions can't reach it. Where SET takes no value from the joined tables, it becomes
+    ''' UPDATE X SET ... WHERE rowid IN (SELECT T.[__rowid] FROM ... WHERE w), so w's bare columns don't
+    ''' clash with the target's.
     ''' </summary>
     Private Function UpdateJoined(t As List(Of String), o As List(Of String), fromAt As Integer, whereAt As Integer, target As String) As List(Of String)
         For j = fromAt + 1 To whereAt - 1
@@ -596,6 +598,17 @@ Friend Module TSqlTranslator
                 start = p
             End If
             Dim table = Bare(t(start))
+            If Not o.Skip(TopLevel(o, 0, "SET")).Contains(".") Then
+                ' SET takes no value from the joined tables: the rows that the join finds are updated
+                ' by rowid, and the WHERE's bare columns stay those of the joined tables, as in T-SQL.
+                o(NextTok(t, NextTok(t, -1))) = "[" & table & "]"
+                o.Add(" WHERE rowid IN (SELECT [" & target & "].[__rowid] FROM ")
+                o.AddRange(t.GetRange(fromAt + 1, start - fromAt - 1))
+                o.Add("(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]")
+                o.AddRange(t.GetRange(j + 1, t.Count - j - 1))
+                o.Add(")")
+                Return o
+            End If
             o(NextTok(t, NextTok(t, -1))) = "[" & table & "] AS [__target]"
             o.AddRange(t.GetRange(fromAt, start - fromAt))
             o.Add("(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]")
