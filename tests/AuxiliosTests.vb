@@ -112,4 +112,22 @@ Public Class AuxiliosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MovingAnEnrolmentDateRecordsTheUserWhoMovedIt()
+        Using bd = BasesDeDados.Actualizadas()
+            Dim turma As New TurmaDeQuatro()
+            ' Ana and Bruno enrolled on 10 September, which is moved to the 15th; Carla's 12 September stays.
+            For a = 0 To 2
+                turma.Matriculas(a).DataMatricula = If(a < 2, New Date(2026, 9, 10), New Date(2026, 9, 12))
+                turma.Matriculas(a).Save("teste")
+            Next
+
+            Call New AuxiliosService().UpdateDatasMatricula(TurmaDeQuatro.AnoLetivo, New Date(2026, 9, 10), New Date(2026, 9, 15), "secretaria")
+
+            Dim lidas = turma.Matriculas.Select(Function(m) New Matricula(m.Pk_Matricula)).ToList()
+            Assert.Equal({New Date(2026, 9, 15), New Date(2026, 9, 15), New Date(2026, 9, 12)}, lidas.Take(3).Select(Function(m) m.DataMatricula.Date))
+            Assert.Equal({"secretaria", "secretaria", "teste"}, lidas.Take(3).Select(Function(m) m.ModifiedBy))
+        End Using
+    End Sub
+
 End Class
