@@ -3,8 +3,9 @@ Imports DataRow = System.Data.DataRow
 Imports BriteRix.DAL
 Imports GalmelioMais.Core
 
-' The support tools of AuxiliosService.OfertasEUtilizadores, .Docentes and .CorrigeNotasEHoras: offers out of the matrix order, classes and offers
-' missing from a course, duplicate users and teachers, and the teachers' copy for the MISI export.
+' The support tools of AuxiliosService.OfertasEUtilizadores, .Docentes and .CorrigeNotasEHoras: offers out of the
+' matrix order, classes and offers missing from a course, duplicate users and teachers, the teachers' copy for the
+' MISI export, and missing lesson hours.
 Public Class AuxiliosNovosTests
 
     Private Shared Function Utilizadores() As String
@@ -209,7 +210,7 @@ Public Class AuxiliosNovosTests
     End Sub
 
     <Fact>
-    Public Sub MissingLessonHoursAreFilledFromTheSchedulesOfTheClasssOwnSchool()
+    Public Sub MissingLessonHoursAreFilledFromTheScheduleOfTheSchoolOfTheirClass()
         Using bd = BasesDeDados.Actualizadas()
             Dim sede As New TurmaDeQuatro()
             Dim outra As New TurmaDeQuatro()
