@@ -598,20 +598,21 @@ Friend Module TSqlTranslator
                 start = p
             End If
             Dim table = Bare(t(start))
+            Dim rows = "(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]"
             If Not o.Skip(TopLevel(o, 0, "SET")).Contains(".") Then
                 ' SET takes no value from the joined tables: the rows that the join finds are updated
                 ' by rowid, and the WHERE's bare columns stay those of the joined tables, as in T-SQL.
                 o(NextTok(t, NextTok(t, -1))) = "[" & table & "]"
-                o.Add(" WHERE rowid IN (SELECT [" & target & "].[__rowid] FROM ")
-                o.AddRange(t.GetRange(fromAt + 1, start - fromAt - 1))
-                o.Add("(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]")
+                o.Add(" WHERE rowid IN (SELECT [" & target & "].[__rowid] ")
+                o.AddRange(t.GetRange(fromAt, start - fromAt))
+                o.Add(rows)
                 o.AddRange(t.GetRange(j + 1, t.Count - j - 1))
                 o.Add(")")
                 Return o
             End If
             o(NextTok(t, NextTok(t, -1))) = "[" & table & "] AS [__target]"
             o.AddRange(t.GetRange(fromAt, start - fromAt))
-            o.Add("(SELECT rowid AS [__rowid], * FROM [" & table & "]) AS [" & target & "]")
+            o.Add(rows)
             o.AddRange(t.GetRange(j + 1, whereAt - j - 1))
             o.Add(" WHERE [__target].rowid = [" & target & "].[__rowid]")
             If whereAt < t.Count Then
